@@ -1,0 +1,4 @@
+Partial Class frmFinished
+    Inherits System.Windows.Forms.Form
+
+End Class

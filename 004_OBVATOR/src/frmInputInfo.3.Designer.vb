@@ -1,0 +1,64 @@
+Partial Class frmInputInfo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chk17 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk15 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk18 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk13 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk46 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk41 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk44 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk42 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk43 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk48 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk45 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk47 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk12 As System.Windows.Forms.CheckBox
+    Friend WithEvents picAllTooth As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlAllPos As System.Windows.Forms.Panel
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txtOldNum As System.Windows.Forms.TextBox
+    Friend WithEvents txtOldDate As System.Windows.Forms.TextBox
+    Friend WithEvents tmrTest As System.Windows.Forms.Timer
+    Friend WithEvents lblPSex As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txtDetailInfo As System.Windows.Forms.TextBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents mnuPreMove As System.Windows.Forms.MenuItem
+    Friend WithEvents txtDocRemark As System.Windows.Forms.TextBox
+    Friend WithEvents lblRemind As System.Windows.Forms.Label
+    Friend WithEvents PdocAskAndDelay As System.Drawing.Printing.PrintDocument
+    Friend WithEvents picBox As System.Windows.Forms.PictureBox
+    Friend WithEvents tmrStarPic As System.Windows.Forms.Timer
+    Friend WithEvents PnlPicAll As System.Windows.Forms.Panel
+    Friend WithEvents txtModleNum As System.Windows.Forms.TextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents picThree As System.Windows.Forms.PictureBox
+    Friend WithEvents picTwo As System.Windows.Forms.PictureBox
+    Friend WithEvents picOne As System.Windows.Forms.PictureBox
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnBefore As System.Windows.Forms.Button
+    Friend WithEvents libtime3 As System.Windows.Forms.Label
+    Friend WithEvents libtime2 As System.Windows.Forms.Label
+    Friend WithEvents libtime1 As System.Windows.Forms.Label
+    Friend WithEvents tmrSavePlace As System.Windows.Forms.Timer
+    Friend WithEvents txtSalesMan As System.Windows.Forms.TextBox
+    Friend WithEvents ExCbo As CALRONOR.WinForm.Component.ComboBoxGridView
+    Friend WithEvents dgwReasonDetail As DataGridViewEx.DgvEx
+    Friend WithEvents 部门 As DataGridViewEx.DataGridViewComboEditBoxColumn
+    Friend WithEvents 责任人 As DataGridViewEx.DataGridViewComboEditBoxColumn
+    Friend WithEvents 工序 As DataGridViewEx.DataGridViewComboEditBoxColumn
+    Friend WithEvents 原因 As DataGridViewEx.DataGridViewComboEditBoxColumn
+    Friend WithEvents DID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents EID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ReasonID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboGetPerson As System.Windows.Forms.ComboBox
+    Friend WithEvents dgvAnnex As System.Windows.Forms.DataGridView
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmSPro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmnuProc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cUnDoFinished As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuCancel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuUnCancel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuClear As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnuDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ccmnuClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboPrint As System.Windows.Forms.ComboBox
+    Friend WithEvents 新发货单ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSend As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents cmdCard As System.Windows.Forms.Button
+    Friend WithEvents chkPrintOther As System.Windows.Forms.CheckBox
+    Friend WithEvents btnAptPrint As System.Windows.Forms.Button
+    Friend WithEvents cboApt As System.Windows.Forms.ComboBox
+    Friend WithEvents btnZDYExport As System.Windows.Forms.Button
+    Friend WithEvents cmbMBname As System.Windows.Forms.ComboBox
+    Friend WithEvents PanZDYdc As System.Windows.Forms.Panel
+    Friend WithEvents PanDY As System.Windows.Forms.Panel
+    Friend WithEvents PanBBDY As System.Windows.Forms.Panel
+    Friend WithEvents pnlTry As System.Windows.Forms.Panel
+    Friend WithEvents chkReturn As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBefore As System.Windows.Forms.CheckBox
+    Friend WithEvents chkmid As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmnuRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuSendToFinish As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuViewPic As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboProKind As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents CmnuPrintLable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModifyFinishDate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnOutputAll As System.Windows.Forms.Button
+    Friend WithEvents cboPro As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pnlMainContent As System.Windows.Forms.Panel
+    Friend WithEvents pnlLeftBottom As System.Windows.Forms.Panel
+    Friend WithEvents pnlLeftTop As System.Windows.Forms.Panel
+    Friend WithEvents pnlMostEnd As System.Windows.Forms.Panel
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cboCity As System.Windows.Forms.ComboBox
+    Friend WithEvents cboCounty As System.Windows.Forms.ComboBox
+    Friend WithEvents cboArea1 As System.Windows.Forms.ComboBox
+    Friend WithEvents tsmiModifyPrice As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboArea As System.Windows.Forms.ComboBox
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class frmSearch
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmSearchPro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkIsDeptFinish As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShowDelay As System.Windows.Forms.CheckBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cboTimeKind As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents radDetail As System.Windows.Forms.RadioButton
+    Friend WithEvents radGather As System.Windows.Forms.RadioButton
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents TxtNo As System.Windows.Forms.TextBox
+    Friend WithEvents TexBoxNo As System.Windows.Forms.TextBox
+    Friend WithEvents PatientTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents HospitalComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents DoctorComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents cboAccept As System.Windows.Forms.ComboBox
+    Friend WithEvents cboQuestion As System.Windows.Forms.ComboBox
+    Friend WithEvents DelayPanel As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents cmdBoxColor As System.Windows.Forms.Button
+    Friend WithEvents tlpRemind As System.Windows.Forms.ToolTip
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboCountry As System.Windows.Forms.ComboBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents cboArea As System.Windows.Forms.ComboBox
+    Friend WithEvents cboHospital As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents cboEmp As System.Windows.Forms.ComboBox
+    Friend WithEvents chkAsking As System.Windows.Forms.CheckBox
+    Friend WithEvents cboFinish As System.Windows.Forms.ComboBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents pnlDelayDetail As System.Windows.Forms.Panel
+    Friend WithEvents dgvDelayDetail As System.Windows.Forms.DataGridView
+    Friend WithEvents ctmsDetail As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiControl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboAnser As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cmbSaleMan As System.Windows.Forms.ComboBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents chkFinishAsk As System.Windows.Forms.CheckBox
+End Class

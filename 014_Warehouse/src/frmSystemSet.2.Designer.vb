@@ -1,0 +1,4 @@
+Partial Class frmSystemSet
+    Inherits System.Windows.Forms.Form
+
+End Class

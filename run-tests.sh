@@ -1,0 +1,35 @@
+#!/usr/bin/env bash
+# Builds every part (Enterprise.sln), starts the stand-ins the tests need, runs every test project under Mono and Xvfb,
+# and fails if any test fails.
+set -u
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build Enterprise.sln -v q -nologo || exit 1
+
+# The SQL Server stand-in, on 127.0.0.1:1433 with a fresh data folder.
+data=$(mktemp -d)
+server=stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll
+if [ -f "$server" ]; then
+  dotnet "$server" --data "$data" > "$data/server.log" 2>&1 &
+  spid=$!
+  trap 'kill $spid 2>/dev/null; rm -rf "$data"' EXIT
+  for _ in $(seq 100); do grep -q listening "$data/server.log" && break; sleep 0.2; done
+fi
+export PATH="$PWD/stubs/osql:$PATH"
+
+runner=$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: *//')/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
+passed=0; failed=0; status=0
+for dll in [0-9]*/tests/bin/Debug/*.Tests.dll; do
+  [ -f "$dll" ] || continue
+  echo "== $dll"
+  out=$(xvfb-run -a mono "$runner" "$dll" -parallel none -noshadow 2>&1); rc=$?
+  echo "$out" | grep -vE '^\s*$' | tail -n 40
+  line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -n 1)
+  t=$(echo "$line" | sed -nE 's/.*Total: ([0-9]+).*/\1/p'); f=$(echo "$line" | sed -nE 's/.*Failed: ([0-9]+).*/\1/p')
+  s=$(echo "$line" | sed -nE 's/.*Skipped: ([0-9]+).*/\1/p')
+  if [ -z "$t" ]; then failed=$((failed + 1)); status=1; continue; fi
+  passed=$((passed + t - ${f:-0} - ${s:-0})); failed=$((failed + ${f:-0}))
+  [ "$rc" -eq 0 ] || status=1
+done
+echo "$passed passed, $failed failed"
+exit $status

@@ -195,7 +195,7 @@ namespace IQCAnalyser
             if (rdoEmploy.Checked)
             {
                 radioSelected = RadioSelected.BusinessMan;
-                list = manage.getIQCStandard(this.chkIsIgnore.Checked, null, BLL.IQCStandardGroup.BusinessMan);
+                list = manage.getIQCStandard(this.chkIsIgnore.Checked, null, BLL.IQCStandardGroup.SendMan);
 
                 //添加列标题
                 this.dgvData.Columns.Add("colBusinessMan", "业务员");

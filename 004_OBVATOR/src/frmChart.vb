@@ -227,7 +227,7 @@ Public Class frmChart
         pane1.Fill = New Fill(Color.Cornsilk)
         pane1.Chart.Fill = New Fill(Color.Cornsilk)
         pane1.Legend.Position = LegendPos.Right
-        pane1.Legend.Location = New Location(0, 0, CoordType.ChartScale, AlignH.Left, AlignV.Top)
+        pane1.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane1.Legend.FontSpec.Size = 12
 
         ' Slices are added in list order and stop at the first zero count, so counts 5, 0, 3 give
@@ -290,7 +290,7 @@ BB:
         pane2.Fill = New Fill(Color.Cornsilk)
         pane2.Chart.Fill = New Fill(Color.Cornsilk)
         pane2.Legend.Position = LegendPos.Right
-        pane2.Legend.Location = New Location(0, 0, CoordType.ChartScale, AlignH.Left, AlignV.Top)
+        pane2.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane2.Legend.FontSpec.Size = 12
 
         If listCount2(0) = 0 Then
@@ -351,7 +351,7 @@ BB1:
         pane3.Fill = New Fill(Color.Cornsilk)
         pane3.Chart.Fill = New Fill(Color.Cornsilk)
         pane3.Legend.Position = LegendPos.Right
-        pane3.Legend.Location = New Location(0, 0, CoordType.ChartScale, AlignH.Left, AlignV.Top)
+        pane3.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane3.Legend.FontSpec.Size = 12
 
         ' Both slices are always added here, even when a value is zero.
@@ -364,7 +364,7 @@ BB1:
         pane4.Fill = New Fill(Color.Cornsilk)
         pane4.Chart.Fill = New Fill(Color.Cornsilk)
         pane4.Legend.Position = LegendPos.Right
-        pane4.Legend.Location = New Location(0, 0, CoordType.ChartScale, AlignH.Left, AlignV.Top)
+        pane4.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane4.Legend.FontSpec.Size = 12
 
         ' Each slice size is proportional to its value: intFir 90 and intRe 10 give slices of 324
@@ -394,7 +394,7 @@ BB1:
         pane1.Fill = New Fill(Color.Cornsilk)
         pane1.Chart.Fill = New Fill(Color.Cornsilk)
         pane1.Legend.Position = LegendPos.Right
-        pane1.Legend.Location = New Location(0, 0, CoordType.ChartScale, AlignH.Left, AlignV.Top)
+        pane1.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane1.Legend.FontSpec.Size = 12
 
         ' Same rule as in cr: slices stop at the first zero count, and without a zero the list
@@ -456,7 +456,7 @@ BB:
         pane2.Fill = New Fill(Color.Cornsilk)
         pane2.Chart.Fill = New Fill(Color.Cornsilk)
         pane2.Legend.Position = LegendPos.Right
-        pane2.Legend.Location = New Location(0, 0, CoordType.ChartScale, AlignH.Left, AlignV.Top)
+        pane2.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane2.Legend.FontSpec.Size = 12
 
         If listCount2(0) = 0 Then

@@ -268,6 +268,7 @@ namespace ADODB
                 var keys = cols.Where(c => schema.PrimaryKey.Contains(baseCol(c))).ToList();
                 if (keys.Count == 0 || keys.Count < schema.PrimaryKey.Length)
                     keys = identity != null ? new List<DataColumn> { identity } : cols.Where(c => c.DataType != typeof(byte[])).ToList();
+                if (keys.Count == 0) throw new InvalidOperationException("Insufficient key column information for updating or refreshing.");
                 var sets = string.Join(",", changed.Select(c => Quote(baseCol(c)) + "=" + Param(cmd, c, row[c])));
                 var where = string.Join(" AND ", keys.Select(c => row[c, DataRowVersion.Original] == DBNull.Value
                     ? Quote(baseCol(c)) + " IS NULL" : Quote(baseCol(c)) + "=" + Param(cmd, c, row[c, DataRowVersion.Original])));
@@ -376,11 +377,12 @@ namespace ADODB
 
         public string Name { get { return col.ColumnName; } }
 
-        // Reads and writes the recordset's current row, as an ADO Field does.
+        // Reads and writes the recordset's current row, as an ADO Field does. An enum goes in as its number, as COM
+        // passes it (CheckState.Checked is 1).
         public object Value
         {
             get { return rs.Row[col]; }
-            set { rs.Row[col] = value ?? DBNull.Value; }
+            set { rs.Row[col] = value is Enum ? Convert.ChangeType(value, Enum.GetUnderlyingType(value.GetType())) : value ?? DBNull.Value; }
         }
     }
 }

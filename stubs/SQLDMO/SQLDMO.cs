@@ -19,7 +19,10 @@ namespace SQLDMO
     public class Restore
     {
         public SQLDMO_RESTORE_TYPE Action { get; set; }
+        // frmRestore handles it; the restore runs as a RESTORE DATABASE statement, so nothing here raises it.
+#pragma warning disable CS0067
         public event PercentCompleteEventHandler PercentComplete;
+#pragma warning restore CS0067
     }
 
     public class SQLServer

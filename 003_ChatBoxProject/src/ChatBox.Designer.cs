@@ -32,10 +32,15 @@ namespace ChatBoxProject
             this.tsmiDelete = new System.Windows.Forms.ToolStripMenuItem();
             this.toolStripSeparator2 = new System.Windows.Forms.ToolStripSeparator();
             this.tsmiSelectAll = new System.Windows.Forms.ToolStripMenuItem();
+            this.cmsViewer = new System.Windows.Forms.ContextMenuStrip( this.components );
+            this.tsmiViewerSelectAll = new System.Windows.Forms.ToolStripMenuItem();
+            this.tsmiViewerCopy = new System.Windows.Forms.ToolStripMenuItem();
+            this.tsmiViewerSaveImage = new System.Windows.Forms.ToolStripMenuItem();
             this.scMain.Panel1.SuspendLayout();
             this.scMain.Panel2.SuspendLayout();
             this.scMain.SuspendLayout();
             this.cmsEditor.SuspendLayout();
+            this.cmsViewer.SuspendLayout();
             this.SuspendLayout();
             // 
             // scMain
@@ -60,6 +65,7 @@ namespace ChatBoxProject
             // 
             // rtbTop
             // 
+            this.rtbTop.ContextMenuStrip = this.cmsViewer;
             this.rtbTop.Dock = System.Windows.Forms.DockStyle.Fill;
             this.rtbTop.Location = new System.Drawing.Point( 0 , 0 );
             this.rtbTop.Name = "rtbTop";
@@ -168,6 +174,36 @@ namespace ChatBoxProject
             this.tsmiSelectAll.Text = "全选(&A)";
             this.tsmiSelectAll.Click += new System.EventHandler( this.tsmiSelectAll_Click );
             // 
+            // cmsViewer
+            // 
+            this.cmsViewer.Items.AddRange( new System.Windows.Forms.ToolStripItem[] {
+            this.tsmiViewerSelectAll,
+            this.tsmiViewerCopy,
+            this.tsmiViewerSaveImage} );
+            this.cmsViewer.Name = "cmsViewer";
+            this.cmsViewer.Size = new System.Drawing.Size( 130 , 70 );
+            // 
+            // tsmiViewerSelectAll
+            // 
+            this.tsmiViewerSelectAll.Name = "tsmiViewerSelectAll";
+            this.tsmiViewerSelectAll.Size = new System.Drawing.Size( 129 , 22 );
+            this.tsmiViewerSelectAll.Text = "全选(&A)";
+            this.tsmiViewerSelectAll.Click += new System.EventHandler( this.tsmiViewerSelectAll_Click );
+            // 
+            // tsmiViewerCopy
+            // 
+            this.tsmiViewerCopy.Name = "tsmiViewerCopy";
+            this.tsmiViewerCopy.Size = new System.Drawing.Size( 129 , 22 );
+            this.tsmiViewerCopy.Text = "复制(&C)";
+            this.tsmiViewerCopy.Click += new System.EventHandler( this.tsmiViewerCopy_Click );
+            // 
+            // tsmiViewerSaveImage
+            // 
+            this.tsmiViewerSaveImage.Name = "tsmiViewerSaveImage";
+            this.tsmiViewerSaveImage.Size = new System.Drawing.Size( 129 , 22 );
+            this.tsmiViewerSaveImage.Text = "保存图片(&S)...";
+            this.tsmiViewerSaveImage.Click += new System.EventHandler( this.tsmiViewerSaveImage_Click );
+            // 
             // ChatBox
             // 
             this.AutoScaleDimensions = new System.Drawing.SizeF( 6F , 12F );
@@ -179,6 +215,7 @@ namespace ChatBoxProject
             this.scMain.Panel2.ResumeLayout( false );
             this.scMain.ResumeLayout( false );
             this.cmsEditor.ResumeLayout( false );
+            this.cmsViewer.ResumeLayout( false );
             this.ResumeLayout( false );
 
         }
@@ -199,5 +236,9 @@ namespace ChatBoxProject
         private System.Windows.Forms.ToolStripMenuItem tsmiSelectAll;
         private System.Windows.Forms.ToolStripMenuItem tsmiRedo;
         private RichTextBoxLinks.RichTextBoxEx rtbTop;
+        private System.Windows.Forms.ContextMenuStrip cmsViewer;
+        private System.Windows.Forms.ToolStripMenuItem tsmiViewerSelectAll;
+        private System.Windows.Forms.ToolStripMenuItem tsmiViewerCopy;
+        private System.Windows.Forms.ToolStripMenuItem tsmiViewerSaveImage;
     }
 }

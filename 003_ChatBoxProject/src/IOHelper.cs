@@ -26,7 +26,7 @@ namespace ChatBoxProject
             {
                 string folder = path.Substring(0, index);
 
-                if (!Directory.Exists(folder))
+                if (folder.Length > 0 && !Directory.Exists(folder))
                 {
                     Directory.CreateDirectory(folder);
                 }

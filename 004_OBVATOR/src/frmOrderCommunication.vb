@@ -478,9 +478,9 @@ Public Class frmOrderCommunication
                         data.Data = CType(hyperTextDr("Data"), Byte())
                         ' FileType 0 is a picture; any other value is treated as video.
                         If hyperTextDr("FileType").ToString = 0 Then
-                            data.Type = ChatBoxMessageDataType.PICTURE
+                            data.Type = ChatBoxMessageDataType.Image
                         Else
-                            data.Type = ChatBoxMessageDataType.VIDEO
+                            data.Type = ChatBoxMessageDataType.Sound
                         End If
                         message.HyperTextDatas.Add(data)
                     Next

@@ -21,11 +21,11 @@ namespace Common
                 dialog.FileName = (string.IsNullOrEmpty(dt.TableName) ? "导出" : dt.TableName) + DateTime.Now.ToString("yyyyMMddHHmmss") + ".xls";
                 if (dialog.ShowDialog() != DialogResult.OK)
                     return;
-                toExcel(dt, dialog.FileName);
+                write(dt, dialog.FileName);
             }
         }
 
-        public void toExcel(DataTable dt, string fileName)
+        private static void write(DataTable dt, string fileName)
         {
             IWorkbook book = new HSSFWorkbook();
             ISheet sheet = book.CreateSheet("Sheet1");

@@ -246,7 +246,7 @@ namespace ReworkManage
                     image.Add(new PublishNewsHyperTextData()
                     {
                         Data = item,
-                        Placeholder = string.Format("{{0}}", i++)
+                        Placeholder = string.Format("{{{0}}}", i++)
                     });
                 }
                 pn.HyperTextData = image;

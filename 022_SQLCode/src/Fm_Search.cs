@@ -368,7 +368,7 @@ namespace SQLCode
                 // Only a return of -1 removes the node. Any other value leaves the tree as it is.
                 if (i == -1)
                 {
-                    trv_dbshow.Nodes.Remove(trv_dbshow.SelectedNode);
+                    trv_dbshow.SelectedNode.Remove();
                     trv_dbshow.Refresh();
                 }
             }

@@ -81,6 +81,7 @@ static class Functions
         c.CreateFunction("tsql_newid", () => Guid.NewGuid().ToString().ToUpperInvariant());
         c.CreateFunction("tsql_objname", (object s) => Null(s) ? null : ObjectName(Str(s)), true);
         c.CreateFunction("tsql_objid", (object s) => Null(s) ? null : (object)ObjectId(Str(s)), true);
+        c.CreateFunction("tsql_deftext", (object s) => Null(s) ? null : "(" + DefaultText(Str(s)) + ")", true);
         c.CreateFunction("tsql_xtype", (object s) => XType(Str(s)), true);
         c.CreateFunction("tsql_typename", (object s) => ColType.Parse(Str(s)) is ColType t ? TypeName(Str(s)) : Str(s), true);
         c.CreateFunction("tsql_length", (object s) => TypeLength(Str(s)), true);
@@ -96,6 +97,14 @@ static class Functions
             "edition" => "Standard Edition", "engineedition" => (object)2L, "collation" => "Chinese_PRC_CI_AS", "instancename" => null,
             "isintegratedsecurityonly" => 0L, _ => null
         });
+    }
+
+    /// <summary>A column default as T-SQL text again (the catalogue keeps it as translated for SQLite).</summary>
+    static string DefaultText(string s)
+    {
+        s = s.Replace("tsql_getdate()", "getdate()").Replace("tsql_newid()", "newid()");
+        var m = System.Text.RegularExpressions.Regex.Match(s, @"^tsql_dt\((.*)\)$");
+        return m.Success ? m.Groups[1].Value : s;
     }
 
     public static int ObjectId(string name)
@@ -141,6 +150,8 @@ static class Functions
             _ => n is "text" or "ntext" or "image" ? 16 : t.Length < 0 ? -1 : n.StartsWith("n") ? t.Length * 2 : t.Length
         });
     }
+
+    public static object AddValues(object a, object b) => Add(a, b, 1);
 
     static object Add(object a, object b, int sign)
     {

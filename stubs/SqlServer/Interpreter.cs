@@ -49,11 +49,45 @@ sealed partial class Session
         return Scalar("SELECT CASE WHEN " + t.Text(e) + " THEN 1 ELSE 0 END", t) is long l && l == 1;
     }
 
+    int tryDepth;
+
+    /// <summary>Errors that end only the statement, not the batch (as in SQL Server without XACT_ABORT).</summary>
+    static bool StatementLevel(int number) => number is 2627 or 2601 or 515 or 547 or 8152 or 3902 or 3903 or 15026 or 1801 or 6106 or 2714;
+
     void Statement(TSqlStatement st)
+    {
+        if (st is IfStatement or WhileStatement or BeginEndBlockStatement or TryCatchStatement) { Run(st); return; }
+        try { Run(st); LastError = 0; }
+        catch (Exception e) when (tryDepth == 0 && e is SqlError or SqliteException && StatementLevel(ToSqlError(e).Number))
+        {
+            Error(e);
+        }
+    }
+
+    void Run(TSqlStatement st)
     {
         switch (st)
         {
             case SelectStatement sel: Select(sel); break;
+            case InsertStatement ins when ins.InsertSpecification.InsertSource is ExecuteInsertSource eis:
+                {
+                    var t = T(); t.Scope(ins);
+                    string head = t.InsertHead(ins.InsertSpecification, out _, out var cols);
+                    var saved = capture;
+                    capture = new();
+                    List<object[]> rows;
+                    try { Execute(eis.Execute); rows = capture; }
+                    finally { capture = saved; }
+                    int n = 0;
+                    foreach (var row in rows)
+                    {
+                        var p = T();
+                        for (int i = 0; i < row.Length; i++) p.Params["p" + i] = (Coerce(row[i], i < cols.Count ? cols[i]?.Type : null), null);
+                        n += Exec(head + " VALUES (" + string.Join(", ", row.Select((_, i) => "@p" + i)) + ")", p);
+                    }
+                    RowCount = n; Done(0xC3, n);
+                    break;
+                }
             case InsertStatement ins:
                 {
                     var t = T(); t.Scope(ins);
@@ -91,7 +125,13 @@ sealed partial class Session
                 }
                 break;
             case DeclareTableVariableStatement dt:
-                throw new SqlError(40000, "Table variables are not supported by this server.");
+                {
+                    string name = dt.Body.VariableName.Value;
+                    Exec("DROP TABLE IF EXISTS " + Translator.VariableTable(name));
+                    Exec(T().CreateTable(dt.Body.Definition, Translator.VariableTable(name), out _));
+                    SchemaChanged();
+                    break;
+                }
             case SetVariableStatement sv:
                 {
                     if (sv.Expression == null) throw new SqlError(40000, "This form of SET is not supported by this server.");
@@ -131,13 +171,19 @@ sealed partial class Session
                 foreach (var s in be.StatementList.Statements) Statement(s);
                 break;
             case TryCatchStatement tc:
-                try { foreach (var s in tc.TryStatements.Statements) Statement(s); }
-                catch (Exception e) when (e is SqlError or SqliteException)
                 {
-                    LastError = ToSqlError(e).Number;
-                    foreach (var s in tc.CatchStatements.Statements) Statement(s);
+                    Exception caught = null;
+                    tryDepth++;
+                    try { foreach (var s in tc.TryStatements.Statements) Statement(s); }
+                    catch (Exception e) when (e is SqlError or SqliteException) { caught = e; }
+                    finally { tryDepth--; }
+                    if (caught != null)
+                    {
+                        LastError = ToSqlError(caught).Number;
+                        foreach (var s in tc.CatchStatements.Statements) Statement(s);
+                    }
+                    break;
                 }
-                break;
             case PrintStatement ps: Info(Convert.ToString(Eval(ps.Expression)) ?? ""); break;
             case RaiseErrorStatement re:
                 {
@@ -253,7 +299,7 @@ sealed partial class Session
             case BackupDatabaseStatement bd: Backup(bd); break;
             case RestoreStatement rs2: Restore(rs2); break;
             case ExecuteStatement ex: Execute(ex.ExecuteSpecification); break;
-            case KillStatement k: Server.Kill(Convert.ToInt32(Eval(k.Parameter))); break;
+            case KillStatement k: Server.Kill(Convert.ToInt32(Eval(k.Parameter)), this); break;
             case DeclareCursorStatement: case OpenCursorStatement: case FetchCursorStatement: case CloseCursorStatement: case DeallocateCursorStatement:
                 Cursor(st); break;
             case GoToStatement: case LabelStatement: case WaitForStatement:
@@ -281,24 +327,37 @@ sealed partial class Session
         var spec = sel.QueryExpression as QuerySpecification;
         if (spec != null && spec.SelectElements.Any(e => e is SelectSetVariable))
         {
-            // SELECT @a = x, @b = y FROM ...: the variables take the last row's values
+            // SELECT @a = x, @b = y FROM ...: the variables take the last row's values; SELECT @s = @s + x adds up every row
             var sets = spec.SelectElements.Cast<SelectSetVariable>().ToList();
-            var texts = sets.Select(e => t.Text(e.Expression)).ToList();
+            var acc = new bool[sets.Count];
+            var texts = sets.Select((e, i) =>
+            {
+                var ops = new List<ScalarExpression>();
+                ScalarExpression x = e.Expression;
+                while (x is BinaryExpression { BinaryExpressionType: BinaryExpressionType.Add } b) { ops.Insert(0, b.SecondExpression); x = b.FirstExpression; }
+                ops.Insert(0, x);
+                if (e.AssignmentKind == AssignmentKind.AddEquals) { acc[i] = true; return t.Text(e.Expression); }
+                if (ops.Count < 2 || ops[0] is not VariableReference v || !v.Name.Equals(e.Variable.Name, StringComparison.OrdinalIgnoreCase)) return t.Text(e.Expression);
+                acc[i] = true;
+                return ops.Skip(2).Aggregate(t.Text(ops[1]), (sofar, o) => "tsql_add(" + sofar + ", " + t.Text(o) + ")");
+            }).ToList();
             string rest = spec.FromClause != null || spec.WhereClause != null || spec.GroupByClause != null || spec.OrderByClause != null
                 ? TextAfterElements(spec, t) : "";
             string sql = "SELECT " + string.Join(", ", texts) + rest;
-            using var cmd = Command(sql, t);
-            using var r = cmd.ExecuteReader();
-            object[] last = null;
+            var cur = sets.Select(e => VarValue(e.Variable.Name)).ToArray();
             int n = 0;
-            while (r.Read()) { last = new object[r.FieldCount]; r.GetValues(last); n++; }
-            if (last != null)
-                for (int i = 0; i < sets.Count; i++)
+            using (var cmd = Command(sql, t))
+            using (var r = cmd.ExecuteReader())
+                while (r.Read())
                 {
-                    object v = last[i] is DBNull ? null : last[i];
-                    if (sets[i].AssignmentKind == AssignmentKind.AddEquals) v = Scalar("SELECT tsql_add(@a, @b)", Pair(VarValue(sets[i].Variable.Name), v));
-                    SetVar(sets[i].Variable.Name, v);
+                    for (int i = 0; i < sets.Count; i++)
+                    {
+                        object v = r.IsDBNull(i) ? null : r.GetValue(i);
+                        cur[i] = acc[i] ? (cur[i] == null || v == null ? null : Functions.AddValues(cur[i], v)) : v;
+                    }
+                    n++;
                 }
+            if (n > 0) for (int i = 0; i < sets.Count; i++) SetVar(sets[i].Variable.Name, cur[i]);
             RowCount = n;
             return;
         }
@@ -335,10 +394,20 @@ sealed partial class Session
         public bool Nullable = true;
     }
 
+    /// <summary>While INSERT ... EXEC runs, the result rows are kept here instead of being sent.</summary>
+    List<object[]> capture;
+
     void SendResult(SqliteDataReader r, Translator t, QueryExpression q)
     {
         int n = r.FieldCount;
         if (n == 0) { Done(0xC1, 0); return; }
+        if (capture != null)
+        {
+            int k = 0;
+            while (r.Read()) { var v = new object[n]; r.GetValues(v); capture.Add(v.Select(x => x is DBNull ? null : x).ToArray()); k++; }
+            RowCount = k;
+            return;
+        }
         var schema = r.GetSchemaTable();
         var q0 = q;
         while (q0 is BinaryQueryExpression b) q0 = b.FirstQueryExpression;
@@ -437,18 +506,19 @@ sealed partial class Session
 
     static ColType FromValues(List<object[]> rows, int c)
     {
-        bool text = false, blob = false, real = false, big = false, any = false; int len = 1;
+        bool text = false, blob = false, real = false, big = false, any = false, dates = true; int len = 1;
         foreach (var r in rows)
         {
             switch (r[c])
             {
-                case string s: text = true; len = Math.Max(len, s.Length); break;
+                case string s: text = true; len = Math.Max(len, s.Length); dates &= s.Length == 23 && s[4] == '-' && s[10] == ' ' && s[19] == '.' && Values.ToDate(s) != null; break;
                 case byte[]: blob = true; break;
                 case double: real = true; break;
                 case long l: any = true; if (l > int.MaxValue || l < int.MinValue) big = true; break;
             }
         }
         if (blob) return new ColType("varbinary") { Length = -1 };
+        if (text && dates && !real && !any) return new ColType("datetime");
         if (text) return new ColType("nvarchar") { Length = len > 4000 ? -1 : 4000 };
         if (real) return new ColType("float");
         return new ColType(big ? "bigint" : "int");
@@ -582,6 +652,7 @@ sealed partial class Session
             using var to = new SqliteConnection(new SqliteConnectionStringBuilder { DataSource = path, Pooling = false }.ToString());
             to.Open();
             from.BackupDatabase(to);
+            using (var cmd = to.CreateCommand()) { cmd.CommandText = "PRAGMA journal_mode=DELETE"; cmd.ExecuteNonQuery(); }
         }
         long pages = new FileInfo(file).Length / 8192 + 1;
         Info($"Processed {pages} pages for database '{db}', file '{db}_Data' on file 1.", 4035);

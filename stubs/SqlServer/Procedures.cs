@@ -77,6 +77,8 @@ sealed partial class Session
     int CallProc(string fullName, List<Arg> args)
     {
         string name = ProcName(fullName);
+        var nameParts = fullName.Split('.');
+        string procDb = nameParts.Length >= 3 && nameParts[0].Trim('[', ']').Length > 0 ? nameParts[0].Trim('[', ']') : null;
         object A(int i, string n)
         {
             var a = args.FirstOrDefault(x => x.Name != null && x.Name.TrimStart('@').Equals(n, StringComparison.OrdinalIgnoreCase))
@@ -128,13 +130,15 @@ sealed partial class Session
                         throw new SqlError(3703, $"Cannot detach the database '{db}' because it is currently in use.");
                     DetachAll(db);
                     Store.Unregister(db);
+                    Server.SetSingleUser(db, false);
                     return 0;
                 }
             case "sp_helptext":
                 {
                     string obj = S(0, "objname") ?? "";
                     string n = obj.Split('.')[^1].Trim('[', ']');
-                    var text = Scalar("SELECT text FROM [__modules] WHERE name = $n", With("$n", n)) as string;
+                    string mods = procDb == null ? "[__modules]" : Translator.Bracket(SchemaOf(procDb) ?? "main") + ".[__modules]";
+                    var text = Scalar($"SELECT text FROM {mods} WHERE name = @n", With("n", n)) as string;
                     if (text == null) throw new SqlError(15197, $"There is no text for object '{obj}'.");
                     var rows = text.Replace("\r\n", "\n").Split('\n').Select(l => l + "\r\n");
                     SendRows(new[] { ("Text", new ColType("nvarchar") { Length = 255 }) }, rows.Select(l => new object[] { l }));
@@ -189,6 +193,7 @@ sealed partial class Session
                 }
             case "xp_fixeddrives":
                 {
+                    if (A(0, "type") is long dtype && dtype != 0) { SendRows(new[] { ("drive", new ColType("nvarchar") { Length = 1 }), ("MB 可用空间", new ColType("int")) }, new List<object[]>()); return 0; }
                     var drives = new List<object[]> { new object[] { "C", 102400L } };
                     string dd = Path.Combine(Store.DataDir, "drives");
                     if (Directory.Exists(dd)) drives.AddRange(Directory.GetDirectories(dd).Select(d => Path.GetFileName(d)).Where(n => n.Length == 1).OrderBy(n => n).Select(n => new object[] { n, 102400L }));
@@ -251,6 +256,7 @@ sealed partial class Session
     /// <summary>A result set built here (system procedures), not by SQLite.</summary>
     void SendRows((string name, ColType type)[] cols, IEnumerable<object[]> rows)
     {
+        if (capture != null) { var l = rows.ToList(); capture.AddRange(l); RowCount = l.Count; return; }
         Flush();
         w.U8(0x81); w.U16(cols.Length);
         foreach (var (n, t) in cols) { w.U32(0); w.U16(0x01); t.WriteTypeInfo(w); w.BVarchar(n); }
@@ -275,6 +281,7 @@ sealed partial class Session
         var order = new List<string>();
         if (decl.Trim().Length > 0)
         {
+            decl = System.Text.RegularExpressions.Regex.Replace(decl, @"\s+(output|out|readonly)\b", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
             var script = new TSql160Parser(true).Parse(new StringReader("DECLARE " + decl), out var errs) as TSqlScript;
             if (errs.Count > 0) throw new SqlError(102, "Incorrect syntax in the parameter declaration of sp_executesql.", 15);
             foreach (var d in script.Batches.SelectMany(b => b.Statements).OfType<DeclareVariableStatement>().SelectMany(x => x.Declarations))
@@ -326,7 +333,13 @@ sealed partial class Session
                     var args = pr.Parameters.Select(p => new Arg
                     {
                         Name = p.Variable?.Name,
-                        Value = p.ParameterValue is DefaultLiteral ? null : p.ParameterValue is ColumnReferenceExpression c ? c.MultiPartIdentifier.Identifiers[^1].Value : Eval(p.ParameterValue),
+                        Value = p.ParameterValue switch
+                        {
+                            DefaultLiteral => null,
+                            ColumnReferenceExpression c => c.MultiPartIdentifier.Identifiers[^1].Value,
+                            IdentifierLiteral il => il.Value,
+                            _ => Eval(p.ParameterValue)
+                        },
                         Type = p.ParameterValue is VariableReference vr ? VarType(vr.Name) : null,
                         Output = p.IsOutput,
                         Target = p.IsOutput && p.ParameterValue is VariableReference v2 ? v2.Name : null
@@ -378,6 +391,47 @@ sealed partial class Session
         }
         finally { vars = saved; src = savedSrc; }
         return ret;
+    }
+
+    readonly Dictionary<string, (string text, CreateFunctionStatement f)> udfs = new(StringComparer.OrdinalIgnoreCase);
+
+    /// <summary>A scalar user-defined function (dbo.f(...)), called by SQLite through tsql_udf while a statement runs.</summary>
+    object RunFunction(object[] a)
+    {
+        string name = Convert.ToString(a[0]);
+        try
+        {
+            var text = Scalar("SELECT text FROM [__modules] WHERE name = @n AND type = 'FN'", With("n", name)) as string
+                ?? throw new SqlError(4121, $"Cannot find either column \"dbo\" or the user-defined function or aggregate \"dbo.{name}\", or the name is ambiguous.");
+            if (!udfs.TryGetValue(name, out var u) || u.text != text)
+            {
+                var script = new TSql160Parser(true).Parse(new StringReader(text), out _) as TSqlScript;
+                var f = script?.Batches.SelectMany(b => b.Statements).OfType<CreateFunctionStatement>().FirstOrDefault()
+                    ?? throw new SqlError(4121, $"The user-defined function \"dbo.{name}\" cannot be read.");
+                udfs[name] = u = (text, f);
+            }
+            var fn = u.f;
+            var scope = new Dictionary<string, Var>(StringComparer.OrdinalIgnoreCase);
+            for (int i = 0; i < fn.Parameters.Count; i++)
+            {
+                var p = fn.Parameters[i];
+                var v = scope[p.VariableName.Value.TrimStart('@')] = new Var { Type = ColType.Parse(Translator.TypeText(p.DataType)) };
+                object arg = i + 1 < a.Length ? a[i + 1] : null;
+                v.Value = Coerce(arg is DBNull ? null : arg, v.Type);
+            }
+            var saved = vars; string savedSrc = src;
+            vars = scope; src = u.text;
+            object ret = null;
+            try { foreach (var st in fn.StatementList?.Statements ?? new List<TSqlStatement>()) Statement(st); }
+            catch (Return r) { ret = r.Value; }
+            finally { vars = saved; src = savedSrc; }
+            return fn.ReturnType is ScalarFunctionReturnType sr ? Coerce(ret, ColType.Parse(Translator.TypeText(sr.DataType))) : ret;
+        }
+        catch (Exception e) when (e is SqlError or SqliteException)
+        {
+            var err = ToSqlError(e);
+            throw SqlError.InFunction(err.Number, err.Message);
+        }
     }
 
     void SaveModule(string name, string type, TSqlFragment f)

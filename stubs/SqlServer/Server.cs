@@ -51,8 +51,9 @@ sealed class Server
 
     public List<Session> SessionList() { lock (sessions) return sessions.Where(x => x.LoggedIn).ToList(); }
 
-    public void Kill(int spid)
+    public void Kill(int spid, Session by)
     {
+        if (by.Spid == spid) throw new SqlError(6104, "Cannot use KILL to kill your own process.");
         Session s;
         lock (sessions) s = sessions.FirstOrDefault(x => x.Spid == spid);
         if (s == null) throw new SqlError(6106, $"Process ID {spid} is not an active process ID.");

@@ -152,6 +152,7 @@ sealed partial class Session
         Conn?.Dispose();
         attached.Clear();
         Conn = Store.Open(Store.Find(db));
+        Conn.CreateFunction("tsql_udf", (object[] a) => RunFunction(a));
         Exec("CREATE TABLE IF NOT EXISTS [__modules] (name nvarchar(128) COLLATE NOCASE PRIMARY KEY, type nvarchar(2), text ntext)");
         catalog.Clear();
     }
@@ -285,7 +286,7 @@ sealed partial class Session
     public TableInfo Table(string db, string name, bool attach = true)
     {
         if (Store.SchemaVersion != catalogVersion) { catalog.Clear(); catalogVersion = Store.SchemaVersion; }
-        string schema = name.StartsWith('#') ? "temp" : db == null ? "main" : attach ? SchemaOf(db) ?? "main" : db.Equals(Database, StringComparison.OrdinalIgnoreCase) ? "main" : null;
+        string schema = name.StartsWith('#') || name.StartsWith('@') ? "temp" : db == null ? "main" : attach ? SchemaOf(db) ?? "main" : db.Equals(Database, StringComparison.OrdinalIgnoreCase) ? "main" : null;
         if (schema == null) return null;
         string key = schema + "." + name;
         if (!catalog.TryGetValue(key, out var t)) catalog[key] = t = Store.ReadTable(Conn, schema, name);

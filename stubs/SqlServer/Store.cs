@@ -33,7 +33,8 @@ static class Store
         DataDir = Path.GetFullPath(dir);
         Directory.CreateDirectory(DataDir);
         SQLitePCL.Batteries_V2.Init();
-        if (Find("master") == null) Register("master", Path.Combine(DataDir, "master.mdf"));
+        foreach (var sys in new[] { "master", "tempdb", "model", "msdb" })
+            if (Find(sys) == null) { Register(sys, Path.Combine(DataDir, sys + ".mdf")); using var c0 = Open(Find(sys)); }
         using var c = Open(Find("master"));
         using var cmd = c.CreateCommand();
         cmd.CommandText = "CREATE TABLE IF NOT EXISTS sysdevices (name nvarchar(128) COLLATE NOCASE PRIMARY KEY, phyname nvarchar(260) COLLATE NOCASE, cntrltype smallint, status smallint);" +

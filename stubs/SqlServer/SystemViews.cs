@@ -34,7 +34,8 @@ static class SystemViews
 
     public static string Sql(string key, Session s, string db = null)
     {
-        string schema = db == null ? "main" : s.SchemaOf(db) ?? "main";
+        bool own = key is "sysdatabases" or "sys.databases" or "sysprocesses" or "systypes" or "sys.types";
+        string schema = db == null || own ? "main" : s.SchemaOf(db) ?? "main";
         string p = Translator.Bracket(schema) + ".";
         string dbName = db ?? s.Database;
         string userObjects = $"SELECT name, type, sql FROM {p}sqlite_master WHERE type IN ('table','view') AND substr(name, 1, 2) <> '__' AND name NOT LIKE 'sqlite%'";
@@ -45,14 +46,14 @@ static class SystemViews
             case "sysobjects": case "sys.objects": case "sys.tables": case "sys.views": case "sys.procedures":
                 {
                     string where = key switch { "sys.tables" => " WHERE xtype = 'U'", "sys.views" => " WHERE xtype = 'V'", "sys.procedures" => " WHERE xtype = 'P'", _ => "" };
-                    return "(SELECT * FROM (SELECT name, tsql_objid(name) AS id, tsql_objid(name) AS object_id, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS xtype, " +
-                           "CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type, 1 AS uid, 1 AS schema_id, 0 AS parent_obj, '2000-01-01 00:00:00.000' AS crdate, " +
+                    return "(SELECT * FROM (SELECT name COLLATE NOCASE AS name, tsql_objid(name) AS id, tsql_objid(name) AS object_id, CASE type WHEN 'table' THEN 'U' ELSE 'V' END COLLATE NOCASE AS xtype, " +
+                           "CASE type WHEN 'table' THEN 'U' ELSE 'V' END COLLATE NOCASE AS type, 1 AS uid, 1 AS schema_id, 0 AS parent_obj, '2000-01-01 00:00:00.000' AS crdate, " +
                            $"'2000-01-01 00:00:00.000' AS create_date, 0 AS status, 0 AS category, 0 AS is_ms_shipped FROM ({userObjects}) UNION ALL " +
                            "SELECT name, tsql_objid(name), tsql_objid(name), type, type, 1, 1, 0, '2000-01-01 00:00:00.000', '2000-01-01 00:00:00.000', 0, 0, 0 " +
                            $"FROM ({modules})){where})";
                 }
             case "syscolumns": case "sys.columns":
-                return "(SELECT name, tsql_objid(tname) AS id, tsql_objid(tname) AS object_id, tsql_xtype(type) AS xtype, tsql_xtype(type) AS type, " +
+                return "(SELECT name COLLATE NOCASE AS name, tsql_objid(tname) AS id, tsql_objid(tname) AS object_id, tsql_xtype(type) AS xtype, tsql_xtype(type) AS type, " +
                        "tsql_xtype(type) AS xusertype, tsql_xtype(type) AS usertype, tsql_xtype(type) AS system_type_id, tsql_xtype(type) AS user_type_id, " +
                        "tsql_length(type) AS length, tsql_length(type) AS max_length, cid + 1 AS colid, cid + 1 AS colorder, cid + 1 AS column_id, " +
                        "tsql_prec(type) AS xprec, tsql_scale(type) AS xscale, tsql_prec(type) AS prec, tsql_scale(type) AS scale, " +
@@ -61,7 +62,7 @@ static class SystemViews
                        "CASE WHEN pk = 1 AND upper(type) = 'INTEGER' AND tsql LIKE '%AUTOINCREMENT%' THEN 1 ELSE 0 END AS colstat, " +
                        "CASE WHEN pk = 1 AND upper(type) = 'INTEGER' AND tsql LIKE '%AUTOINCREMENT%' THEN 1 ELSE 0 END AS is_identity, " +
                        "(CASE WHEN pk = 1 AND upper(type) = 'INTEGER' AND tsql LIKE '%AUTOINCREMENT%' THEN 128 ELSE 0 END) + (CASE WHEN \"notnull\" OR pk THEN 0 ELSE 8 END) AS status, " +
-                       "0 AS cdefault, 0 AS domain, 0 AS iscomputed, 0 AS is_computed, 'Chinese_PRC_CI_AS' AS collation, 'Chinese_PRC_CI_AS' AS collation_name, " +
+                       "CASE WHEN dflt_value IS NULL THEN 0 ELSE tsql_objid(tname || '.' || name || '.df') END AS cdefault, 0 AS domain, 0 AS iscomputed, 0 AS is_computed, 'Chinese_PRC_CI_AS' AS collation, 'Chinese_PRC_CI_AS' AS collation_name, " +
                        "dflt_value AS __default FROM (" + columns + "))";
             case "systypes": case "sys.types":
                 {
@@ -74,14 +75,14 @@ static class SystemViews
                         string decl = n == "sysname" ? "nvarchar(128)" : t;
                         long x = n == "sysname" ? 231 : n == "timestamp" ? 189 : Functions.XType(decl);
                         long user = n == "sysname" ? 256 : x;
-                        return $"SELECT {Q(n)} AS name, {x} AS xtype, {x} AS system_type_id, {user} AS xusertype, {user} AS user_type_id, {user} AS usertype, " +
+                        return $"SELECT {Q(n)} COLLATE NOCASE AS name, {x} AS xtype, {x} AS system_type_id, {user} AS xusertype, {user} AS user_type_id, {user} AS usertype, " +
                                $"tsql_length({Q(decl)}) AS length, tsql_length({Q(decl)}) AS max_length, tsql_prec({Q(decl)}) AS xprec, tsql_prec({Q(decl)}) AS prec, " +
                                $"tsql_prec({Q(decl)}) AS precision, tsql_scale({Q(decl)}) AS xscale, tsql_scale({Q(decl)}) AS scale, 0 AS status, 1 AS allownulls, 1 AS is_nullable, 1 AS uid";
                     })) + ")";
                 }
             case "sysdatabases": case "sys.databases":
                 return "(" + Union(Store.Databases().Select((d, i) =>
-                    $"SELECT {Q(d.name)} AS name, {i + 1} AS dbid, {i + 1} AS database_id, 1 AS sid, 0 AS mode, {(s.Server.IsSingleUser(d.name) ? 4096 : 0)} AS status, 0 AS status2, " +
+                    $"SELECT {Q(d.name)} COLLATE NOCASE AS name, {i + 1} AS dbid, {i + 1} AS database_id, 1 AS sid, 0 AS mode, {(s.Server.IsSingleUser(d.name) ? 4096 : 0)} AS status, 0 AS status2, " +
                     $"'2000-01-01 00:00:00.000' AS crdate, '2000-01-01 00:00:00.000' AS create_date, 80 AS cmptlevel, 80 AS compatibility_level, " +
                     $"{Q(Server.WindowsPath(d.file))} AS filename, 0 AS version, {(s.Server.IsSingleUser(d.name) ? 1 : 0)} AS user_access, 0 AS state, 'ONLINE' AS state_desc"),
                     "SELECT NULL AS name, NULL AS dbid WHERE 0") + ")";
@@ -94,7 +95,8 @@ static class SystemViews
                            $"{Q(Values.FormatDate(x.LoginTime))} AS login_time, {Q(Values.FormatDate(x.LastBatch))} AS last_batch, 0 AS open_tran, {Q("")} AS nt_username";
                 }), "SELECT NULL AS spid WHERE 0") + ")";
             case "syscomments":
-                return $"(SELECT tsql_objid(name) AS id, 0 AS number, 1 AS colid, 0 AS status, text, text AS ctext, 0 AS encrypted FROM {p}[__modules])";
+                return $"(SELECT tsql_objid(name) AS id, 0 AS number, 1 AS colid, 0 AS status, text, text AS ctext, 0 AS encrypted FROM {p}[__modules] UNION ALL " +
+                       "SELECT tsql_objid(tname || '.' || name || '.df'), 0, 1, 0, tsql_deftext(dflt_value), tsql_deftext(dflt_value), 0 FROM (" + columns + ") WHERE dflt_value IS NOT NULL)";
             case "sysindexes":
                 return $"(SELECT tsql_objid(name) AS id, name, 1 AS indid, 0 AS rowcnt, 0 AS rows FROM ({userObjects}) WHERE type = 'table')";
             case "is.tables":

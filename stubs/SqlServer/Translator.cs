@@ -33,6 +33,13 @@ sealed class Translator
             aliases[n.SchemaObject.BaseIdentifier.Value] = t;
             if (n.Alias != null) aliases[n.Alias.Value] = t;
         }
+        foreach (var n in nodes.OfType<VariableTableReference>())
+        {
+            var t = s.Table(null, n.Variable.Name);
+            if (t == null) continue;
+            tables.Add(t);
+            if (n.Alias != null) aliases[n.Alias.Value] = t;
+        }
         foreach (var n in nodes)
         {
             if (n is BinaryQueryExpression bq) { unionMembers.Add(bq.FirstQueryExpression); unionMembers.Add(bq.SecondQueryExpression); }
@@ -44,7 +51,9 @@ sealed class Translator
 
     void MarkDate(ScalarExpression lit, ScalarExpression other)
     {
-        if (lit is StringLiteral sl && Values.LooksLikeDate(sl.Value.Trim()) && Type(other) is ColType t && t.IsDate) dateLiterals.Add(sl);
+        bool dateText = lit is StringLiteral sl && Values.LooksLikeDate(sl.Value.Trim())
+            || lit is VariableReference v && s.VarType(v.Name)?.IsText == true && s.VarValue(v.Name) is string vs && Values.LooksLikeDate(vs.Trim());
+        if (dateText && Type(other) is ColType t && t.IsDate) dateLiterals.Add(lit);
     }
 
     /// <summary>Marks the unnamed expression columns of a result so that they come back without a name, as in SQL Server.</summary>
@@ -108,7 +117,7 @@ sealed class Translator
                     if (be.BinaryExpressionType == BinaryExpressionType.Add && (a?.IsText == true || b?.IsText == true))
                         return (a == null || a.IsText) && (b == null || b.IsText) ? new ColType("nvarchar") { Length = 4000 } : (a?.IsText == true ? b : a);
                     if (be.BinaryExpressionType is BinaryExpressionType.Add or BinaryExpressionType.Subtract && (a?.IsDate == true || b?.IsDate == true))
-                        return a?.IsDate == true && b?.IsDate == true && be.BinaryExpressionType == BinaryExpressionType.Subtract ? new ColType("datetime") : new ColType("datetime");
+                        return new ColType("datetime");
                     return Wider(a, b);
                 }
             case FunctionCall f: return FunctionType(f);
@@ -241,6 +250,7 @@ sealed class Translator
     {
         NamedTableReference => true,
         AdHocTableReference => true,
+        VariableTableReference => true,
         ColumnReferenceExpression c => c.MultiPartIdentifier != null && c.MultiPartIdentifier.Count >= 3,
         FunctionCall f => f.CallTarget != null || !PassFunctions.Contains(f.FunctionName.Value) || f.FunctionName.Value.Equals("AVG", StringComparison.OrdinalIgnoreCase),
         ConvertCall or CastCall or TryConvertCall or TryCastCall or LeftFunctionCall or RightFunctionCall or IIfCall or ParameterlessCall => true,
@@ -266,6 +276,8 @@ sealed class Translator
                     string name = TableName(t.SchemaObject, ref alias);
                     return alias != null ? name + " AS " + Bracket(alias) : name;
                 }
+            case VariableTableReference vt:
+                return VariableTable(vt.Variable.Name) + (vt.Alias != null ? " AS " + Bracket(vt.Alias.Value) : "");
             case AdHocTableReference ah:
                 {
                     string alias = ah.Alias?.Value;
@@ -281,7 +293,8 @@ sealed class Translator
                 {
                     string name = v.Name.TrimStart('@').ToLowerInvariant();
                     if (!s.HasVar(v.Name)) throw new SqlError(137, $"Must declare the scalar variable \"{v.Name}\".", 15);
-                    return Bind(name, s.VarValue(v.Name), s.VarType(v.Name));
+                    string bound = Bind(name, s.VarValue(v.Name), s.VarType(v.Name));
+                    return dateLiterals.Contains(v) ? "tsql_dt(" + bound + ")" : bound;
                 }
             case GlobalVariableExpression g:
                 {
@@ -338,7 +351,7 @@ sealed class Translator
         var a = f.Parameters;
         string name = f.FunctionName.Value.ToUpperInvariant();
         string Call(string fn) => fn + "(" + Args(a) + ")";
-        if (f.CallTarget != null) return Call(Bracket(f.FunctionName.Value));
+        if (f.CallTarget != null) return "tsql_udf(" + Quote(f.FunctionName.Value) + (a.Count > 0 ? ", " + Args(a) : "") + ")";
         switch (name)
         {
             case "GETDATE": case "SYSDATETIME": case "CURRENT_TIMESTAMP": return "tsql_getdate()";
@@ -381,7 +394,6 @@ sealed class Translator
             case "COL_LENGTH":
                 return "(SELECT tsql_length(type) FROM pragma_table_info(tsql_objname(" + Text(a[0]) + ")) WHERE name = " + Text(a[1]) + " COLLATE NOCASE)";
         }
-        if (PassFunctions.Contains(name)) return Inner(f);
         return Inner(f);
     }
 
@@ -399,6 +411,9 @@ sealed class Translator
         return schema == null ? Bracket(name) : Bracket(schema) + "." + Bracket(name);
     }
 
+    /// <summary>A table variable (DECLARE @t TABLE) lives as a temporary table named after it.</summary>
+    public static string VariableTable(string name) => "temp." + Bracket(name);
+
     // ---------------------------------------------------------------- statements
 
     public string Select(SelectStatement st)
@@ -409,13 +424,14 @@ sealed class Translator
         return with + Text(st.QueryExpression);
     }
 
-    public string Insert(InsertSpecification ins, out TableInfo target)
+    /// <summary>"INSERT INTO t (columns)" of an INSERT; without a column list, every column but the identity, as T-SQL fills them.</summary>
+    public string InsertHead(InsertSpecification ins, out TableInfo target, out List<ColumnInfo> cols)
     {
         string alias = null;
         var named = ins.Target as NamedTableReference;
-        var tinfo = target = named != null ? s.Table(named.SchemaObject) : null;
+        var tv = ins.Target as VariableTableReference;
+        var tinfo = target = named != null ? s.Table(named.SchemaObject) : tv != null ? s.Table(null, tv.Variable.Name) : null;
         string name = named != null ? TableName(named.SchemaObject, ref alias) : Text(ins.Target);
-        List<ColumnInfo> cols;
         string list;
         if (ins.Columns.Count > 0)
         {
@@ -428,10 +444,16 @@ sealed class Translator
             list = " (" + string.Join(", ", cols.Select(c => Bracket(c.Name))) + ")";
         }
         else { cols = new(); list = ""; }
+        return "INSERT INTO " + name + list;
+    }
+
+    public string Insert(InsertSpecification ins, out TableInfo target)
+    {
+        string head = InsertHead(ins, out target, out var cols);
         string source;
         switch (ins.InsertSource)
         {
-            case ValuesInsertSource v when v.IsDefaultValues: source = "DEFAULT VALUES"; list = ""; break;
+            case ValuesInsertSource v when v.IsDefaultValues: source = "DEFAULT VALUES"; head = head.Contains(" (") ? head[..head.IndexOf(" (")] : head; break;
             case ValuesInsertSource v:
                 source = "VALUES " + string.Join(", ", v.RowValues.Select(r => "(" + string.Join(", ", r.ColumnValues.Select((e, i) =>
                     i < cols.Count && cols[i]?.Type?.IsDate == true && e is not NullLiteral ? "tsql_dt(" + Text(e) + ")" : Text(e))) + ")"));
@@ -440,9 +462,9 @@ sealed class Translator
                 MarkUnnamed(si.Select);
                 source = Text(si.Select);
                 break;
-            default: throw new SqlError(40000, "INSERT ... EXECUTE is not supported by this server.");
+            default: throw new SqlError(40000, "This form of INSERT is not supported by this server.");
         }
-        return "INSERT INTO " + name + list + " " + source;
+        return head + " " + source;
     }
 
     string SetClauses(IList<SetClause> sets, TableInfo target)
@@ -505,6 +527,11 @@ sealed class Translator
 
     public string Update(UpdateSpecification u, out TableInfo target)
     {
+        if (u.Target is VariableTableReference vt && u.FromClause == null)
+        {
+            target = s.Table(null, vt.Variable.Name);
+            return "UPDATE " + VariableTable(vt.Variable.Name) + " SET " + SetClauses(u.SetClauses, target) + (u.WhereClause != null ? " WHERE " + Text(u.WhereClause.SearchCondition) : "");
+        }
         var named = u.Target as NamedTableReference ?? throw new SqlError(40000, "UPDATE of this target is not supported by this server.");
         string targetName = named.SchemaObject.BaseIdentifier.Value;
         string where = u.WhereClause != null ? Text(u.WhereClause.SearchCondition) : null;
@@ -541,8 +568,13 @@ sealed class Translator
 
     public string Delete(DeleteSpecification d, out TableInfo target)
     {
-        var named = d.Target as NamedTableReference ?? throw new SqlError(40000, "DELETE of this target is not supported by this server.");
         string where = d.WhereClause != null ? " WHERE " + Text(d.WhereClause.SearchCondition) : "";
+        if (d.Target is VariableTableReference vt && d.FromClause == null)
+        {
+            target = s.Table(null, vt.Variable.Name);
+            return "DELETE FROM " + VariableTable(vt.Variable.Name) + where;
+        }
+        var named = d.Target as NamedTableReference ?? throw new SqlError(40000, "DELETE of this target is not supported by this server.");
         if (d.FromClause == null)
         {
             target = s.Table(named.SchemaObject);
@@ -595,8 +627,13 @@ sealed class Translator
 
     public string CreateTable(CreateTableStatement ct, out long seed)
     {
+        string alias = null;
+        return CreateTable(ct.Definition, TableName(ct.SchemaObjectName, ref alias), out seed);
+    }
+
+    public string CreateTable(TableDefinition def, string name, out long seed)
+    {
         seed = 1;
-        var def = ct.Definition;
         var ident = def.ColumnDefinitions.FirstOrDefault(c => c.IdentityOptions != null);
         if (ident?.IdentityOptions.IdentitySeed is ScalarExpression se && long.TryParse(se is UnaryExpression ue ? "-" + (ue.Expression as Literal)?.Value : (se as Literal)?.Value, out var sd)) seed = sd;
         var parts = def.ColumnDefinitions.Select(c => ColumnDef(c, ident != null, false)).ToList();
@@ -606,8 +643,6 @@ sealed class Translator
             if (ident != null && cols.Count == 1 && cols[0].Equals(ident.ColumnIdentifier.Value, StringComparison.OrdinalIgnoreCase)) continue;
             parts.Add((k.IsPrimaryKey && ident == null ? "PRIMARY KEY" : "UNIQUE") + " (" + string.Join(", ", cols.Select(Bracket)) + ")");
         }
-        string alias = null;
-        string name = TableName(ct.SchemaObjectName, ref alias);
         return "CREATE TABLE " + name + " (" + string.Join(", ", parts) + ")";
     }
 }

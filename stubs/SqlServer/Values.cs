@@ -229,7 +229,13 @@ static class Values
         return (days, (uint)ticks);
     }
 
-    public static string FormatDate(DateTime d) => d.ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture);
+    /// <summary>A datetime as stored: 'yyyy-MM-dd HH:mm:ss.fff', rounded to SQL Server's 1/300 second.</summary>
+    public static string FormatDate(DateTime d)
+    {
+        var (days, ticks) = DateParts(d);
+        d = Base.AddDays(days).AddMilliseconds(Math.Round(ticks * 10 / 3.0));
+        return d.ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture);
+    }
 
     static readonly string[] DateFormats =
     {

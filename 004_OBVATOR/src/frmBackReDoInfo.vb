@@ -915,7 +915,7 @@ Public Class frmBackReDoInfo
         Dim intPrintNo As Integer
         Dim a_PrintOrderModel As PrintOrderModel = New PrintOrderModel
         Dim a_PrintRedoModel As PrintRedoModel = New PrintRedoModel
-        Dim a_Product As Product
+        Dim a_Product As SydeDex.Product
         Dim a_Tmp_Dt As System.Data.DataTable
         intPrintNo = 0
         Dim a_SaveXml As New xmlfile.SaveXmlFile(Application.StartupPath & "\set.xml")
@@ -974,7 +974,7 @@ fi:
         a_PrintOrderModel.AllCount = a_Tmp_Dt.Rows(0).Item("Sub")
         For k = 0 To listPro.Count - 1
             Me.MPC = listPro.Item(k)
-            a_Product = New Product()
+            a_Product = New SydeDex.Product()
             a_Product.ProductName = MPC.strProName
             ' Positions are split back out of the comma list built by getPosList.
             a_Product.TPosition = MPC.strPos.Split(",")

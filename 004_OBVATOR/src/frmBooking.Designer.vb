@@ -44,6 +44,7 @@ Partial Class frmBooking
         Me.Label3 = New System.Windows.Forms.Label
         Me.txtAppNum = New System.Windows.Forms.TextBox
         Me.btnprint = New System.Windows.Forms.Button
+        Me.chkPrintPostilNumber = New System.Windows.Forms.CheckBox
         Me.Label9 = New System.Windows.Forms.Label
         Me.cbo_Storage = New System.Windows.Forms.ComboBox
         Me.Label10 = New System.Windows.Forms.Label
@@ -395,6 +396,15 @@ Partial Class frmBooking
         Me.btnprint.Size = New System.Drawing.Size(85, 26)
         Me.btnprint.TabIndex = 47
         Me.btnprint.Text = "打印(&P)"
+        '
+        'chkPrintPostilNumber
+        '
+        Me.chkPrintPostilNumber.AutoSize = True
+        Me.chkPrintPostilNumber.Location = New System.Drawing.Point(33, 480)
+        Me.chkPrintPostilNumber.Name = "chkPrintPostilNumber"
+        Me.chkPrintPostilNumber.Size = New System.Drawing.Size(72, 16)
+        Me.chkPrintPostilNumber.TabIndex = 48
+        Me.chkPrintPostilNumber.Text = "打印批号"
         '
         'Label9
         '
@@ -761,6 +771,7 @@ Partial Class frmBooking
         Me.GroupBox2.Controls.Add(Me.btSend)
         Me.GroupBox2.Controls.Add(Me.Label6)
         Me.GroupBox2.Controls.Add(Me.btnprint)
+        Me.GroupBox2.Controls.Add(Me.chkPrintPostilNumber)
         Me.GroupBox2.Controls.Add(Me.Label11)
         Me.GroupBox2.Controls.Add(Me.txt_WareHouseNum)
         Me.GroupBox2.Controls.Add(Me.txtUnit)

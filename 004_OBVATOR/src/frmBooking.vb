@@ -149,4 +149,5 @@ Partial Public Class frmBooking
     Private SelectNodeText As String = ""
     Private Sglist As New ArrayList
     Friend WithEvents btnprint As System.Windows.Forms.Button
+    Friend WithEvents chkPrintPostilNumber As System.Windows.Forms.CheckBox
 End Class

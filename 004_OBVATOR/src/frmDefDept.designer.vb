@@ -825,4 +825,86 @@ Partial Class frmDefDept
         Me.PerformLayout()
 
     End Sub
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents lstDept As System.Windows.Forms.ListBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents DgvExTime As DataGridViewEx.DgvEx
+    Friend WithEvents 收模时间 As DataGridViewEx.DataGridViewComboEditBoxColumn
+    Friend WithEvents 时间点 As DataGridViewEx.DataGridViewComboEditBoxColumn
+    Friend WithEvents ChkQCDept As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents rdbFacNum As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbProduct As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbModle As System.Windows.Forms.RadioButton
+    Friend WithEvents txtPercent As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents txtRemark As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtNum As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtDay As System.Windows.Forms.TextBox
+    Friend WithEvents txtHour As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtMin As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtFName As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents lstProLine As System.Windows.Forms.ListBox
+    Friend WithEvents cboProLine As System.Windows.Forms.ComboBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cboNextDept As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents ctmDept As System.Windows.Forms.ContextMenu
+    Friend WithEvents mnuDel As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuModifyDName As System.Windows.Forms.MenuItem
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents txtSearchAllPro As System.Windows.Forms.TextBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents lstAllPro As System.Windows.Forms.ListBox
+    Friend WithEvents cboProKind As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents txtSearchDeptPro As System.Windows.Forms.TextBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents lstDeptPro As System.Windows.Forms.ListBox
+    Friend WithEvents cmdAdd As System.Windows.Forms.Button
+    Friend WithEvents cmdDel As System.Windows.Forms.Button
+    Friend WithEvents cmdDelAll As System.Windows.Forms.Button
+    Friend WithEvents cmdAddAll As System.Windows.Forms.Button
+    Friend WithEvents cboProduce As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents lstProduce As System.Windows.Forms.ListBox
+    Friend WithEvents ctmDProP As System.Windows.Forms.ContextMenu
+    Friend WithEvents mnuDPPDel As System.Windows.Forms.MenuItem
+    Friend WithEvents tlpRemind As System.Windows.Forms.ToolTip
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtPDay As System.Windows.Forms.TextBox
+    Friend WithEvents txtPHour As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtPMin As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmdCopyPro As System.Windows.Forms.Button
+    Friend WithEvents lblMCount As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents btnClose As System.Windows.Forms.Button
 End Class

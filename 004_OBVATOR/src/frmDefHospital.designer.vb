@@ -1447,4 +1447,116 @@ Partial Class frmDefHospital
         Me.ResumeLayout(False)
 
     End Sub
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtTel As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents chkHPerson As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblItem09 As System.Windows.Forms.Label
+    Friend WithEvents txtPhone As System.Windows.Forms.TextBox
+    Friend WithEvents txtDRemark As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lblItem06 As System.Windows.Forms.Label
+    Friend WithEvents grpRecord As System.Windows.Forms.GroupBox
+    Friend WithEvents cboCity As System.Windows.Forms.ComboBox
+    Friend WithEvents lblItem03 As System.Windows.Forms.Label
+    Friend WithEvents cboCounty As System.Windows.Forms.ComboBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtLastTime As System.Windows.Forms.TextBox
+    Friend WithEvents txtAreaCode As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents cboPayKind As System.Windows.Forms.ComboBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents chkVip As System.Windows.Forms.CheckBox
+    Friend WithEvents txtArea As System.Windows.Forms.TextBox
+    Friend WithEvents lblItem01 As System.Windows.Forms.Label
+    Friend WithEvents txtHRemark As System.Windows.Forms.TextBox
+    Friend WithEvents cboArea As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLimitMoney As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtLimitDay As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtCountry As System.Windows.Forms.TextBox
+    Friend WithEvents cboCountry As System.Windows.Forms.ComboBox
+    Friend WithEvents txtHTel As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents txtHFax As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtSalesman As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtAddress As System.Windows.Forms.TextBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtNameCode As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtFirstTime As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents cboSalesMan As System.Windows.Forms.ComboBox
+    Friend WithEvents cboCusKind As System.Windows.Forms.ComboBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txtLostPercent As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents txtDeductPercent As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents msgDoctor As AxMSFlexGridLib.AxMSFlexGrid
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtEnd As System.Windows.Forms.TextBox
+    Friend WithEvents msgPriceRange As AxMSFlexGridLib.AxMSFlexGrid
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents cmdCopyLAL As System.Windows.Forms.Button
+    Friend WithEvents RPriceRadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents txtStart As System.Windows.Forms.TextBox
+    Friend WithEvents PriceRadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents txtPriceRange As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents cmdAddPrice As System.Windows.Forms.Button
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtRPrice As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtPrice As System.Windows.Forms.TextBox
+    Friend WithEvents cboProKind As System.Windows.Forms.ComboBox
+    Friend WithEvents chkPCard As System.Windows.Forms.CheckBox
+    Friend WithEvents txtPName As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtPType As System.Windows.Forms.TextBox
+    Friend WithEvents cboPName As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents ctmMsg As System.Windows.Forms.ContextMenu
+    Friend WithEvents mnuDel As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAdd As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCopyTo As System.Windows.Forms.MenuItem
+    Friend WithEvents cmdNew As System.Windows.Forms.Button
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents pdoc As System.Drawing.Printing.PrintDocument
+    Friend WithEvents tlpMSG As System.Windows.Forms.ToolTip
+    Friend WithEvents pbSave As System.Windows.Forms.ProgressBar
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
 End Class

@@ -1059,4 +1059,97 @@ Partial Class frmEmploy
 
     End Sub
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents grpRecord As System.Windows.Forms.GroupBox
+    Friend WithEvents cboELevel As System.Windows.Forms.ComboBox
+    Friend WithEvents txtIDCard As System.Windows.Forms.TextBox
+    Friend WithEvents txtSchool As System.Windows.Forms.TextBox
+    Friend WithEvents txtTel As System.Windows.Forms.TextBox
+    Friend WithEvents lblItem01 As System.Windows.Forms.Label
+    Friend WithEvents lblItem03 As System.Windows.Forms.Label
+    Friend WithEvents lblItem04 As System.Windows.Forms.Label
+    Friend WithEvents lblItem05 As System.Windows.Forms.Label
+    Friend WithEvents lblItem07 As System.Windows.Forms.Label
+    Friend WithEvents lblItem08 As System.Windows.Forms.Label
+    Friend WithEvents lblItem09 As System.Windows.Forms.Label
+    Friend WithEvents dtpBirth As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtRemark As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtAddress As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtDept As System.Windows.Forms.TextBox
+    Friend WithEvents cboDept As System.Windows.Forms.ComboBox
+    Friend WithEvents txtOtherName As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtHomePhone As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtEMail As System.Windows.Forms.TextBox
+    Friend WithEvents txtQQ As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtMSN As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtNowAddress As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtBigDept As System.Windows.Forms.TextBox
+    Friend WithEvents cboBigDept As System.Windows.Forms.ComboBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents chkWorked As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtDot As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtSalary As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtResume As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtPhome As System.Windows.Forms.TextBox
+    Friend WithEvents dtpLeave As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents dtpCStart As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpCEnd As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpHealthCard As System.Windows.Forms.DateTimePicker
+    Friend WithEvents chkHealth As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCEnd As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboProduce As System.Windows.Forms.ComboBox
+    Friend WithEvents lstProduce As System.Windows.Forms.ListBox
+    Friend WithEvents tlpMsg As System.Windows.Forms.ToolTip
+    Friend WithEvents lstAllPro As System.Windows.Forms.ListBox
+    Friend WithEvents lstPartPro As System.Windows.Forms.ListBox
+    Friend WithEvents LstDuty As System.Windows.Forms.ListBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents dtpStart As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboProKind As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdAdd As System.Windows.Forms.Button
+    Friend WithEvents cmdDel As System.Windows.Forms.Button
+    Friend WithEvents cmdDelAll As System.Windows.Forms.Button
+    Friend WithEvents cmdAddAll As System.Windows.Forms.Button
+    Friend WithEvents cmdCopyProduct As System.Windows.Forms.Button
+    Friend WithEvents cmdCopyProcedure As System.Windows.Forms.Button
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents cboWorkKind As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkDown As System.Windows.Forms.CheckBox
+    Friend WithEvents chkUp As System.Windows.Forms.CheckBox
 End Class

@@ -138,7 +138,7 @@ Partial Class frmFinished
     Private listTempPrintC As New ArrayList
     Private intPRows As Integer = 0
     Private strAllPos As String = ""
-    Public PKC As PKContent
+    Friend PKC As PKContent
     Private blnHaveCardFormat As Boolean = False
     Private strFNo As String = ""
     Public listSearchMID As New ArrayList

@@ -360,7 +360,7 @@ Partial Public Class frmInputInfo
             For i = 0 To listDetail.Count - 1
                 MContent = CType(listDetail(i), Content)
                 If MContent.strPName = ExCbo.AccessibleDescription Then
-                    setProInfo(MContent)
+                    setProInfo()
                     Exit For
                 End If
             Next

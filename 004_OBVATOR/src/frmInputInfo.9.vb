@@ -345,7 +345,7 @@ endFor:
             Dim q As New QueryInterface.FrmQueryInterface
             If q.HisInterfaceAvaliable Then
                 AddHandler q.PatientLoad, AddressOf q_PatientLoad
-                AddHandler q.Preconfirmed, AddressOf q_Preconfirmed
+                AddHandler q.Preconfirmed, AddressOf QueryInterface_Precheck
                 q.Show()
                 q.LoadPatient(Me.txtPnameNo.Text)
 

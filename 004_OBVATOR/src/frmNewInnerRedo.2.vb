@@ -130,7 +130,7 @@ Partial Public Class frmNewInnerRedo
             Dim gpi As Graphics = e.Graphics
             Dim mdl As New DentalLibrary.GetMBModel
             Dim md As New DentalLibrary.PrintOrderModel
-            Dim p As New DentalLibrary.PrintInternalModel
+            Dim p As New SydeDex.PrintInternalModel
             ''模板为临时，可以更改
             Dim mbpath As String = ""
             Dim mbtype As Integer = 0 ''模板类型，在XML文件中设定
@@ -209,7 +209,7 @@ Partial Public Class frmNewInnerRedo
                     If dgwDetail.Rows(i).Cells("MID").Value <> intPrintlst(intIndex) Then
                         Continue For
                     End If
-                    Dim mdetail As New DentalLibrary.Product
+                    Dim mdetail As New SydeDex.Product
                     mdetail.ProductName = dgwDetail.Rows(i).Cells("义齿类型").Value
                     ' strMDID holds a comma-separated list of detail ids. ToIdList rebuilds it
                     ' from parsed integers before it goes into the IN clause. The TPosition text

@@ -2310,4 +2310,14 @@ Partial Class frmParameter
 
     End Sub
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
 End Class

@@ -114,4 +114,8 @@ Partial Class frmReDoReason
 
     End Sub
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
 End Class

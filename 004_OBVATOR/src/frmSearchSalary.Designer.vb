@@ -333,4 +333,8 @@ Partial Class frmSearchSalary
         Me.ResumeLayout(False)
 
     End Sub
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
 End Class

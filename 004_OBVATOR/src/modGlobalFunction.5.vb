@@ -236,7 +236,7 @@ Partial Module modGlobalFunction
 
                         ' The font style is the negated bold flag. In VB True is -1, so -True is 1
                         ' (FontStyle.Bold) and -False is 0 (Regular).
-                        gx.DrawString(str1, New Font(PKC.strFNOFont, Convert.ToSingle(PKC.decFNOSize), -PKC.blnFNOBold), Brushes.Black, PKC.intFNOX, intCardTop + PKC.intFNOY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strFNOFont, Convert.ToSingle(PKC.decFNOSize), CType(-PKC.blnFNOBold, FontStyle)), Brushes.Black, PKC.intFNOX, intCardTop + PKC.intFNOY + PrtCount * intCardHeight)
                     End If
                 End If
                 '打印医院
@@ -260,7 +260,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strHospitalName
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strHNameFont, Convert.ToSingle(PKC.decHNameSize), -PKC.blnHNameBold), Brushes.Black, PKC.intHNameX, intCardTop + PKC.intHNameY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strHNameFont, Convert.ToSingle(PKC.decHNameSize), CType(-PKC.blnHNameBold, FontStyle)), Brushes.Black, PKC.intHNameX, intCardTop + PKC.intHNameY + PrtCount * intCardHeight)
                     End If
                 End If
                 '打印医生
@@ -284,7 +284,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strDocName
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strDNameFont, Convert.ToSingle(PKC.decDNameSize), -PKC.blnDNameBold), Brushes.Black, PKC.intDNameX, intCardTop + PKC.intDNameY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strDNameFont, Convert.ToSingle(PKC.decDNameSize), CType(-PKC.blnDNameBold, FontStyle)), Brushes.Black, PKC.intDNameX, intCardTop + PKC.intDNameY + PrtCount * intCardHeight)
                     End If
                 End If
                 '打印病人姓名（患者）
@@ -307,7 +307,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strPName
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strPNameFont, Convert.ToSingle(PKC.decPNameSize), -PKC.blnPNameBold), Brushes.Black, PKC.intPNameX, intCardTop + PKC.intPNameY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strPNameFont, Convert.ToSingle(PKC.decPNameSize), CType(-PKC.blnPNameBold, FontStyle)), Brushes.Black, PKC.intPNameX, intCardTop + PKC.intPNameY + PrtCount * intCardHeight)
                     End If
                 End If
 
@@ -331,7 +331,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strColor
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strColorFont, Convert.ToSingle(PKC.decColorSize), -PKC.blnColorBold), Brushes.Black, PKC.intColorX, intCardTop + PKC.intColorY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strColorFont, Convert.ToSingle(PKC.decColorSize), CType(-PKC.blnColorBold, FontStyle)), Brushes.Black, PKC.intColorX, intCardTop + PKC.intColorY + PrtCount * intCardHeight)
                     End If
                 End If
 
@@ -352,7 +352,7 @@ Partial Module modGlobalFunction
                             str1 = strCardTime(MDetailC.datGDate, strDX)
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strGetDateFont, Convert.ToSingle(PKC.decGetDateSize), -PKC.blnGetDateBold), Brushes.Black, PKC.intGetDateX, intCardTop + PKC.intGetDateY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strGetDateFont, Convert.ToSingle(PKC.decGetDateSize), CType(-PKC.blnGetDateBold, FontStyle)), Brushes.Black, PKC.intGetDateX, intCardTop + PKC.intGetDateY + PrtCount * intCardHeight)
                     End If
                 End If
 
@@ -374,7 +374,7 @@ Partial Module modGlobalFunction
                             str1 = strCardTime(MDetailC.datFDate, strDX)
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strSendDateFont, Convert.ToSingle(PKC.decSendDateSize), -PKC.blnSendDateBold), Brushes.Black, PKC.intSendDateX, intCardTop + PKC.intSendDateY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strSendDateFont, Convert.ToSingle(PKC.decSendDateSize), CType(-PKC.blnSendDateBold, FontStyle)), Brushes.Black, PKC.intSendDateX, intCardTop + PKC.intSendDateY + PrtCount * intCardHeight)
                     End If
                 End If
 
@@ -401,12 +401,12 @@ Partial Module modGlobalFunction
                     ' lower right, and str4 lower left. Subtracting Length * 3 pulls longer text
                     ' left (4 characters move 12 units), keeping left-side text near the vertical
                     ' line.
-                    If Not strTemp = "" Then gx.DrawString(strTemp, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 30 - strTemp.Length * 3 + intPrtX, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 3 + 3 + intPrtY)
+                    If Not strTemp = "" Then gx.DrawString(strTemp, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 30 - strTemp.Length * 3 + intPrtX, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 3 + 3 + intPrtY)
 
-                    If Not str2 & strKind = "" Then gx.DrawString(str2 & strKind, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 80 - str2.Length * 3 + intPrtX, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 3 + 3 + intPrtY)
+                    If Not str2 & strKind = "" Then gx.DrawString(str2 & strKind, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 80 - str2.Length * 3 + intPrtX, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 3 + 3 + intPrtY)
 
-                    If Not str3 & strInfo = "" Then gx.DrawString(str3 & strInfo, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 80 - str3.Length * 3 + intPrtX, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 3 + 5 + fontTextNormal.Height + intPrtY)
-                    If Not str4 = "" Then gx.DrawString(str4, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 30 - str4.Length * 3 + intPrtX, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 3 + 5 + fontTextNormal.Height + intPrtY)
+                    If Not str3 & strInfo = "" Then gx.DrawString(str3 & strInfo, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 80 - str3.Length * 3 + intPrtX, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 3 + 5 + fontTextNormal.Height + intPrtY)
+                    If Not str4 = "" Then gx.DrawString(str4, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 30 - str4.Length * 3 + intPrtX, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 3 + 5 + fontTextNormal.Height + intPrtY)
                 Else
                     If PKC.IsProPosPrint = 1 Then
 
@@ -416,16 +416,16 @@ Partial Module modGlobalFunction
                                 ' Only the label is drawn here; the positions themselves come from
                                 ' ChrToPos below. With Exist other than 1 no label is drawn, but
                                 ' the positions still are.
-                                gx.DrawString(PKC.strProPosContent, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, PKC.intProPosX, intCardTop + PKC.intProPosY + PrtCount * intCardHeight)
+                                gx.DrawString(PKC.strProPosContent, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, PKC.intProPosX, intCardTop + PKC.intProPosY + PrtCount * intCardHeight)
                             Else
-                                gx.DrawString("牙位:", New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, PKC.intProPosX, intCardTop + PKC.intProPosY + PrtCount * intCardHeight)
+                                gx.DrawString("牙位:", New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, PKC.intProPosX, intCardTop + PKC.intProPosY + PrtCount * intCardHeight)
                             End If
                         End If
                         ' Moves the cross right as the configured font grows taller than
                         ' fontCardBottom. ProPosX 200 with heights 16 and 13 gives 200 + 35 + 6 =
                         ' 241. intPrtY already includes intCardTop, so only the slot offset is
                         ' added when drawing.
-                        intPrtX = PKC.intProPosX + 35 + (New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold).Height - fontCardBottom.Height) * 2
+                        intPrtX = PKC.intProPosX + 35 + (New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)).Height - fontCardBottom.Height) * 2
                         intPrtY = intCardTop + PKC.intProPosY - 5
                         If strCardName = "" Then strCardName = getCardFormat(0, "")
                         ' This re-reads PrintCardPlus rather than using intCardPlus. The cross is
@@ -439,12 +439,12 @@ Partial Module modGlobalFunction
                         Call ResetPos(listCardTempID(0), "", MDetailC.strAllTPos)
                         Call ChrToPos(MDetailC.strAllTPos, strTemp, str2, str3, str4, strKind, strInfo, "", "", "", "", 0)
                         intPrtX -= 4
-                        If Not strTemp = "" Then gx.DrawString(strTemp, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, fontCardBottom.Height * 3 - strTemp.Length * 3 + intPrtX, PrtCount * intCardHeight + intPrtY)
+                        If Not strTemp = "" Then gx.DrawString(strTemp, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, fontCardBottom.Height * 3 - strTemp.Length * 3 + intPrtX, PrtCount * intCardHeight + intPrtY)
 
-                        If Not str2 & strKind = "" Then gx.DrawString(str2 & strKind, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, fontCardBottom.Height * 3 + 50 - str2.Length * 3 + intPrtX, PrtCount * intCardHeight + intPrtY)
+                        If Not str2 & strKind = "" Then gx.DrawString(str2 & strKind, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, fontCardBottom.Height * 3 + 50 - str2.Length * 3 + intPrtX, PrtCount * intCardHeight + intPrtY)
 
-                        If Not str3 & strInfo = "" Then gx.DrawString(str3 & strInfo, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, fontCardBottom.Height * 3 + 50 - str3.Length * 3 + intPrtX, PrtCount * intCardHeight + 2 + fontTextNormal.Height + intPrtY)
-                        If Not str4 = "" Then gx.DrawString(str4, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), -PKC.blnProPosBold), Brushes.Black, fontCardBottom.Height * 3 - str4.Length * 3 + intPrtX, PrtCount * intCardHeight + 2 + fontTextNormal.Height + intPrtY)
+                        If Not str3 & strInfo = "" Then gx.DrawString(str3 & strInfo, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, fontCardBottom.Height * 3 + 50 - str3.Length * 3 + intPrtX, PrtCount * intCardHeight + 2 + fontTextNormal.Height + intPrtY)
+                        If Not str4 = "" Then gx.DrawString(str4, New Font(PKC.strProPosFont, Convert.ToSingle(PKC.decProPosSize), CType(-PKC.blnProPosBold, FontStyle)), Brushes.Black, fontCardBottom.Height * 3 - str4.Length * 3 + intPrtX, PrtCount * intCardHeight + 2 + fontTextNormal.Height + intPrtY)
                     End If
                 End If
 
@@ -490,31 +490,31 @@ Partial Module modGlobalFunction
                     If PKC.IsProKindPrint = 1 Then
                         If PKC.IsProKindExist = 1 Then
                             If Not PKC.strProKindContent = "" Then
-                                gx.DrawString(PKC.strProKindContent, New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold), Brushes.Black, New RectangleF(PKC.intProKindX, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                                gx.DrawString(PKC.strProKindContent, New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intProKindX, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                             Else
-                                gx.DrawString("产品名称:", New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold), Brushes.Black, New RectangleF(PKC.intProKindX, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                                gx.DrawString("产品名称:", New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intProKindX, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                             End If
                             ' The value column starts 4.6 font heights right of the label; a font
                             ' 12 units high gives 55.2, stored as 55. If the label is off,
                             ' intFontSize keeps its earlier value for this card, which starts at
                             ' 0.
-                            intFontSize = New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold).Height * 4.6 '打印 如     产品名称:－－符号 英文试卡大小
+                            intFontSize = New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)).Height * 4.6 '打印 如     产品名称:－－符号 英文试卡大小
                         End If
                         ' intProCardPrint 0 joins the names in a 320-wide box and 1 puts one name
                         ' per line. Mode 2 wraps the joined names in a box intProCardOneLine font
                         ' heights wide and five rows tall. Mode 3 prints only the first name.
                         If DefCard.intProCardPrint = 0 Then '横竖打印
-                            gx.DrawString(strProName, New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold), Brushes.Black, New RectangleF(PKC.intProKindX + intFontSize, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                            gx.DrawString(strProName, New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intProKindX + intFontSize, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                         ElseIf DefCard.intProCardPrint = 1 Then
                             For iTemp = 0 To listProName.Count - 1 '横竖打印
-                                gx.DrawString(CStr(listProName(iTemp)), New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold), Brushes.Black, PKC.intProKindX + intFontSize, intCardTop + PKC.intProKindY + PrtCount * intCardHeight + iTemp * New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold).Height)
+                                gx.DrawString(CStr(listProName(iTemp)), New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)), Brushes.Black, PKC.intProKindX + intFontSize, intCardTop + PKC.intProKindY + PrtCount * intCardHeight + iTemp * New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)).Height)
                             Next
                         ElseIf DefCard.intProCardPrint = 2 Then
-                            gx.DrawString(strProName, New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold), Brushes.Black, New RectangleF(PKC.intProKindX + intFontSize, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, DefCard.intProCardOneLine * New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold).Height, fontCardBottom.Height * 5 + 5))
+                            gx.DrawString(strProName, New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intProKindX + intFontSize, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, DefCard.intProCardOneLine * New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)).Height, fontCardBottom.Height * 5 + 5))
                         ElseIf DefCard.intProCardPrint = 3 Then
                             ' listProName(0) exists only if at least one non-empty name was
                             ' collected.
-                            gx.DrawString(CStr(listProName(0)), New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), -PKC.blnProKindBold), Brushes.Black, New RectangleF(PKC.intProKindX + intFontSize, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                            gx.DrawString(CStr(listProName(0)), New Font(PKC.strProKindFont, Convert.ToSingle(PKC.decProKindSize), CType(-PKC.blnProKindBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intProKindX + intFontSize, intCardTop + PKC.intProKindY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                         End If
                     End If
                 End If
@@ -525,26 +525,26 @@ Partial Module modGlobalFunction
                     If PKC.IsCountIDPrint = 1 Then
                         If PKC.IsCountIDExist = 1 Then
                             If Not PKC.strCountIDContent = "" Then
-                                gx.DrawString(PKC.strCountIDContent, New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold), Brushes.Black, New RectangleF(PKC.intCountIDX, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                                gx.DrawString(PKC.strCountIDContent, New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intCountIDX, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                             Else
-                                gx.DrawString("义齿数量:", New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold), Brushes.Black, New RectangleF(PKC.intCountIDX, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                                gx.DrawString("义齿数量:", New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intCountIDX, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                             End If
                             ' The count column reuses intFontSize. When this label is off, it
                             ' keeps the offset computed for the product names.
-                            intFontSize = New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold).Height * 4.6
+                            intFontSize = New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)).Height * 4.6
                         End If
                         If DefCard.intProCardPrint = 0 Then
-                            gx.DrawString(strTemp, New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold), Brushes.Black, New RectangleF(PKC.intCountIDX + intFontSize, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                            gx.DrawString(strTemp, New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intCountIDX + intFontSize, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                         ElseIf DefCard.intProCardPrint = 1 Then
                             For iTemp = 0 To listProName.Count - 1
                                 ' In one-per-line mode each line shows the comma count of the
                                 ' listTPos entry at the same row number.
-                                gx.DrawString(CStr(MDetailC.listTPos(iTemp).ToString.Split(",").Length), New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold), Brushes.Black, PKC.intCountIDX + intFontSize, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight + iTemp * New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold).Height)
+                                gx.DrawString(CStr(MDetailC.listTPos(iTemp).ToString.Split(",").Length), New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)), Brushes.Black, PKC.intCountIDX + intFontSize, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight + iTemp * New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)).Height)
                             Next
                         ElseIf DefCard.intProCardPrint = 2 Then
-                            gx.DrawString(strTemp, New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold), Brushes.Black, New RectangleF(PKC.intCountIDX + intFontSize, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, DefCard.intProCardOneLine * New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold).Height, fontCardBottom.Height * 5 + 5))
+                            gx.DrawString(strTemp, New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intCountIDX + intFontSize, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, DefCard.intProCardOneLine * New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)).Height, fontCardBottom.Height * 5 + 5))
                         ElseIf DefCard.intProCardPrint = 3 Then
-                            gx.DrawString(CStr(MDetailC.listTPos(0).ToString.Split(",").Length), New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), -PKC.blnCountIDBold), Brushes.Black, New RectangleF(PKC.intCountIDX + intFontSize, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                            gx.DrawString(CStr(MDetailC.listTPos(0).ToString.Split(",").Length), New Font(PKC.strCountIDFont, Convert.ToSingle(PKC.decCountIDSize), CType(-PKC.blnCountIDBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intCountIDX + intFontSize, intCardTop + PKC.intCountIDY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                         End If
                     End If
                 End If
@@ -562,7 +562,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strAreaName
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strAreaFont, Convert.ToSingle(PKC.decAreaSize), -PKC.blnAreaBold), Brushes.Black, PKC.intAreaX, intCardTop + PKC.intAreaY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strAreaFont, Convert.ToSingle(PKC.decAreaSize), CType(-PKC.blnAreaBold, FontStyle)), Brushes.Black, PKC.intAreaX, intCardTop + PKC.intAreaY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -579,7 +579,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strSaleMan
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strSalesManFont, Convert.ToSingle(PKC.decSalesManSize), -PKC.blnSalesManBold), Brushes.Black, PKC.intSalesManX, intCardTop + PKC.intSalesManY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strSalesManFont, Convert.ToSingle(PKC.decSalesManSize), CType(-PKC.blnSalesManBold, FontStyle)), Brushes.Black, PKC.intSalesManX, intCardTop + PKC.intSalesManY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -597,7 +597,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strMaterial
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strMaterialFont, Convert.ToSingle(PKC.decMaterialSize), -PKC.blnMaterialBold), Brushes.Black, PKC.intMaterialX, intCardTop + PKC.intMaterialY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strMaterialFont, Convert.ToSingle(PKC.decMaterialSize), CType(-PKC.blnMaterialBold, FontStyle)), Brushes.Black, PKC.intMaterialX, intCardTop + PKC.intMaterialY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -615,7 +615,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strRemark
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCardRemarkFont, Convert.ToSingle(PKC.decCardRemarkSize), -PKC.blnCardRemarkBold), Brushes.Black, PKC.intCardRemarkX, intCardTop + PKC.intCardRemarkY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCardRemarkFont, Convert.ToSingle(PKC.decCardRemarkSize), CType(-PKC.blnCardRemarkBold, FontStyle)), Brushes.Black, PKC.intCardRemarkX, intCardTop + PKC.intCardRemarkY + PrtCount * intCardHeight)
                     End If
                 End If
 
@@ -634,7 +634,7 @@ Partial Module modGlobalFunction
                             str1 = listCardTempID(0)
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strSerialFont, Convert.ToSingle(PKC.decSerialSize), -PKC.blnSerialBold), Brushes.Black, PKC.intSerialX, intCardTop + PKC.intSerialY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strSerialFont, Convert.ToSingle(PKC.decSerialSize), CType(-PKC.blnSerialBold, FontStyle)), Brushes.Black, PKC.intSerialX, intCardTop + PKC.intSerialY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -645,7 +645,7 @@ Partial Module modGlobalFunction
                     If PKC.IsUserDefPrint = 1 Then
                         ' User-defined text is fixed content from the format, wrapped in a box 320
                         ' wide and two rows tall.
-                        gx.DrawString(PKC.strUserDefContent, New Font(PKC.strUserDefFont, Convert.ToSingle(PKC.decUserDefSize), -PKC.blnUserDefBold), Brushes.Black, New RectangleF(PKC.intUserDefX, intCardTop + PKC.intUserDefY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                        gx.DrawString(PKC.strUserDefContent, New Font(PKC.strUserDefFont, Convert.ToSingle(PKC.decUserDefSize), CType(-PKC.blnUserDefBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intUserDefX, intCardTop + PKC.intUserDefY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
 
                     End If
                 End If
@@ -674,7 +674,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strBoxNum
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strBoxNumFont, Convert.ToSingle(PKC.decBoxNumSize), -PKC.blnBoxNumBold), Brushes.Black, PKC.intBoxNumX, intCardTop + PKC.intBoxNumY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strBoxNumFont, Convert.ToSingle(PKC.decBoxNumSize), CType(-PKC.blnBoxNumBold, FontStyle)), Brushes.Black, PKC.intBoxNumX, intCardTop + PKC.intBoxNumY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -690,7 +690,7 @@ Partial Module modGlobalFunction
                             str1 = (g_strCaption)
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCompanyNameFont, Convert.ToSingle(PKC.decCompanyNameSize), -PKC.blnCompanyNameBold), Brushes.Black, PKC.intCompanyNameX, intCardTop + PKC.intCompanyNameY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCompanyNameFont, Convert.ToSingle(PKC.decCompanyNameSize), CType(-PKC.blnCompanyNameBold, FontStyle)), Brushes.Black, PKC.intCompanyNameX, intCardTop + PKC.intCompanyNameY + PrtCount * intCardHeight)
 
                     End If
                 End If
@@ -709,7 +709,7 @@ Partial Module modGlobalFunction
                             str1 = g_strAddress
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCompanyAddressFont, Convert.ToSingle(PKC.decCompanyAddressSize), -PKC.blnCompanyAddressBold), Brushes.Black, PKC.intCompanyAddressX, intCardTop + PKC.intCompanyAddressY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCompanyAddressFont, Convert.ToSingle(PKC.decCompanyAddressSize), CType(-PKC.blnCompanyAddressBold, FontStyle)), Brushes.Black, PKC.intCompanyAddressX, intCardTop + PKC.intCompanyAddressY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -727,7 +727,7 @@ Partial Module modGlobalFunction
                             str1 = g_strCompanyPhone
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCompanyphoneFont, Convert.ToSingle(PKC.decCompanyphoneSize), -PKC.blnCompanyphoneBold), Brushes.Black, PKC.intCompanyphoneX, intCardTop + PKC.intCompanyphoneY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCompanyphoneFont, Convert.ToSingle(PKC.decCompanyphoneSize), CType(-PKC.blnCompanyphoneBold, FontStyle)), Brushes.Black, PKC.intCompanyphoneX, intCardTop + PKC.intCompanyphoneY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -745,7 +745,7 @@ Partial Module modGlobalFunction
                             str1 = g_strCompanyFax
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCompanyFaxFont, Convert.ToSingle(PKC.decCompanyFaxSize), -PKC.blnCompanyFaxBold), Brushes.Black, PKC.intCompanyFaxX, intCardTop + PKC.intCompanyFaxY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCompanyFaxFont, Convert.ToSingle(PKC.decCompanyFaxSize), CType(-PKC.blnCompanyFaxBold, FontStyle)), Brushes.Black, PKC.intCompanyFaxX, intCardTop + PKC.intCompanyFaxY + PrtCount * intCardHeight)
 
                     End If
                 End If
@@ -763,21 +763,21 @@ Partial Module modGlobalFunction
                         If PKC.IsProNormalExist = 1 Then
                             If Not PKC.strProNormalContent = "" Then
 
-                                gx.DrawString(PKC.strProNormalContent, New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), -PKC.blnProNormalBold), Brushes.Black, New RectangleF(PKC.intProNormalX, intCardTop + PKC.intProNormalY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                                gx.DrawString(PKC.strProNormalContent, New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), CType(-PKC.blnProNormalBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intProNormalX, intCardTop + PKC.intProNormalY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
 
 
                             Else
-                                gx.DrawString("产品标准:", New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), -PKC.blnProNormalBold), Brushes.Black, New RectangleF(PKC.intProNormalX, intCardTop + PKC.intProNormalY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                                gx.DrawString("产品标准:", New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), CType(-PKC.blnProNormalBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intProNormalX, intCardTop + PKC.intProNormalY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
 
                             End If
-                            intFontSize = New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), -PKC.blnProNormalBold).Height * 4.6 '打印 如     产品标准:－－符号 英文试卡大小
+                            intFontSize = New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), CType(-PKC.blnProNormalBold, FontStyle)).Height * 4.6 '打印 如     产品标准:－－符号 英文试卡大小
                         End If
                         If DefCard.intProCardPrint = 0 Then
-                            gx.DrawString(strProName, New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), -PKC.blnProNormalBold), Brushes.Black, New RectangleF(PKC.intProNormalX + intFontSize, intCardTop + PKC.intProNormalY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
+                            gx.DrawString(strProName, New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), CType(-PKC.blnProNormalBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intProNormalX + intFontSize, intCardTop + PKC.intProNormalY + PrtCount * intCardHeight, 320, fontCardBottom.Height * 2 + 5))
                         ElseIf DefCard.intProCardPrint = 1 Then
 
                             For iTemp = 0 To SplitString.Length - 1
-                                gx.DrawString(SplitString(iTemp), New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), -PKC.blnProNormalBold), Brushes.Black, PKC.intProNormalX + intFontSize, intCardTop + PKC.intProNormalY + PrtCount * intCardHeight + iTemp * New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), -PKC.blnProNormalBold).Height)
+                                gx.DrawString(SplitString(iTemp), New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), CType(-PKC.blnProNormalBold, FontStyle)), Brushes.Black, PKC.intProNormalX + intFontSize, intCardTop + PKC.intProNormalY + PrtCount * intCardHeight + iTemp * New Font(PKC.strProNormalFont, Convert.ToSingle(PKC.decProNormalSize), CType(-PKC.blnProNormalBold, FontStyle)).Height)
                             Next
                         End If
                     End If
@@ -798,9 +798,9 @@ Partial Module modGlobalFunction
                         objRs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, -1)
                         If objRs.RecordCount > 0 Then
                             If PKC.IsMaterialInfoExist = 1 Then
-                                gx.DrawString("材料名称", New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), -PKC.blnMaterialInfoBold), Brushes.Black, PKC.intMaterialInfoX, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight)
-                                gx.DrawString("生产厂家", New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), -PKC.blnMaterialInfoBold), Brushes.Black, PKC.intMaterialInfoX + 100, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight)
-                                gx.DrawString("批号", New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), -PKC.blnMaterialInfoBold), Brushes.Black, PKC.intMaterialInfoX + 200, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight)
+                                gx.DrawString("材料名称", New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), CType(-PKC.blnMaterialInfoBold, FontStyle)), Brushes.Black, PKC.intMaterialInfoX, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight)
+                                gx.DrawString("生产厂家", New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), CType(-PKC.blnMaterialInfoBold, FontStyle)), Brushes.Black, PKC.intMaterialInfoX + 100, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight)
+                                gx.DrawString("批号", New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), CType(-PKC.blnMaterialInfoBold, FontStyle)), Brushes.Black, PKC.intMaterialInfoX + 200, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight)
                                 ' The header underline is 300 units wide, covering the three
                                 ' 100-unit columns, and sits the point size plus 3 below the
                                 ' header top.
@@ -818,19 +818,19 @@ Partial Module modGlobalFunction
                                 ' fontSpace below the item top. Size 9 with a header puts row 0 at
                                 ' 14 + 5.4 = 19.4. Each cell is clipped to 100 wide and one row
                                 ' tall.
-                                gx.DrawString(str1, New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), -PKC.blnMaterialInfoBold), Brushes.Black, New RectangleF(PKC.intMaterialInfoX, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight + (iTemp + 1) * (PKC.decMaterialInfoSize + 5) + PKC.decMaterialInfoSize * fontSpace, 100, PKC.decMaterialInfoSize + 5))
+                                gx.DrawString(str1, New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), CType(-PKC.blnMaterialInfoBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intMaterialInfoX, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight + (iTemp + 1) * (PKC.decMaterialInfoSize + 5) + PKC.decMaterialInfoSize * fontSpace, 100, PKC.decMaterialInfoSize + 5))
                                 If Not IsDBNull(objRs.Fields(1).Value) Then
                                     str1 = objRs.Fields(1).Value
                                 Else
                                     str1 = ""
                                 End If
-                                gx.DrawString(str1, New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), -PKC.blnMaterialInfoBold), Brushes.Black, New RectangleF(PKC.intMaterialInfoX + 100, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight + (iTemp + 1) * (PKC.decMaterialInfoSize + 5) + PKC.decMaterialInfoSize * fontSpace, 100, PKC.decMaterialInfoSize + 5))
+                                gx.DrawString(str1, New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), CType(-PKC.blnMaterialInfoBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intMaterialInfoX + 100, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight + (iTemp + 1) * (PKC.decMaterialInfoSize + 5) + PKC.decMaterialInfoSize * fontSpace, 100, PKC.decMaterialInfoSize + 5))
                                 If Not IsDBNull(objRs.Fields(2).Value) Then
                                     str1 = objRs.Fields(2).Value
                                 Else
                                     str1 = ""
                                 End If
-                                gx.DrawString(str1, New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), -PKC.blnMaterialInfoBold), Brushes.Black, New RectangleF(PKC.intMaterialInfoX + 200, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight + (iTemp + 1) * (PKC.decMaterialInfoSize + 5) + PKC.decMaterialInfoSize * fontSpace, 100, PKC.decMaterialInfoSize + 5))
+                                gx.DrawString(str1, New Font(PKC.strMaterialInfoFont, Convert.ToSingle(PKC.decMaterialInfoSize), CType(-PKC.blnMaterialInfoBold, FontStyle)), Brushes.Black, New RectangleF(PKC.intMaterialInfoX + 200, intCardTop + PKC.intMaterialInfoY + PrtCount * intCardHeight + (iTemp + 1) * (PKC.decMaterialInfoSize + 5) + PKC.decMaterialInfoSize * fontSpace, 100, PKC.decMaterialInfoSize + 5))
                                 objRs.MoveNext()
                             Next
                         End If
@@ -846,7 +846,7 @@ Partial Module modGlobalFunction
                         ' The remark comes from the hospital named on this case in Mechanic.
                         str1 = GetFirstRecord("select Distinct Remark from Hospital  where Name in (select HName from Mechanic where ID=" & listCardTempID(0) & ")", 0, 0)
 
-                        gx.DrawString(str1, New Font(PKC.strHospitalRemarkFont, Convert.ToSingle(PKC.decHospitalRemarkSize), -PKC.blnHospitalRemarkBold), Brushes.Black, PKC.intHospitalRemarkX, intCardTop + PKC.intHospitalRemarkY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strHospitalRemarkFont, Convert.ToSingle(PKC.decHospitalRemarkSize), CType(-PKC.blnHospitalRemarkBold, FontStyle)), Brushes.Black, PKC.intHospitalRemarkX, intCardTop + PKC.intHospitalRemarkY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -875,7 +875,7 @@ Partial Module modGlobalFunction
                         Else
                             str1 = str1
                         End If
-                        gx.DrawString(str1, New Font(PKC.strCardSafeDateFont, Convert.ToSingle(PKC.decCardSafeDateSize), -PKC.blnCardSafeDateBold), Brushes.Black, PKC.intCardSafeDateX, intCardTop + PKC.intCardSafeDateY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCardSafeDateFont, Convert.ToSingle(PKC.decCardSafeDateSize), CType(-PKC.blnCardSafeDateBold, FontStyle)), Brushes.Black, PKC.intCardSafeDateX, intCardTop + PKC.intCardSafeDateY + PrtCount * intCardHeight)
                     End If
 
                 End If
@@ -896,7 +896,7 @@ Partial Module modGlobalFunction
                         ' The hospital phone is appended even when no label is printed. It is
                         ' looked up through the case's HName in Mechanic.
                         str1 = str1 & GetFirstRecord("select Distinct Tel from Hospital  where Name in (select HName from Mechanic where ID=" & listCardTempID(0) & ")", 0, 0)
-                        gx.DrawString(str1, New Font(PKC.strHospitalTelFont, Convert.ToSingle(PKC.decHospitalTelSize), -PKC.blnHospitalTelBold), Brushes.Black, PKC.intHospitalTelX, intCardTop + PKC.intHospitalTelY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strHospitalTelFont, Convert.ToSingle(PKC.decHospitalTelSize), CType(-PKC.blnHospitalTelBold, FontStyle)), Brushes.Black, PKC.intHospitalTelX, intCardTop + PKC.intHospitalTelY + PrtCount * intCardHeight)
                     End If
 
                 End If
@@ -915,7 +915,7 @@ Partial Module modGlobalFunction
                             str1 = g_strCapNo0
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCapNo0Font, Convert.ToSingle(PKC.decCapNo0Size), -PKC.blnCapNo0Bold), Brushes.Black, PKC.intCapNo0X, intCardTop + PKC.intCapNo0Y + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCapNo0Font, Convert.ToSingle(PKC.decCapNo0Size), CType(-PKC.blnCapNo0Bold, FontStyle)), Brushes.Black, PKC.intCapNo0X, intCardTop + PKC.intCapNo0Y + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -933,7 +933,7 @@ Partial Module modGlobalFunction
                             str1 = g_strCapNo1
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCapNo1Font, Convert.ToSingle(PKC.decCapNo1Size), -PKC.blnCapNo1Bold), Brushes.Black, PKC.intCapNo1X, intCardTop + PKC.intCapNo1Y + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCapNo1Font, Convert.ToSingle(PKC.decCapNo1Size), CType(-PKC.blnCapNo1Bold, FontStyle)), Brushes.Black, PKC.intCapNo1X, intCardTop + PKC.intCapNo1Y + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -951,7 +951,7 @@ Partial Module modGlobalFunction
                             str1 = g_strCapNo2
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCapNo2Font, Convert.ToSingle(PKC.decCapNo2Size), -PKC.blnCapNo2Bold), Brushes.Black, PKC.intCapNo2X, intCardTop + PKC.intCapNo2Y + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCapNo2Font, Convert.ToSingle(PKC.decCapNo2Size), CType(-PKC.blnCapNo2Bold, FontStyle)), Brushes.Black, PKC.intCapNo2X, intCardTop + PKC.intCapNo2Y + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -968,7 +968,7 @@ Partial Module modGlobalFunction
                             str1 = g_strAD.Substring(3, g_strAD.Length - 3)
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strWebsiteFont, Convert.ToSingle(PKC.decWebsiteSize), -PKC.blnWebsiteBold), Brushes.Black, PKC.intWebsiteX, intCardTop + PKC.intWebsiteY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strWebsiteFont, Convert.ToSingle(PKC.decWebsiteSize), CType(-PKC.blnWebsiteBold, FontStyle)), Brushes.Black, PKC.intWebsiteX, intCardTop + PKC.intWebsiteY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -986,7 +986,7 @@ Partial Module modGlobalFunction
                             str1 = g_strFAD
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCapADFont, Convert.ToSingle(PKC.decCapADSize), -PKC.blnCapADBold), Brushes.Black, PKC.intCapADX, intCardTop + PKC.intCapADY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCapADFont, Convert.ToSingle(PKC.decCapADSize), CType(-PKC.blnCapADBold, FontStyle)), Brushes.Black, PKC.intCapADX, intCardTop + PKC.intCapADY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -1005,7 +1005,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strCustomNum
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCustomNumFont, Convert.ToSingle(PKC.decCustomNumSize), -PKC.blnCustomNumBold), Brushes.Black, PKC.intCustomNumX, intCardTop + PKC.intCustomNumY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCustomNumFont, Convert.ToSingle(PKC.decCustomNumSize), CType(-PKC.blnCustomNumBold, FontStyle)), Brushes.Black, PKC.intCustomNumX, intCardTop + PKC.intCustomNumY + PrtCount * intCardHeight)
 
                     End If
                 End If
@@ -1027,7 +1027,7 @@ Partial Module modGlobalFunction
                             End If
                         End If
 
-                        gx.DrawString(strProName, New Font(PKC.strProRegNumFont, Convert.ToSingle(PKC.decProRegNumSize), -PKC.blnProRegNumBold), Brushes.Black, PKC.intProRegNumX, intCardTop + PKC.intProRegNumY + PrtCount * intCardHeight + iTemp * New Font(PKC.strProRegNumFont, Convert.ToSingle(PKC.decProRegNumSize), -PKC.blnProRegNumBold).Height)
+                        gx.DrawString(strProName, New Font(PKC.strProRegNumFont, Convert.ToSingle(PKC.decProRegNumSize), CType(-PKC.blnProRegNumBold, FontStyle)), Brushes.Black, PKC.intProRegNumX, intCardTop + PKC.intProRegNumY + PrtCount * intCardHeight + iTemp * New Font(PKC.strProRegNumFont, Convert.ToSingle(PKC.decProRegNumSize), CType(-PKC.blnProRegNumBold, FontStyle)).Height)
                     End If
 
                 End If
@@ -1047,7 +1047,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strAnnex
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strAnnexFont, Convert.ToSingle(PKC.decAnnexSize), -PKC.blnAnnexBold), Brushes.Black, PKC.intAnnexX, intCardTop + PKC.intAnnexY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strAnnexFont, Convert.ToSingle(PKC.decAnnexSize), CType(-PKC.blnAnnexBold, FontStyle)), Brushes.Black, PKC.intAnnexX, intCardTop + PKC.intAnnexY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -1068,7 +1068,7 @@ Partial Module modGlobalFunction
 
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strNumFont, Convert.ToSingle(PKC.decNumSize), -PKC.blnNumBold), Brushes.Black, PKC.intNumX, intCardTop + PKC.intNumY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strNumFont, Convert.ToSingle(PKC.decNumSize), CType(-PKC.blnNumBold, FontStyle)), Brushes.Black, PKC.intNumX, intCardTop + PKC.intNumY + PrtCount * intCardHeight)
 
                     End If
                 End If
@@ -1088,7 +1088,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strProKind
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCProKindFont, Convert.ToSingle(PKC.decCProKindSize), -PKC.blnCProKindBold), Brushes.Black, PKC.intCProKindX, intCardTop + PKC.intCProKindY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCProKindFont, Convert.ToSingle(PKC.decCProKindSize), CType(-PKC.blnCProKindBold, FontStyle)), Brushes.Black, PKC.intCProKindX, intCardTop + PKC.intCProKindY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -1106,7 +1106,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strMQuality
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strMQualityFont, Convert.ToSingle(PKC.decMQualitySize), -PKC.blnMQualityBold), Brushes.Black, PKC.intMQualityX, intCardTop + PKC.intMQualityY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strMQualityFont, Convert.ToSingle(PKC.decMQualitySize), CType(-PKC.blnMQualityBold, FontStyle)), Brushes.Black, PKC.intMQualityX, intCardTop + PKC.intMQualityY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -1124,7 +1124,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strCPayKind
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strCPayKindFont, Convert.ToSingle(PKC.decCPayKindSize), -PKC.blnCPayKindBold), Brushes.Black, PKC.intCPayKindX, intCardTop + PKC.intCPayKindY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strCPayKindFont, Convert.ToSingle(PKC.decCPayKindSize), CType(-PKC.blnCPayKindBold, FontStyle)), Brushes.Black, PKC.intCPayKindX, intCardTop + PKC.intCPayKindY + PrtCount * intCardHeight)
                     End If
                 End If
                 str1 = ""
@@ -1151,7 +1151,7 @@ Partial Module modGlobalFunction
                             str1 = MDetailC.strFnoMaterial
                         End If
 
-                        gx.DrawString(str1, New Font(PKC.strFnoMaterialFont, Convert.ToSingle(PKC.decFnoMaterialSize), -PKC.blnFnoMaterialBold), Brushes.Black, PKC.intFnoMaterialX, intCardTop + PKC.intFnoMaterialY + PrtCount * intCardHeight)
+                        gx.DrawString(str1, New Font(PKC.strFnoMaterialFont, Convert.ToSingle(PKC.decFnoMaterialSize), CType(-PKC.blnFnoMaterialBold, FontStyle)), Brushes.Black, PKC.intFnoMaterialX, intCardTop + PKC.intFnoMaterialY + PrtCount * intCardHeight)
                     End If
                 End If
 

@@ -1,0 +1,3 @@
+'来料质检的数据访问
+Public Class ClassSQL
+End Class

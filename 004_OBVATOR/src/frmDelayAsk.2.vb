@@ -1,0 +1,36 @@
+Imports System.Data.SqlClient
+
+Partial Public Class frmDelayAsk
+    Inherits System.Windows.Forms.Form
+
+    '读取订单 MID 的资料、工序记录和询问记录
+    Public Sub getFacInfo()
+        Dim ds As New DataSet
+        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
+            Dim ada As New SqlDataAdapter("select * from Mechanic where ID=@MID;" & _
+                "select Isnull(Tel,'') from Hospital where Name=(select HName from Mechanic where ID=@MID);" & _
+                "select Isnull(Phone,''),Isnull(Mobile,'') from Doctor where Name=(select DName from Mechanic where ID=@MID) and HID in (select ID from Hospital where Name=(select HName from Mechanic where ID=@MID));" & _
+                "select ID,AcceptTime 时间,(case Isnull(AQState,0) when 0 then '未回复' else '已回复' end) 状态 from AskQues where MID=@MID order by ID", conn)
+            ada.SelectCommand.Parameters.AddWithValue("@MID", MID)
+            ada.Fill(ds)
+        End Using
+        If ds.Tables(0).Rows.Count = 0 Then Exit Sub
+        Dim dr As DataRow = ds.Tables(0).Rows(0)
+        txtFactureNo.Text = dr("FactureNo") & ""
+        txtBoxNo.Text = dr("BoxNo") & ""
+        txtHName.Text = dr("HName") & ""
+        txtDName.Text = dr("DName") & ""
+        txtPName.Text = dr("PName") & ""
+        txtDocRemark.Text = dr("Instruction") & ""
+        txtRemark.Text = dr("Remark") & ""
+        If Not IsDBNull(dr("AcceptDate")) Then dtpAcceptDate.Value = dr("AcceptDate")
+        If Not IsDBNull(dr("DeliverDate")) Then dtpDeliverDate.Value = dr("DeliverDate")
+        If ds.Tables(1).Rows.Count > 0 Then txtHTel.Text = ds.Tables(1).Rows(0)(0)
+        If ds.Tables(2).Rows.Count > 0 Then
+            txtDTel.Text = ds.Tables(2).Rows(0)(0)
+            txtDPhone.Text = ds.Tables(2).Rows(0)(1)
+        End If
+        dgvProcedureDetail.DataSource = frmNewControl.GetProcedureRecord(MID, "")
+        dgvAskAnswer.DataSource = ds.Tables(3)
+    End Sub
+End Class

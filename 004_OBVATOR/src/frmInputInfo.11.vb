@@ -1,0 +1,396 @@
+Imports System.Data.SqlClient
+Imports System.Drawing.Printing
+
+Partial Public Class frmInputInfo
+    Inherits System.Windows.Forms.Form
+
+    Private Function OrderQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
+        Dim dt As New DataTable
+        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
+            Dim ada As New SqlDataAdapter(strSQL, conn)
+            For i As Integer = 0 To arrValue.Length - 1
+                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
+            Next
+            ada.Fill(dt)
+        End Using
+        Return dt
+    End Function
+
+#Region "清空与读取"
+    '清空录入内容，开始一张新单
+    Public Sub clsAll()
+        listDetail = New ArrayList
+        listBLDetail = New ArrayList
+        listOldDetail = New ArrayList
+        intMID = 0
+        intOldMID = 0
+        OldMid = 0
+        tryKind = 0
+        isTrying = 0
+        ClearInput(Me)
+        ExCbo.Text = ""
+        ExCbo.AccessibleDescription = ""
+        txtArea.AccessibleDescription = ""
+        dtpStart.Value = Now
+        dtpEnd.Value = Now
+        lblRemind.Text = ""
+    End Sub
+
+    Private Sub ClearInput(ByVal ctlParent As Control)
+        For Each ctl As Control In ctlParent.Controls
+            If TypeOf ctl Is TextBox Then
+                CType(ctl, TextBox).Clear()
+            ElseIf TypeOf ctl Is ComboBox Then
+                If CType(ctl, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList Then
+                    CType(ctl, ComboBox).SelectedIndex = -1
+                Else
+                    ctl.Text = ""
+                End If
+            ElseIf TypeOf ctl Is CheckBox Then
+                CType(ctl, CheckBox).Checked = False
+            ElseIf ctl.HasChildren Then
+                ClearInput(ctl)
+            End If
+        Next
+    End Sub
+
+    '按制作单号（txtID）读取订单和明细
+    Public Sub readInfo(ByVal intKind As Integer)
+        Dim dt As DataTable = OrderQuery("select * from Mechanic where FactureNo=@p0", Trim(txtID.Text))
+        If dt.Rows.Count = 0 Then
+            MsgBox("没有找到制作单号为【" & txtID.Text & "】的订单！")
+            Exit Sub
+        End If
+        Dim dr As DataRow = dt.Rows(0)
+        intMID = dr("ID")
+        intOldMID = intMID
+        txtBoxNo.Text = dr("BoxNo") & ""
+        txtCustomNum.Text = dr("CustomNum") & ""
+        cboHName.Text = dr("HName") & ""
+        txtArea.Text = dr("Area") & ""
+        txtArea.AccessibleDescription = dr("HAreaID") & ""
+        cboDoctor.Text = dr("DName") & ""
+        txtPName.Text = dr("PName") & ""
+        txtPnameNo.Text = dr("PNameNo") & ""
+        cboSex.Text = dr("PSex") & ""
+        txtSalesMan.Text = dr("SendMan") & ""
+        cboGetPerson.Text = dr("CPayKind") & ""
+        txtAge.Text = dr("PAge") & ""
+        If Not IsDBNull(dr("AcceptDate")) Then dtpStart.Value = dr("AcceptDate")
+        If Not IsDBNull(dr("DeliverDate")) Then dtpEnd.Value = dr("DeliverDate")
+        If Not IsDBNull(dr("FinishDate")) Then dtpFinish.Value = dr("FinishDate")
+        If Not IsDBNull(dr("SendTime")) AndAlso CDate(dr("SendTime")).Year < 9000 Then dtpSendTime.Value = dr("SendTime")
+        txtRemark.Text = dr("Remark") & ""
+        txtModleNum.Text = dr("Num") & ""
+        txtSub.Text = Val(dr("Sub") & "")
+        txtPriced.Text = Val(dr("Priced") & "")
+        cboProKind.Text = dr("ProKind") & ""
+        cboMQuality.Text = dr("MQuality") & ""
+        chkFree.Checked = Val(dr("IsFree") & "") = 1
+        txtOldNum.Text = dr("OldNum") & ""
+        cboBoxColor.Text = dr("BoxColor") & ""
+        cboEdge.Text = dr("ReDoProcedure") & ""
+        txtDocRemark.Text = dr("Instruction") & ""
+
+        listDetail = New ArrayList
+        Dim dtDetail As DataTable = OrderQuery("select ToothKind,TPosition,Isnull(Color,'') Color,Isnull(Material,'') Material,Isnull(Price,0) Price,Isnull(RPrice,0) RPrice,Isnull(IsCard,0) IsCard,Isnull(Remark,'') Remark from MDetail where MID=@p0 order by ID", intMID)
+        For Each drDetail As DataRow In dtDetail.Rows
+            Dim intIndex As Integer = -1
+            For i As Integer = 0 To listDetail.Count - 1
+                If CType(listDetail(i), Content).strPName = drDetail("ToothKind") & "" Then intIndex = i
+            Next
+            Dim mc As Content
+            If intIndex < 0 Then
+                mc.strPName = drDetail("ToothKind") & ""
+                mc.listPos = New ArrayList
+                mc.strColor = drDetail("Color")
+                mc.strMaterial = drDetail("Material")
+                mc.intIsCount = drDetail("IsCard")
+                mc.strDetailInfo = drDetail("Remark")
+                mc.listPrice = New ArrayList
+                mc.listRPrice = New ArrayList
+            Else
+                mc = listDetail(intIndex)
+            End If
+            Dim strPos As String = drDetail("TPosition") & ""
+            If strPos = "50" Then strPos = "上颌"
+            If strPos = "60" Then strPos = "下颌"
+            mc.listPos.Add(strPos)
+            mc.decPrice += drDetail("Price")
+            mc.decRPrice += drDetail("RPrice")
+            mc.listPrice.Add(drDetail("Price"))
+            mc.listRPrice.Add(drDetail("RPrice"))
+            If intIndex < 0 Then listDetail.Add(mc) Else listDetail(intIndex) = mc
+        Next
+        listBLDetail = New ArrayList
+        For Each drBL As DataRow In OrderQuery("select Isnull(Kind,0) Kind,Isnull(Start,0) Start,Isnull(PosEnd,0) PosEnd,Isnull(ProName,'') ProName from BridgeAndLost where MID=@p0", intMID).Rows
+            Dim bal As BrigeAndLost
+            bal.intKind = drBL("Kind")
+            bal.intStart = drBL("Start")
+            bal.intEnd = drBL("PosEnd")
+            bal.strPro = drBL("ProName")
+            listBLDetail.Add(bal)
+        Next
+        GetOldDetail()
+        addRow(0, 0, intKind)
+    End Sub
+#End Region
+
+#Region "下拉框"
+    Private Sub selectBoxColor()
+        ResultToCBO(cboBoxColor, "select distinct BoxColor from Mechanic where Isnull(BoxColor,'')<>'' order by BoxColor", 0)
+    End Sub
+
+    Private Sub selectProKind()
+        ResultToCBO(cboProKind, "select Value1 from SystemSet where Kind='ProKind' order by ID", 0)
+    End Sub
+
+    Private Sub selectGetPerson()
+        ResultToCBO(cboGetPerson, "select Distinct OtherName from employ where Worked<>'离职' And Dept in (select DName from newdept where IsExist<>1 and IsSalesMan=1)", 0)
+    End Sub
+#End Region
+
+#Region "回车顺序与映射"
+    '读取本机设置的回车顺序（订单项在前，工艺项在后）
+    Private Sub readSeqFouce()
+        Dim strSeq As String = ReadTheOneXmlNode("OrderEnterSeq", "OrderEnterValue", "").Trim
+        Dim strProduct As String = ReadTheOneXmlNode("ProductEnterSeq", "ProductEnterValue", "").Trim
+        If strProduct <> "" Then strSeq = IIf(strSeq = "", strProduct, strSeq & "," & strProduct)
+        OrderEnterControl.Clear()
+        OrderEnterSeq.Clear()
+        OrderEnterSeqPrevious.Clear()
+        For Each strName As String In strSeq.Split(","c)
+            If strName.Trim <> "" Then OrderEnterControl.Add(strName.Trim)
+        Next
+        For i As Integer = 0 To OrderEnterControl.Count - 2
+            OrderEnterSeq(OrderEnterControl(i)) = OrderEnterControl(i + 1)
+            OrderEnterSeqPrevious(OrderEnterControl(i + 1)) = OrderEnterControl(i)
+        Next
+        OrderDefaultEnter = OrderEnterControl.Count > 0
+    End Sub
+
+    '断开图片服务器的映射盘
+    Private Sub guanbiyingshe()
+        NetW.NetworkConnection.Disconnect("X:")
+    End Sub
+#End Region
+
+#Region "明细"
+    '清空牙位录入
+    Private Sub clsPos()
+        txtYSH.Clear()
+        txtZSH.Clear()
+        txtZX.Clear()
+        txtYX.Clear()
+        txtUpNum.Clear()
+        txtDownNum.Clear()
+        chkUp.Checked = False
+        chkDown.Checked = False
+    End Sub
+
+    '当前产品的价格：0 单价，1 返价（报价）
+    Private Function selectPrice(ByVal intKind As Integer) As Decimal
+        If ExCbo.AccessibleDescription = "" Then Return 0
+        If intKind = 0 Then Return getPrice(ExCbo.AccessibleDescription)
+        Return Val(getRPrice(cboHName.Text, ExCbo.AccessibleDescription))
+    End Function
+
+    '客户对产品定义的数量区间价格，每项 "起,止,价格"
+    Private Sub getPriceRange(ByVal strPro As String)
+        If strPro = "" Then strPro = ExCbo.AccessibleDescription
+        listPriceRange.Clear()
+        listRPriceRange.Clear()
+        For Each dr As DataRow In OrderQuery("select SNum,ENum,Price from HospitalPriceRange where PName=@p0 and Hid in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1) order by SNum", strPro, cboHName.Text).Rows
+            listPriceRange.Add(dr("SNum") & "," & dr("ENum") & "," & dr("Price"))
+        Next
+    End Sub
+
+    '客户定义的价格：区间价格产品按牙位数取区间金额（blnRange=True），否则取单价和返价
+    Private Sub getToothKindPrice(ByVal mc As Content, ByVal strHName As String, ByRef decPrice As Decimal, ByRef decRPrice As Decimal, ByRef blnRange As Boolean)
+        blnRange = False
+        decPrice = 0
+        decRPrice = 0
+        Dim intCount As Integer = mc.listPos.Count
+        Dim dt As DataTable = OrderQuery("select Price from HospitalPriceRange where PName=@p0 and SNum<=@p2 and ENum>=@p2 and Hid in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1)", mc.strPName, strHName, intCount)
+        If dt.Rows.Count > 0 Then
+            blnRange = True
+            decPrice = Val(dt.Rows(0)(0) & "")
+            decRPrice = decPrice
+            Exit Sub
+        End If
+        dt = OrderQuery("select Isnull(Price,0),Isnull(RPrice,0) from PValue where PName=@p0 and HID in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1)", mc.strPName, strHName)
+        If dt.Rows.Count > 0 Then
+            decPrice = dt.Rows(0)(0)
+            decRPrice = dt.Rows(0)(1)
+        End If
+    End Sub
+
+    '刷新明细显示
+    Private Sub addRow(ByVal intStart As Integer, ByVal intCol As Integer, ByVal intKind As Integer)
+        lblRemind.Text = CountNum_tj()
+    End Sub
+
+    '按当前录入的产品、牙位、颜色和价格加入（或更新）明细
+    Private Sub addDetail()
+        Dim strPro As String = ExCbo.AccessibleDescription
+        If strPro = "" Then strPro = ExCbo.Text
+        If strPro = "" Then Exit Sub
+        Dim listPos As New ArrayList
+        For Each c As Char In txtYSH.Text
+            listPos.Add("1" & c)
+        Next
+        For Each c As Char In txtZSH.Text
+            listPos.Add("2" & c)
+        Next
+        For Each c As Char In txtZX.Text
+            listPos.Add("3" & c)
+        Next
+        For Each c As Char In txtYX.Text
+            listPos.Add("4" & c)
+        Next
+        If chkUp.Checked Then listPos.Add("上颌")
+        If chkDown.Checked Then listPos.Add("下颌")
+        For i As Integer = listDetail.Count - 1 To 0 Step -1
+            If CType(listDetail(i), Content).strPName = strPro Then listDetail.RemoveAt(i)
+        Next
+        If listPos.Count > 0 Then
+            Dim mc As Content
+            mc.strPName = strPro
+            mc.listPos = listPos
+            mc.strColor = cboColor.Text
+            mc.strMaterial = cboMaterial1.Text
+            mc.decOnePrice = Val(txtPrice.Text)
+            mc.decPrice = mc.decOnePrice * listPos.Count
+            mc.decOneRPrice = selectPrice(1)
+            mc.decRPrice = mc.decOneRPrice * listPos.Count
+            mc.intIsCount = 1
+            mc.strDetailInfo = txtDetailInfo.Text
+            mc.listPrice = New ArrayList
+            mc.listRPrice = New ArrayList
+            listDetail.Add(mc)
+        End If
+        Dim decSub As Decimal = 0
+        For Each mc As Content In listDetail
+            decSub += mc.decPrice
+        Next
+        If Not chkFree.Checked Then
+            txtSub.Text = decSub + Val(txtMSub.Text)
+            If strPriced <> "1" Then txtPriced.Text = txtSub.Text
+        End If
+        addRow(0, 0, 0)
+    End Sub
+
+    '记录桥（起止牙位）
+    Private Sub SaveBridge(ByVal intStart As Integer, ByVal intEnd As Integer)
+        Dim bal As BrigeAndLost
+        bal.intKind = 0
+        bal.intStart = intStart
+        bal.intEnd = intEnd
+        bal.strPro = ExCbo.AccessibleDescription
+        listBLDetail.Add(bal)
+    End Sub
+#End Region
+
+#Region "订单号"
+    '自动生成订单号：0 年月日+流水，1 客户编码+年月日+流水，3 四位年份的年月日+流水，4 指定编码+年月日+流水；
+    '失败返回 ""，超出允许长度返回 "-1"
+    Private Function AutoIndex(ByVal strTable As String, ByVal strPrefix As String, ByVal intKind As Integer, ByVal strCode As String) As String
+        Try
+            Dim datNow As Date = CDate(GetFirstRecord("select getdate()", 0, 0))
+            Dim strHead As String = strPrefix
+            Select Case intKind
+                Case 1, 4
+                    strHead &= strCode & datNow.ToString("yyMMdd")
+                Case 3
+                    strHead &= datNow.ToString("yyyyMMdd")
+                Case Else
+                    strHead &= datNow.ToString("yyMMdd")
+            End Select
+            Dim intNo As Integer = 0
+            For Each dr As DataRow In OrderQuery("select FactureNo from Mechanic where FactureNo like @p0", strHead & "%").Rows
+                Dim strTail As String = (dr(0) & "").Substring(strHead.Length)
+                If strTail <> "" AndAlso IsNumeric(strTail) AndAlso CInt(strTail) > intNo Then intNo = CInt(strTail)
+            Next
+            Dim strID As String = strHead & (intNo + 1).ToString("000")
+            If intFNoMaxCount > 0 And strID.Length > intFNoMaxCount Then Return "-1"
+            Return strID
+        Catch ex As Exception
+            WriteErrLogFile("frmInputInfo", "AutoIndex", ex.Message)
+            Return ""
+        End Try
+    End Function
+
+    '新的试戴或重做生成的订单记下原订单号
+    Private Sub CopyNewOrder(ByVal intTryKind As Integer, ByVal intOld As Integer, ByVal intNew As Integer)
+        If intOld <= 0 Or intNew <= 0 Then Exit Sub
+        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
+            conn.Open()
+            Dim cmd As New SqlCommand("update Mechanic set OldNum=(select FactureNo from Mechanic where ID=@Old) where ID=@New and Isnull(OldNum,'')=''", conn)
+            cmd.Parameters.AddWithValue("@Old", intOld)
+            cmd.Parameters.AddWithValue("@New", intNew)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+#End Region
+
+#Region "图片"
+    '把订单照片保存到数据库
+    Private Sub SavePicToDB()
+        If intMID <= 0 Then Exit Sub
+        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
+            conn.Open()
+            For Each pic As PictureBox In New PictureBox() {picOne, picTwo, picThree}
+                If pic.Image Is Nothing Then Continue For
+                Dim ms As New IO.MemoryStream
+                pic.Image.Save(ms, Imaging.ImageFormat.Jpeg)
+                Dim cmd As New SqlCommand("insert into MPicture (MID,FNO,Kind,IsPicture,MDate,MInfo,MPic) values (@MID,@FNO,0,1,getdate(),'',@Pic)", conn)
+                cmd.Parameters.AddWithValue("@MID", intMID)
+                cmd.Parameters.AddWithValue("@FNO", Trim(txtID.Text))
+                cmd.Parameters.Add("@Pic", SqlDbType.Image).Value = ms.ToArray
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+#End Region
+
+#Region "打印"
+    '订单打印纸张：A5 横向
+    Private Sub pdocYdAPagesize()
+        For Each ps As PaperSize In pdocYDA.PrinterSettings.PaperSizes
+            If ps.Kind = PaperKind.A5 Then
+                pdocYDA.DefaultPageSettings.PaperSize = ps
+                Exit For
+            End If
+        Next
+        pdocYDA.DefaultPageSettings.Landscape = True
+    End Sub
+
+    '打印订单（本机设置的订单打印机）
+    Private Sub PrintCheck()
+        If strform <> "" Then pdocYDA.PrinterSettings.PrinterName = strform
+        pdocYDA.Print()
+    End Sub
+
+    '订单内容
+    Private Sub PrintOrder(ByVal g As Graphics)
+        Dim fntTitle As New Font("宋体", 14, FontStyle.Bold)
+        Dim fnt As New Font("宋体", 10)
+        Dim x As Single = 40
+        Dim y As Single = 30
+        Dim h As Single = fnt.GetHeight(g) + 6
+        g.DrawString(g_strCaption & " 制作单", fntTitle, Brushes.Black, x, y)
+        y += fntTitle.GetHeight(g) + 10
+        For Each strLine As String In New String() { _
+            "制作单号：" & txtID.Text & "    盒号：" & txtBoxNo.Text & "    客户单号：" & txtCustomNum.Text, _
+            "医院：" & cboHName.Text & "    医生：" & cboDoctor.Text & "    业务员：" & txtSalesMan.Text, _
+            "患者：" & txtPName.Text & "    性别：" & cboSex.Text & "    年龄：" & txtAge.Text, _
+            "收模时间：" & dtpStart.Value.ToString("yyyy-MM-dd HH:mm") & "    预交货时间：" & dtpEnd.Value.ToString("yyyy-MM-dd HH:mm"), _
+            "产品：" & CountNum_tj(), _
+            "颜色：" & getColors(), _
+            "备注：" & txtRemark.Text}
+            g.DrawString(strLine, fnt, Brushes.Black, New RectangleF(x, y, 700, h * 3))
+            y += g.MeasureString(strLine, fnt, 700).Height + 6
+        Next
+    End Sub
+#End Region
+End Class

@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 '网络盘映射：把图片服务器的共享目录映射为本机盘符
 Public Class NetW
     Public Class NetworkConnection
-        <StructLayout(LayoutKind.Sequential)> _
+        <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode)> _
         Private Class NETRESOURCE
             Public dwScope As Integer = 0
             Public dwType As Integer = 1

@@ -128,9 +128,19 @@ public class PrintTests : IClassFixture<Db>
     }
 }
 
-/// <summary>The tooth chart of the search grid and the outwork lists.</summary>
+/// <summary>The pictures of the search grid: the order state and the tooth chart (also the outwork lists').</summary>
 public class ToothChartTests
 {
+    [Fact]
+    public void OrderStateShowsFinishedAndSentOrders()
+    {
+        var print = new OrderPrint();
+        Assert.Equal(Color.ForestGreen.ToArgb(), print.getOrderStateBmp("5", "0").GetPixel(4, 4).ToArgb());
+        Assert.Equal(Color.Orange.ToArgb(), print.getOrderStateBmp("0", "0").GetPixel(4, 4).ToArgb());
+        Assert.Equal(Color.Orange.ToArgb(), print.getOrderStateBmp("0", "0").GetPixel(7, 11).ToArgb());
+        Assert.True(print.getOrderStateBmp("1", "2").GetPixel(7, 11).GetBrightness() > 0.9);
+    }
+
     [Fact]
     public void ToothChartMarksTeethLostTeethAndBridges()
     {

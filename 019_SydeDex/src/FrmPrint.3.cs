@@ -6,6 +6,7 @@ using System.IO;
 using System.Linq;
 using System.Data.SqlClient;
 using System.Windows.Forms;
+using DentalLibrary;
 
 namespace SydeDex
 {

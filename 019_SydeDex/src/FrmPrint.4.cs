@@ -4,8 +4,6 @@ namespace SydeDex
     using System.Drawing;
     using System.Windows.Forms;
     using System.Collections.Generic;
-    using ThoughtWorks.QRCode.Codec;
-    using ThoughtWorks.QRCode.Codec.Data;
     using BarcodeLib;
     using System.Drawing.Printing;
     using System.Data.OleDb;
@@ -280,7 +278,7 @@ namespace SydeDex
                 MagnificationRatio = 1;
                 CurrentHeight = Convert.ToSingle(style[i][4]);
                 CurrentWidth = Convert.ToSingle(style[i][5]);
-                double[] loca = this.WidthAndHeight(1);
+                double[] loca = WidthAndHeight(1);
                 label[i].Location = new System.Drawing.Point(Convert.ToInt32(loca[0]), Convert.ToInt32(loca[1]));
                 label[i].AccessibleName = style[i][10];
                 //设置自定义时间
@@ -303,14 +301,14 @@ namespace SydeDex
                     CurrentHeight = Convert.ToSingle(style[i][8]);
                     CurrentWidth = Convert.ToSingle(style[i][9]);
                     MagnificationRatio = 1;
-                    double[] rtsize1 = this.WidthAndHeight(1);
+                    double[] rtsize1 = WidthAndHeight(1);
                     pic[i].BackColor = Color.Transparent;
                     pic[i].BorderStyle = BorderStyle.FixedSingle;
                     Size rtsize = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
                     pic[i].Size = rtsize;
                     CurrentHeight = Convert.ToSingle(style[i][4]);
                     CurrentWidth = Convert.ToSingle(style[i][5]);
-                    double[] loca1 = this.WidthAndHeight(1);
+                    double[] loca1 = WidthAndHeight(1);
                     Point point = new System.Drawing.Point(Convert.ToInt32(loca1[0]), Convert.ToInt32(loca1[1]));
                     pic[i].Location = point;
                     // Tag holds the stored x*y text from the database. xytag later overwrites it
@@ -341,7 +339,7 @@ namespace SydeDex
                         CurrentHeight = Convert.ToSingle(style[i][8]);
                         CurrentWidth = Convert.ToSingle(style[i][9]);
                         MagnificationRatio = 1;
-                        double[] rtsize1 = this.WidthAndHeight(1);
+                        double[] rtsize1 = WidthAndHeight(1);
                         Size rtsize = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
                         label[i].Size = rtsize;
                         label[i].AccessibleName = "线条";
@@ -420,7 +418,7 @@ namespace SydeDex
                                 CurrentHeight = Convert.ToSingle(style[i][8]);
                                 CurrentWidth = Convert.ToSingle(style[i][9]);
                                 MagnificationRatio = 1;
-                                double[] rtsize1 = this.WidthAndHeight(1);
+                                double[] rtsize1 = WidthAndHeight(1);
                                 label[i].BorderStyle = BorderStyle.FixedSingle;
                                 label[i].AutoSize = false;
                                 Size rtsize = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
@@ -814,7 +812,7 @@ namespace SydeDex
             // millimetres, and the rounded pair is stored in Tag as "x*y".
             CurrentHeight = Convert.ToSingle(C.Left);
             CurrentWidth = Convert.ToSingle(C.Top);
-            double[] size = this.WidthAndHeight(2);
+            double[] size = WidthAndHeight(2);
             lab_X.Text = Convert.ToInt32(size[0]).ToString() + "mm";
             lab_Y.Text = Convert.ToInt32(size[1]).ToString() + "mm";
             C.Tag = Convert.ToInt32(size[0]) + "*" + Convert.ToInt32(size[1]);

@@ -6,8 +6,6 @@ using System.Data.SqlClient;
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.Collections.Generic;
-using ThoughtWorks.QRCode.Codec.Util;
-using DPI;
 
 namespace SydeDex
 {
@@ -211,7 +209,7 @@ namespace SydeDex
         private void btnRight_MouseDown(object sender, System.Windows.Forms.MouseEventArgs e)
         {
             btn = (Button)sender;
-            btnRight.MouseDown += new System.Windows.Forms.MouseEventHandler(pl_sz_MouseMove);
+            btnRight.MouseMove += new System.Windows.Forms.MouseEventHandler(pl_sz_MouseMove);
         }
 
         /// <summary>
@@ -902,7 +900,7 @@ namespace SydeDex
             //获得本地数据 库中的项目名称
             try
             {
-                string constr = "Data Source=server03.drarolio.example;Initial Catalog=Drarolio-Dentallab;User Id=<user>;Password=<password>";
+                string constr = Properties.Settings.Default.UpdateServer;
                 SqlConnection con = new SqlConnection(constr);
                 string str = "select xmname from tb_xm where xmid='67'";//获得驻场服务器的数据
 

@@ -3,11 +3,6 @@ namespace SydeDex
     partial class FrmPrint
     {
 
-        /// <summary>
-        /// 必需的设计器变量。
-        /// </summary>
-        private System.ComponentModel.IContainer components = null;
-
         #region Windows 窗体设计器生成的代码
 
         /// <summary>

@@ -182,6 +182,9 @@ namespace SydeDex
         /// </summary>
         private static string pl_name = "";//风格变更窗体第一次进入的标识
         private bool Open = false;
+        private bool isPanelChanged = false;//画布是否已放到 pl_sz 上
+        private float ParsedHeight;
+        private float ParsedWidth;//自定义纸张的高、宽（毫米）
 
         protected override void Dispose(bool disposing)
         {

@@ -6,7 +6,6 @@ using System.Drawing.Imaging;
 using System.Linq;
 using System.Windows.Forms;
 using System.Data.SqlClient;
-using CSharpDLLTest;
 using PickBoxTest;
 using System.Resources;
 namespace SydeDex
@@ -27,6 +26,15 @@ namespace SydeDex
         MulCode mc = new MulCode();
         public FrmPrint()
         {
+            // The DPI is needed before InitializeComponent: the size handlers of its labels
+            // convert pixels to millimetres with it. The DPI string is "x_y".
+            DPI_X_Y = ClassDPI.CDPI.DPI();
+            string[] sArray = DPI_X_Y.Split('_');
+            DPI_x = Convert.ToInt32(sArray[0]);
+            DPI_y = Convert.ToInt32(sArray[1]);
+            // Pixels per inch times 25.4 per the code's formula; 96 DPI gives 2438.4.
+            XZ_W = 25.4 * (double)DPI_x;
+            XZ_H = 25.4 * (double)DPI_y;
             InitializeComponent();
         }
         /// <summary>
@@ -164,15 +172,6 @@ namespace SydeDex
                     {
                         lab_dr.Visible = false;
                     }
-                    DPI_X_Y = ClassDPI.CDPI.DPI();
-                    // The DPI string is "x_y". Both parts must be integers, or Convert.ToInt32
-                    // throws a FormatException that the SqlException handler does not catch.
-                    string[] sArray = DPI_X_Y.Split('_');
-                    DPI_x = Convert.ToInt32(sArray[0]);
-                    DPI_y = Convert.ToInt32(sArray[1]);
-                    // Pixels per inch times 25.4 per the code's formula; 96 DPI gives 2438.4.
-                    XZ_W = 25.4 * (double)DPI_x;
-                    XZ_H = 25.4 * (double)DPI_y;
                     SqlDataReader myreader;
                     myreader = Database.gettable(ClassSQL.select_xm);
                     if (myreader.HasRows)

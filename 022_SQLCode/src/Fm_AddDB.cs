@@ -83,13 +83,13 @@ namespace SQLCode
                     dbname = Path.GetFileNameWithoutExtension(path);
                     mdfname = Path.GetFileName(path);
 
-                    dgv_D.Rows.Add(path, dbname, dbname, username);
+                    AddRow(dgv_D, path, dbname, dbname, username);
                     int d_index = dgv_D.CurrentRow.Index;
                     lbl_file.Text = "\"" + dgv_D.Rows[d_index].Cells[1].Value.ToString() + "\" 数据库详细信息";
                     // The grid is cleared first so the file grid lists the files of one database
                     // only.
                     dgv_F.Rows.Clear();
-                    dgv_F.Rows.Add (Path.GetFileName(dgv_D.Rows[d_index].Cells[0].Value.ToString()), "数据", dgv_D.Rows[d_index].Cells[0].Value.ToString());
+                    AddRow(dgv_F, Path.GetFileName(dgv_D.Rows[d_index].Cells[0].Value.ToString()), "数据", dgv_D.Rows[d_index].Cells[0].Value.ToString());
                     fileexist(dgv_D.Rows[d_index].Cells[0].Value.ToString());
                     btn_del.Enabled = true;
                 }
@@ -113,7 +113,7 @@ namespace SQLCode
                 if (dbData.FileExeist(serverID, username, password, ldfPath,method) == 1)
                 {
                     ldfname = Path.GetFileNameWithoutExtension(mdfpath) + "_log.LDF";
-                    dgv_F.Rows.Add(ldfname, "日志", ldfPath);
+                    AddRow(dgv_F, ldfname, "日志", ldfPath);
                 }
                 else
                 {
@@ -126,6 +126,16 @@ namespace SQLCode
             {
                 MessageBox.Show("错误信息：" + exp.Message);
             }
+        }
+
+        // Adds a row whose cells hold their values before the row joins the grid, so the
+        // SelectionChanged handlers that the first row raises can read them (Mono's Rows.Add
+        // fills the cells only after adding the row).
+        private static void AddRow(DataGridView grid, params object[] values)
+        {
+            DataGridViewRow row = new DataGridViewRow();
+            row.CreateCells(grid, values);
+            grid.Rows.Add(row);
         }
 
         private void dgv_D_SelectionChanged(object sender, EventArgs e)
@@ -142,7 +152,7 @@ namespace SQLCode
                 {
                     lbl_file.Text = "\"" + dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[1].Value.ToString() + "\" 数据库详细信息";
                     dgv_F.Rows.Clear();
-                    dgv_F.Rows.Add(Path.GetFileName(dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString()), "数据", dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString());
+                    AddRow(dgv_F, Path.GetFileName(dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString()), "数据", dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString());
                     fileexist(dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString());
                 }
             }
@@ -162,7 +172,7 @@ namespace SQLCode
                     // Once the last row is gone, the file grid stays empty and delete is disabled.
                     if (dgv_D.Rows.Count > 0)
                     {
-                        dgv_F.Rows.Add(Path.GetFileName(dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString()), "数据", dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString());
+                        AddRow(dgv_F, Path.GetFileName(dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString()), "数据", dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString());
                         fileexist(dgv_D.Rows[dgv_D.CurrentRow.Index].Cells[0].Value.ToString());
                     }
                     else

@@ -479,9 +479,9 @@ Public Class frmTongBu
     Private Sub OpenService()
         Dim xmlDoc As New System.Xml.XmlDataDocument
         If RdoYichi.Checked = True Then
-            xmlDoc.Load("http://update.vendor.example/regedit.xml")
+            xmlDoc.Load(Configuration.ConfigurationManager.AppSettings("UpdateAddress") & "regedit.xml")
         Else
-            xmlDoc.Load("http://update.vendor.example/Mregedit.xml")
+            xmlDoc.Load(Configuration.ConfigurationManager.AppSettings("UpdateAddress") & "Mregedit.xml")
         End If
         Dim strxmlnode As String = xmlDoc.ChildNodes.Item(1).ChildNodes.Item(1).InnerText
         If Not (IsDBNull(strxmlnode)) And strxmlnode <> "" Then

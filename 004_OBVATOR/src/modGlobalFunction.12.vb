@@ -516,12 +516,14 @@ Partial Module modGlobalFunction
                       "；数量：" & decCount & "；员工：" & strEName & "；工序：" & strProcedure)
     End Sub
 
-    '自动完工：订单置为制作完成，完成时间为服务器时间加 decMinutes 分钟；strKind="1" 时保留已有的完成时间
+    '自动完工（同质检发货界面的“完成”）：初做单置 1、返修重做单置 5，待发货，时间为服务器时间加 decMinutes 分钟；
+    'strKind="1" 时保留已有的完成时间
     Public Sub Finish(ByVal intMID As Integer, ByVal strRemark As String, ByVal strKind As String, ByVal decMinutes As Decimal)
         Using conn As New SqlConnection(SqlConnString())
             conn.Open()
-            Dim cmd As New SqlCommand("update Mechanic set Finished=4,FinishDate=" & IIf(strKind = "1", "Isnull(FinishDate,dateadd(minute,@Minutes,getdate()))", "dateadd(minute,@Minutes,getdate())") & _
-                                      ",Remark=Isnull(Remark,'')+@Remark where ID=@ID and Isnull(Finished,0)<4", conn)
+            Dim cmd As New SqlCommand("update Mechanic set Finished=(case when Isnull(Finished,0)>=4 then 5 else 1 end),NeedSend=1,CountDate=dateadd(minute,@Minutes,getdate())" & _
+                                      IIf(strKind = "1", "", ",FinishDate=dateadd(minute,@Minutes,getdate())") & _
+                                      ",Remark=Isnull(Remark,'')+@Remark where ID=@ID and Isnull(Finished,0) not in (1,5)", conn)
             cmd.Parameters.AddWithValue("@Minutes", CInt(decMinutes))
             cmd.Parameters.AddWithValue("@Remark", strRemark)
             cmd.Parameters.AddWithValue("@ID", intMID)

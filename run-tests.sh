@@ -17,14 +17,17 @@ if [ -f "$server" ]; then
 fi
 export PATH="$PWD/stubs/osql:$PATH"
 
-runner=$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: *//')/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
+# The console runner is copied beside each test dll, so that Application.StartupPath, where the programs keep their
+# settings files, is the test's own output folder.
+runner=$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: *//')/xunit.runner.console/2.9.3/tools/net472
 passed=0; failed=0; status=0
 for dll in [0-9]*/tests/bin/Debug/*.Tests.dll; do
   [ -f "$dll" ] || continue
   echo "== $dll"
+  cp -n "$runner"/xunit.* "$(dirname "$dll")/"
   # A part that talks over the network (009) runs its tests in a network namespace of its own.
   wrap="xvfb-run -a"; [ -x "${dll%%/*}/run-isolated.sh" ] && wrap="${dll%%/*}/run-isolated.sh"
-  out=$($wrap mono "$runner" "$dll" -parallel none -noshadow 2>&1); rc=$?
+  out=$($wrap mono "$(dirname "$dll")/xunit.console.exe" "$dll" -parallel none -noshadow 2>&1); rc=$?
   echo "$out" | grep -vE '^\s*$' | tail -n 40
   line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -n 1)
   t=$(echo "$line" | sed -nE 's/.*Total: ([0-9]+).*/\1/p'); f=$(echo "$line" | sed -nE 's/.*Failed: ([0-9]+).*/\1/p')

@@ -16,7 +16,11 @@ Friend Module WinMgmts
             Dim items As New ArrayList
             If Not className.Equals("Win32_Process", StringComparison.OrdinalIgnoreCase) Then Return items
             For Each p As Process In Process.GetProcesses()
-                items.Add(New Win32_Process(Describe(p)))
+                Try
+                    items.Add(New Win32_Process(Describe(p)))
+                Catch ex As InvalidOperationException
+                    ' the process ended while the list was read
+                End Try
             Next
             Return items
         End Function

@@ -95,7 +95,8 @@ CREATE TABLE [dbo].[PriceList] (
     [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [MID] int NULL,
     [PayKind] int NULL,
-    [Money] money NULL
+    [Money] money NULL,
+    [MDate] datetime NULL
 )
 GO
 
@@ -1988,11 +1989,11 @@ CREATE TABLE [dbo].[ExcelFormworkDetail] (
 GO
 
 CREATE TABLE [dbo].[tb_mb] (
-    [mbid] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [mbname] nvarchar(100) NULL,
+    [mbid] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [zzid] int NULL,
     [mblx] int NULL DEFAULT 0,
-    [pricelx] int NULL DEFAULT 0,
+    [pricelx] nvarchar(20) NULL,
     [PrintCross] int NULL DEFAULT 0,
     [howmanytoothkind] int NULL,
     [LastYearKind] int NULL,
@@ -2015,8 +2016,8 @@ CREATE TABLE [dbo].[tb_xmys] (
     [xmsizew] float NULL,
     [ztid] nvarchar(50) NULL,
     [size] float NULL,
-    [underline] int NULL DEFAULT 0,
-    [bold] int NULL DEFAULT 0,
+    [underline] bit NULL DEFAULT 0,
+    [bold] bit NULL DEFAULT 0,
     [othername] nvarchar(100) NULL,
     [isnewline] int NULL DEFAULT 0,
     [timeLX] nvarchar(50) NULL

@@ -207,8 +207,12 @@ namespace InitHospital
         private void Form1_FormClosing(object sender, FormClosingEventArgs e)
         {
             // The hidden login form is still the main form, so the application must be ended
-            // explicitly.
-            Application.Exit();
+            // explicitly. Application.Exit closes this form again (reason ApplicationExitCall);
+            // Mono does not guard against that second call, so it is not repeated.
+            if (e.CloseReason != CloseReason.ApplicationExitCall)
+            {
+                Application.Exit();
+            }
         }
 
         private void Form1_Load(object sender, EventArgs e)

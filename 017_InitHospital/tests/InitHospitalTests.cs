@@ -53,16 +53,15 @@ public class InitHospitalTests : System.IDisposable
             db.Insert("insert into HospitalPriceRange (Hid,PName,SNum,ENum,Price) values (@p0,@p1,@p2,@p3,@p4)", h1, r[0], r[1], r[2], r[3]);
         Connect(db.Name);
 
-        bool initialised = false;
-        var texts = Ui.Answer(() => Ui.Get<Button>(login, "btnCon").PerformClick(), form =>
+        string title = null;
+        var texts = Ui.Answer(() => Ui.Get<Button>(login, "btnCon").PerformClick(), form => form.BeginInvoke((MethodInvoker)delegate
         {
-            Assert.Equal("医院初始化", form.Text);
+            title = form.Text;
             Ui.Get<Button>(form, "btnInit").PerformClick();
-            initialised = true;
             form.Close();
-        });
+        }));
 
-        Assert.True(initialised);
+        Assert.Equal("医院初始化", title);
         Assert.Equal(new[] { "初始化成功！" }, texts);
         var doc = new XmlDocument();
         doc.Load(regedit);

@@ -16,7 +16,7 @@ namespace SydeDex
         private static int Justification = 0;
         private static float ScreenW = 0;
         private static float ScreenH = 0;
-        private static System.Windows.Forms.Panel panel = new Panel();
+        private System.Windows.Forms.Panel panel = new Panel();//画布，每个窗体一个（关闭窗体时随之释放）
         public static float CurrentHeight = 0; //设置按钮的 高度 和宽度
         public static float CurrentWidth = 0;
         public static double MagnificationRatio = 1;//默认像素

@@ -1,0 +1,116 @@
+using System;
+using System.Data;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using SydeDex;
+using Xunit;
+
+public class FrmPrintTests : IDisposable
+{
+    readonly string regedit = Application.StartupPath + "/regedit.xml";
+    readonly TestDb db = new TestDb();
+    readonly FrmPrint form;
+    readonly int mbid;
+
+    public FrmPrintTests()
+    {
+        int zzid = db.Insert("insert into tb_paper (zzname,zsizew,zsizeh) values ('小票>100*150',150,100)");
+        db.Insert("insert into tb_xm (xmid,xmname,xmdata,lxid,xmnum) values (1,'医院名称','Mechanic.HName',1,1)");
+        mbid = db.Insert("insert into tb_mb (mbname,zzid,rowpicth,pricelx) values ('发货单',@p0,1.5,'实价')", zzid);
+        db.Insert("insert into tb_xmys (mbid,xmid,x,y,xmsizeh,xmsizew,ztid,size,underline,bold,othername,isnewline,timeLX) " +
+                  "values (@p0,1,10,20,5,30,'宋体',9,0,1,'元素',0,'')", mbid);
+        new ClassSQL().CreateXml(regedit, TestDb.Server, "sa", "sa", db.Name);
+        XMLRead.SQLconn_str = ClassSQL.M_str_sqlcon = "";
+        form = new FrmPrint();
+        form.Show();
+    }
+
+    public void Dispose()
+    {
+        form.Dispose();
+        File.Delete(regedit);
+        db.Dispose();
+    }
+
+    static void Mouse(Control c, string ev, int x, int y)
+    {
+        typeof(Control).GetMethod("On" + ev, BindingFlags.NonPublic | BindingFlags.Instance)
+            .Invoke(c, new object[] { new MouseEventArgs(MouseButtons.Left, 1, x, y, 0) });
+    }
+
+    /// <summary>Presses the left button at (5, 5), drags by (dx, dy), lets the control report where it stands, releases.</summary>
+    static void Drag(Control c, int dx, int dy)
+    {
+        Mouse(c, "MouseDown", 5, 5);
+        Mouse(c, "MouseMove", 5 + dx, 5 + dy);
+        Mouse(c, "MouseMove", 5, 5);
+        Mouse(c, "MouseUp", 5, 5);
+    }
+
+    /// <summary>Clicks the element (which selects it), then drags it 10 mm right and 5 mm down.</summary>
+    static void Move(Label element)
+    {
+        Mouse(element, "MouseDown", 5, 5);
+        Mouse(element, "MouseUp", 5, 5);
+        Drag(element, 38, 19);
+    }
+
+    Label Element()
+    {
+        Ui.Get<ComboBox>(form, "cmb_mb").SelectedItem = "发货单";
+        Panel canvas = Ui.Get<Panel>(form, "panel");
+        return canvas.Controls.OfType<Label>().Single(l => l.Name == "1");
+    }
+
+    [Fact]
+    public void AnElementMovedAndResizedOnTheTemplateIsSavedAndReadBack()
+    {
+        Label element = Element();
+        Assert.Equal(new System.Drawing.Rectangle(76, 38, 113, 19), element.Bounds);
+
+        Move(element);
+        Label corner = Ui.Get<Label[]>(Ui.Get<PickBoxTest.PickBox>(form, "pb"), "boxes")[4];
+        Assert.Same(element.Parent, corner.Parent);
+        Drag(corner, 38, 19);
+        var texts = Ui.Answer(() => Ui.Get<Button>(form, "btn_save").PerformClick(), f => f.Close(), "Yes");
+
+        Assert.Equal(new[] { "模板[发货单]已存在,是否更改并保存此模板？\r点击【是】修改此模板并保存,【否】则取消保存", "保存成功" }, texts);
+        DataTable saved = db.Query("select xmid,x,y,xmsizeh,xmsizew,bold from tb_xmys where mbid=@p0", mbid);
+        Assert.Equal(new object[] { 1, 15.0, 30.0, 10.0, 40.0, true }, saved.Rows.Cast<DataRow>().Single().ItemArray);
+        Assert.Equal(new System.Drawing.Rectangle(113, 57, 151, 38), Element().Bounds);
+    }
+
+    [Fact]
+    public void APaperNotWrittenAsNameHeightWidthIsNotSaved()
+    {
+        Move(Element());
+        Ui.Get<TextBox>(form, "txb_zz").Text = "小票>100";
+
+        var texts = Ui.Answer(() => Ui.Get<Button>(form, "btn_save").PerformClick(), f => f.Close());
+
+        Assert.Equal(new[] { "请选择正确的纸张" }, texts);
+        Assert.Equal(new object[] { 10.0, 20.0 }, db.Query("select x,y from tb_xmys where mbid=@p0", mbid).Rows[0].ItemArray);
+    }
+
+    [Fact]
+    public void CheckingForUpdatesPullsThePrintItemsFromTheUpdateServer()
+    {
+        using (var server = new TestDb())
+        {
+            server.Insert("insert into tb_xm (xmid,xmname,xmdata,lxid,xmnum) values (1,'医院名称','Mechanic.HName',1,1)");
+            server.Insert("insert into tb_xm (xmid,xmname,xmdata,lxid,xmnum) values (67,'条码号','Mechanic.FactureNo',1,2)");
+            SydeDex.Properties.Settings.Default["UpdateServer"] = server.ConnStr;
+
+            Label update = Ui.Get<Label>(form, "lab_update");
+            var texts = Ui.Answer(() => typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                                            .Invoke(update, new object[] { EventArgs.Empty }), f => f.Close());
+
+            Assert.Equal(new[] { "系统数据已经更新，是否进行数据更新？", "恭喜您更新成功！请重新进入窗体" }, texts);
+            Assert.Equal(new[] { "1 医院名称 Mechanic.HName 1", "67 条码号 Mechanic.FactureNo 1" },
+                         db.Query("select xmid,xmname,xmdata,lxid from tb_xm order by xmid").Rows.Cast<DataRow>().Select(r => string.Join(" ", r.ItemArray)));
+            Assert.False(form.Visible);
+        }
+    }
+}

@@ -115,9 +115,13 @@ public class FrmMainTests
             // The selector tree: one root per column (业务员, 标准内容); unchecking a value hides its rows, a root its column.
             var tree = Ui.Get<TreeView>(form, "tvSelector");
             Assert.Equal(2, tree.Nodes.Count);
-            // (Mono refuses to hide the row at the binding's position, the first one, even with binding suspended.)
-            tree.Nodes[0].Nodes.Cast<TreeNode>().First(n => n.Text == "小陈").Checked = false;
-            Assert.Equal(new[] { "小刘", "小刘" }, grid.Rows.Cast<DataGridViewRow>().Where(r => r.Visible).Select(r => (string)r.Cells["colBusinessMan"].Value));
+            // (Mono refuses to hide the row at the binding's position, even with binding suspended: the salesman unchecked is
+            // the one whose rows do not hold it.)
+            var cm = (CurrencyManager)form.BindingContext[grid.DataSource];
+            string hide = (string)grid.Rows[cm.Position].Cells["colBusinessMan"].Value == "小陈" ? "小刘" : "小陈";
+            tree.Nodes[0].Nodes.Cast<TreeNode>().First(n => n.Text == hide).Checked = false;
+            Assert.Equal(hide == "小陈" ? new[] { "小刘", "小刘" } : new[] { "小陈" },
+                grid.Rows.Cast<DataGridViewRow>().Where(r => r.Visible).Select(r => (string)r.Cells["colBusinessMan"].Value));
             tree.Nodes[1].Checked = false;
             Assert.False(grid.Columns["colContent"].Visible);
         }

@@ -26,8 +26,10 @@ public class FrmReworkTests
 
     static string Status(Form form) { return Ui.Get<StatusStrip>(form, "ssInfo").Items[0].Text; }
 
+    // A double-click on a node: its mouse-down selects the node, then the handler runs.
     static void Click(Form form, string handler, TreeView tree, TreeNode node)
     {
+        tree.SelectedNode = node;
         Rectangle b = node.Bounds;
         Ui.Call(form, handler, tree, new TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 2, b.X + 2, b.Y + 2));
     }
@@ -91,7 +93,6 @@ public class FrmReworkTests
                 Assert.Equal(new[] { "瓷部", "车瓷" }, new[] { all.Nodes[0].Text, procedure.Text });
 
                 // Binding with no reason listed is refused.
-                all.SelectedNode = procedure;
                 Click(form, "tvAllprocedure_NodeMouseDoubleClick", all, procedure);
                 Assert.Equal("对话框消息(提示):请先选择要绑定的返工原因", Status(form));
 
@@ -163,8 +164,9 @@ public class FrmReworkTests
             {
                 var import = Ui.Get<ToolStripMenuItem>(form, "tsmiImportFromOldDB");
                 Assert.True(import.Enabled);
-                Ui.Call(form, "tsmiImportFromOldDB_Click", null, EventArgs.Empty);
-                Assert.Equal("对话框消息(提示):导入完成", Status(form));
+                // With dialogs on: the form reloads after the import, and that reload would overwrite a status-bar message.
+                Ui.Get<ToolStripMenuItem>(form, "tsmiNoDialog").Checked = false;
+                Assert.Equal(new[] { "导入完成\n\n提示：在菜单中可以设置隐藏对话框" }, Ui.Answer(() => Ui.Call(form, "tsmiImportFromOldDB_Click", null, EventArgs.Empty)));
                 Assert.False(import.Enabled);
                 DataTable reasons = db.Query("select r.Reason, r.[out], r.inter, c.ReasonClass from ReasonReDo r join ReasonClass c on c.ID=r.ClassID");
                 Assert.Equal(new object[] { "崩瓷", 1, 1, "旧原因大类" }, reasons.Rows.Cast<DataRow>().Single().ItemArray);

@@ -57,8 +57,8 @@ public class NewsAndJudgeTests
                 Func<string, int, string> cells = (grid, r) => string.Join("|", Ui.Get<DataGridView>(form, grid).Rows[r].Cells.Cast<DataGridViewCell>().Select(c => Convert.ToString(c.Value)));
                 Assert.Equal("1|瓷类|全瓷冠|100%|0%", cells("dgvProduct", 0));
                 Assert.Equal("1|瓷类|100%|0%", cells("dgvProductKind", 0));
-                Assert.Equal(new[] { "医院甲|100%|0%", "医院乙|0%|100%" }.OrderBy(s => s),
-                    Enumerable.Range(0, 2).Select(r => cells("dgvHospital", r).Substring(2)).OrderBy(s => s));
+                Assert.Equal(new[] { "医院甲|100%|0%", "医院乙|0%|100%" }.OrderBy(s => s, StringComparer.Ordinal),
+                    Enumerable.Range(0, 2).Select(r => cells("dgvHospital", r).Substring(2)).OrderBy(s => s, StringComparer.Ordinal));
                 Assert.Equal("1|车瓷|张三|100%|0%", cells("dgvEmploy", 0));
             }
             finally { form.Close(); }

@@ -336,11 +336,20 @@ sealed partial class Session
                 ScalarExpression x = e.Expression;
                 while (x is BinaryExpression { BinaryExpressionType: BinaryExpressionType.Add } b) { ops.Insert(0, b.SecondExpression); x = b.FirstExpression; }
                 ops.Insert(0, x);
-                if (e.AssignmentKind == AssignmentKind.AddEquals) { acc[i] = true; return t.Text(e.Expression); }
-                if (ops.Count < 2 || ops[0] is not VariableReference v || !v.Name.Equals(e.Variable.Name, StringComparison.OrdinalIgnoreCase)) return t.Text(e.Expression);
+                string name = e.Variable.Name.TrimStart('@');
+                if (e.AssignmentKind == AssignmentKind.AddEquals) { acc[i] = true; t.Assigned.Remove(name); return t.Text(e.Expression); }
+                if (ops.Count < 2 || ops[0] is not VariableReference v || !v.Name.Equals(e.Variable.Name, StringComparison.OrdinalIgnoreCase))
+                {
+                    // later elements see this one's value (SQL Server assigns from left to right)
+                    string text = t.Text(e.Expression);
+                    t.Assigned[name] = "tsql_convert(" + Translator.Quote(VarType(name)?.ToString() ?? "") + ", " + text + ", NULL, NULL)";
+                    return text;
+                }
                 acc[i] = true;
+                t.Assigned.Remove(name);
                 return ops.Skip(2).Aggregate(t.Text(ops[1]), (sofar, o) => "tsql_add(" + sofar + ", " + t.Text(o) + ")");
             }).ToList();
+            t.Assigned.Clear();
             string rest = spec.FromClause != null || spec.WhereClause != null || spec.GroupByClause != null || spec.OrderByClause != null
                 ? TextAfterElements(spec, t) : "";
             string sql = "SELECT " + string.Join(", ", texts) + rest;

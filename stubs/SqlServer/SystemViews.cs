@@ -6,7 +6,7 @@ static class SystemViews
 {
     static readonly HashSet<string> Names = new(StringComparer.OrdinalIgnoreCase)
     {
-        "sysobjects", "syscolumns", "systypes", "sysdatabases", "sysprocesses", "syscomments", "sysindexes",
+        "sysobjects", "syscolumns", "systypes", "sysdatabases", "sysprocesses", "syscomments", "sysindexes", "sysdevices",
         "tables", "columns", "objects", "databases", "types", "views", "procedures"
     };
 
@@ -34,7 +34,7 @@ static class SystemViews
 
     public static string Sql(string key, Session s, string db = null)
     {
-        bool own = key is "sysdatabases" or "sys.databases" or "sysprocesses" or "systypes" or "sys.types";
+        bool own = key is "sysdatabases" or "sys.databases" or "sysprocesses" or "systypes" or "sys.types" or "sysdevices";
         string schema = db == null || own ? "main" : s.SchemaOf(db) ?? "main";
         string p = Translator.Bracket(schema) + ".";
         string dbName = db ?? s.Database;
@@ -50,7 +50,11 @@ static class SystemViews
                            "CASE type WHEN 'table' THEN 'U' ELSE 'V' END COLLATE NOCASE AS type, 1 AS uid, 1 AS schema_id, 0 AS parent_obj, '2000-01-01 00:00:00.000' AS crdate, " +
                            $"'2000-01-01 00:00:00.000' AS create_date, 0 AS status, 0 AS category, 0 AS is_ms_shipped FROM ({userObjects}) UNION ALL " +
                            "SELECT name, tsql_objid(name), tsql_objid(name), type, type, 1, 1, 0, '2000-01-01 00:00:00.000', '2000-01-01 00:00:00.000', 0, 0, 0 " +
-                           $"FROM ({modules})){where})";
+                           $"FROM ({modules}) UNION ALL " +
+                           // a primary key is an object of its own (xtype PK) whose parent is its table
+                           $"SELECT 'PK_' || name, tsql_objid('PK_' || name), tsql_objid('PK_' || name), 'PK', 'PK', 1, 1, tsql_objid(name), '2000-01-01 00:00:00.000', '2000-01-01 00:00:00.000', 0, 0, 0 " +
+                           $"FROM ({userObjects}) m WHERE type = 'table' AND (EXISTS (SELECT 1 FROM pragma_table_info(m.name, '{schema}') WHERE pk > 0) " +
+                           $"OR EXISTS (SELECT 1 FROM {p}sqlite_master WHERE type = 'index' AND tbl_name = m.name AND name LIKE m.name || '.PK%'))){where})";
                 }
             case "syscolumns": case "sys.columns":
                 return "(SELECT name COLLATE NOCASE AS name, tsql_objid(tname) AS id, tsql_objid(tname) AS object_id, tsql_xtype(type) AS xtype, tsql_xtype(type) AS type, " +
@@ -97,6 +101,8 @@ static class SystemViews
             case "syscomments":
                 return $"(SELECT tsql_objid(name) AS id, 0 AS number, 1 AS colid, 0 AS status, text, text AS ctext, 0 AS encrypted FROM {p}[__modules] UNION ALL " +
                        "SELECT tsql_objid(tname || '.' || name || '.df'), 0, 1, 0, tsql_deftext(dflt_value), tsql_deftext(dflt_value), 0 FROM (" + columns + ") WHERE dflt_value IS NOT NULL)";
+            case "sysdevices":   // kept in master, seen from every database
+                return "(SELECT * FROM " + (s.SchemaOf("master") is string ms ? Translator.Bracket(ms) + "." : "") + "sysdevices)";
             case "sysindexes":
                 return $"(SELECT tsql_objid(name) AS id, name, 1 AS indid, 0 AS rowcnt, 0 AS rows FROM ({userObjects}) WHERE type = 'table')";
             case "is.tables":

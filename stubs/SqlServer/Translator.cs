@@ -12,6 +12,8 @@ sealed class Translator
     readonly string src;
     /// <summary>Variables and synthetic values the translated SQL refers to (name without '@', lower case).</summary>
     public readonly Dictionary<string, (object value, ColType type)> Params = new();
+    /// <summary>SELECT @a = x, @b = f(@a): variables already set earlier in the same statement, as the SQL of their new value.</summary>
+    public readonly Dictionary<string, string> Assigned = new(StringComparer.OrdinalIgnoreCase);
     readonly Dictionary<string, TableInfo> aliases = new(StringComparer.OrdinalIgnoreCase);
     readonly List<TableInfo> tables = new();
     readonly HashSet<TSqlFragment> dateLiterals = new(), unionMembers = new(), noName = new();
@@ -144,7 +146,7 @@ sealed class Translator
         {
             case "GETDATE": case "GETUTCDATE": case "SYSDATETIME": case "DATEADD": return new ColType("datetime");
             case "DATEDIFF": case "DATEPART": case "YEAR": case "MONTH": case "DAY": case "LEN": case "CHARINDEX": case "COUNT":
-            case "DATALENGTH": case "PATINDEX": case "ISNUMERIC": case "ISDATE": case "ASCII": case "UNICODE": case "OBJECT_ID": case "DB_ID":
+            case "DATALENGTH": case "PATINDEX": case "ISNUMERIC": case "ISDATE": case "ASCII": case "UNICODE": case "OBJECT_ID": case "DB_ID": case "OBJECTPROPERTY":
             case "ROW_NUMBER": case "RANK": case "DENSE_RANK": case "@@ROWCOUNT":
                 return new ColType("int");
             case "COUNT_BIG": return new ColType("bigint");
@@ -260,6 +262,7 @@ sealed class Translator
         QuerySpecification q => q.TopRowFilter != null,
         TopRowFilter => true,
         SelectScalarExpression e => noName.Contains(e),
+        UnaryExpression { UnaryExpressionType: UnaryExpressionType.BitwiseNot } u => Type(u.Expression)?.Kind == "bit",
         _ => false
     };
 
@@ -293,6 +296,7 @@ sealed class Translator
                 {
                     string name = v.Name.TrimStart('@').ToLowerInvariant();
                     if (!s.HasVar(v.Name)) throw new SqlError(137, $"Must declare the scalar variable \"{v.Name}\".", 15);
+                    if (Assigned.TryGetValue(name, out var set)) return set;
                     string bound = Bind(name, s.VarValue(v.Name), s.VarType(v.Name));
                     return dateLiterals.Contains(v) ? "tsql_dt(" + bound + ")" : bound;
                 }
@@ -318,6 +322,7 @@ sealed class Translator
                     return unionMembers.Contains(q) ? "SELECT * FROM (" + body + ")" : body;
                 }
             case SelectScalarExpression e: return Text(e.Expression) + " AS [__noname]";
+            case UnaryExpression u: return "(" + Text(u.Expression) + " = 0)";   // ~ of a bit is 0 or 1
             case ConvertCall cv: return Convert(TypeText(cv.DataType), cv.Parameter, cv.Style);
             case CastCall cc: return Convert(TypeText(cc.DataType), cc.Parameter, null);
             case TryConvertCall tv: return Convert(TypeText(tv.DataType), tv.Parameter, tv.Style);
@@ -383,6 +388,13 @@ sealed class Translator
                        " WHERE type IN ('table','view','proc') AND name = tsql_objname(" + Text(a[0]) + ") COLLATE NOCASE)";
             case "OBJECT_NAME":
                 return "(SELECT name FROM (SELECT name FROM sqlite_master WHERE type IN ('table','view') UNION ALL SELECT name FROM [__modules]) WHERE tsql_objid(name) = " + Text(a[0]) + ")";
+            case "OBJECTPROPERTY":
+                // the arguments are read in a subquery of their own, so that a bare "id" means the caller's column
+                return "(SELECT CASE lower(__x.__p) WHEN 'isprocedure' THEN xtype = 'P' WHEN 'isusertable' THEN xtype = 'U' WHEN 'istable' THEN xtype = 'U' " +
+                       "WHEN 'isview' THEN xtype = 'V' WHEN 'istrigger' THEN xtype = 'TR' WHEN 'isscalarfunction' THEN xtype = 'FN' WHEN 'isprimarykey' THEN xtype = 'PK' " +
+                       "WHEN 'isconstraint' THEN xtype = 'PK' WHEN 'ismsshipped' THEN 0 WHEN 'ownerid' THEN 1 " +
+                       "WHEN 'tablehasprimarykey' THEN xtype = 'U' AND EXISTS (SELECT 1 FROM " + SystemViews.Sql("sysobjects", s) + " WHERE xtype = 'PK' AND parent_obj = o.id) END " +
+                       "FROM (SELECT " + Text(a[0]) + " AS __oid, " + Text(a[1]) + " AS __p) AS __x JOIN " + SystemViews.Sql("sysobjects", s) + " AS o ON o.id = __x.__oid)";
             case "IDENT_CURRENT": return "(SELECT seq FROM sqlite_sequence WHERE name = tsql_objname(" + Text(a[0]) + ") COLLATE NOCASE)";
             case "DB_NAME": return a.Count == 0 ? Quote(s.Database) : "(SELECT name FROM " + SystemViews.Sql("sysdatabases", s) + " WHERE dbid = " + Text(a[0]) + ")";
             case "DB_ID": return "(SELECT dbid FROM " + SystemViews.Sql("sysdatabases", s) + " WHERE name = " + (a.Count == 0 ? Quote(s.Database) : Text(a[0])) + " COLLATE NOCASE)";
@@ -459,8 +471,10 @@ sealed class Translator
                     i < cols.Count && cols[i]?.Type?.IsDate == true && e is not NullLiteral ? "tsql_dt(" + Text(e) + ")" : Text(e))) + ")"));
                 break;
             case SelectInsertSource si:
-                MarkUnnamed(si.Select);
-                source = Text(si.Select);
+                var q = si.Select;
+                while (q is QueryParenthesisExpression qp) q = qp.QueryExpression;   // INSERT ... (SELECT ...): SQLite takes no parentheses here
+                MarkUnnamed(q);
+                source = Text(q);
                 break;
             default: throw new SqlError(40000, "This form of INSERT is not supported by this server.");
         }

@@ -652,6 +652,7 @@ GO
 
 CREATE TABLE [dbo].[AskQuesContent] (
     [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [KindID] int NULL,
     [Content] nvarchar(1000) NULL
 )
 GO
@@ -1157,7 +1158,21 @@ CREATE TABLE [dbo].[Employ] (
     [IsManager] int NULL DEFAULT 0,
     [WorkKindID] int NULL,
     [WorkDot] decimal(18, 4) NULL,
-    [Base] money NULL
+    [Base] money NULL,
+    [Nation] nvarchar(20) NULL,
+    [School] nvarchar(100) NULL,
+    [Education] nvarchar(20) NULL,
+    [HomePhone] nvarchar(50) NULL,
+    [QQ] nvarchar(50) NULL,
+    [MSN] nvarchar(100) NULL,
+    [EMail] nvarchar(100) NULL,
+    [Address] nvarchar(200) NULL,
+    [NowAddress] nvarchar(200) NULL,
+    [Remark] nvarchar(500) NULL,
+    [Resume] nvarchar(2000) NULL,
+    [Family] nvarchar(1000) NULL,
+    [ArriveTime] datetime NULL,
+    [LeaveTime] datetime NULL
 )
 GO
 

@@ -17,7 +17,8 @@ Public Class frmCreatDB
         InitializeComponent()
 
         '在 InitializeComponent() 调用之后添加任何初始化
-
+        '数据库种类与服务器名写在本程序的注册表项下
+        rkey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & Application.ProductName)
     End Sub
 
     Private Sub frmCreatDB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -88,8 +89,13 @@ Public Class frmCreatDB
             ' The order matters: the CREATE DATABASE above must succeed first, since osql
             ' connects with -d to that database.
             If CreateDataBase(gDBUserName, gDBPassword, strSource) = False Then Exit Sub
-            InputDate()
-            revise()
+            '起始数据：有 Heng9.mdb（Jet）时从中导入，否则由 osql 执行 Heng9Data.sql 中同样的插入语句
+            If System.IO.File.Exists("Heng9.mdb") Then
+                InputDate()
+                revise()
+            ElseIf CreateDataBase(gDBUserName, gDBPassword, strSource, "Heng9Data.sql") = False Then
+                Exit Sub
+            End If
             MessageBox.Show("数据库创建成功；数据导入完成。", "MyProgram", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         Catch ex As Exception
@@ -98,9 +104,9 @@ Public Class frmCreatDB
     End Sub
 
     ''' <summary>
-    ''' Runs Heng9.sql through osql against the database that cmdCDB_Click has just created.
+    ''' Runs Heng9.sql (or the script named) through osql against the database that cmdCDB_Click has just created.
     ''' </summary>
-    Private Function CreateDataBase(ByVal UserName As String, ByVal Pwd As String, ByVal Sever As String) As Boolean
+    Private Function CreateDataBase(ByVal UserName As String, ByVal Pwd As String, ByVal Sever As String, Optional ByVal strScript As String = "Heng9.sql") As Boolean
         Dim blnOK As Boolean = False
         Dim ps As Process = New Process
         ps.StartInfo.FileName = "osql.exe"
@@ -112,7 +118,7 @@ Public Class frmCreatDB
         Dim StrSQL As String
         Dim SQLPath As String = Application.StartupPath
         StrSQL = "-U " + QuoteArg(UserName) + " -P " + QuoteArg(Pwd) + " -S " + QuoteArg(Sever) + _
-            " -d " + strDateName + "  -i " & QuoteArg(SQLPath & "\Heng9.sql")
+            " -d " + strDateName + "  -i " & QuoteArg(SQLPath & "\" & strScript)
         ps.StartInfo.Arguments = StrSQL
 
         Try

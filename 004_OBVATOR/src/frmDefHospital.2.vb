@@ -5,7 +5,7 @@ Imports ADODB
 Partial Public Class frmDefHospital
     Inherits System.Windows.Forms.Form
 
-    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim sSQL As String, rs As Recordset
         Dim sStr As String, sOper As String, tempStr As String, j As Integer
         Dim dPriceServer As Decimal, dPriceRetain As Decimal

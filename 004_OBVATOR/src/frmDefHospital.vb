@@ -22,9 +22,14 @@ Partial Public Class frmDefHospital
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
 
     Private Value As Integer
-    Public Shared hopitalOptions As Model.BookOption()
+    Public Shared hopitalOptions As Model.BookOption() = New Model.BookOption() _
+      {New Model.BookOption("地区", "cboArea"), New Model.BookOption("地区编码", "txtAreaCode"), New Model.BookOption("编码", "txtNameCode"), _
+       New Model.BookOption("电话", "txtHTel"), New Model.BookOption("传真", "txtHFax"), New Model.BookOption("地址", "txtAddress"), _
+       New Model.BookOption("业务员", "cboSalesMan"), New Model.BookOption("所属国家", "cboCountry"), New Model.BookOption("客户类型", "cboCusKind"), _
+       New Model.BookOption("付款方式", "cboPayKind"), New Model.BookOption("市", "cboCity"), New Model.BookOption("县/区", "cboCounty"), _
+       New Model.BookOption("备注", "txtHRemark")}
 
-    Private Sub frmDefHospital_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDefHospital_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Places the form a quarter of the way down and centered across; for example, an
             ' 800-high parent and a 400-high form give Top 100.
@@ -131,7 +136,7 @@ Partial Public Class frmDefHospital
         Next
     End Sub
 
-    Private Sub frmDefHospital_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmDefHospital_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Try
             blnDefHospital = False
             txtDName.Clear()

@@ -10,7 +10,8 @@ Partial Public Class frmDelayAsk
             Dim ada As New SqlDataAdapter("select * from Mechanic where ID=@MID;" & _
                 "select Isnull(Tel,'') from Hospital where Name=(select HName from Mechanic where ID=@MID);" & _
                 "select Isnull(Phone,''),Isnull(Mobile,'') from Doctor where Name=(select DName from Mechanic where ID=@MID) and HID in (select ID from Hospital where Name=(select HName from Mechanic where ID=@MID));" & _
-                "select ID,AcceptTime 时间,(case Isnull(AQState,0) when 0 then '未回复' else '已回复' end) 状态 from AskQues where MID=@MID order by ID", conn)
+                "select d.ID,d.QuesID,d.AnserID,q.Content Ques,a.Content Anser,d.AnserTime from AskQuesDetail d left join AskQuesContent q on q.ID=d.QuesID left join AskQuesContent a on a.ID=d.AnserID " & _
+                "where d.ADID=(select max(ID) from AskQues where MID=@MID and Isnull(AQState,0)=0) order by d.ID", conn)
             ada.SelectCommand.Parameters.AddWithValue("@MID", MID)
             ada.Fill(ds)
         End Using
@@ -31,6 +32,19 @@ Partial Public Class frmDelayAsk
             txtDPhone.Text = ds.Tables(2).Rows(0)(1)
         End If
         dgvProcedureDetail.DataSource = frmNewControl.GetProcedureRecord(MID, "")
-        dgvAskAnswer.DataSource = ds.Tables(3)
+        '当前待问的问题和回复
+        ADID = Val(GetFirstRecord("select max(ID) from AskQues where MID=" & MID & " and Isnull(AQState,0)=0", 1, 0))
+        dgvAskAnswer.Rows.Clear()
+        For Each drAsk As DataRow In ds.Tables(3).Rows
+            Dim n As Integer = dgvAskAnswer.Rows.Add()
+            With dgvAskAnswer.Rows(n)
+                .Cells("问题").Value = drAsk("Ques") & ""
+                .Cells("回复").Value = drAsk("Anser") & ""
+                .Cells("回复时间").Value = drAsk("AnserTime") & ""
+                .Cells("QuesID").Value = drAsk("QuesID")
+                .Cells("AnserID").Value = drAsk("AnserID")
+                .Cells("ID").Value = drAsk("ID")
+            End With
+        Next
     End Sub
 End Class

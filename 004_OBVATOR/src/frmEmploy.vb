@@ -8,7 +8,7 @@ Partial Public Class frmEmploy
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
     Friend WithEvents CboDuty As System.Windows.Forms.ComboBox
 
-    Private Sub frmEmploy_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmEmploy_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Places the form a quarter of the free height down: 800 high parent, 400 high form gives
         ' Top 100.
         Me.Top = (sizePForm.Height - Me.Height) / 4
@@ -29,7 +29,7 @@ Partial Public Class frmEmploy
         ActiveControl = txtName
     End Sub
 
-    Private Sub frmEmploy_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmEmploy_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             blnEmploy = False
             g_blnSearch = False '增加员工信息管理窗体关闭时重置查询按钮模式操作

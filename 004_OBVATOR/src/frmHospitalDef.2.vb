@@ -10,7 +10,12 @@ Partial Public Class frmHospitalDef
 
     '医院ID
 
-    Public Shared hopitalOptions() As Model.BookOption
+    Public Shared hopitalOptions() As Model.BookOption = New Model.BookOption() _
+      {New Model.BookOption("地区", "txtArea"), New Model.BookOption("地区编码", "txtAreaCode"), New Model.BookOption("编码", "txtNameCode"), _
+       New Model.BookOption("电话", "txtHTel"), New Model.BookOption("传真", "txtHFax"), New Model.BookOption("地址", "txtAddress"), _
+       New Model.BookOption("业务员", "cboSalesMan"), New Model.BookOption("所属国家", "cboCountry"), New Model.BookOption("客户类型", "cboCusKind"), _
+       New Model.BookOption("付款方式", "cboPayKind"), New Model.BookOption("市", "cboCity"), New Model.BookOption("县/区", "cboCounty"), _
+       New Model.BookOption("备注", "txtHRemark")}
 
 
     '单位编码交给程序自动编写。以【省、县、个数】末尾为序号，如：SX009
@@ -347,13 +352,22 @@ Partial Public Class frmHospitalDef
         Dim flag As Integer : flag = 0
         Dim j As Integer : j = 0 '记录表格多少行
         Dim strSql As String : strSql = ""
-        ' Rows with no name are skipped, including the grid's empty new row. Doctors are only
-        ' inserted here, never updated or removed.
+        ' Rows with no name are skipped, including the grid's empty new row. Doctors already saved
+        ' (with an ID) are updated; the others are inserted.
         For j = 0 To dgvDoctor.Rows.Count - 1
             If dgvDoctor.Rows(j).Cells("colDoctorNm").Value Is Nothing Then
                 Continue For
             Else
                 If dgvDoctor.Rows(j).Cells("colDoctorNm").Value.ToString().Trim = "" Then Continue For '如果没名字就不保存
+            End If
+            If IsNumeric(dgvDoctor.Rows(j).Cells("DID").Value) Then
+                With dgvDoctor.Rows(j)
+                    ParamExecute("update Doctor set Name=@p0,Sex=@p1,Phone=@p2,Mobile=@p3,Remark=@p4,IsMainPerson=@p5,MicroLetter=@p6,QQ=@p7,ActivityHabits=@p8 where ID=@p9", _
+                                 Convert.ToString(.Cells("colDoctorNm").Value), Convert.ToString(.Cells("colSex").Value), Convert.ToString(.Cells("colTel").Value), _
+                                 Convert.ToString(.Cells("colMobile").Value), Convert.ToString(.Cells("colFixedCustom").Value), IIf(.Cells("colIsLinkman").Value = 1, 1, 0), _
+                                 Convert.ToString(.Cells("colWechat").Value), Convert.ToString(.Cells("colQQ").Value), Convert.ToString(.Cells("colRemovableCustom").Value), CInt(.Cells("DID").Value))
+                End With
+                Continue For
             End If
 
 

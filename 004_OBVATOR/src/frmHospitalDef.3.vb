@@ -185,7 +185,7 @@ Partial Public Class frmHospitalDef
     Return intRtn
   End Function
 
-  Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
     Dim dtResult As DataTable
     Dim strSQL As String
     Try
@@ -217,7 +217,7 @@ Partial Public Class frmHospitalDef
     End Try
   End Sub
 
-  Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
     Try
       ' HID 0 makes the next save treat the clinic as new.
       HID = 0
@@ -230,7 +230,7 @@ Partial Public Class frmHospitalDef
     End Try
   End Sub
 
-  Private Sub cboProvince_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub cboProvince_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboProvince.SelectedIndexChanged
     Try
       initCityInfo()
     Catch ex As Exception
@@ -241,7 +241,7 @@ Partial Public Class frmHospitalDef
 
 
 
-  Private Sub cboCity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub cboCity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCity.SelectedIndexChanged
     Try
       initXianOrQuInfo()
     Catch ex As Exception
@@ -256,7 +256,7 @@ Partial Public Class frmHospitalDef
   ''' <param name="sender"></param>
   ''' <param name="e"></param>
   ''' <remarks></remarks>
-  Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
     Try
       Dim SQLStr As String = ""
       Dim Rtn As Integer = 0
@@ -322,14 +322,14 @@ Partial Public Class frmHospitalDef
     End Try
   End Sub
 
-  Private Sub btnDefine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub btnDefine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefine.Click
     frmSystemData.ShowDialog()
     ' Base data is reloaded because the dictionary may have changed in the dialog.
     IntiBaseDefData()
 
   End Sub
 
-  Private Sub tsmiModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub tsmiModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiModify.Click
     Try
       Dim frmD As New frmArea()
 
@@ -379,7 +379,7 @@ Partial Public Class frmHospitalDef
     End Try
   End Sub
 
-  Private Sub trvHosList_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+  Private Sub trvHosList_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles trvHosList.KeyUp
 
   End Sub
 End Class

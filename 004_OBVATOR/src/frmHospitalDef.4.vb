@@ -142,8 +142,8 @@ Partial Public Class frmHospitalDef
                 .Cells("maxRNum12").Value = drPrice("maxRNum")
                 .Cells("maxRPrice12").Value = drPrice("maxRPrice")
                 .Cells("Kind").Value = drPrice("Kind")
-                .Cells("IsMaterial").Value = drPrice("IsMaterial")
-                .Cells("EidtCol").Value = drPrice("ID")
+                .Cells("IsMaterial").Value = Val(drPrice("IsMaterial") & "")
+                .Cells("IsHospitalP").Value = 1
             End With
         Next
     End Sub

@@ -16,6 +16,18 @@ Partial Public Class frmInputInfo
         Return dt
     End Function
 
+    '带参数执行（@p0、@p1 …），返回受影响的行数
+    Private Function OrderExecute(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As Integer
+        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
+            conn.Open()
+            Dim cmd As New SqlCommand(strSQL, conn)
+            For i As Integer = 0 To arrValue.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, arrValue(i))
+            Next
+            Return cmd.ExecuteNonQuery()
+        End Using
+    End Function
+
 #Region "清空与读取"
     '清空录入内容，开始一张新单
     Public Sub clsAll()
@@ -27,12 +39,28 @@ Partial Public Class frmInputInfo
         OldMid = 0
         tryKind = 0
         isTrying = 0
-        ClearInput(Me)
-        ExCbo.Text = ""
-        ExCbo.AccessibleDescription = ""
-        txtArea.AccessibleDescription = ""
-        dtpStart.Value = Now
-        dtpEnd.Value = Now
+        oldFactureNo = ""
+        FacLastTime = ""
+        IsFilling = True
+        Try
+            ClearInput(Me)
+            ExCbo.Text = ""
+            ExCbo.AccessibleDescription = ""
+            cboHName.AccessibleDescription = ""
+            txtArea.AccessibleDescription = ""
+            dgwReasonDetail.Rows.Clear()
+            dgvAnnex.Rows.Clear()
+            '收模为现在，计划交货按本机设置的天数和钟点（默认 7 天后 9:00）
+            ReadXML()
+            dtpStart.Value = Now
+            dtpEnd.Value = Today.AddDays(Val(strFValue2)).AddHours(Val(strFValue3)).AddMinutes(Val(strFValue4))
+            dtpFinish.Value = dtpEnd.Value
+            dtpSendTime.Value = dtpEnd.Value
+            lblFinishDate.Text = "计划交货"
+        Finally
+            IsFilling = False
+        End Try
+        addRow(0, 0, 0)
         lblRemind.Text = ""
     End Sub
 
@@ -62,6 +90,16 @@ Partial Public Class frmInputInfo
             Exit Sub
         End If
         Dim dr As DataRow = dt.Rows(0)
+        IsFilling = True
+        Try
+            readMechanic(dr)
+        Finally
+            IsFilling = False
+        End Try
+        addRow(0, 0, intKind)
+    End Sub
+
+    Private Sub readMechanic(ByVal dr As DataRow)
         intMID = dr("ID")
         intOldMID = intMID
         txtBoxNo.Text = dr("BoxNo") & ""
@@ -91,6 +129,11 @@ Partial Public Class frmInputInfo
         cboBoxColor.Text = dr("BoxColor") & ""
         cboEdge.Text = dr("ReDoProcedure") & ""
         txtDocRemark.Text = dr("Instruction") & ""
+        chkReDo.Checked = Val(dr("Finished") & "") >= 4
+        If chkReDo.Checked And Not IsDBNull(dr("ReDoKind")) Then cboReDoKind.SelectedIndex = IIf(CInt(dr("ReDoKind")) = 0, 0, 1)
+        chkTry.Checked = Val(dr("TryState") & "") > 0
+        If Val(dr("TryState") & "") > 0 And Val(dr("TryState") & "") <= cboTryKind.Items.Count Then cboTryKind.SelectedIndex = CInt(dr("TryState")) - 1
+        txtMSub.Text = Val(OrderQuery("select Isnull(sum(MSub),0) from BInMaterial where MID=@p0", intMID).Rows(0)(0) & "")
 
         listDetail = New ArrayList
         Dim dtDetail As DataTable = OrderQuery("select ToothKind,TPosition,Isnull(Color,'') Color,Isnull(Material,'') Material,Isnull(Price,0) Price,Isnull(RPrice,0) RPrice,Isnull(IsCard,0) IsCard,Isnull(Remark,'') Remark from MDetail where MID=@p0 order by ID", intMID)
@@ -112,10 +155,7 @@ Partial Public Class frmInputInfo
             Else
                 mc = listDetail(intIndex)
             End If
-            Dim strPos As String = drDetail("TPosition") & ""
-            If strPos = "50" Then strPos = "上颌"
-            If strPos = "60" Then strPos = "下颌"
-            mc.listPos.Add(strPos)
+            mc.listPos.Add(drDetail("TPosition") & "")
             mc.decPrice += drDetail("Price")
             mc.decRPrice += drDetail("RPrice")
             mc.listPrice.Add(drDetail("Price"))
@@ -132,7 +172,6 @@ Partial Public Class frmInputInfo
             listBLDetail.Add(bal)
         Next
         GetOldDetail()
-        addRow(0, 0, intKind)
     End Sub
 #End Region
 
@@ -225,8 +264,43 @@ Partial Public Class frmInputInfo
         End If
     End Sub
 
-    '刷新明细显示
+    '刷新明细显示：每个产品一行（数量、义齿类型、牙位、牙色、材料、价格、说明），右键可删除或上移
     Private Sub addRow(ByVal intStart As Integer, ByVal intCol As Integer, ByVal intKind As Integer)
+        Dim intX() As Integer = {0, 40, 171, 304, 349, 433, 497}
+        Dim intW() As Integer = {38, 129, 131, 43, 82, 62, 54}
+        pnlImage.SuspendLayout()
+        For i As Integer = pnlImage.Controls.Count - 1 To 0 Step -1
+            pnlImage.Controls(i).Dispose()
+        Next
+        For i As Integer = 0 To listDetail.Count - 1
+            Dim mc As Content = CType(listDetail(i), Content)
+            Dim strPos As String = ""
+            For Each p As Object In mc.listPos
+                If strPos <> "" Then strPos &= ","
+                If CStr(p) = "50" Then
+                    strPos &= "上颌"
+                ElseIf CStr(p) = "60" Then
+                    strPos &= "下颌"
+                Else
+                    strPos &= CStr(p)
+                End If
+            Next
+            Dim arrText() As String = {CStr(mc.listPos.Count), mc.strPName, strPos, mc.strColor, mc.strMaterial, mc.decPrice.ToString("0.00"), mc.strDetailInfo}
+            For j As Integer = 0 To arrText.Length - 1
+                Dim lbl As New Label
+                lbl.Name = "lblDetail" & i & "_" & j
+                lbl.Text = arrText(j)
+                lbl.Tag = i
+                lbl.AutoSize = False
+                lbl.Location = New Point(intX(j), 2 + i * 20)
+                lbl.Size = New Size(intW(j), 18)
+                lbl.ContextMenu = ctmMSG
+                AddHandler lbl.MouseDown, AddressOf lblDetail_MouseDown
+                pnlImage.Controls.Add(lbl)
+            Next
+        Next
+        pnlImage.Height = Math.Max(50, listDetail.Count * 20 + 4)
+        pnlImage.ResumeLayout()
         lblRemind.Text = CountNum_tj()
     End Sub
 
@@ -248,8 +322,8 @@ Partial Public Class frmInputInfo
         For Each c As Char In txtYX.Text
             listPos.Add("4" & c)
         Next
-        If chkUp.Checked Then listPos.Add("上颌")
-        If chkDown.Checked Then listPos.Add("下颌")
+        If chkUp.Checked Then listPos.Add("50")
+        If chkDown.Checked Then listPos.Add("60")
         For i As Integer = listDetail.Count - 1 To 0 Step -1
             If CType(listDetail(i), Content).strPName = strPro Then listDetail.RemoveAt(i)
         Next
@@ -267,8 +341,18 @@ Partial Public Class frmInputInfo
             mc.strDetailInfo = txtDetailInfo.Text
             mc.listPrice = New ArrayList
             mc.listRPrice = New ArrayList
+            For i As Integer = 0 To listPos.Count - 1
+                mc.listPrice.Add(mc.decOnePrice)
+                mc.listRPrice.Add(mc.decOneRPrice)
+            Next
             listDetail.Add(mc)
         End If
+        SumDetail()
+        addRow(0, 0, 0)
+    End Sub
+
+    '按明细重算总价（免费单不算）
+    Private Sub SumDetail()
         Dim decSub As Decimal = 0
         For Each mc As Content In listDetail
             decSub += mc.decPrice
@@ -277,7 +361,6 @@ Partial Public Class frmInputInfo
             txtSub.Text = decSub + Val(txtMSub.Text)
             If strPriced <> "1" Then txtPriced.Text = txtSub.Text
         End If
-        addRow(0, 0, 0)
     End Sub
 
     '记录桥（起止牙位）
@@ -340,12 +423,11 @@ Partial Public Class frmInputInfo
         Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
             conn.Open()
             For Each pic As PictureBox In New PictureBox() {picOne, picTwo, picThree}
-                If pic.Image Is Nothing Then Continue For
+                If pic.Image Is Nothing Or pic.Tag IsNot Nothing Then Continue For
                 Dim ms As New IO.MemoryStream
                 pic.Image.Save(ms, Imaging.ImageFormat.Jpeg)
-                Dim cmd As New SqlCommand("insert into MPicture (MID,FNO,Kind,IsPicture,MDate,MInfo,MPic) values (@MID,@FNO,0,1,getdate(),'',@Pic)", conn)
+                Dim cmd As New SqlCommand("insert into MPicture (MID,MPic,MDate,Kind,IsPicture) values (@MID,@Pic,getdate(),0,1)", conn)
                 cmd.Parameters.AddWithValue("@MID", intMID)
-                cmd.Parameters.AddWithValue("@FNO", Trim(txtID.Text))
                 cmd.Parameters.Add("@Pic", SqlDbType.Image).Value = ms.ToArray
                 cmd.ExecuteNonQuery()
             Next

@@ -296,7 +296,7 @@ endFor:
         End If
     End Sub
 
-    Private Sub cmdEdge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub cmdEdge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboEdge.KeyUp
         Try
             ' Enter moves focus like Tab unless OrderDefaultEnter is set.
             If e.KeyCode = 13 And OrderDefaultEnter = False Then
@@ -338,7 +338,7 @@ endFor:
 
     End Sub
 
-    Private Sub txtPnameNo_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtPnameNo_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPnameNo.KeyPress
         If e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
             ' A new query form is created on every Enter. Handlers are attached before LoadPatient
             ' so a PatientLoad raised during loading is caught.
@@ -361,7 +361,7 @@ endFor:
 
     End Sub
 
-    Private Sub txtArea_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtArea_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtArea.KeyUp
         Try
             If e.KeyCode = 13 And OrderDefaultEnter = False Then
                 SendKeys.Send("{Tab}")
@@ -371,7 +371,7 @@ endFor:
         End Try
     End Sub
 
-    Private Sub txtArea_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtArea_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtArea.TextChanged
         Try
             ' Any exception from the mirror or the time recalculation is swallowed.
             Me.cboArea.Text = Me.txtArea.Text

@@ -49,7 +49,7 @@ Partial Public Class frmNewProcess
     End Function
 
 
-    Private Sub chklstProcess_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chklstProcess_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chklstProcess.SelectedIndexChanged
 
         Try
 
@@ -68,7 +68,7 @@ Partial Public Class frmNewProcess
         ClsAll(0)
     End Sub
 
-    Private Sub dgwDetail_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgwDetail_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgwDetail.CellClick
         Dim FNOTMP As modGlobalparameter.FNOContent
         Dim intMID As Integer
         Try
@@ -117,7 +117,7 @@ Partial Public Class frmNewProcess
 
     End Sub
 
-    Private Sub chkUp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkUp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUp.CheckedChanged
         Try
             UpDownJump()
         Catch ex As Exception
@@ -126,7 +126,7 @@ Partial Public Class frmNewProcess
         End Try
     End Sub
 
-    Private Sub chkDown_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkDown_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDown.CheckedChanged
         Try
             UpDownJump()
         Catch ex As Exception
@@ -152,7 +152,7 @@ Partial Public Class frmNewProcess
 
     End Sub
 
-    Private Sub tsmiDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiDelete.Click
         Dim FNOTMP As modGlobalparameter.FNOContent
         Dim intMID As Integer
         Try
@@ -193,7 +193,7 @@ Partial Public Class frmNewProcess
 
     End Sub
 
-    Private Sub cmdGetOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdGetOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetOk.Click
         '获取加工工序的所有订单
 
         Try
@@ -213,6 +213,7 @@ Partial Public Class frmNewProcess
                 MsgBox("订单号" & strMID & "已经在其它部门进行扫描，请重新扫描这份订单！")
                 Exit Sub
             End If
+            SetUpDownCondition()
             getProcess()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")
@@ -220,7 +221,7 @@ Partial Public Class frmNewProcess
         End Try
     End Sub
 
-    Private Sub cmdPassOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdPassOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPassOk.Click
         '保存
         Try
             saveProcess()
@@ -230,7 +231,7 @@ Partial Public Class frmNewProcess
         End Try
     End Sub
 
-    Private Sub cmdClsAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdClsAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClsAll.Click
         ClsAll(0)
     End Sub
 
@@ -238,11 +239,11 @@ Partial Public Class frmNewProcess
 
     End Sub
 
-    Private Sub picKeyboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picKeyboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picKeyboard.Click
         Dim objfrmKeyboard As New frmKeyboard
         objfrmKeyboard.txtInput.Text = txtFactureNO.Text
         objfrmKeyboard.ShowDialog()
-        If frmKeyboard.DialogResult = System.Windows.Forms.DialogResult.Yes Then
+        If objfrmKeyboard.DialogResult = System.Windows.Forms.DialogResult.Yes Then
             Me.txtFactureNO.Text = objfrmKeyboard.txtInput.Text
 
             Try
@@ -281,7 +282,7 @@ Partial Public Class frmNewProcess
         End If
     End Sub
 
-    Private Sub PicKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PicKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicKey.Click
         frmKeyboard.ShowDialog()
         If frmKeyboard.DialogResult = System.Windows.Forms.DialogResult.Yes Then
 

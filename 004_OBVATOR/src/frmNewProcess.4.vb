@@ -101,6 +101,14 @@ Partial Public Class frmNewProcess
         Dim dr As DataRow = dt.Rows(0)
         Dim intMID As Integer = dr("ID")
         If lstMID.IndexOf(intMID) >= 0 Then Exit Sub
+        '工序已完成且不是再做、重做或数量不足的，不能再次扫描
+        For Each strProcedure As String In chklstProcess.CheckedItems
+            If ProcessQuery("select ID from " & NowTable & "MProcedure where MID=@p0 and DProcedure=@p1 and IsFinished=1", intMID, strProcedure).Rows.Count > 0 _
+                AndAlso Not cheReBackDo(intMID, strProcedure) AndAlso Not cheReDo(intMID, strProcedure, 0) AndAlso cheMddetailCount(intMID, strProcedure) Then
+                MsgBox("订单号【" & strFNo & "】的工序【" & strProcedure & "】已经完成，不能再次扫描！")
+                Exit Sub
+            End If
+        Next
         Dim fno As New FNOContent
         fno.FNO = intMID
         fno.dateS = Now
@@ -182,6 +190,7 @@ Partial Public Class frmNewProcess
             Return False
         End If
         Dim strMID As String = SaveBeforeJudgeLastTime()
+        SetUpDownCondition()
         If strMID <> "" Then
             MsgBox("订单号" & strMID & "已经在其它部门进行扫描，请重新扫描这份订单！")
             Return False
@@ -285,9 +294,9 @@ Partial Public Class frmNewProcess
         Return ProcessQuery("select d.ID from InternalRedo i join InternalRedoDetail d on i.ID=d.InternalRedoID where i.OrderID=@p0 and d.ProcessName=@p1 and Isnull(d.IsRedo,0)=0", intMID, strDept).Rows.Count > 0
     End Function
 
-    '计件数量是否已覆盖订单的全部牙位（不足时返回 False，需要再扫描）
+    '该工序计件的牙数是否已覆盖订单的全部牙位（不足时返回 False，需要再扫描）
     Public Shared Function cheMddetailCount(ByVal intMID As Integer, ByVal strDept As String) As Boolean
-        Dim dt As DataTable = ProcessQuery("select Isnull((select sum(PCount) from MDDetail where MID=@p0 and Dept=@p1),0),(select count(ID) from MDetail where MID=@p0 and TPosition<50)", intMID, strDept)
+        Dim dt As DataTable = ProcessQuery("select Isnull((select sum(TeethCount) from MDDetail where MID=@p0 and EProcedure=@p1),0),(select count(ID) from MDetail where MID=@p0)", intMID, strDept)
         Return Val(dt.Rows(0)(0) & "") >= Val(dt.Rows(0)(1) & "")
     End Function
 #End Region

@@ -75,7 +75,7 @@ Partial Public Class frmParameter
         ValueMenuItem.Add("txtDetailInfo", "说明")
         ValueMenuItem.Add("txtYSH|txtZSH|txtZX|txtYX", "牙位")
     End Sub
-    Private Sub frmParameter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmParameter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Centred across, but placed a quarter of the spare height down. For example, a
             ' 800-high parent and a 400-high form give Top = 100.
@@ -160,7 +160,7 @@ Partial Public Class frmParameter
 #End Region
 
 
-    Private Sub frmParameter_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmParameter_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             blnParameter = False
         Catch ex As Exception
@@ -169,7 +169,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try
             ' The first four pages are matched by position and the rest by caption, so the first
             ' four items of lstPar must keep their order.
@@ -195,7 +195,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         Try
             Me.Close()
         Catch ex As Exception

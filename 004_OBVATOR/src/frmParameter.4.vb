@@ -341,7 +341,7 @@ Partial Public Class frmParameter
     End Function
 #End Region
 
-    Private Sub lstPar_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstPar_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstPar.SelectedValueChanged
         Try
             Dim X As Integer = 0
             ' Hide every panel first so that only the chosen one is visible after the branch
@@ -377,21 +377,21 @@ Partial Public Class frmParameter
     End Sub
 
 #Region "菜单"
-    Private Sub mnuUp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuUp.Click
         Try
             changeSequence(0, lstSequence)
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub mnuDown_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDown.Click
         Try
             changeSequence(1, lstSequence)
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub FactureNo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FactureNo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FactureNo.Click
         Try
             ' The menu item's check mark records whether its caption is in lstSequence, so both
             ' are flipped together.
@@ -406,7 +406,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub DName_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DName.Click
         Try
             If DName.Checked = True Then
                 lstSequence.Items.Remove("医生")
@@ -419,7 +419,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub PName_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PName.Click
         Try
             If PName.Checked = True Then
                 lstSequence.Items.Remove("患者")
@@ -432,7 +432,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub AcceptDate_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AcceptDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AcceptDate.Click
         Try
             If AcceptDate.Checked = True Then
                 lstSequence.Items.Remove("收模日期")
@@ -445,7 +445,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub Remark_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Remark_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Remark.Click
         Try
             If Remark.Checked = True Then
                 lstSequence.Items.Remove("备注")
@@ -459,7 +459,7 @@ Partial Public Class frmParameter
     End Sub
 #End Region
 
-    Private Sub chkEmpRemind_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkEmpRemind_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkEmpRemind.CheckedChanged
         Try
             ' The three day fields apply only while employee reminders are on.
             If chkEmpRemind.Checked = False Then
@@ -476,7 +476,7 @@ Partial Public Class frmParameter
     End Sub
 
 
-    Private Sub HName_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HName.Click
         Try
             If HName.Checked = True Then
                 lstSequence.Items.Remove("单位名称")
@@ -493,7 +493,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub chkPrintBar_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkPrintBar_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkPrintBar.CheckedChanged
         Try
             If chkPrintBar.Checked = True Then
                 pnlBarPos.Enabled = True
@@ -573,7 +573,7 @@ Partial Public Class frmParameter
     End Sub
 
 
-    Private Sub mnuPre_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuPre_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPre.Click
         Try
             MoveUp()
         Catch ex As Exception
@@ -581,7 +581,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub mnuBack_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuBack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBack.Click
         Try
             MoveDown()
         Catch ex As Exception
@@ -589,7 +589,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub mnuDel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuDel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDel.Click
         Try
             ' Empties the whole entry order and unchecks every menu item so that each caption can
             ' be added again.
@@ -609,7 +609,7 @@ Partial Public Class frmParameter
 
     End Sub
 
-    Private Sub mnuClear_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuClear.Click
         Try
             If lstEnterSeq.SelectedIndex < 0 Then
                 Exit Sub

@@ -66,7 +66,7 @@ Partial Public Class frmParameter
         Next i
     End Sub
 
-    Private Sub chkReWork_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkReWork_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkReWork.CheckedChanged
         If chkReWork.Checked Then
             cboxReWorkState.Enabled = True
             If cboxReWorkState.Text = "" Then
@@ -82,7 +82,7 @@ Partial Public Class frmParameter
         End If
     End Sub
 
-    Private Sub chkIsByProcedure_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkIsByProcedure_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIsByProcedure.CheckedChanged
         ' Acts only on checking. Unchecking leaves chkShowProcedure as it was.
         If chkIsByProcedure.Checked Then
             chkShowProcedure.Enabled = True
@@ -90,7 +90,7 @@ Partial Public Class frmParameter
         End If
     End Sub
 
-    Private Sub chkprintcode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkprintcode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkprintcode.CheckedChanged
         Try
             If chkprintcode.Checked Then
                 Panel3.Enabled = True
@@ -102,7 +102,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub chkprintform_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkprintform_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkprintform.CheckedChanged
         Try
             ' Panel1 stays enabled while either print form or modify is checked.
             If chkprintform.Checked Or chkModify.Checked Then
@@ -115,7 +115,7 @@ Partial Public Class frmParameter
         End Try
     End Sub
 
-    Private Sub chkprintcard_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkprintcard_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkprintcard.CheckedChanged
         Try
             If chkprintcard.Checked Then
                 Panel2.Enabled = True
@@ -131,20 +131,20 @@ Partial Public Class frmParameter
 
     End Sub
 
-    Private Sub btnUpSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnUpSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpSearch.Click
         ' Kind 1 applies the index 1 limits described in MoveUp and MoveDown.
         MoveUp(lvSearchCol, 1)
     End Sub
 
-    Private Sub btnDownSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDownSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownSearch.Click
         MoveDown(lvSearchCol, 1)
     End Sub
 
-    Private Sub lstEnterSeq_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstEnterSeq_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstEnterSeq.SelectedIndexChanged
 
     End Sub
 
-    Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
         Dim i As Integer
         Dim sItem As String
         If lstEnterSeq.SelectedIndex < 0 Then Exit Sub     '没有选择任何项
@@ -159,7 +159,7 @@ Partial Public Class frmParameter
         lstEnterSeq.SetSelected(i - 1, True)   '将刚移上去那项保持选定
     End Sub
 
-    Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
         Dim i As Integer
         Dim sItem As String
         If lstEnterSeq.SelectedIndex < 0 Then Exit Sub     '没有选择任何项
@@ -174,11 +174,11 @@ Partial Public Class frmParameter
     End Sub
 
 
-    Private Sub lstPar_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstPar_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstPar.SelectedIndexChanged
 
     End Sub
 
-    Private Sub cboCardFormat_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboCardFormat_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCardFormat.SelectedIndexChanged
         Try
             ' The left-letter option appears only when the text matches this entry exactly.
             ' Renaming the entry hides the option.

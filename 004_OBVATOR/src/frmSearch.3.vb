@@ -100,6 +100,7 @@ Partial Public Class frmSearch
             Case "领料申请"
                 Me.pnlWare.Visible = True
                 Me.pnlEmp.Visible = True
+                ResultToCBO(cboWKind, "select distinct Kind from PJ where isnull(Kind,'')<>''", 1)
                 clsPJBooking()
             Case "员工查询"
                 Me.pnlEmploy.Visible = True

@@ -5,7 +5,7 @@ Partial Public Class frmSystem
     ''' Only the one listed text shows pnlIP and any other choice hides it. An empty text leaves the
     ''' panel as it was.
     ''' </summary>
-    Private Sub cboPicSave_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cboPicSave_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboPicSave.SelectedValueChanged
         Try
             If cboPicSave.Text = "" Then
                 Exit Sub
@@ -22,7 +22,7 @@ Partial Public Class frmSystem
     ''' On non-numeric text, focus returns and the text is selected, so the next keystroke replaces
     ''' the whole entry. Empty text also counts as non-numeric.
     ''' </summary>
-    Private Sub txtProcedureDay_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txtProcedureDay_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtProcedureDay.TextChanged
         Try
             If Not IsNumeric(txtProcedureDay.Text) Then
                 MsgBox("请输入数字！")
@@ -129,7 +129,7 @@ Partial Public Class frmSystem
     ''' Right-click deletes every RequireOption row with this text; the list item is removed only
     ''' after executeSQL returns, so an exception leaves the item showing.
     ''' </summary>
-    Private Sub lvRequireOptions_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lvRequireOptions_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvRequireOptions.MouseUp
         Try
             If Not e.Button = MouseButtons.Right Or lvRequireOptions.SelectedItems.Count <= 0 Then Exit Sub
             If lvRequireOptions.SelectedItems(0).Text = "" Then Exit Sub
@@ -140,7 +140,7 @@ Partial Public Class frmSystem
             WriteErrLogFile("frmSystem", "lvRequireOptions_MouseUp", Err.Description)
         End Try
     End Sub
-    Private Sub cmdDesign1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDesign1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDesign1.Click
         Try
             intInputKind = 0
             ' FilterIndex is 1-based, so 2 preselects the second pair of the filter string, the
@@ -156,7 +156,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub cmdDesign2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDesign2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDesign2.Click
         Try
             intInputKind = 1
             ofdPic.FilterIndex = 2
@@ -170,7 +170,7 @@ Partial Public Class frmSystem
     End Sub
 
 
-    Private Sub picDesign1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub picDesign1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDesign1.MouseDown
         Try
             ' A right-click clears the picture; other buttons do nothing.
             If e.Button = Windows.Forms.MouseButtons.Right Then picDesign1.Image = Nothing
@@ -181,7 +181,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub picDesign2_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub picDesign2_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDesign2.MouseDown
         Try
             ' A right-click clears the picture; other buttons do nothing.
             If e.Button = Windows.Forms.MouseButtons.Right Then picDesign2.Image = Nothing
@@ -191,7 +191,7 @@ Partial Public Class frmSystem
             WriteErrLogFile("frmSystem", "picDesign2_MouseDown", Err.Description)
         End Try
     End Sub
-    Private Sub lvRequireOptions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lvRequireOptions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvRequireOptions.SelectedIndexChanged
 
     End Sub
 
@@ -199,7 +199,7 @@ Partial Public Class frmSystem
     ''' <summary>
     ''' The warehouse panel stays editable only while this box is unchecked.
     ''' </summary>
-    Private Sub chknoWarehouse_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chknoWarehouse_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chknoWarehouse.CheckedChanged
         If chknoWarehouse.Checked Then
             PanelWarehouse.Enabled = False
         Else
@@ -210,7 +210,7 @@ Partial Public Class frmSystem
     ''' <summary>
     ''' Double-click deletes the current work type from EmployWorkType before removing the grid row.
     ''' </summary>
-    Private Sub dgvFactor_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgvFactor_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvFactor.DoubleClick
         Try
             If IsNothing(dgvFactor.CurrentRow) Then Exit Sub
             ' The last grid row is never deleted here; when the grid lets users add rows, that row
@@ -227,11 +227,11 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub dgvFactor_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvFactor_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvFactor.CellContentClick
 
     End Sub
 
-    Private Sub txtInputRemark_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtInputRemark_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtInputRemark.TextChanged
 
     End Sub
 
@@ -240,7 +240,7 @@ Partial Public Class frmSystem
     ''' writes no duplicate DefBInMetal row. The match is exact and the text is not trimmed, so "A"
     ''' and " A" count as different.
     ''' </summary>
-    Private Sub txtMetal_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtMetal_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMetal.KeyUp
         Try
             If Not e.KeyCode = Keys.Enter Or Trim(txtMetal.Text) = "" Then Exit Sub
             If lstMetal.Items.IndexOf(txtMetal.Text) >= 0 Then Exit Sub
@@ -251,11 +251,11 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub txtMetal_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtMetal_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMetal.TextChanged
 
     End Sub
 
-    Private Sub lstRemark_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstRemark_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstRemark.SelectedIndexChanged
 
     End Sub
 
@@ -263,7 +263,7 @@ Partial Public Class frmSystem
     ''' Right-click deletes every DefBInMetal row with the selected text, then removes the list
     ''' entry.
     ''' </summary>
-    Private Sub lstMetal_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstMetal_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstMetal.MouseUp
         Try
             If lstMetal.SelectedIndex < 0 Then Exit Sub
             If Not e.Button = MouseButtons.Right Or lstMetal.SelectedItem = "" Then Exit Sub
@@ -274,7 +274,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstMetal_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstMetal_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstMetal.SelectedIndexChanged
 
     End Sub
 
@@ -282,7 +282,7 @@ Partial Public Class frmSystem
     ''' Right-click deletes every HospitalRequireOption row with this text; the list item is removed
     ''' only after executeSQL returns.
     ''' </summary>
-    Private Sub lvHopitalRequireOption_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lvHopitalRequireOption_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvHopitalRequireOption.MouseUp
         Try
             If Not e.Button = MouseButtons.Right Or lvHopitalRequireOption.SelectedItems.Count <= 0 Then Exit Sub
             If lvHopitalRequireOption.SelectedItems(0).Text = "" Then Exit Sub
@@ -294,7 +294,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lvHopitalRequireOption_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lvHopitalRequireOption_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvHopitalRequireOption.SelectedIndexChanged
 
     End Sub
 
@@ -302,7 +302,7 @@ Partial Public Class frmSystem
     ''' The insert runs only when the option is new, so picking the same option twice never writes a
     ''' second HospitalRequireOption row.
     ''' </summary>
-    Private Sub cboHospitalRequire_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboHospitalRequire_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboHospitalRequire.SelectedIndexChanged
         Try
             If cboHospitalRequire.SelectedIndex < 0 Then Exit Sub
             If lvHopitalRequireOption.Items.Find(cboHospitalRequire.SelectedItem, False).GetLength(0) = 0 Then
@@ -322,16 +322,16 @@ Partial Public Class frmSystem
     End Sub
 
 
-    Private Sub lstEmploy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstEmploy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstEmploy.SelectedIndexChanged
 
     End Sub
-    Private Sub pnlProduce_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub pnlProduce_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlProduce.Paint
 
     End Sub
     Private Sub cboDept_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
     End Sub
 
-    Private Sub cboDept_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboDept_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboProcess.SelectedIndexChanged
         Try
             AddLst(cboProcess.Text, lstDirectFinish)
         Catch ex As Exception
@@ -346,10 +346,10 @@ Partial Public Class frmSystem
         If Trim(str) = "" Then Exit Sub
         If lst.Items.IndexOf(str) < 0 Then lst.Items.Add(str)
     End Sub
-    Private Sub cboDept1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub cboDept1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboDept1.KeyUp
     End Sub
 
-    Private Sub cboDept1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboDept1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDept1.SelectedIndexChanged
         Try
             AddLst(cboDept1.Text, lstNotFinished)
         Catch ex As Exception
@@ -360,7 +360,7 @@ Partial Public Class frmSystem
     ''' <summary>
     ''' Panel4 is editable only while the sender is checked.
     ''' </summary>
-    Private Sub chkMustFinished_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkMustFinished_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkMustFinished.CheckedChanged
         Try
             If CType(sender, CheckBox).Checked Then
                 Panel4.Enabled = True
@@ -375,7 +375,7 @@ Partial Public Class frmSystem
     ''' <summary>
     ''' Panel2 is editable only while the sender is checked.
     ''' </summary>
-    Private Sub chkGetAtFirst_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkGetAtFirst_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkGetAtFirst.CheckedChanged
         Try
             If CType(sender, CheckBox).Checked Then
                 Panel2.Enabled = True
@@ -390,7 +390,7 @@ Partial Public Class frmSystem
     ''' <summary>
     ''' Removes the item from the list only; the database is not touched.
     ''' </summary>
-    Private Sub lstDirectFinish_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstDirectFinish_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstDirectFinish.DoubleClick
         Try
             If IsNothing(lstDirectFinish.SelectedItem) = False Then
                 lstDirectFinish.Items.Remove(lstDirectFinish.SelectedItem)
@@ -400,14 +400,14 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstDirectFinish_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstDirectFinish_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstDirectFinish.SelectedIndexChanged
 
     End Sub
 
     ''' <summary>
     ''' Removes the item from the list only; the database is not touched.
     ''' </summary>
-    Private Sub lstNotFinished_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstNotFinished_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstNotFinished.DoubleClick
         Try
             If IsNothing(lstNotFinished.SelectedItem) = False Then
                 lstNotFinished.Items.Remove(lstNotFinished.SelectedItem)
@@ -417,16 +417,16 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstNotFinished_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstNotFinished_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstNotFinished.SelectedIndexChanged
 
     End Sub
 
-    Private Sub chkStarNewTry_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkStarNewTry_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStarNewTry.CheckedChanged
 
     End Sub
 
 
-    Private Sub cboProvince_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboProvince_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboProvince.SelectedIndexChanged
         Try
             initCityInfo()
         Catch ex As Exception
@@ -434,7 +434,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub cboCity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboCity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCity.SelectedIndexChanged
         Try
             initXianOrQuInfo()
         Catch ex As Exception
@@ -442,7 +442,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub tvEmploy_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvEmploy_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvEmploy.AfterSelect
         Try
             Dim intID As Int32 = -1
             If tvEmploy.SelectedNode Is Nothing Then intID = 0

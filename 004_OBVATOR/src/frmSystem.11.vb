@@ -6,7 +6,7 @@ Imports DentalLab.modDataBase
 Partial Public Class frmSystem
     Inherits System.Windows.Forms.Form
 
-    Private Sub dgvAreaDetail_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvAreaDetail_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvAreaDetail.CellContentClick
         Try
             If dgvAreaDetail.CurrentCell Is Nothing Then Exit Sub
             ' Only clicks in the check column change the operator's areas. Clicks in other columns
@@ -45,7 +45,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub dgvAreaDetail_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgvAreaDetail_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvAreaDetail.CurrentCellDirtyStateChanged
         '这个是关键，能够在用户点击一下就触发CellValueChanged事件,而无需等焦点移出当前单元格
         Try
             If dgvAreaDetail.IsCurrentCellDirty Then

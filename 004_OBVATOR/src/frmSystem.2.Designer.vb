@@ -5,6 +5,7 @@ Partial Class frmSystem
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        InitComboItems()
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -1212,6 +1213,8 @@ Partial Class frmSystem
         Me.mnuQCContentDel.Text = "删除"
         Me.ctmProInfo.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuProInfoDel})
         Me.mnuProInfoDel.Text = "删除"
+        Me.QCContentListBox.ContextMenu = Me.QCContentDelContextMenu
+        Me.ProviderJudgeListBox.ContextMenu = Me.ctmProInfo
         Me.ContextMenuStrip1.Items.Add(Me.CmnuDelete)
         Me.CmnuDelete.Text = "删除"
         Me.ContextMenuStrip2.Items.Add(Me.TsmDeleteDgv)

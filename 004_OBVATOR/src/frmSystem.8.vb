@@ -215,7 +215,7 @@ Partial Public Class frmSystem
 #End Region
 
 #Region "PE贴图路径"
-    Private Sub txtAnnex_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAnnex_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAnnex.KeyUp
         Dim intErrNumber As Integer
         Dim strErrDescription As String
         Try
@@ -246,7 +246,7 @@ Partial Public Class frmSystem
         End Try
 
     End Sub
-    Private Sub txtMQuality_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtMQuality_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMQuality.KeyUp
         Dim intErrNumber As Integer
         Dim strErrDescription As String
         Try
@@ -272,7 +272,7 @@ Partial Public Class frmSystem
         End Try
 
     End Sub
-    Private Sub lstAnnex_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstAnnex_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstAnnex.MouseUp
         Dim intErrNumber As Integer
         Dim strErrDescription As String
         Try
@@ -299,7 +299,7 @@ Partial Public Class frmSystem
 
         End Try
     End Sub
-    Private Sub lstMQuality_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstMQuality_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstMQuality.MouseUp
         Dim intErrNumber As Integer
         Dim strErrDescription As String
         Try
@@ -327,15 +327,15 @@ Partial Public Class frmSystem
     End Sub
 #End Region
 
-    Private Sub lstAnnex_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstAnnex_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstAnnex.SelectedIndexChanged
 
     End Sub
 
-    Private Sub lstProKind_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstProKind_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstProKind.SelectedIndexChanged
 
     End Sub
 
-    Private Sub lstProKind_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstProKind_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstProKind.MouseUp
         Dim intErrNumber As Integer
         Dim strErrDescription As String
         Try
@@ -365,15 +365,15 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub txtMQuality_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtMQuality_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMQuality.TextChanged
 
     End Sub
 
-    Private Sub txtProKind_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtProKind_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProKind.TextChanged
 
     End Sub
 
-    Private Sub txtProKind_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtProKind_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtProKind.KeyUp
         Dim intErrNumber As Integer
         Dim strErrDescription As String
         Try
@@ -401,11 +401,11 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub txtBoxColor_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtBoxColor_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBoxColor.TextChanged
 
     End Sub
 
-    Private Sub txtBoxColor_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtBoxColor_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBoxColor.KeyUp
         Dim intErrNumber As Integer
         Dim strErrDescription As String
         Try
@@ -460,7 +460,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstBoxColor_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstBoxColor_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstBoxColor.SelectedIndexChanged
         Try
 
         Catch ex As Exception
@@ -468,7 +468,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstBoxColor_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstBoxColor_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstBoxColor.MouseUp
         Dim intErrNumber As Integer
         Dim strErrDescription As String
         Try
@@ -516,7 +516,7 @@ Partial Public Class frmSystem
 
 
 #Region "胶囊处理图片"
-    Private Sub cmdCapLogInput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdCapLogInput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCapLogInput.Click
         Try
             ' ofdPic_FileOk uses intInputKind to pick the target picture box; 2 sends the image to
             ' picCapLog.
@@ -570,7 +570,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub picCapLog_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub picCapLog_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picCapLog.MouseUp
         Try
             ' A right click clears the picture; other buttons leave it.
             If e.Button = Windows.Forms.MouseButtons.Right Then

@@ -102,7 +102,7 @@ Partial Public Class frmSystem
     ''' The alloy list buttons change only the lists on screen; nothing in this region writes to
     ''' SystemSet.
     ''' </summary>
-    Private Sub btnHeJinAddAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHeJinAddAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHeJinAddAll.Click
         '添加所有的合金
         Dim i As Integer
         If listAllProduct.Items.Count > 0 Then
@@ -114,7 +114,7 @@ Partial Public Class frmSystem
         End If
     End Sub
 
-    Private Sub btnCiFenAddAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCiFenAddAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCiFenAddAll.Click
         '添加所有的次分
         Dim i As Integer
         If listAllProduct.Items.Count > 0 Then
@@ -124,48 +124,48 @@ Partial Public Class frmSystem
         End If
     End Sub
 
-    Private Sub btnHeJinAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHeJinAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHeJinAdd.Click
         '添加选择的合金
         If Not listAllProduct.SelectedItem Is Nothing Then
             If ListHeJin.Items.IndexOf(listAllProduct.SelectedItem) < 0 Then ListHeJin.Items.Add(listAllProduct.SelectedItem)
         End If
     End Sub
 
-    Private Sub btnCiFenAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCiFenAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCiFenAdd.Click
         '添加选择的次分
         If Not listAllProduct.SelectedItem Is Nothing Then
             If ListCiFen.Items.IndexOf(listAllProduct.SelectedItem) < 0 Then ListCiFen.Items.Add(listAllProduct.SelectedItem)
         End If
     End Sub
 
-    Private Sub btnHeJinDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHeJinDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHeJinDel.Click
         '删除选中的合金
         If Not ListHeJin.SelectedItem Is Nothing Then
             ListHeJin.Items.Remove(ListHeJin.SelectedItem)
         End If
     End Sub
 
-    Private Sub btnCifenDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCifenDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCifenDel.Click
         '删除选中的次分
         If Not ListCiFen.SelectedItem Is Nothing Then
             ListCiFen.Items.Remove(ListCiFen.SelectedItem)
         End If
     End Sub
 
-    Private Sub btnHeJinDelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHeJinDelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHeJinDelAll.Click
 
         '删除所有的合金
         ListHeJin.Items.Clear()
     End Sub
 
-    Private Sub btnCiFenDelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCiFenDelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCiFenDelAll.Click
 
         '删除所有的次分
         ListCiFen.Items.Clear()
 
     End Sub
 
-    Private Sub cbokindProduct_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cbokindProduct_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbokindProduct.SelectedIndexChanged
 
         ' A blank kind or "全部" lists product names of every kind.
         If cbokindProduct.Text.Trim <> "" And cbokindProduct.Text <> "全部" Then
@@ -179,7 +179,7 @@ Partial Public Class frmSystem
 #End Region
 
 #Region "敏感部门设置"
-    Private Sub txtAddNMDept_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAddNMDept_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAddNMDept.KeyUp
         Try
             ' Enter adds the typed name; blank text or a name already in the list is ignored.
             If txtAddNMDept.Text = "" Or e.KeyCode <> Keys.Enter Or lstNobleMDept.Items.IndexOf(txtAddNMDept.Text) >= 0 Then Exit Sub
@@ -193,7 +193,7 @@ Partial Public Class frmSystem
         End Try
 
     End Sub
-    Private Sub lstNobleMDept_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstNobleMDept_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstNobleMDept.MouseUp
         Try
             ' A right-click removes the entry without asking for confirmation.
             If (lstNobleMDept.SelectedItem = "" Or e.Button <> MouseButtons.Right) Then Exit Sub
@@ -213,7 +213,7 @@ Partial Public Class frmSystem
 
 #Region "快递公司设置"
 
-    Private Sub txtSendNum_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSendNum_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSendNum.KeyUp
         Try
             If e.KeyCode <> Keys.Enter Then Exit Sub
             '添加
@@ -225,7 +225,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub txtSendCom_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSendCom_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSendCom.KeyUp
         Try
             If e.KeyCode <> Keys.Enter Then Exit Sub
             '添加
@@ -287,7 +287,7 @@ Partial Public Class frmSystem
 
     End Function
 
-    Private Sub msgSendCom_DblClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub msgSendCom_DblClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msgSendCom.DblClick
         Try
 
             ' Row 0 is the header and holds no entry.
@@ -301,7 +301,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub msgSendCom_MouseUpEvent(ByVal sender As System.Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_MouseUpEvent)
+    Private Sub msgSendCom_MouseUpEvent(ByVal sender As System.Object, ByVal e As AxMSFlexGridLib.DMSFlexGridEvents_MouseUpEvent) Handles msgSendCom.MouseUpEvent
         Try
 
             ' 2 is the right mouse button in the grid's MouseUp event.
@@ -323,7 +323,7 @@ Partial Public Class frmSystem
     End Sub
 #End Region
 
-    Private Sub cmdQCPersonDept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdQCPersonDept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQCPersonDept.Click
         Try
             ' At least one QC process must be listed before anything else here can happen.
             If lstMQCDept.Items.Count <= 0 Then
@@ -342,7 +342,7 @@ Partial Public Class frmSystem
 
 #Region "库管目录设置"
 
-    Private Sub cboWareHouseClass_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboWareHouseClass_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboWareHouseClass.SelectedIndexChanged
         Try
             ' A class already in the list is not inserted again.
             If lstWareHouseClass.Items.IndexOf(cboWareHouseClass.SelectedItem) < 0 Then
@@ -355,7 +355,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstWareHouseClass_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstWareHouseClass_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstWareHouseClass.MouseUp
         Try
             executeSQL("delete from SystemSet where Kind='WareHouseClass' and Value1='" & Replace(CStr(lstWareHouseClass.SelectedItem), "'", "''") & "'")
             lstWareHouseClass.Items.Remove(lstWareHouseClass.SelectedItem)
@@ -369,7 +369,7 @@ Partial Public Class frmSystem
 
 #Region "封蜡问题"
 
-    Private Sub txtAQuestion_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAQuestion_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAQuestion.KeyUp
         Try
             ' Blank questions and questions already in the list are ignored before the key is
             ' checked.
@@ -385,7 +385,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstAsk_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstAsk_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstAsk.MouseUp
         If e.Button <> MouseButtons.Right Or lstAsk.SelectedItem Is Nothing Then Exit Sub
         If MsgBox("确定要删除问题【" & lstAsk.SelectedItem & "】吗？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             If executeSQL("delete from SystemSet where kind='AQuestion' and value1='" & Replace(CStr(lstAsk.SelectedItem), "'", "''") & "'") Then
@@ -402,7 +402,7 @@ Partial Public Class frmSystem
 
 #Region "款式设置--2010.08.05"
 
-    Private Sub chkLater_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkLater_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkLater.CheckedChanged
         Try
             ' The date picker can be used only while the box is checked.
             If chkLater.Checked Then
@@ -416,7 +416,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub chkPic_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPic_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPic.CheckedChanged
         ' The auto options apply only when pictures are enabled.
         If chkPic.Checked Then
             chkNewAuto.Enabled = True
@@ -429,7 +429,7 @@ Partial Public Class frmSystem
     End Sub
 
 
-    Private Sub cboEDept_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboEDept_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboEDept.SelectedValueChanged
         Try
             ' A blank department loads no staff.
             If Trim(cboEDept.Text) = "" Then Exit Sub
@@ -440,7 +440,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub CmnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmnuDelete.Click
         Try
 
             Dim strSQL As String = ""
@@ -460,7 +460,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstEmploy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstEmploy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstEmploy.Click
         Try
 
             If lstEmploy.SelectedItems.Count <= 0 Then Exit Sub
@@ -480,7 +480,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub lstRedoEmploy_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstRedoEmploy_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstRedoEmploy.MouseDown
         Try
             If e.Button = MouseButtons.Right Then
                 RightMnu = "Employ"        '0711新增加
@@ -501,7 +501,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub txtMoney_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtMoney_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMoney.Leave
         Try
             ' Blank is accepted. Input like "abc", "0" or "-2" is refused, and focus returns to
             ' the box with the text selected.
@@ -526,7 +526,7 @@ Partial Public Class frmSystem
         End Try
     End Sub
 
-    Private Sub rdbNoLevel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbNoLevel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbNoLevel.CheckedChanged
         ' Kind and factor settings are used only in the level mode.
         If rdbNoLevel.Checked Then
 
@@ -539,18 +539,18 @@ Partial Public Class frmSystem
         End If
     End Sub
 
-    Private Sub rdbLevel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbLevel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbLevel.CheckedChanged
         If rdbLevel.Checked Then
 
             Me.gpbKindAndFactor.Enabled = True
         End If
     End Sub
 
-    Private Sub Label148_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label148_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label148.Click
 
     End Sub
 
-    Private Sub cboPicSave_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboPicSave_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPicSave.SelectedIndexChanged
 
     End Sub
 

@@ -22,6 +22,16 @@ Partial Public Class frmTranOrders
             Call selectAnnex()
             Call selectProKind()
             Call selectBoxColor()
+            setGrid()
+            '没有指定网络订单时，调出最早一张还没有转为订单的网络订单
+            If TMID = 0 Then
+                Dim dtWait As DataTable = TranQuery("select min(ID) from TryMechanic where cast(ID as varchar(50)) not in (select FontColor from Mechanic where FontColor is not null)")
+                If dtWait.Rows.Count > 0 AndAlso Not IsDBNull(dtWait.Rows(0)(0)) Then TMID = CInt(dtWait.Rows(0)(0))
+            End If
+            If TMID > 0 Then
+                selectNo(TMID)
+                selectDetail(TMID)
+            End If
             ' Each permission is one character of gUserPurview, where "0" means denied. The string
             ' must hold at least 61 characters for these Substring calls.
             If gUserPurview.Substring(28, 1) = "0" Then

@@ -473,6 +473,7 @@ Module modGlobalparameter
         Dim strProNormal As String
         Dim img As Image
         Dim strAnnex As String
+        Dim strPassWord As String
     End Structure
     Public MDetailC As New MDetailContent
 

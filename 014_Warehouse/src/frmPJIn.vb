@@ -256,7 +256,7 @@ Partial Public Class frmPJIn
         End Try
     End Sub
 
-    Private Sub txtPrice_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPrice_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPrice.KeyUp
         Try
             If txtNum.Text <> "" And Trim(txtNum.Text) <> "0" And txtPrice.Text <> "" And Trim(txtPrice.Text) <> "0" Then
                 ' Line total = quantity × price, rounded to intFloatDigits away from zero. For

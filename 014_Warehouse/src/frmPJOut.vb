@@ -8,18 +8,18 @@ Partial Public Class frmPJOut
 
     Friend WithEvents txtPriced As System.Windows.Forms.TextBox
 
-    Private Sub frmPJOut_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmPJOut_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
             ' Deletes every Sale row that no Detail row references through sid, so sales closed
             ' without line items do not remain. This covers the whole Sale table, not only the
             ' sale open in this form.
-            Call modGlobalFunction.executeSQL("delete from Sale where id not in (Select sid from Detail)")
+            Call executeSQL("delete from Sale where id not in (Select sid from Detail)")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
     End Sub
 
-    Private Sub frmPJOut_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPJOut_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ReadSystem()
             txtPriced.Text = CInt(0)
@@ -57,7 +57,7 @@ Partial Public Class frmPJOut
         End Try
     End Sub
 
-    Private Sub frmPJOut_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPJOut_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         Try
             ' Clears the open flags when the form closes.
             blnPJOut = False

@@ -17,7 +17,7 @@ Partial Public Class frmSystemSet
 
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If MsgBox("确定要重置吗？", vbOKCancel, "提示") = vbOK Then
             txtNumDigit.Text = ""
             txtUnitDigit.Text = ""
@@ -25,7 +25,7 @@ Partial Public Class frmSystemSet
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
 
             ' A blank box passes this check; OrElse makes the Int32 conversion run only after
@@ -88,15 +88,15 @@ Partial Public Class frmSystemSet
 
     End Sub
 
-    Private Sub txtNumDigit_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub txtNumDigit_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtNumDigit.MouseClick
         txtNumDigit.SelectAll()
     End Sub
 
-    Private Sub txtUnitDigit_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub txtUnitDigit_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtUnitDigit.MouseClick
         txtUnitDigit.SelectAll()
     End Sub
 
-    Private Sub txtAmountDigit_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub txtAmountDigit_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtAmountDigit.MouseClick
         txtAmountDigit.SelectAll()
     End Sub
 
@@ -116,7 +116,7 @@ Partial Public Class frmSystemSet
 
     End Sub
 
-    Private Sub dtvInKind_RowPostPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs)
+    Private Sub dtvInKind_RowPostPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles dgvInKind.RowPostPaint
         Try
             Dim b As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(dgvInKind.RowHeadersDefaultCellStyle.ForeColor)
             ' Draws a 1-based row number in the row header, so row index 0 shows "1", offset 20 by
@@ -129,11 +129,11 @@ Partial Public Class frmSystemSet
 
     End Sub
 
-    Private Sub dtvInKind_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dtvInKind_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvInKind.CellContentClick
 
     End Sub
 
-    Private Sub dtvInKind_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub dtvInKind_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvInKind.CellClick
         Try
             If Not (dgvInKind.CurrentCell.ColumnIndex = dgvInKind.Columns("colDelete").Index) Then Exit Sub
 
@@ -152,7 +152,7 @@ Partial Public Class frmSystemSet
         End Try
     End Sub
 
-    Private Sub dgvInKind_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvInKind_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvInKind.CellEndEdit
         Try
             If Not (dgvInKind.CurrentCell.ColumnIndex = dgvInKind.Columns("colInKind").Index) Then Exit Sub
             ' Empty, null or blank names are never saved.

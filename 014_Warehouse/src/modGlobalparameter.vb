@@ -549,92 +549,32 @@ Module modGlobalparameter
     Public prepareOutID As Integer = 0 '记录删除的预入库单
     '二级窗口改名在这，进行五个部分的定义，与菜单中的菜单子项属性中的Text属性一样
     '*******************（一）库号信息********************
-    Public g_frmGetSum As frmGetSum
-    ''' <summary>
-    ''' g_frmStoringAndProduct and g_frmSAP are separate variables of the same form type. Setting or
-    ''' clearing one leaves the other untouched, so code that checks one does not see a form held in
-    ''' the other.
-    ''' </summary>
-    Public g_frmStoringAndProduct As frmStoringAndProduct
-    Public g_frmInOutDetail As frmPJInOutDetail
-    Public g_frmWHDefine As frmWHDefine
 
     '**********************（二）配件进出********************
-    Public g_frmPreIn As frmPrepareIn
-    Public g_frmProvide As frmProvider
-    Public g_frmRemind As frmRemind
-    Public g_frmCustomer As frmCustomer
-    Public g_frmPJNumLook As frmLookNum
-    Public g_frmPJrelation As frmPJrelation
-    Public g_frmclassKind As frmclassKind
 
     '********************（三）配件管理********************
-    Public g_frmPJBooking As frmPJBooking
-    Public g_frmPJDef As frmPJDef
     Public g_frmPJIn As frmPJIn
     Public g_frmPJOut As frmPJOut
-    Public g_frmPJSet As frmPJSet
-    Public g_frmPJ As frmPJ
 
     '********************（四）帮助功能明细********************
-    Public g_frmLeft As frmleft
-    Public g_frmQCSelect As frmQCSelect
-    Public g_frmAbout As FrmAbout
 
     '********************（五）盘点部分********************
-    Public g_frmMCheck As frmMCheck
-    Public g_frmInventory As frmCheck
-    Public g_frmCompareOut As frmCompareOut
-    Public g_frmDeptLeft As frmDeptLeft
-    Public g_frmCheckOut As frmCheckOut
-    Public g_frmCheckIN As frmCheckIn
 
     '********************（六）子查询部分********************
-    Public g_frmPJOuts As frmPJOutSearch
-    Public g_frmPJInS As frmPJInSearch
 
     '******************************************************************************
     '************************七、
-    Public g_frmPJFirst As frmFirst
-    Public g_frmReturn As frmPJReturn
 
     '*****窗体全局变量定义*****
 
-    Public g_frmSAP As frmStoringAndProduct
 
-    Public g_WHMCheck As frmWareHouseMCheck
     Public g_FrmQC As FrmQC
     Public g_frmSystemSet As frmSystemSet
-    Public g_frmSearchSet As frmSearchSet
-    Public g_frmSetsAccount As frmSetsAccount
-    Public g_frmSupplierSearch As frmSupplierSearch
-    Public g_frmReturnSearch As frmReturnSearch
-    Public g_frmStoringSelectProduct As frmStoringSelectProduct
-    Public g_frmKindDefine As frmKindDefine
-    ''' <summary>
-    ''' g_frmReturn and g_frmPJReturn are both frmPJReturn but independent variables. Each can hold
-    ''' a different instance or Nothing.
-    ''' </summary>
-    Public g_frmPJReturn As frmPJReturn
-    Public g_frmprepareOut As frmPreOutinfo
-    ''' <summary>
-    ''' Likewise g_frmPreIn and g_frmprepareIn both hold a frmPrepareIn independently of each other.
-    ''' </summary>
-    Public g_frmprepareIn As frmPrepareIn
     Public blnfrmPJReturn As Boolean = False
     '文件目的：定义权限
     Public g_frmBooking As frmBooking
     '//////////【1系统维护】/////////
-    Public g_frmEmploy As frmEmploy
-    '员工登记
-    Public g_frmRight As frmRight
-    '用户权限设置界面
-    Public g_frmEmploySearch As frmEmploySearch
-    '查询员工的界面
-    Public g_frmKindByDept As frmKindByDept
-    '设置部门针对相应种类可以操作的功能
     '//////////【2生产管理】////////////
-    Public g_frmCheckSearch As frmCheckSearch
     ''' <summary>
     ''' g_blnSearch, blnSearch and blnCheckSearch are three independent Booleans despite their
     ''' similar names.
@@ -643,20 +583,9 @@ Module modGlobalparameter
     '查询是否已经盘点的界面
 
     '定义设备管理部分
-    Public g_frmEquipIO As frmEquipIO
-    Public g_frmEquipRecord As frmEquipRecord
 
     Public g_frmEquipSearch As frmEquipSearch
-    Public g_frmKeeperPlan As frmKeeperPlan
-    Public g_frmKeeperInput As frmKeeperInput
     Public g_frmKeeperWarning As frmKeeperWarning
-    Public g_frmMaintainApply As frmMaintainApply
-    Public g_frmMaintainReview As frmMaintainReview
-    Public g_frmMaintainCheck As frmMaintainCheck
-    Public g_frmScrapApply As frmScrapApply
-    Public g_frmScrapReview As frmScrapReview
-    Public g_frmEquipImport As frmEquipImport
-    Public g_frmFTPUpload As frmFTPUpload
 
     ''' <summary>
     ''' Flags declared without an initializer start as False, the same as the flags further down

@@ -51,10 +51,7 @@ sealed partial class Session
                 switch (msg.Type)
                 {
                     case 0x12: PreLogin(); break;
-                    case 0x10:
-                        // after a refused login the client closes the connection itself: closing it first makes Mono's client retry until its timeout
-                        if (!Login(msg.Data)) { io.Read(); return; }
-                        break;
+                    case 0x10: if (!Login(msg.Data)) return; break;
                     case 0x01: case 0x03: case 0x0E:
                         if (msg.Reset) ResetSession();
                         Request(msg);

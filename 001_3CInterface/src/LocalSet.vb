@@ -89,7 +89,7 @@ Public Class LocalSet
     ''' Creates the default file on first use, so CardKind comes back empty until a card kind is
     ''' saved.
     ''' </summary>
-    Public Sub Get3CCardKind_LocalSetting(ByRef CardKind As String, ByRef IsAuto As Boolean, ByVal IsPreView As Boolean)
+    Public Sub Get3CCardKind_LocalSetting(ByRef CardKind As String, ByRef IsAuto As Boolean, ByRef IsPreView As Boolean)
         If IsFileExists() = False Then
             CreateXml()
         End If
@@ -155,7 +155,7 @@ Public Class LocalSet
     ''' Also reads the date options. With the default file, h4 holds "1", so DateStandard starts at
     ''' 1, not at the empty-entry default of 2.
     ''' </summary>
-    Public Sub Get3CCardKind_LocalSetting(ByRef CardKind As String, ByRef IsAuto As Boolean, ByVal IsPreView As Boolean, ByRef DateKind As Integer, ByRef DateStandard As Integer)
+    Public Sub Get3CCardKind_LocalSetting(ByRef CardKind As String, ByRef IsAuto As Boolean, ByRef IsPreView As Boolean, ByRef DateKind As Integer, ByRef DateStandard As Integer)
         If IsFileExists() = False Then
             CreateXml()
         End If

@@ -223,7 +223,8 @@ Public Class frmSearch
                     Case 11, 12
                         If IsDBNull(dgwList.Rows(intRowTemp).Cells(intColTemp).Value) Then Continue For
                         If dgwList.Rows(intRowTemp).Cells(intColTemp).Value IsNot Nothing Then
-                            xlsApp.Cells(intRowIndex, intColTemp + 3) = "'" & dgwList.Rows(intRowTemp).Cells(intColTemp).Value
+                            ' 性别 (11) goes under the 性别 header (column 15), 年龄 (12) under 年龄 (column 14).
+                            xlsApp.Cells(intRowIndex, 26 - intColTemp) = "'" & dgwList.Rows(intRowTemp).Cells(intColTemp).Value
                         End If
 
                     Case 13

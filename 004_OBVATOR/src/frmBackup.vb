@@ -132,13 +132,13 @@ Public Class frmBackup
             ProgressBar1.Maximum = 100
             Me.Cursor = Cursors.Default
             System.Windows.Forms.Application.DoEvents()
-            BackupFileName = lblDisplay.Text & "\" & Today.ToShortDateString & ".hj"
+            BackupFileName = lblDisplay.Text & "\" & Today.ToString("yyyy-MM-dd") & ".hj"
             '判断指定目录有没有备份
             If BackupPath.Substring(BackupPath.Length - 1, 1) <> "\" Then
                 BackupPath = BackupPath & "\"
             End If
             '保存的路径
-            time_BackupPath = BackupPath & "BACKUP\" & Today.ToShortDateString & ".hj"
+            time_BackupPath = BackupPath & "BACKUP\" & Today.ToString("yyyy-MM-dd") & ".hj"
             '备份`这个文件夹............
             If IO.File.Exists(time_BackupPath) = True Then
                 ' Style 4 is Yes/No; "No" re-enables the buttons and leaves the existing file.
@@ -175,7 +175,7 @@ Public Class frmBackup
             System.Windows.Forms.Application.DoEvents()
             sql = New SQLDMO.SQLServerClass
 
-            BackupFileName = Today.ToShortDateString & ".bak"
+            BackupFileName = Today.ToString("yyyy-MM-dd") & ".bak"
             '保存的路径
             SaveFileName = lblDisplay.Text
             ' Adds the trailing backslash before the file name is appended.

@@ -111,13 +111,15 @@ Partial Public Class frmBooking
         End Try
     End Sub
 
-    '右键时选中所点的行，右键菜单作用于此行
+    '右键时选中所点的行，右键菜单作用于此行；所点的申请已审批（或未通过）时可以发货
     Private Sub dgvResult_CellMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvResult.CellMouseUp
-        If e.Button <> MouseButtons.Right Or e.RowIndex < 0 Then Exit Sub
-        If Not dgvResult.Rows(e.RowIndex).Selected Then
+        If e.RowIndex < 0 Then Exit Sub
+        If e.Button = MouseButtons.Right And Not dgvResult.Rows(e.RowIndex).Selected Then
             dgvResult.ClearSelection()
             dgvResult.Rows(e.RowIndex).Selected = True
         End If
+        Dim strState As String = dgvResult.Rows(e.RowIndex).Cells("审核状态").Value & ""
+        txtSend.Enabled = strState = ChangePJBState(2) Or strState = ChangePJBState(99)
     End Sub
 
     '发料：当前这一条已审批的申请出库

@@ -33,7 +33,7 @@ Partial Public Class frmDelayAsk
         End If
         dgvProcedureDetail.DataSource = frmNewControl.GetProcedureRecord(MID, "")
         '当前待问的问题和回复
-        ADID = Val(GetFirstRecord("select max(ID) from AskQues where MID=" & MID & " and Isnull(AQState,0)=0", 1, 0))
+        ADID = Val(ParFirst("select max(ID) from AskQues where MID=@p0 and Isnull(AQState,0)=0", MID))
         dgvAskAnswer.Rows.Clear()
         For Each drAsk As DataRow In ds.Tables(3).Rows
             Dim n As Integer = dgvAskAnswer.Rows.Add()

@@ -35,10 +35,10 @@ Partial Public Class frmDelayAsk
     '问题（State 0）或回答（State 1）：大类下列出内容
     Private Sub FillTree(ByVal tv As TreeView, ByVal intState As Integer)
         tv.Nodes.Clear()
-        For Each drKind As DataRow In DataS("select ID,AQKindName from AskQuesKind where State=" & intState & " and Isnull(IsDelete,0)<>1 order by AQKindName").Rows
+        For Each drKind As DataRow In ParQuery("select ID,AQKindName from AskQuesKind where State=@p0 and Isnull(IsDelete,0)<>1 order by AQKindName", intState).Rows
             Dim nodeKind As TreeNode = tv.Nodes.Add(drKind("AQKindName") & "")
             nodeKind.Tag = drKind("ID")
-            For Each drContent As DataRow In DataS("select ID,Content from AskQuesContent where KindID=" & drKind("ID") & " order by ID").Rows
+            For Each drContent As DataRow In ParQuery("select ID,Content from AskQuesContent where KindID=@p0 order by ID", drKind("ID")).Rows
                 nodeKind.Nodes.Add(drContent("Content") & "").Tag = drContent("ID")
             Next
         Next
@@ -52,7 +52,7 @@ Partial Public Class frmDelayAsk
     '订单号：回车读出订单
     Private Sub txtFactureNo_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFactureNo.KeyUp
         If e.KeyCode <> Keys.Enter Or Trim(txtFactureNo.Text) = "" Then Exit Sub
-        Dim intID As Integer = Val(GetFirstRecord("select ID from Mechanic where FactureNo='" & Replace(Trim(txtFactureNo.Text), "'", "''") & "' and Isnull(IsCancel,0)<>1", 1, 0))
+        Dim intID As Integer = Val(ParFirst("select ID from Mechanic where FactureNo=@p0 and Isnull(IsCancel,0)<>1", Trim(txtFactureNo.Text)))
         If intID = 0 Then
             MsgBox("订单号【" & txtFactureNo.Text & "】不存在！")
             txtFactureNo.SelectAll()

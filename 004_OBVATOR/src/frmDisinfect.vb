@@ -30,6 +30,7 @@ Public Class frmDisinfect
             Me.Top = (modGlobalparameter.sizePForm.Height - Me.Height) / 4
             Me.Left = (modGlobalparameter.sizePForm.Width - Me.Width) / 2
             cboOperatKind.SelectedIndex = 0
+            SetGrid()
             Dim strValue As String
             Dim strSQL As String = "select value1 from SystemSet where Kind='DisinfectTime'"
             strValue = GetFirstRecord(strSQL, 0, 0)

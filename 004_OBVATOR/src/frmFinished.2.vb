@@ -123,8 +123,8 @@ Partial Public Class frmFinished
         msgResult.set_ColWidth(0, 0)
 
         getColsWidth()
-        ' Padding with -1 keeps indexes 0 to 15 readable, and -1 means keep the default width.
-        While listColsWidth.Count < 16
+        ' Padding with -1 keeps indexes 0 to 17 readable, and -1 means keep the default width.
+        While listColsWidth.Count < 18
             listColsWidth.Add(-1)
         End While
 

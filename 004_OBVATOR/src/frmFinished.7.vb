@@ -52,6 +52,7 @@ Partial Public Class frmFinished
             cboSearchKind.SelectedIndex = 0
             cboFrmKind.SelectedIndex = 2
             clsResult()
+            If listSearchMID.Count > 0 Then ShowOrders(listSearchMID)
             Me.Top = 0
             Me.Left = 0
             txtENo.Focus()
@@ -73,6 +74,16 @@ Partial Public Class frmFinished
             WriteErrLogFile("frmFinished", "frmFinished_Closing", ex.Message)
         End Try
         blnFinished = False
+    End Sub
+
+    '其它界面（订单统计）转来的订单
+    Friend Sub ShowOrders(ByVal lstMID As ArrayList)
+        Dim strID As String = ""
+        For Each intMID As Integer In lstMID
+            strID &= IIf(strID = "", "", ",") & intMID
+        Next
+        If strID <> "" Then SearchByID(strID)
+        GetCount()
     End Sub
 
     Private Sub cmdClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdClose.Click
@@ -169,17 +180,17 @@ Partial Public Class frmFinished
     End Sub
 
     Private Sub cboArea_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboArea.SelectedIndexChanged
-        ResultToCBO(cboHName, "select Name from Hospital where Area='" & Replace(cboArea.Text, "'", "''") & "' order by Name")
+        ParResultToCBO(cboHName, "select Name from Hospital where Area=@p0 order by Name", 0, cboArea.Text)
     End Sub
 
     Private Sub cboSalesMan_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSalesMan.SelectedIndexChanged
-        ResultToCBO(cboHName, "select Name from Hospital where Salesman='" & Replace(cboSalesMan.Text, "'", "''") & "' order by Name")
+        ParResultToCBO(cboHName, "select Name from Hospital where Salesman=@p0 order by Name", 0, cboSalesMan.Text)
     End Sub
 
     '按输入的文字筛选医院
     Private Sub txtField_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtField.TextChanged
-        Dim strText As String = "%" & Replace(Replace(Trim(txtField.Text), "'", "''"), "[", "[[]") & "%"
-        ResultToCBO(cboHName, "select Name from Hospital where Name like '" & strText & "' or NameCode like '" & strText & "' order by Name")
+        Dim strText As String = "%" & Replace(Trim(txtField.Text), "[", "[[]") & "%"
+        ParResultToCBO(cboHName, "select Name from Hospital where Name like @p0 or NameCode like @p0 order by Name", 0, strText)
         If cboHName.Items.Count = 1 Then cboHName.SelectedIndex = 0
     End Sub
 
@@ -261,7 +272,7 @@ Partial Public Class frmFinished
                 MsgBox("订单【" & dt.Rows(0)(2) & "】还没有" & strContrastF & "！")
                 Continue For
             End If
-            executeSQL("update Mechanic set Finished=" & IIf(dt.Rows(0)(0) = 5, 4, 0) & ",NeedSend=0,FinishDate=null,CountDate=null where ID=" & RowMID(intRow))
+            ParExecute("update Mechanic set Finished=@p0,NeedSend=0,FinishDate=null,CountDate=null where ID=@p1", IIf(dt.Rows(0)(0) = 5, 4, 0), RowMID(intRow))
             SaveBLog("取消" & strContrastF, RowMID(intRow), dt.Rows(0)(2), "质检发货界面", "")
             msgResult.Row = intRow
             msgResult.Col = 1
@@ -279,7 +290,7 @@ Partial Public Class frmFinished
                 MsgBox("订单【" & dt.Rows(0)(1) & "】还没有" & strContrastS & "！")
                 Continue For
             End If
-            executeSQL("update Mechanic set NeedSend=1,SendTime=null where ID=" & RowMID(intRow))
+            ParExecute("update Mechanic set NeedSend=1,SendTime=null where ID=@p0", RowMID(intRow))
             SaveBLog("取消" & strContrastS, RowMID(intRow), dt.Rows(0)(1), "质检发货界面", "")
             Dim intLast As Integer = intRow
             While intLast < listID.Count AndAlso RowMID(intLast + 1) = 0

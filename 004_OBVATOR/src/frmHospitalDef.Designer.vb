@@ -1156,9 +1156,9 @@ Partial Class frmHospitalDef
         'dgvPrice
         '
         Me.dgvPrice.AllowUserToResizeRows = False
-        Me.dgvPrice.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvPrice.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvPrice.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.chk, Me.Product, Me.PID, Me.OtherName, Me.Price, Me.Operate, Me.minNum2, Me.minPrice2, Me.maxNum2, Me.maxPrice2, Me.Foreign, Me.RPrice1, Me.minRNum12, Me.minRPrice12, Me.maxRNum12, Me.maxRPrice12, Me.Kind, Me.IsMaterial, Me.IsHospitalP, Me.EidtCol})
+        Me.dgvPrice.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvPrice.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvPrice.Location = New System.Drawing.Point(180, 3)
         Me.dgvPrice.Name = "dgvPrice"
@@ -1472,9 +1472,9 @@ Partial Class frmHospitalDef
         '
         'dgvTotal
         '
-        Me.dgvTotal.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvTotal.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvTotal.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.月份, Me.Column2, Me.Column3, Me.Column4, Me.Column5})
+        Me.dgvTotal.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvTotal.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvTotal.Location = New System.Drawing.Point(3, 17)
         Me.dgvTotal.Name = "dgvTotal"
@@ -1530,9 +1530,9 @@ Partial Class frmHospitalDef
         '
         'dgvDetail
         '
-        Me.dgvDetail.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvDetail.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvDetail.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6, Me.DataGridViewTextBoxColumn7, Me.DataGridViewTextBoxColumn13})
+        Me.dgvDetail.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvDetail.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvDetail.Location = New System.Drawing.Point(3, 17)
         Me.dgvDetail.Name = "dgvDetail"

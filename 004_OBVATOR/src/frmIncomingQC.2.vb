@@ -87,7 +87,7 @@ Partial Public Class frmIncomingQC
             Mid = dr("ID")
             cmbHospital.Text = dr("HName") & ""
             cmbArea.Text = dr("Area") & ""
-            ResultToCBO(cmbDoctorName, "select Name from Doctor where HID in (select ID from Hospital where Name='" & Replace(dr("HName") & "", "'", "''") & "')")
+            ParResultToCBO(cmbDoctorName, "select Name from Doctor where HID in (select ID from Hospital where Name=@p0)", 0, dr("HName") & "")
             cmbDoctorName.Text = dr("DName") & ""
             txtPatientName.Text = dr("PName") & ""
             txtBoxNo.Text = dr("BoxNo") & ""
@@ -103,7 +103,7 @@ Partial Public Class frmIncomingQC
                 DgvMAnnex.Rows.Add(drAnnex("Annex") & "", drAnnex("Num"), drAnnex("Annex") & "", drAnnex("Num"), 0)
             Next
             OldOrderInfo.AddRange(GetOrderInfo())
-            If CInt(GetFirstRecord("select count(ID) from TB_IncomingQC where MID=" & Mid, 1, 0)) > 0 Then
+            If CInt(ParFirst("select count(ID) from TB_IncomingQC where MID=@p0", Mid)) > 0 Then
                 sate = 1
                 MsgBox("订单【" & strFNo & "】已经做过入厂质检。")
             End If
@@ -222,7 +222,7 @@ Partial Public Class frmIncomingQC
                 End If
             Next
             '录入人
-            Dim intFirstInput As Integer = Val(GetFirstRecord("select top 1 e.ID from BookingInLog b join Employ e on e.OtherName=b.EName where b.MID=" & Mid & " order by b.ID", 1, 0))
+            Dim intFirstInput As Integer = Val(ParFirst("select top 1 e.ID from BookingInLog b join Employ e on e.OtherName=b.EName where b.MID=@p0 order by b.ID", Mid))
             QC_ID = cls.SaveIncomingQC(Mid, intResult, gUserDID, MIDInfoChage, intFirstInput, lstContent, lstQualified)
             Dim strResult As String = Choose(intResult + 1, "入厂质检合格", "让步接收", "待问", "退模")
             If intResult = 2 Then

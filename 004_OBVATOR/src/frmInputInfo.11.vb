@@ -93,6 +93,7 @@ Partial Public Class frmInputInfo
         IsFilling = True
         Try
             readMechanic(dr)
+            cboHName.AccessibleDescription = cboHName.Text
         Finally
             IsFilling = False
         End Try
@@ -117,7 +118,7 @@ Partial Public Class frmInputInfo
         If Not IsDBNull(dr("AcceptDate")) Then dtpStart.Value = dr("AcceptDate")
         If Not IsDBNull(dr("DeliverDate")) Then dtpEnd.Value = dr("DeliverDate")
         If Not IsDBNull(dr("FinishDate")) Then dtpFinish.Value = dr("FinishDate")
-        If Not IsDBNull(dr("SendTime")) AndAlso CDate(dr("SendTime")).Year < 9000 Then dtpSendTime.Value = dr("SendTime")
+        If Not IsDBNull(dr("SendTime")) Then dtpSendTime.Value = dr("SendTime")
         txtRemark.Text = dr("Remark") & ""
         txtModleNum.Text = dr("Num") & ""
         txtSub.Text = Val(dr("Sub") & "")
@@ -142,7 +143,7 @@ Partial Public Class frmInputInfo
             For i As Integer = 0 To listDetail.Count - 1
                 If CType(listDetail(i), Content).strPName = drDetail("ToothKind") & "" Then intIndex = i
             Next
-            Dim mc As Content
+            Dim mc As Content = Nothing
             If intIndex < 0 Then
                 mc.strPName = drDetail("ToothKind") & ""
                 mc.listPos = New ArrayList

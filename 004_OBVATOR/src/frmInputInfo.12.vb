@@ -683,6 +683,13 @@ Partial Public Class frmInputInfo
         Try
             Dim row As DataGridViewRow = dgwReasonDetail.Rows(e.RowIndex)
             Dim strValue As String = row.Cells(e.ColumnIndex).Value & ""
+            '没填的名称记为空、编号记为 0（保存时逐项读取）
+            For Each strCol As String In New String() {"部门", "责任人", "工序", "原因"}
+                If row.Cells(strCol).Value Is Nothing Then row.Cells(strCol).Value = ""
+            Next
+            For Each strCol As String In New String() {"DID", "EID", "PID"}
+                If row.Cells(strCol).Value Is Nothing Then row.Cells(strCol).Value = 0
+            Next
             Dim dt As DataTable
             Select Case dgwReasonDetail.Columns(e.ColumnIndex).Name
                 Case "部门"

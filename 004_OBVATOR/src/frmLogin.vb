@@ -275,6 +275,7 @@ Public Class frmLogin
 
                 cnnGlobal.CursorLocation = CursorLocationEnum.adUseClient
                 cnnGlobal.Open(strConStr, "", "", -1)
+                SetSQLServerConn()
                 Me.Visible = True
                 Me.cmdOk.Enabled = True
 

@@ -682,7 +682,7 @@ Partial Public Class frmMain
     ''' Opens product setup as a single MDI child. blnProSet marks that g_frmProSet has been
     ''' created, so while it is True, later clicks reuse that instance instead of creating another.
     ''' </summary>
-    Private Sub mnuProSet_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuProSet_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuProSet.Click
         Try
 
             If blnProSet = False Then
@@ -707,7 +707,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same single-instance pattern as product setup, using blnDefpro and g_frmDefPro.
     ''' </summary>
-    Private Sub mnuDefPro_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuDefPro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDefPro.Click
         Try
 
             If blnDefpro = False Then
@@ -728,7 +728,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same single-instance pattern, using blnColorSet and g_frmColorSet.
     ''' </summary>
-    Private Sub mnuColorSet_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuColorSet_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuColorSet.Click
         Try
 
             If blnColorSet = False Then
@@ -750,7 +750,7 @@ Partial Public Class frmMain
     ''' The delivery reminder window is frmSendRemind, held in g_frmProRemind and guarded by
     ''' blnProRemind.
     ''' </summary>
-    Private Sub mnuProRemind_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuProRemind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuProRemind.Click
         Try
             If blnProRemind = False Then
                 g_frmProRemind = New frmSendRemind
@@ -771,7 +771,7 @@ Partial Public Class frmMain
     ''' The hospital definition window is frmHospitalDef, held in g_frmDefHospital and guarded by
     ''' blnDefHospital.
     ''' </summary>
-    Private Sub mnuDefHospital_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuDefHospital_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDefHospital.Click
         Try
             If blnDefHospital = False Then
                 g_frmDefHospital = New frmHospitalDef
@@ -792,7 +792,7 @@ Partial Public Class frmMain
     ''' The production search window, held in g_frmSPro and guarded by blnSPro, follows the same
     ''' single-instance pattern.
     ''' </summary>
-    Private Sub mnuSPro_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuSPro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSPro.Click
         Try
             If blnSPro = False Then
                 g_frmSPro = New frmSPro

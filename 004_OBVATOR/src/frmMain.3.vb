@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 #Region "数据初始化定义"
-    Private Sub mnuSalary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSalary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSalary.Click
         Try
             ' The flag keeps one instance: the form is created only when the flag is False, and
             ' while it is True the existing form is reused. It is set after Show, so if creating
@@ -28,7 +28,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuIssueSalary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuIssueSalary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIssueSalary.Click
         Try
             If blnIssueSalary = False Then
                 g_frmIssueSalary = New frmIssueSalary
@@ -42,7 +42,7 @@ Partial Public Class frmMain
             WriteErrLogFile("frmMain", "mnuProfit_Click", Err.Description)
         End Try
     End Sub
-    Private Sub mnuDefDept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuDefDept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDefDept.Click
         Try
             If blnDefDept = False Then
                 g_frmDefDept = New frmDefDept
@@ -57,7 +57,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuParameter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuParameter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuParameter.Click
         Try
             If blnParameter = False Then
                 g_frmParameter = New frmParameter
@@ -285,7 +285,7 @@ Partial Public Class frmMain
 
 
 
-    Private Sub mnuSystem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSystem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSystem.Click
         Try
             If blnSystem = False Then
                 g_frmSystem = New frmSystem
@@ -300,7 +300,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuFinance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuFinance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFinance.Click
         Try
             If blnFinance = False Then
                 g_frmFinance = New frmSearchSalary
@@ -314,7 +314,7 @@ Partial Public Class frmMain
             WriteErrLogFile("frmMain", "mnuFinance_Click", Err.Description)
         End Try
     End Sub
-    Private Sub mnuOperation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuOperation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOperation.Click
         Try
             If blnOperation = False Then
                 g_frmOperation = New frmOperation
@@ -328,11 +328,11 @@ Partial Public Class frmMain
             WriteErrLogFile("frmMain", "mnuOperation_Click", Err.Description)
         End Try
     End Sub
-    Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
         Try
-            ' Process.Start with a URL opens it in the default browser; failures come here instead
-            ' of ending the program.
-            System.Diagnostics.Process.Start("http://help.example/")
+            ' Process.Start with a URL (本机设置 Help/Url) opens it in the default browser; failures come
+            ' here instead of ending the program.
+            System.Diagnostics.Process.Start(ReadTheOneXmlNode("Help", "Url"))
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。", MsgBoxStyle.OkCancel, 1)
             WriteErrLogFile("frmMain", "mnuHelp_Click", Err.Description)

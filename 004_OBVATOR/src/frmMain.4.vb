@@ -16,7 +16,7 @@ Partial Public Class frmMain
     ''' so a failed open is retried on the next click. While the flag is True, the stored form is
     ''' reused without checking that it is still open.
     ''' </summary>
-    Private Sub mnuInterOuterRedoDetailSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuInterOuterRedoDetailSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInterOuterRedoDetailSearch.Click
         Try
             If blnfrmInterOuterRedoDetailSearch = False Then
                 g_frmInterOuterRedoDetailSearch = New frmInterOuterRedoDetailSearch
@@ -63,7 +63,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuEfficacy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuEfficacy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEfficacy.Click
         Try
             If blnEfficacy = False Then
                 g_frmEfficacy = New frmEfficacy
@@ -78,7 +78,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuProcessPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuProcessPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProcessPrint.Click
         Try
             If blnfrmPrintProcess = False Then
                 g_frmPrintProcess = New frmPrintProcess
@@ -93,7 +93,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuAskRemind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAskRemind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAskRemind.Click
         Try
             If blnfrmAskRemind = False Then
                 g_frmAskRemind = New frmAskRemind
@@ -111,7 +111,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region "部加工设置详情"
-    Private Sub MnuInQC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MnuInQC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuInQC.Click
         Try
             If blnfrmIncomingQc = False Then
                 g_frmIncomingQc = New frmIncomingQC
@@ -126,7 +126,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub MnuInQCSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MnuInQCSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuInQCSearch.Click
         Try
             If blnfrmSearchIncomeQC = False Then
                 g_frmSearchIncomeQC = New FrmSearchIncomeQC
@@ -141,7 +141,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuDefReason_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuDefReason_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDefReason.Click
         Try
             Dim objReworkAM As ReworkManage.Access = ReworkManage.Access.getInstance()
             ' The rework main form is sized from the main window's globals. For example, gWidth
@@ -156,7 +156,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuRedoInput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuRedoInput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBackReason.Click
         Try
             If blnfrmRedoInput = False Then
                 g_frmRedoInput = New frmRedoInput
@@ -173,7 +173,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region "菜单:加工生产/部加工品检测"
-    Private Sub mnuInComeAnl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuInComeAnl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInComeAnl.Click
         Try
             ' This screen has no flag. A new instance is built when none exists or when its
             ' caption is empty. Show is called on every click, not only on creation.
@@ -196,7 +196,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region "菜单:完工加工品检测"
-    Private Sub mnuProFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuProFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProFinish.Click
         Try
             If blnProductFinish = False Then
                 g_frmProductFinish = New frmProductFinish
@@ -211,7 +211,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub mnuProSplit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuProSplit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProSplit.Click
         Try
             If blnOutWorkProSplit = False Then
                 g_frmOutWorkProSplit = New frmOutWorkProSplit
@@ -228,7 +228,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region "菜单:加工生产/生产中间登记"
-    Private Sub mnuMiddle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuMiddle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMiddle.Click
         Try
             If blnProMiddle = False Then
                 g_frmProMiddle = New frmProMiddle
@@ -246,7 +246,7 @@ Partial Public Class frmMain
 
 #Region "菜单:参数设置"
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMaterialSet.Click
         Try
             If blnfrmMaterialSet = False Then
                 g_frmMaterialSet = New frmMaterialSet
@@ -264,7 +264,7 @@ Partial Public Class frmMain
     ''' There is no Try here, so an error while opening goes straight out of the click event. The
     ''' same holds for the kinds, order receive and procedure search screens.
     ''' </summary>
-    Private Sub mnuQueryLimit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuQueryLimit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuQueryLimit.Click
         If blnfrmQueryLimit = False Then
             g_frmQueryLimit = New frmQueryLimit
             g_frmQueryLimit.MdiParent = Me
@@ -273,7 +273,7 @@ Partial Public Class frmMain
         End If
         ShowChildform(g_frmQueryLimit)
     End Sub
-    Private Sub mnuProductKindRelation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuProductKindRelation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProductKindRelation.Click
         If blnfrmKinds = False Then
             g_frmKinds = New frmKinds
             g_frmKinds.MdiParent = Me
@@ -315,7 +315,7 @@ Partial Public Class frmMain
     End Sub
 
 #Region "菜单:网络定制"
-    Private Sub mneOrderJudge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mneOrderJudge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mneOrderJudge.Click
         Dim coFrmJudage As New ReworkManage.FrmNetOrderJudgeView
         ' The instance comes from GetStaticInstance, so every click gets the same form. A
         ' minimized form is restored before Show so the click brings it into view.
@@ -325,7 +325,7 @@ Partial Public Class frmMain
         coFrmJudage.Show()
     End Sub
 
-    Private Sub mnePublishNews_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnePublishNews_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnePublishNews.Click
         Dim coFrmPublichNews As New ReworkManage.FrmPublishNews
 
         ' The shared publish form is fetched for the current user, gUserDID.
@@ -335,7 +335,7 @@ Partial Public Class frmMain
         coFrmPublichNews.Show()
     End Sub
 
-    Private Sub tsmiAuditing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiAuditing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAuditing.Click
         Dim frmCostCheck As New QueryInterface.FrmOrderCostCheck(gUserDID)
         ' The cost check form is shown only when HisInterfaceAvaliable is True. Otherwise the
         ' click does nothing and tells the user nothing.
@@ -345,7 +345,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub mneOrderReceive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mneOrderReceive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mneOrderReceive.Click
         If blnOrderDetail = False Then
             g_frmOrderDetail = New frmOrderDetail
             g_frmOrderDetail.MdiParent = Me
@@ -355,7 +355,7 @@ Partial Public Class frmMain
         ShowChildform(g_frmOrderDetail)
     End Sub
 
-    Private Sub mnuProcedureSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuProcedureSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProcedureSearch.Click
         If blnfrmSpecial = False Then
             g_frmSpecial = New frmSpecial
             g_frmSpecial.MdiParent = Me
@@ -396,7 +396,7 @@ Partial Public Class frmMain
     ''' blink takes two ticks. A caption set by anything else is replaced by the plain one on the
     ''' next tick.
     ''' </summary>
-    Private Sub tmrCature_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tmrCature_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrCature.Tick
         Try
             If Me.Text = strCapture Then
                 Me.Text = strCapture & "  您有新的网络订单，请注意查收"
@@ -414,12 +414,12 @@ Partial Public Class frmMain
     ''' This screen opens as a modal dialog outside the MDI parent, and a fresh instance is created
     ''' on each click.
     ''' </summary>
-    Private Sub MenuItem4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         Dim frmHos As New frmHospitalDef
         frmHos.ShowDialog()
     End Sub
     '产品材料成本管理信息系统
-    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         ' The default instance from My.Forms is reused and shown modally, not as an MDI child.
         My.Forms.frmManagementProductMeterialCost.ShowDialog()
     End Sub

@@ -261,7 +261,7 @@ SetToolBar:
         End Try
     End Sub
 
-    Private Sub mnuBooking_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuBooking_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuBooking.Click
         Try
             If blnBooking = 0 Then
                 g_frmBooking = New frmBooking
@@ -280,7 +280,7 @@ SetToolBar:
 
 
     '查询菜单
-    Private Sub mnuSearch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuSearch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSearch.Click
         Try
             If blnSearch = 0 Then
                 g_frmSearch = New frmSearch
@@ -297,11 +297,11 @@ SetToolBar:
         End Try
     End Sub
 
-    Private Sub mnuClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuClose.Click
         Me.Close()
     End Sub
 
-    Private Sub mnuLock_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuLock_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuLock.Click
         Try
             ' Modal dialogs are created new on each click and are not tracked by a flag.
             Dim objBox As New frmLock
@@ -314,7 +314,7 @@ SetToolBar:
     End Sub
 
     '品名外客
-    Private Sub mnuPJBooking_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuPJBooking_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPJBooking.Click
         Try
             If blnPJBooking = 0 Then
                 g_frmPJBooking = New frmPJBooking
@@ -329,7 +329,7 @@ SetToolBar:
         End Try
     End Sub
 
-    Private Sub mnuLog_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuLog_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuLog.Click
         Try
             Dim objLog As New frmLog
             objLog.ShowDialog()
@@ -340,7 +340,7 @@ SetToolBar:
     End Sub
 
     '关于
-    Private Sub mnuAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAbout.Click
         Try
             Dim objfrmAbout As New frmAbout
 
@@ -352,7 +352,7 @@ SetToolBar:
     End Sub
 
     '密码修改
-    Private Sub mnuPassWord_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub mnuPassWord_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPassWord.Click
         Try
             Dim objData As New frmPassWord
 

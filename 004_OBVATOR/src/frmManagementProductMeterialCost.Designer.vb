@@ -260,9 +260,9 @@ Partial Class frmManagementProductMeterialCost
         '
         'dgvTotal
         '
-        Me.dgvTotal.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgvTotal.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvTotal.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.大类, Me.小类, Me.义齿产品, Me.产品数量, Me.产品售价, Me.材料成本, Me.单位成本, Me.明细})
+        Me.dgvTotal.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgvTotal.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvTotal.Location = New System.Drawing.Point(3, 17)
         Me.dgvTotal.Name = "dgvTotal"
@@ -342,9 +342,9 @@ Partial Class frmManagementProductMeterialCost
         '
         'dgvDetail
         '
-        Me.dgvDetail.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvDetail.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvDetail.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.材料名称, Me.规格, Me.批号, Me.供货商, Me.数量, Me.定价, Me.小计})
+        Me.dgvDetail.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvDetail.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvDetail.Location = New System.Drawing.Point(428, 3)
         Me.dgvDetail.Name = "dgvDetail"
@@ -400,9 +400,9 @@ Partial Class frmManagementProductMeterialCost
         '
         'dgvFac
         '
-        Me.dgvFac.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvFac.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvFac.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.订单号, Me.收模时间, Me.发货时间, Me.toothKind, Me.toothKindSub})
+        Me.dgvFac.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvFac.Dock = System.Windows.Forms.DockStyle.Left
         Me.dgvFac.Location = New System.Drawing.Point(3, 3)
         Me.dgvFac.Name = "dgvFac"
@@ -549,9 +549,9 @@ Partial Class frmManagementProductMeterialCost
         '
         'dataGridView3
         '
-        Me.dataGridView3.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dataGridView3.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dataGridView3.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.dataGridViewTextBoxColumn18, Me.dataGridViewTextBoxColumn19, Me.Column19, Me.Column20, Me.Column21})
+        Me.dataGridView3.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dataGridView3.Dock = System.Windows.Forms.DockStyle.Left
         Me.dataGridView3.Location = New System.Drawing.Point(0, 0)
         Me.dataGridView3.Name = "dataGridView3"

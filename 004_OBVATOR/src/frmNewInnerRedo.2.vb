@@ -53,7 +53,7 @@ Partial Public Class frmNewInnerRedo
             If dgwDetail.CurrentRow.Index = (dgwDetail.Rows.Count - 1) Then Exit Sub
 
             dgwDetail.CurrentRow.DefaultCellStyle.ForeColor = Color.Black
-            dgwDetail.CurrentRow.HeaderCell.Value = 0
+            dgwDetail.CurrentRow.HeaderCell.Value = "0"
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。", MsgBoxStyle.OkCancel, 1)
             WriteErrLogFile("frmNewInnerRedo", "mnuDAdd_Click", Err.Description)

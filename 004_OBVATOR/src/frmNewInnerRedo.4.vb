@@ -113,7 +113,7 @@ Partial Public Class frmNewInnerRedo
             If lstMID.IndexOf(intMID) >= 0 Then Exit Sub
             lstMID.Add(intMID)
             LstFactureno.Add(strFNo)
-            Dim intRedoCount As Integer = CInt(GetFirstRecord("select count(ID) from " & NowTable & "InternalRedo where OrderID=" & intMID, 1, 0))
+            Dim intRedoCount As Integer = CInt(ParFirst("select count(ID) from " & NowTable & "InternalRedo where OrderID=@p0", intMID))
             For Each dr As DataRow In RedoQuery("select ID,ToothKind,Isnull(Color,'') Color,TPosition from MDetail where MID=@p0 order by ToothKind,TPosition", intMID).Rows
                 Dim intRow As Integer = -1
                 For i As Integer = 0 To dgwDetail.Rows.Count - 2
@@ -133,7 +133,7 @@ Partial Public Class frmNewInnerRedo
                         .Cells("TPosition").Value = ""
                         .Cells("MID").Value = intMID
                         .Cells("strMDID").Value = ""
-                        .HeaderCell.Value = 0
+                        .HeaderCell.Value = "0"
                     End With
                 End If
                 With dgwDetail.Rows(intRow)
@@ -179,7 +179,7 @@ Partial Public Class frmNewInnerRedo
         Try
             If dgwDetail.CurrentRow Is Nothing OrElse dgwDetail.CurrentRow.Index = (dgwDetail.Rows.Count - 1) Then Exit Sub
             dgwDetail.CurrentRow.DefaultCellStyle.ForeColor = Color.Gray
-            dgwDetail.CurrentRow.HeaderCell.Value = 1
+            dgwDetail.CurrentRow.HeaderCell.Value = "1"
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。", MsgBoxStyle.OkCancel, 1)
             WriteErrLogFile("frmNewInnerRedo", "mnuDDelete_Click", Err.Description)
@@ -268,7 +268,8 @@ Partial Public Class frmNewInnerRedo
                     With dgwDetail.Rows(i)
                         If .Cells("MID").Value <> intMID Or .HeaderCell.Value = 1 Then Continue For
                         For Each strPos As String In (.Cells("TPosition").Value & "").Split(","c)
-                            strSQL &= "insert into " & NowTable & "InternalRedoProduct (InternalRedoID,OrderDetailID,TeethName,TeethPosition) values (@ID,@MID,@T" & i & "," & CInt(strPos) & ") "
+                            strSQL &= "insert into " & NowTable & "InternalRedoProduct (InternalRedoID,OrderDetailID,TeethName,TeethPosition) values (@ID,@MID,@T" & i & ",@Pos" & i & "_" & CInt(strPos) & ") "
+                            cmd.Parameters.AddWithValue("@Pos" & i & "_" & CInt(strPos), CInt(strPos))
                         Next
                         cmd.Parameters.AddWithValue("@T" & i, .Cells("义齿类型").Value & "")
                         For Each strProcess As String In lstRedoProcess
@@ -281,13 +282,14 @@ Partial Public Class frmNewInnerRedo
                 Next
                 For i As Integer = 0 To dgwRedo.Rows.Count - 2
                     With dgwRedo.Rows(i)
-                        strSQL &= "insert into " & NowTable & "InternalredoReason (InternalRedoID,ReasonID,Reason,DepartmentName,ReasonPerson) values (@ID," & Val(.Cells("ReasonID").Value & "") & ",@R" & i & ",@RD" & i & ",@RP" & i & ") "
+                        strSQL &= "insert into " & NowTable & "InternalredoReason (InternalRedoID,ReasonID,Reason,DepartmentName,ReasonPerson) values (@ID,@RI" & i & ",@R" & i & ",@RD" & i & ",@RP" & i & ") "
+                        cmd.Parameters.AddWithValue("@RI" & i, Val(.Cells("ReasonID").Value & ""))
                         cmd.Parameters.AddWithValue("@R" & i, .Cells("原因").Value & "")
                         cmd.Parameters.AddWithValue("@RD" & i, .Cells("工序").Value & "")
                         cmd.Parameters.AddWithValue("@RP" & i, .Cells("责任人").Value & "")
                         '返修、重做减少责任人在责任工序上的工作量
                         If strKind <> "不良" Then
-                            strSQL &= "insert into MDDetail (MID,EName,Dept,EProcedure,ProName,PCount,TeethCount,DoTime) select @MID,@RP" & i & ",@Dept,@RD" & i & ",ToothKind," & MinusKind & "," & MinusKind & "*count(ID),getdate() from MDetail where MID=@MID group by ToothKind "
+                            strSQL &= "insert into MDDetail (MID,EName,Dept,EProcedure,ProName,PCount,TeethCount,DoTime) select @MID,@RP" & i & ",@Dept,@RD" & i & ",ToothKind,@Minus,@Minus*count(ID),getdate() from MDetail where MID=@MID group by ToothKind "
                         End If
                     End With
                 Next
@@ -299,6 +301,7 @@ Partial Public Class frmNewInnerRedo
                     cmd.Parameters.AddWithValue("@Kind", strKind)
                     cmd.Parameters.AddWithValue("@Respon", strRespon)
                     cmd.Parameters.AddWithValue("@Dept", txtDept.Text)
+                    cmd.Parameters.AddWithValue("@Minus", MinusKind)
                     cmd.ExecuteNonQuery()
                 End Using
                 '订单回到接收工序，由接收人接收

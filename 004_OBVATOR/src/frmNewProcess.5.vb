@@ -60,7 +60,7 @@ Partial Public Class frmNewProcess
         Try
             If Trim(Me.txtEID.Text) = "" Then Exit Sub
             If intEmployDept = 1 Then   '判断审核人与制作员工的部门是否相同
-                If Not Me.txtDept.Text = GetFirstRecord("select Dept from Employ where Name='" & Replace(Me.txtEID.Text, "'", "''") & "'", 0, 0) Then
+                If Not Me.txtDept.Text = ParFirst("select Dept from Employ where Name=@p0", Me.txtEID.Text) Then
                     MsgBox("审核人与制作人不在同一个部门，请认真核对。")
                     Exit Sub
                 End If

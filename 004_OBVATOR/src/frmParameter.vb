@@ -298,21 +298,21 @@ Partial Public Class frmParameter
     ''' ArrayList stores items as Object. Values taken out of listKind need a cast, and nothing
     ''' stops mixed item types from being added.
     ''' </summary>
-    Dim listKind As ArrayList
+    Dim listKind As New ArrayList
     ''' <summary>
     ''' A Hashtable returns Nothing for a missing key instead of throwing. It throws
     ''' ArgumentException when Add is given a key that is already present, while assigning through
     ''' the indexer overwrites quietly.
     ''' </summary>
-    Dim MenuItemValue As Hashtable
-    Dim ValueMenuItem As Hashtable
+    Dim MenuItemValue As New Hashtable
+    Dim ValueMenuItem As New Hashtable
 
     ''' <summary>
-    ''' Arrays declared without bounds are Nothing, not empty. Reading Length or indexing them
-    ''' before assignment throws NullReferenceException.
+    ''' The sort choices of the order search: captions and, at the same index, the Mechanic
+    ''' column each one sorts by.
     ''' </summary>
-    Dim OrderLst() As String
-    Dim OrderValueLst() As String
+    Dim OrderLst() As String = {"制作单号", "收模日期", "客户单位", "医生", "患者", "完成时间", "发货时间", "盒号"}
+    Dim OrderValueLst() As String = {"FactureNo", "AcceptDate", "HName", "DName", "PName", "FinishDate", "SendTime", "BoxNo"}
     ''' <summary>
     ''' The As String() form is the same kind of declaration as OrderLst(). These arrays also stay
     ''' Nothing until assigned.

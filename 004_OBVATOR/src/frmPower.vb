@@ -83,7 +83,7 @@ Partial Public Class frmPower
         End Try
     End Sub
 
-    '员工设为操作员：用户名为其工号，密码为空，没有任何权限
+    '员工设为操作员：用户名和初始密码为其工号，没有任何权限
     Private Sub cmdAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAdd.Click, lstDoc.DoubleClick
         Try
             If lstDoc.SelectedIndex < 0 Then
@@ -91,7 +91,7 @@ Partial Public Class frmPower
                 Exit Sub
             End If
             Dim intEID As Integer = lstDoc.SelectedValue
-            ParamExecute("insert into Users (UName,UPass,PID,UPurview) select Name,'',ID,@p1 from Employ where ID=@p0 and ID not in (select Isnull(PID,0) from Users)",
+            ParamExecute("insert into Users (UName,UPass,PID,UPurview) select Name,Name,ID,@p1 from Employ where ID=@p0 and ID not in (select Isnull(PID,0) from Users)",
                          intEID, New String("0"c, 128))
             getEmploy()
             getUser()
@@ -151,11 +151,12 @@ Partial Public Class frmPower
         SetAllPower(False)
     End Sub
 
+    '清空密码：登录须有密码，清空后密码与用户名相同
     Private Sub mnuClearPwd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuClearPwd.Click
         Try
             If lstUser.SelectedIndex < 0 Then Exit Sub
-            ParamExecute("update Users set UPass='' where ID=@p0", lstUser.SelectedValue)
-            showMSG("密码已清空！", msgStyle.sysOK)
+            ParamExecute("update Users set UPass=UName where ID=@p0", lstUser.SelectedValue)
+            showMSG("密码已清空，新密码与用户名相同！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -31,11 +31,11 @@ Public Class frmQueryLimit
                 btnSure.Text = "确定(&S)"
             Else
                 ' An aggregate without GROUP BY always returns one row. With no Mechanic rows,
-                ' MinTime is NULL, and the assignment raises into the handler below.
+                ' MinTime is NULL and the start date is left as it is.
                 dtTemp = DataS("select MIN(AcceptDate) MinTime,GETDATE() NowDate from Mechanic ")
                 If dtTemp.Rows.Count > 0 Then
-                    dtpStart.Text = dtTemp.Rows(0)("MinTime")
-                    dtpEnd.Text = dtTemp.Rows(0)("NowDate")
+                    If Not IsDBNull(dtTemp.Rows(0)("MinTime")) Then dtpStart.Value = dtTemp.Rows(0)("MinTime")
+                    dtpEnd.Value = dtTemp.Rows(0)("NowDate")
                 End If
                 GroupBox1.Enabled = False
                 btnSure.Text = "设置(&S)"

@@ -12,13 +12,8 @@ Partial Public Class frmSPro
             If IsNumeric(strItem) Then strIn &= IIf(strIn = "", "", ",") & CInt(strItem)
         Next
         If strIn = "" Then Exit Sub
-        Dim dt As DataTable = DataS("select " & ColDgvStr & " from Mechanic m left join MDetail md on m.ID=md.MID where m.ID in (" & strIn & ")" & GroupStr & " order by m.FactureNo")
-        dgwDetail.DataSource = dt
-        listID.Clear()
-        For Each strItem As String In strIn.Split(","c)
-            listID.Add(CInt(strItem))
-        Next
-        lblShowRows.Text = "共 " & dt.Rows.Count & " 条"
+        lstSearchPar.Clear()
+        ShowResult("m.ID in (" & strIn & ")")
     End Sub
 
     '打印订单的制作卡片：有预览窗口时先预览

@@ -265,9 +265,9 @@ Public Class frmSendInfo
 
     Private Sub frmSendInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            dtpStart.Text = getDateAndTime(7, Now.AddDays(-1), 1) & " 00:00"
+            dtpStart.Value = CDate(getDateAndTime(7, Now.AddDays(-1), 1) & " 00:00")
 
-            dtpEnd.Text = getDateAndTime(7, Now(), 1) & " 23:59"
+            dtpEnd.Value = CDate(getDateAndTime(7, Now(), 1) & " 23:59")
 
             dgvDetail.Width = 0
 

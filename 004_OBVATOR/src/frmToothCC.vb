@@ -78,7 +78,7 @@ Public Class frmToothCC
         Dim dtmStart As String
         ' The default start is one month before today. Only this tab's start picker is set.
         dtmStart = Date.Now.AddMonths(-1).ToShortDateString
-        dtp_Start.Text = dtmStart
+        dtp_Start.Value = CDate(dtmStart)
     End Sub
     Private Sub SelectDataResult()
         Dim Query As String = ""

@@ -107,11 +107,11 @@ Partial Public Class frmTranOrders
         End If
         '开单时间
         If Not IsDBNull(rsMain.Fields("AcceptDate").Value) Then
-            dtpStart.Text = rsMain.Fields("AcceptDate").Value
+            dtpStart.Value = rsMain.Fields("AcceptDate").Value
             cboGetTT.SelectedIndex = setAmPm(dtpStart.Value)
         End If
         If Not IsDBNull(rsMain.Fields("DeliverDate").Value) Then
-            dtpEnd.Text = rsMain.Fields("DeliverDate").Value
+            dtpEnd.Value = rsMain.Fields("DeliverDate").Value
             cboWillTT.SelectedIndex = setAmPm(dtpEnd.Value)
         End If
         If Not IsDBNull(rsMain.Fields("Remark").Value) Then
@@ -174,7 +174,7 @@ Partial Public Class frmTranOrders
                 Else
                     lblFinishDate.Text = "试戴日期"
                     If Not IsDBNull(rsMain.Fields("TryDate").Value) Then
-                        dtpEnd.Text = rsMain.Fields("TryDate").Value
+                        dtpEnd.Value = rsMain.Fields("TryDate").Value
                     End If
                 End If
             Else
@@ -190,16 +190,16 @@ Partial Public Class frmTranOrders
         End If
 
         If Not IsDBNull(rsMain.Fields("FinishDate").Value) Then
-            dtpFinish.Text = rsMain.Fields("FinishDate").Value
+            dtpFinish.Value = rsMain.Fields("FinishDate").Value
             cboFinishTT.SelectedIndex = setAmPm(dtpFinish.Value)
         End If
         If Not IsDBNull(rsMain.Fields("SendTime").Value) Then
-            dtpSendTime.Text = rsMain.Fields("SendTime").Value
+            dtpSendTime.Value = rsMain.Fields("SendTime").Value
             cboSendTT.SelectedIndex = setAmPm(dtpSendTime.Value)
         Else
             ' With no SendTime the picker is set to a fixed far-future date rather than keeping
             ' its previous value.
-            dtpSendTime.Text = "9990-09-09"
+            dtpSendTime.Value = CDate("9990-09-09")
         End If
         If Not IsDBNull(rsMain.Fields("DefEnclosed").Value) Then
             txtAnnexInfo.Text = rsMain.Fields("DefEnclosed").Value

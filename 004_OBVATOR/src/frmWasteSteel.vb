@@ -11,6 +11,7 @@ Public Class frmWasteSteel
 
     Private Sub frmWasteSteel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            SetGrid()
             '先在原料名称下拉列表框中显示所有的名称
             ResultToCBO(cboName, "select value1 from systemset where kind='WasteName'", 0)
             '再在原料产生原因下拉列表框中显示所有的产生原因

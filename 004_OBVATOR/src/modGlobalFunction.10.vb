@@ -128,9 +128,10 @@ Partial Module modGlobalFunction
                     ' The placeholder row is inserted inside the open transaction, which reserves
                     ' the number before the caller fills in the bill.
                     executeSQL(SQL)
-                    ' The new row's ID is taken as the highest ID in Buy and handed back through
+                    ' The new row's ID is taken as the highest ID in Buy, read on cnnGlobal inside the open
+                    ' transaction (another connection does not see the uncommitted row), and handed back through
                     ' the ByRef ID.
-                    ID = GetFirstRecord("SELECT MAX(ID) FROM Buy", 1, 0)
+                    ID = cnnGlobal.Execute("SELECT MAX(ID) FROM Buy").Fields(0).Value
 
                 Else
 
@@ -139,7 +140,7 @@ Partial Module modGlobalFunction
 
                     SQL = "INSERT INTO Buy (BillNo) VALUES ('" & strDayToMonth & "') "
                     executeSQL(SQL)
-                    ID = GetFirstRecord("SELECT MAX(ID) FROM Buy", 1, 0)
+                    ID = cnnGlobal.Execute("SELECT MAX(ID) FROM Buy").Fields(0).Value
                 End If
                 rs.Close()
                 ' Commit comes after the reserving insert and the ID lookup, so both belong to one
@@ -198,7 +199,7 @@ Partial Module modGlobalFunction
                     SQL = "INSERT INTO Buy (BillNo) VALUES ('" & strDayToMonth & "') "
 
                     executeSQL(SQL)
-                    ID = GetFirstRecord("SELECT MAX(ID) FROM Buy", 1, 0)
+                    ID = cnnGlobal.Execute("SELECT MAX(ID) FROM Buy").Fields(0).Value
 
                 Else
 
@@ -206,7 +207,7 @@ Partial Module modGlobalFunction
 
                     SQL = "INSERT INTO Buy (BillNo) VALUES ('" & strDayToMonth & "') "
                     executeSQL(SQL)
-                    ID = GetFirstRecord("SELECT MAX(ID) FROM Buy", 1, 0)
+                    ID = cnnGlobal.Execute("SELECT MAX(ID) FROM Buy").Fields(0).Value
                 End If
                 rs.Close()
                 cnnGlobal.CommitTrans()
@@ -268,7 +269,7 @@ Partial Module modGlobalFunction
                     SQL = "INSERT INTO Sale (BillNo) VALUES ('" & strDayToMonth & "')"
 
                     executeSQL(SQL)
-                    ID = GetFirstRecord("SELECT MAX(ID) FROM Sale", 1, 0)
+                    ID = cnnGlobal.Execute("SELECT MAX(ID) FROM Sale").Fields(0).Value
 
                 Else
 
@@ -276,7 +277,7 @@ Partial Module modGlobalFunction
 
                     SQL = "INSERT INTO Sale (BillNo) VALUES ('" & strDayToMonth & "')"
                     executeSQL(SQL)
-                    ID = GetFirstRecord("SELECT MAX(ID) FROM Sale", 1, 0)
+                    ID = cnnGlobal.Execute("SELECT MAX(ID) FROM Sale").Fields(0).Value
                 End If
                 rs.Close()
                 cnnGlobal.CommitTrans()
@@ -332,7 +333,7 @@ Partial Module modGlobalFunction
                     SQL = "INSERT INTO Sale (BillNo) VALUES ('" & strDayToMonth & "')"
 
                     executeSQL(SQL)
-                    ID = GetFirstRecord("SELECT MAX(ID) FROM Sale", 1, 0)
+                    ID = cnnGlobal.Execute("SELECT MAX(ID) FROM Sale").Fields(0).Value
 
                 Else
 
@@ -340,7 +341,7 @@ Partial Module modGlobalFunction
 
                     SQL = "INSERT INTO Sale (BillNo) VALUES ('" & strDayToMonth & "')"
                     executeSQL(SQL)
-                    ID = GetFirstRecord("SELECT MAX(ID) FROM Sale", 1, 0)
+                    ID = cnnGlobal.Execute("SELECT MAX(ID) FROM Sale").Fields(0).Value
                 End If
                 rs.Close()
                 cnnGlobal.CommitTrans()

@@ -91,13 +91,14 @@ Partial Module modGlobalFunction
         Return strFile
     End Function
 
-    '读取 set.xml 中 分组/节点 的值，没有时返回 ""
+    '读取 set.xml 中 分组/节点 的值（节点名为空时取分组本身的值），没有时返回 ""
     Public Function ReadTheOneXmlNode(ByVal strGroup As String, ByVal strNode As String, Optional ByVal strFile As String = "") As String
         Try
             Dim xmlDoc As New XmlDocument
             xmlDoc.Load(SetXmlPath(strFile))
             Dim nodeGroup As XmlNode = xmlDoc.DocumentElement.Item(strGroup)
             If nodeGroup Is Nothing Then Return ""
+            If strNode = "" Then Return nodeGroup.InnerText
             Dim node As XmlNode = nodeGroup.Item(strNode)
             If node Is Nothing Then Return ""
             Return node.InnerText
@@ -570,14 +571,24 @@ Partial Module modGlobalFunction
             strConStr = "Provider=sqloledb;Data Source= " & strIP & ";Initial Catalog=" & gDBName & ";User Id=" & gDBUserName & ";Password=" & gDBPassword & ";"
             cnnGlobal.CursorLocation = adUseClient
             cnnGlobal.Open(strConStr, "", "", -1)
-            'SQL Server 的日期常量用单引号
-            gDatePar = "'"
+            SetSQLServerConn()
             Return 0
         Catch ex As Exception
             WriteErrLogFile("modGlobalFunction", "openDB", ex.Message)
             Return 1
         End Try
     End Function
+
+    '连上 SQL Server 之后：日期常量用单引号，库种类为 SQL，C# 部分（DAL、QueryInterface、DentalLibrary）用同一个库
+    Public Sub SetSQLServerConn()
+        gDatePar = "'"
+        gDBKind = "SQL"
+        gDBSQL = "*.bak"   'SQL Server 的备份文件
+        Dim strConn As String = SqlConnString()
+        DAL.SQLHelper.ConnectionString = strConn
+        QueryInterface.DAL.SQLHelper.ConnStr = strConn
+        DentalLibrary.ClassAddControl.ConnStr = strConn
+    End Sub
 
     '服务器上是否已有数据库：1 有，0 没有，-1 连不上
     Public Function IsDBExist() As Integer

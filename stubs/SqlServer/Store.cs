@@ -90,7 +90,21 @@ static class Store
         if (p.Length >= 2 && p[1] == ':' && char.IsLetter(p[0]))
             p = char.ToUpperInvariant(p[0]) == 'C' ? Path.Combine(DataDir, p[2..].TrimStart('/')) : Path.Combine(DataDir, "drives", char.ToUpperInvariant(p[0]).ToString(), p[2..].TrimStart('/'));
         else if (!Path.IsPathRooted(p)) p = Path.Combine(DataDir, p);
-        return Path.GetFullPath(p);
+        return Resolve(Path.GetFullPath(p));
+    }
+
+    /// <summary>Finds the existing folders and file of a path whatever their case, as Windows does; what does not exist yet stays as written.</summary>
+    static string Resolve(string full)
+    {
+        string cur = Path.GetPathRoot(full);
+        foreach (var part in full[cur.Length..].Split('/', StringSplitOptions.RemoveEmptyEntries))
+        {
+            string next = Path.Combine(cur, part);
+            if (!File.Exists(next) && !Directory.Exists(next) && Directory.Exists(cur))
+                next = Directory.EnumerateFileSystemEntries(cur).FirstOrDefault(e => Path.GetFileName(e).Equals(part, StringComparison.OrdinalIgnoreCase)) ?? next;
+            cur = next;
+        }
+        return cur;
     }
 
     public static SqliteConnection Open(string file)

@@ -260,6 +260,7 @@ sealed class Translator
         StringLiteral sl => sl.IsNational || dateLiterals.Contains(sl),
         BinaryExpression b => b.BinaryExpressionType is BinaryExpressionType.Add or BinaryExpressionType.Subtract && !(Type(b.FirstExpression)?.IsNumber == true && Type(b.SecondExpression)?.IsNumber == true),
         QuerySpecification q => q.TopRowFilter != null,
+        QueryParenthesisExpression qp => unionMembers.Contains(qp),
         TopRowFilter => true,
         SelectScalarExpression e => noName.Contains(e),
         UnaryExpression { UnaryExpressionType: UnaryExpressionType.BitwiseNot } u => Type(u.Expression)?.Kind == "bit",
@@ -321,6 +322,7 @@ sealed class Translator
                     if (!q.TopRowFilter.Percent) body += " LIMIT " + Text(q.TopRowFilter.Expression);
                     return unionMembers.Contains(q) ? "SELECT * FROM (" + body + ")" : body;
                 }
+            case QueryParenthesisExpression qp: return "SELECT * FROM (" + Text(qp.QueryExpression) + ")";   // SQLite takes no parentheses around a UNION member
             case SelectScalarExpression e: return Text(e.Expression) + " AS [__noname]";
             case UnaryExpression u: return "(" + Text(u.Expression) + " = 0)";   // ~ of a bit is 0 or 1
             case ConvertCall cv: return Convert(TypeText(cv.DataType), cv.Parameter, cv.Style);

@@ -234,7 +234,7 @@ CREATE TABLE [dbo].[TryMDetail] (
     [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [MID] int NULL,
     [ToothKind] nvarchar(100) NULL,
-    [TPosition] int NULL,
+    [TPosition] nvarchar(100) NULL,
     [Color] nvarchar(50) NULL,
     [Material] nvarchar(100) NULL
 )
@@ -661,7 +661,6 @@ CREATE TABLE [dbo].[AskQuesDetail] (
     [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [ADID] int NULL,
     [QuesID] int NULL,
-    [MID] int NULL,
     [AnserID] int NULL,
     [AnserEID] int NULL,
     [AnserTime] datetime NULL

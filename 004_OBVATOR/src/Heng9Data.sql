@@ -40,4 +40,6 @@ INSERT INTO SystemSet (Kind, Value1) VALUES ('VersionPower', '111111111111111111
 INSERT INTO SystemSet (Kind, Value1, Value2) VALUES ('ProcedureOnly', '0', '0')
 -- WareOutKind: outbound mode (Value1, Value2); Value4 0 = orders not tied to the warehouse.
 INSERT INTO SystemSet (Kind, Value1, Value2, Value4) VALUES ('WareOutKind', '0', '0', '0')
+-- ModifyLimitTime: hours after entry in which an order may still be changed (Value1), Value2 0.
+INSERT INTO SystemSet (Kind, Value1, Value2) VALUES ('ModifyLimitTime', '24', '0')
 GO

@@ -143,8 +143,8 @@ Partial Public Class frmDelayAsk
             Dim objAnser As Object = IIf(Val(dgvRow.Cells("AnserID").Value & "") = 0, DBNull.Value, Val(dgvRow.Cells("AnserID").Value & ""))
             Dim objTime As Object = IIf(IsDate(dgvRow.Cells("回复时间").Value & ""), dgvRow.Cells("回复时间").Value & "", DBNull.Value)
             If Val(dgvRow.Cells("ID").Value & "") = 0 Then
-                dgvRow.Cells("ID").Value = AskExecute("insert into AskQuesDetail (ADID,QuesID,MID,AnserID,AnserEID,AnserTime) values (@p0,@p1,@p2,@p3,@p4,@p5) select @@identity", _
-                    ADID, Val(dgvRow.Cells("QuesID").Value & ""), MID, objAnser, IIf(objAnser Is DBNull.Value, DBNull.Value, gUserDID), objTime)
+                dgvRow.Cells("ID").Value = AskExecute("insert into AskQuesDetail (ADID,QuesID,AnserID,AnserEID,AnserTime) values (@p0,@p1,@p2,@p3,@p4) select @@identity", _
+                    ADID, Val(dgvRow.Cells("QuesID").Value & ""), objAnser, IIf(objAnser Is DBNull.Value, DBNull.Value, gUserDID), objTime)
             Else
                 AskExecute("update AskQuesDetail set AnserID=@p0,AnserEID=@p1,AnserTime=@p2 where ID=@p3", objAnser, IIf(objAnser Is DBNull.Value, DBNull.Value, gUserDID), objTime, Val(dgvRow.Cells("ID").Value & ""))
             End If

@@ -20,8 +20,6 @@ Public Class OrderEntryTests
         fx.Query("insert into Product (Name,Type,NetCode,Kind,ShortKind,Price,IsInvalid) values ('烤瓷冠','KC01','KC','固定','K',100,0)")
         fx.Query("insert into Product (Name,Type,NetCode,Kind,ShortKind,Price,IsInvalid) values ('全口义齿','QK01','QK','活动','W',300,0)")
         fx.Query("insert into PValue (HID,PName,Price,RPrice) values (@p0,'烤瓷冠',120,90)", hid)
-        'with the right to change orders for a limited time (the guest has every right): 24 hours
-        fx.Query("insert into SystemSet (Kind,Value1,Value2) values ('ModifyLimitTime','24','0')")
     End Sub
 
     Private Shared Sub Key(ByVal ctl As Control, ByVal k As Keys)

@@ -209,7 +209,6 @@ Partial Class frmCapacity
         '
         'dgvCapacity
         '
-        Me.dgvCapacity.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgvCapacity.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvCapacity.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvCapacity.Location = New System.Drawing.Point(3, 3)

@@ -66,7 +66,6 @@ Partial Class frmDeptCondition
         'dgvProduce
         '
         Me.dgvProduce.AllowUserToResizeRows = False
-        Me.dgvProduce.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgvProduce.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvProduce.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvProduce.Location = New System.Drawing.Point(3, 195)
@@ -144,7 +143,6 @@ Partial Class frmDeptCondition
         'dgvDetail
         '
         Me.dgvDetail.AllowUserToResizeRows = False
-        Me.dgvDetail.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgvDetail.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvDetail.ContextMenuStrip = Me.ContextMenuStrip1
         Me.dgvDetail.Dock = System.Windows.Forms.DockStyle.Fill
@@ -239,7 +237,6 @@ Partial Class frmDeptCondition
         'dgvTotalCount
         '
         Me.dgvTotalCount.AllowUserToResizeRows = False
-        Me.dgvTotalCount.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvTotalCount.ColumnHeadersHeight = 60
         Me.dgvTotalCount.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
         Me.dgvTotalCount.Dock = System.Windows.Forms.DockStyle.Fill

@@ -237,7 +237,6 @@ Partial Class frmDisinfection
         '
         'dgwSet
         '
-        Me.dgwSet.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgwSet.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgwSet.ContextMenuStrip = Me.cmsDelete
         Me.dgwSet.Dock = System.Windows.Forms.DockStyle.Fill

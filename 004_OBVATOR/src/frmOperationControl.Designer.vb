@@ -830,7 +830,6 @@ Partial Class frmOperationControl
         '
         'dgwDetail
         '
-        Me.dgwDetail.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgwDetail.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgwDetail.ContextMenuStrip = Me.ContextMenuStrip1
         Me.dgwDetail.Dock = System.Windows.Forms.DockStyle.Fill

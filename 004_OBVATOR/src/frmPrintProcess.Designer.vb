@@ -220,7 +220,6 @@ Partial Class frmPrintProcess
         '
         'dgwList
         '
-        Me.dgwList.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgwList.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgwList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgwList.Location = New System.Drawing.Point(0, 0)

@@ -350,7 +350,6 @@ Partial Class frmSpecial
         '
         'dgwOrder
         '
-        Me.dgwOrder.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.dgwOrder.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgwOrder.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgwOrder.Location = New System.Drawing.Point(3, 17)

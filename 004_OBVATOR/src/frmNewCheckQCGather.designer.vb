@@ -314,7 +314,7 @@ Partial Class frmNewCheckQCGather
 		'
 		'dgwSet
 		'
-				Me.dgwSet.ContextMenuStrip = Me.cmnDelete
+		Me.dgwSet.ContextMenuStrip = Me.cmnDelete
 		Me.dgwSet.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.dgwSet.Location = New System.Drawing.Point(3, 17)
 		Me.dgwSet.Name = "dgwSet"

@@ -380,7 +380,7 @@ Partial Public Class frmOperation
             If strSalesMan.Trim = "全部" Or strSalesMan.Trim = "" Then
             Else
                 If strSalesMan.Trim <> "" Then
-                    strCC = " And Salesman ='" & strSalesMan.Trim.Replace("'", "''") & "' "
+                    strCC &= " And Salesman ='" & strSalesMan.Trim.Replace("'", "''") & "' "
                 End If
             End If
             ' The 30th character of gUserPurview must be numeric. When it is 1, VIP customers are

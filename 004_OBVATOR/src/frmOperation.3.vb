@@ -25,6 +25,15 @@ Partial Public Class frmOperation
         Dim sdTableS As DataTable
         Dim sdcolS As DataColumn
 
+        '所选客户：客户树中勾选的医院
+        For Each nodeCustom As TreeNode In tvCustom.Nodes
+            Dim strLeaf As String = GetTreeLeafNode(nodeCustom)
+            If strLeaf <> "" Then strCOn &= IIf(strCOn = "", "", ",") & strLeaf
+        Next
+        If strCOn = "" Then
+            MsgBox("请选择客户！")
+            Exit Function
+        End If
         ' Cleared first so the column list holds only this run's tooth kinds.
         listContrastCols.Clear()
         sdTableS = New DataTable
@@ -55,7 +64,7 @@ Partial Public Class frmOperation
         ' For each of these box pairs, only one checked box narrows the query; both or neither
         ' adds nothing.
         If chkCancel.Checked = False And chkNormal.Checked = True Then
-            strMOn = strMOn & " and isnull(Mechanic.IsCancel)=0"
+            strMOn = strMOn & " and isnull(Mechanic.IsCancel,0)=0"
         ElseIf chkCancel.Checked = True And chkNormal.Checked = False Then
             strMOn = strMOn & " and Mechanic.IsCancel=1"
         End If

@@ -246,7 +246,7 @@ Partial Public Class frmOperationControl
 
         End If
     End Function
-    Private Sub dtpStar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpStar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpStar.ValueChanged
         Try '解决dtp的safeformat的bug
             ' Skipped while IsDateChanging is set, so setting the date controls in bulk does not
             ' run ClsDgw for each change.
@@ -257,7 +257,7 @@ Partial Public Class frmOperationControl
             MsgBox(ex.Message)
         End Try
     End Sub
-    Private Sub dtpEnd_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpEnd_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpEnd.ValueChanged
         Try
             If IsDateChanging Then Exit Sub
             ClsDgw(0)
@@ -267,7 +267,7 @@ Partial Public Class frmOperationControl
         End Try
     End Sub
 
-    Private Sub cboEndDate_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboEndDate_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboEndDate.SelectedIndexChanged
         Try
             If IsDateChanging Then Exit Sub
             ClsDgw(0)
@@ -277,7 +277,7 @@ Partial Public Class frmOperationControl
         End Try
     End Sub
 
-    Private Sub cboStartDate_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboStartDate_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboStartDate.SelectedIndexChanged
         Try
             If IsDateChanging Then Exit Sub
             ClsDgw(0)
@@ -287,7 +287,7 @@ Partial Public Class frmOperationControl
         End Try
     End Sub
 
-    Private Sub btnOutput_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnOutput_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOutput.Click
         Try
 
             ExcelOutToExcel(dgwDetail)
@@ -298,7 +298,7 @@ Partial Public Class frmOperationControl
         End Try
     End Sub
 
-    Private Sub chkNum_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkNum_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkNum.CheckedChanged, chkMoney.CheckedChanged
         If rdbMoneyOrder.Visible And rdbNumOrder.Visible Then
             ' The sender is chkNum or chkMoney. Unticking one clears and disables its sort button
             ' and moves sorting to the other box when that box is still ticked.
@@ -330,7 +330,7 @@ Partial Public Class frmOperationControl
         End If
     End Sub
 
-    Private Sub btnChart_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnChart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChart.Click
         strIndex = 1
         Dim kk As Integer = 0
         Dim NewFrmChart As New frmNewChart
@@ -449,7 +449,7 @@ Partial Public Class frmOperationControl
             TreeParentCheck(Node.Parent, Checked)
         End If
     End Sub
-    Private Sub tvSB_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvSB_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvSB.AfterCheck
         Try
             ' Setting Checked inside TreeCheck raises AfterCheck again for every node. Flage stops
             ' those nested events from walking the tree again.
@@ -467,7 +467,7 @@ Partial Public Class frmOperationControl
     Private Sub tvSB_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
     End Sub
 
-    Private Sub chkReDo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkReDo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkReDo.CheckedChanged
         Try
             ' The rework kind is read only when rework is ticked, so the combo is enabled only
             ' then.

@@ -14,6 +14,10 @@ Partial Public Class frmReportSet
             lbl.BackColor = Color.Transparent
             lbl.Text = tsmItem.Text
             lbl.Location = New Point(5 + (picArea.Controls.Count Mod 4) * 150, 5 + (picArea.Controls.Count \ 4) * 20)
+            AddHandler lbl.MouseDown, AddressOf LabelExp_MouseDown
+            AddHandler lbl.MouseMove, AddressOf LabelExp_MouseMove
+            AddHandler lbl.MouseUp, AddressOf LabelExp_MouseUp
+            AddHandler lbl.SizeChanged, AddressOf LabelExp_SizeChanged
             picArea.Controls.Add(lbl)
         ElseIf picArea.Controls.ContainsKey(strName) Then
             picArea.Controls.RemoveByKey(strName)

@@ -17,6 +17,13 @@ Public Class frmGetOutData
         Try
             Me.Top = (sizePForm.Height - Me.Height) / 4
             Me.Left = (sizePForm.Width - Me.Width) / 2
+            '表格的列（导入表格的各列，加上序号、数量、小计）
+            Dim strHeads() As String = {"序号", "单号", "医院", "医生", "患者", "收件时间", "交货时间", "完成时间", "盒子颜色", "星级", "备注", "颜色", "牙位", "产品", "数量", "单价", "小计"}
+            msgResult.Cols = strHeads.Length
+            For i As Integer = 0 To strHeads.Length - 1
+                msgResult.TextMatrix(0, i) = strHeads(i)
+            Next
+            clsMSG()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -308,7 +315,11 @@ Public Class frmGetOutData
             " Values('" & strFNo & "','" & msgResult.TextMatrix(tempRow, 2) & "','" & getArea(msgResult.TextMatrix(tempRow, 2)) & "','" & msgResult.TextMatrix(tempRow, 3) & "','" & msgResult.TextMatrix(tempRow, 4) & "','" & getDateAndTime(9, Now, 1) & "','" & msgResult.TextMatrix(tempRow, 5) & "','" & msgResult.TextMatrix(tempRow, 6) & "','" & msgResult.TextMatrix(tempRow, 7) & "',-1,'" & msgResult.TextMatrix(tempRow, 8) & "','" & msgResult.TextMatrix(tempRow, 9) & "','" & msgResult.TextMatrix(tempRow, 10) & "'," & msgResult.TextMatrix(tempRow, 16) & ",0,'" & getIsVip(msgResult.TextMatrix(tempRow, 2)) & "',1,0,0)"
             If executeSQL(str) = False Then Exit Function
 
-            strMID = GetFirstRecord("select ID from Mechanic where FactureNo='" & strFNo & "'", 1, 0)
+            '新单的 ID 在保存所用的连接（及其事务）上读取
+            strMID = 0
+            rsTmep.Open("select ID from Mechanic where FactureNo='" & strFNo & "'", cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            If rsTmep.RecordCount > 0 Then strMID = rsTmep.Fields(0).Value
+            rsTmep.Close()
             If strMID > 0 Then
                 j = 0
                 Do While strFNo = msgResult.TextMatrix(tempRow, 1)

@@ -35,10 +35,10 @@ Partial Public Class frmDelayAsk
     '问题（State 0）或回答（State 1）：大类下列出内容
     Private Sub FillTree(ByVal tv As TreeView, ByVal intState As Integer)
         tv.Nodes.Clear()
-        For Each drKind As DataRow In ParQuery("select ID,AQKindName from AskQuesKind where State=@p0 and Isnull(IsDelete,0)<>1 order by AQKindName", intState).Rows
+        For Each drKind As DataRow In ParamTable("select ID,AQKindName from AskQuesKind where State=@p0 and Isnull(IsDelete,0)<>1 order by AQKindName", intState).Rows
             Dim nodeKind As TreeNode = tv.Nodes.Add(drKind("AQKindName") & "")
             nodeKind.Tag = drKind("ID")
-            For Each drContent As DataRow In ParQuery("select ID,Content from AskQuesContent where KindID=@p0 order by ID", drKind("ID")).Rows
+            For Each drContent As DataRow In ParamTable("select ID,Content from AskQuesContent where KindID=@p0 order by ID", drKind("ID")).Rows
                 nodeKind.Nodes.Add(drContent("Content") & "").Tag = drContent("ID")
             Next
         Next

@@ -272,7 +272,7 @@ Partial Public Class frmFinished
                 MsgBox("订单【" & dt.Rows(0)(2) & "】还没有" & strContrastF & "！")
                 Continue For
             End If
-            ParExecute("update Mechanic set Finished=@p0,NeedSend=0,FinishDate=null,CountDate=null where ID=@p1", IIf(dt.Rows(0)(0) = 5, 4, 0), RowMID(intRow))
+            ParamExecute("update Mechanic set Finished=@p0,NeedSend=0,FinishDate=null,CountDate=null where ID=@p1", IIf(dt.Rows(0)(0) = 5, 4, 0), RowMID(intRow))
             SaveBLog("取消" & strContrastF, RowMID(intRow), dt.Rows(0)(2), "质检发货界面", "")
             msgResult.Row = intRow
             msgResult.Col = 1
@@ -290,7 +290,7 @@ Partial Public Class frmFinished
                 MsgBox("订单【" & dt.Rows(0)(1) & "】还没有" & strContrastS & "！")
                 Continue For
             End If
-            ParExecute("update Mechanic set NeedSend=1,SendTime=null where ID=@p0", RowMID(intRow))
+            ParamExecute("update Mechanic set NeedSend=1,SendTime=null where ID=@p0", RowMID(intRow))
             SaveBLog("取消" & strContrastS, RowMID(intRow), dt.Rows(0)(1), "质检发货界面", "")
             Dim intLast As Integer = intRow
             While intLast < listID.Count AndAlso RowMID(intLast + 1) = 0

@@ -161,9 +161,9 @@ Partial Public Class frmNewSendOrder
             End Using
             For Each intMID As Integer In lstSend
                 SaveBLog("装箱发货", intMID, "", "送货单" & txtSendNum.Text, "")
-                If strChangeTryState = 1 Then ParExecute("update Mechanic set TryState=2 where ID=@p0 and TryState=1", intMID)
+                If strChangeTryState = 1 Then ParamExecute("update Mechanic set TryState=2 where ID=@p0 and TryState=1", intMID)
                 If chkTryWithShelf.Checked Then SaveTryShelf(intMID)
-                ParExecute("delete from MTryBackState where MID=@p0", intMID)
+                ParamExecute("delete from MTryBackState where MID=@p0", intMID)
                 lstMID.Remove(intMID)
             Next
             For i As Integer = dgvDetail.Rows.Count - 1 To 0 Step -1

@@ -347,7 +347,7 @@ Partial Public Class frmSPro
     '交货 / 取消交货
     Private Sub cmnuFinished_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuFinished.Click
         For Each intMID As Integer In SelectedMID()
-            ParExecute("update Mechanic set Finished=(case when Isnull(Finished,0)>=4 then 5 else 1 end),FinishDate=getdate(),CountDate=getdate(),NeedSend=1 where ID=@p0 and Isnull(Finished,0) not in (1,5)", intMID)
+            ParamExecute("update Mechanic set Finished=(case when Isnull(Finished,0)>=4 then 5 else 1 end),FinishDate=getdate(),CountDate=getdate(),NeedSend=1 where ID=@p0 and Isnull(Finished,0) not in (1,5)", intMID)
             SaveBLog("交货", intMID, "", "订单统计", "")
         Next
         btnSearch_Click(sender, e)
@@ -359,7 +359,7 @@ Partial Public Class frmSPro
                 MsgBox("订单【" & ParFirst("select FactureNo from Mechanic where ID=@p0", intMID) & "】已经发货，不能取消交货！")
                 Continue For
             End If
-            ParExecute("update Mechanic set Finished=(case when Finished=5 then 4 else 0 end),FinishDate=null,CountDate=null,NeedSend=0 where ID=@p0 and Finished in (1,5)", intMID)
+            ParamExecute("update Mechanic set Finished=(case when Finished=5 then 4 else 0 end),FinishDate=null,CountDate=null,NeedSend=0 where ID=@p0 and Finished in (1,5)", intMID)
             SaveBLog("取消交货", intMID, "", "订单统计", "")
         Next
         btnSearch_Click(sender, e)
@@ -373,7 +373,7 @@ Partial Public Class frmSPro
         For Each intMID As Integer In lst
             Dim strFNo As String = ParFirst("select FactureNo from Mechanic where ID=@p0", intMID)
             SaveBLog("删除", intMID, strFNo, "订单统计删除订单", "")
-            ParExecute("delete from MDetail where MID=@p0 delete from MAnnex where MID=@p0 delete from BInMaterial where MID=@p0 delete from MProcedure where MID=@p0 delete from Mechanic where ID=@p0", intMID)
+            ParamExecute("delete from MDetail where MID=@p0 delete from MAnnex where MID=@p0 delete from BInMaterial where MID=@p0 delete from MProcedure where MID=@p0 delete from Mechanic where ID=@p0", intMID)
         Next
         cmnuRemove_Click(sender, e)
     End Sub
@@ -396,7 +396,7 @@ Partial Public Class frmSPro
             Dim f As New frmCancelReason
             f.intMID = intMID
             f.ShowDialog()
-            ParExecute("update Mechanic set IsCancel=1,CancelTime=getdate() where ID=@p0", intMID)
+            ParamExecute("update Mechanic set IsCancel=1,CancelTime=getdate() where ID=@p0", intMID)
             SaveBLog("退模", intMID, "", "订单统计", f.strReason)
         Next
         btnSearch_Click(sender, e)
@@ -404,7 +404,7 @@ Partial Public Class frmSPro
 
     Private Sub cmnuUnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuUnCancel.Click
         For Each intMID As Integer In SelectedMID()
-            ParExecute("update Mechanic set IsCancel=0,CancelTime=null where ID=@p0", intMID)
+            ParamExecute("update Mechanic set IsCancel=0,CancelTime=null where ID=@p0", intMID)
             SaveBLog("取消退模", intMID, "", "订单统计", "")
         Next
         btnSearch_Click(sender, e)
@@ -474,7 +474,7 @@ Partial Public Class frmSPro
             Exit Sub
         End If
         For Each intMID As Integer In lst
-            ParExecute("update Mechanic set DeliverDate=@p0 where ID=@p1", CDate(strDate), intMID)
+            ParamExecute("update Mechanic set DeliverDate=@p0 where ID=@p1", CDate(strDate), intMID)
             SaveBLog("修改预交货时间", intMID, "", strDate, "")
         Next
         btnSearch_Click(sender, e)
@@ -560,7 +560,7 @@ Partial Public Class frmSPro
 
     '订单的产品，逗号分隔
     Private Function OrderProducts(ByVal intMID As Integer) As String
-        Return String.Join(",", ParQuery("select ToothKind from MDetail where MID=@p0 group by ToothKind", intMID).Rows.Cast(Of DataRow).Select(Function(dr) dr(0) & "").ToArray)
+        Return String.Join(",", ParamTable("select ToothKind from MDetail where MID=@p0 group by ToothKind", intMID).Rows.Cast(Of DataRow).Select(Function(dr) dr(0) & "").ToArray)
     End Function
 
     Private Sub PrintOrders(ByVal lst As ArrayList, ByVal pdoc As PrintDocument, ByVal dlg As PrintPreviewDialog, ByVal strLog As String)
@@ -594,7 +594,7 @@ Partial Public Class frmSPro
                 e.HasMorePages = True
                 Exit Sub
             End If
-            Dim dt As DataTable = ParQuery("select FactureNo,HName,DName,PName,Isnull(Sub,0) from Mechanic where ID=@p0", lstPrintMID(intPrintIndex))
+            Dim dt As DataTable = ParamTable("select FactureNo,HName,DName,PName,Isnull(Sub,0) from Mechanic where ID=@p0", lstPrintMID(intPrintIndex))
             If dt.Rows.Count > 0 Then
                 Dim strPro As String = OrderProducts(lstPrintMID(intPrintIndex))
                 Dim strValue() As String = {dt.Rows(0)(0) & "", dt.Rows(0)(1) & "", dt.Rows(0)(2) & "", dt.Rows(0)(3) & "", strPro, IIf(chkMoney.Checked, Format(dt.Rows(0)(4), "##0.0"), "")}
@@ -614,7 +614,7 @@ Partial Public Class frmSPro
         Dim f As New Font("黑体", 9, FontStyle.Bold)
         Dim intLine As Integer = CInt(f.GetHeight(g) * 1.3)
         If intPrintIndex < lstPrintMID.Count Then
-            Dim dt As DataTable = ParQuery("select FactureNo,HName,DName,PName,BoxNo from Mechanic where ID=@p0", lstPrintMID(intPrintIndex))
+            Dim dt As DataTable = ParamTable("select FactureNo,HName,DName,PName,BoxNo from Mechanic where ID=@p0", lstPrintMID(intPrintIndex))
             If dt.Rows.Count > 0 Then
                 Dim strPro As String = OrderProducts(lstPrintMID(intPrintIndex))
                 Dim strLine() As String = {"单号:" & dt.Rows(0)(0) & "  盒号:" & dt.Rows(0)(4), "医院:" & dt.Rows(0)(1), "医生:" & dt.Rows(0)(2) & "  患者:" & dt.Rows(0)(3), "产品:" & strPro}

@@ -1,41 +1,14 @@
-Imports System.Data.SqlClient
-
 Partial Module modGlobalFunction
-    '带参数（@p0、@p1…）的查询，返回结果表
-    Public Function ParQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
     '带参数的查询：第一行第一列，没有或为空时返回 ""
     Public Function ParFirst(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As String
-        Dim dt As DataTable = ParQuery(strSQL, arrValue)
+        Dim dt As DataTable = ParamTable(strSQL, arrValue)
         If dt.Rows.Count = 0 OrElse IsDBNull(dt.Rows(0)(0)) Then Return ""
         Return dt.Rows(0)(0).ToString
     End Function
 
-    '带参数的执行，返回受影响的行数
-    Public Function ParExecute(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As Integer
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            conn.Open()
-            Dim cmd As New SqlCommand(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            Return cmd.ExecuteNonQuery()
-        End Using
-    End Function
-
     '带参数的查询结果第一列填入下拉框；intKind=1 时首项为 "全部"
     Public Sub ParResultToCBO(ByVal cbo As ComboBox, ByVal strSQL As String, ByVal intKind As Integer, ByVal ParamArray arrValue() As Object)
-        Dim dt As DataTable = ParQuery(strSQL, arrValue)
+        Dim dt As DataTable = ParamTable(strSQL, arrValue)
         cbo.Items.Clear()
         If intKind = 1 Then cbo.Items.Add("全部")
         For Each dr As DataRow In dt.Rows

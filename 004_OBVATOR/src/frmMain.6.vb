@@ -665,13 +665,13 @@ Partial Public Class frmMain
     '内/外返分析
     Private Sub mnuInterOuterRedoSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInterOuterRedoSearch.Click
         Try
-            If blnfrmInterOuterRedoSearch = False Then
-                g_frmInterOuterRedoSearch = New frmInterOuterRedoSearch
-                g_frmInterOuterRedoSearch.MdiParent = Me
-                g_frmInterOuterRedoSearch.Show()
-                blnfrmInterOuterRedoSearch = True
+            If blnReProS = False Then
+                g_frmReProS = New frmReProS
+                g_frmReProS.MdiParent = Me
+                g_frmReProS.Show()
+                blnReProS = True
             End If
-            ShowChildform(g_frmInterOuterRedoSearch)
+            ShowChildform(g_frmReProS)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmMain", "mnuInterOuterRedoSearch_Click", Err.Description)

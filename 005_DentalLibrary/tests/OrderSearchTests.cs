@@ -131,6 +131,7 @@ public class OrderSearchTests : IClassFixture<Db>
 
         Assert.True(menu.setOrderIsPersonalOrNot(new ArrayList { a.ToString() }, true));
         Assert.True(menu.setOrderFinishedOrNot(a.ToString(), true));
+        Assert.Equal("011101101", menu.menuItemVisableState(a.ToString()));
         Assert.True(menu.deleteOrderInfo(new ArrayList { b.ToString() }));
 
         Assert.Equal(0, Convert.ToInt32(db.Scalar("select IsPersonal from Mechanic where ID = @p0", a)));

@@ -1,18 +1,5 @@
-Imports System.Data.SqlClient
-
 Partial Public Class frmDelayAsk
     Inherits System.Windows.Forms.Form
-
-    Private Function AskExecute(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As Object
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            conn.Open()
-            Dim cmd As New SqlCommand(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
 
     Private Sub frmDelayAsk_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
@@ -101,7 +88,7 @@ Partial Public Class frmDelayAsk
                 MsgBox("请选择待问的问题！")
                 Exit Sub
             End If
-            ADID = CInt(AskExecute("insert into AskQues (MID,ComeProcedureID,AcceptEID,AcceptTime,AQState) values (@p0," & _
+            ADID = CInt(ParamScalar("insert into AskQues (MID,ComeProcedureID,AcceptEID,AcceptTime,AQState) values (@p0," & _
                 "(select top 1 ID from Dept where Name=(select top 1 DProcedure from MProcedure where MID=@p0 order by ID desc)),@p1,getdate(),0) select @@identity", MID, gUserDID))
             SaveAnswers()
             SaveDeliverDate()
@@ -123,7 +110,7 @@ Partial Public Class frmDelayAsk
             End If
             SaveAnswers()
             SaveDeliverDate()
-            AskExecute("update AskQues set AQState=1 where ID=@p0", ADID)
+            ParamExecute("update AskQues set AQState=1 where ID=@p0", ADID)
             If cboGotoProcedure.Text <> "" Then
                 saveOne(MID, cboGotoDept.Text, "", "", Now, Now, "待问完成", "", -1, -1, 0, -1, 0, 0, cboGotoProcedure.Text, 0, "", 1, "")
             End If
@@ -143,17 +130,17 @@ Partial Public Class frmDelayAsk
             Dim objAnser As Object = IIf(Val(dgvRow.Cells("AnserID").Value & "") = 0, DBNull.Value, Val(dgvRow.Cells("AnserID").Value & ""))
             Dim objTime As Object = IIf(IsDate(dgvRow.Cells("回复时间").Value & ""), dgvRow.Cells("回复时间").Value & "", DBNull.Value)
             If Val(dgvRow.Cells("ID").Value & "") = 0 Then
-                dgvRow.Cells("ID").Value = AskExecute("insert into AskQuesDetail (ADID,QuesID,AnserID,AnserEID,AnserTime) values (@p0,@p1,@p2,@p3,@p4) select @@identity", _
+                dgvRow.Cells("ID").Value = ParamScalar("insert into AskQuesDetail (ADID,QuesID,AnserID,AnserEID,AnserTime) values (@p0,@p1,@p2,@p3,@p4) select @@identity", _
                     ADID, Val(dgvRow.Cells("QuesID").Value & ""), objAnser, IIf(objAnser Is DBNull.Value, DBNull.Value, gUserDID), objTime)
             Else
-                AskExecute("update AskQuesDetail set AnserID=@p0,AnserEID=@p1,AnserTime=@p2 where ID=@p3", objAnser, IIf(objAnser Is DBNull.Value, DBNull.Value, gUserDID), objTime, Val(dgvRow.Cells("ID").Value & ""))
+                ParamExecute("update AskQuesDetail set AnserID=@p0,AnserEID=@p1,AnserTime=@p2 where ID=@p3", objAnser, IIf(objAnser Is DBNull.Value, DBNull.Value, gUserDID), objTime, Val(dgvRow.Cells("ID").Value & ""))
             End If
         Next
     End Sub
 
     '预交货日期和备注
     Private Sub SaveDeliverDate()
-        AskExecute("update Mechanic set DeliverDate=@p0,Remark=@p1 where ID=@p2", dtpDeliverDate.Value, txtRemark.Text, MID)
+        ParamExecute("update Mechanic set DeliverDate=@p0,Remark=@p1 where ID=@p2", dtpDeliverDate.Value, txtRemark.Text, MID)
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click

@@ -147,21 +147,6 @@ Partial Module modGlobalFunction
 #End Region
 
 #Region "数据库读写"
-    Private Function SqlConnString() As String
-        Return strConStr.Replace("Provider=sqloledb;", "")
-    End Function
-
-    '查询结果（SqlClient）
-    Public Function GetDataResult(ByVal strSQL As String) As DataSet
-        Dim ds As New DataSet
-        Using conn As New SqlConnection(SqlConnString())
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            ada.SelectCommand.CommandTimeout = 200
-            ada.Fill(ds)
-        End Using
-        Return ds
-    End Function
-
     '查询结果的记录数
     Public Function countKind(ByVal strSQL As String) As Integer
         Return DataS(strSQL).Rows.Count
@@ -181,22 +166,6 @@ Partial Module modGlobalFunction
     Public Sub execSQL(ByVal strSQL As String)
         UpdateDate(strSQL)
     End Sub
-
-    '用 SqlCommand 执行，成功返回 True
-    Public Function SqlCommandExecute(ByVal strSQL As String) As Boolean
-        Try
-            Using conn As New SqlConnection(SqlConnString())
-                conn.Open()
-                Dim cmd As New SqlCommand(strSQL, conn)
-                cmd.ExecuteNonQuery()
-            End Using
-            Return True
-        Catch ex As Exception
-            MsgBox(ex.Message)
-            WriteErrLogFile("modGlobalFunction", "SqlCommandExecute", ex.Message)
-            Return False
-        End Try
-    End Function
 
     '表是否存在：存在返回 "存在"
     Public Function getExsitSQL(ByVal strTable As String) As String
@@ -439,19 +408,6 @@ Partial Module modGlobalFunction
 #End Region
 
 #Region "业务"
-    '领料单审核状态的中文
-    Public Function ChangePJBState(ByVal intState As Object) As String
-        Select Case Val(intState & "")
-            Case 0 : Return "未审批"
-            Case 1 : Return "审批中"
-            Case 2 : Return "已审批"
-            Case 3 : Return "可出库"
-            Case 4 : Return "已出库"
-            Case 99 : Return "未通过"
-        End Select
-        Return ""
-    End Function
-
     '订单已做月结对账时不能再修改
     Public Function JudgSendmonthIsCheck(ByVal intMID As Integer) As Boolean
         If GetFirstRecord("select count(ID) from sendmonthcheckdetail where mid=" & intMID, 1, 0) > 0 Then

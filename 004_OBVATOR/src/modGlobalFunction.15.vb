@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-'带参数的数据库读写：语句中的 @p0、@p1 … 依次取 values 中的值
+'数据库读写，004 与 014 共用：带参数的（语句中的 @p0、@p1 … 依次取 values 中的值）与直接执行的；领料单状态的中文
 Partial Module modGlobalFunction
 
     Private Function ParamCommand(ByVal conn As SqlConnection, ByVal strSQL As String, ByVal values() As Object) As SqlCommand
@@ -37,5 +37,50 @@ Partial Module modGlobalFunction
             If IsDBNull(obj) Then Return Nothing
             Return obj
         End Using
+    End Function
+
+    '去掉 OLE DB 的 Provider 部分，供 SqlClient 使用
+    Private Function SqlConnString() As String
+        Return strConStr.Replace("Provider=sqloledb;", "")
+    End Function
+
+    '查询结果（SqlClient）
+    Public Function GetDataResult(ByVal strSQL As String) As DataSet
+        Dim ds As New DataSet
+        Using conn As New SqlConnection(SqlConnString())
+            Dim ada As New SqlDataAdapter(strSQL, conn)
+            ada.SelectCommand.CommandTimeout = 200
+            ada.Fill(ds)
+        End Using
+        Return ds
+    End Function
+
+    '用 SqlCommand 执行，成功返回 True
+    Public Function SqlCommandExecute(ByVal strSQL As String) As Boolean
+        Try
+            Using conn As New SqlConnection(SqlConnString())
+                conn.Open()
+                Dim cmd As New SqlCommand(strSQL, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            WriteErrLogFile("modGlobalFunction", "SqlCommandExecute", ex.Message)
+            Return False
+        End Try
+    End Function
+
+    '领料单审核状态的中文
+    Public Function ChangePJBState(ByVal intState As Object) As String
+        Select Case Val(intState & "")
+            Case 0 : Return "未审批"
+            Case 1 : Return "审批中"
+            Case 2 : Return "已审批"
+            Case 3 : Return "可出库"
+            Case 4 : Return "已出库"
+            Case 99 : Return "未通过"
+        End Select
+        Return ""
     End Function
 End Module

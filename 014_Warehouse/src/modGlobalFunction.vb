@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Data.SqlClient
 
-'公用过程：日志、日期、提示、查询与执行、下拉框与列表的填充、单据号（带参数的 ParamTable/ParamScalar/ParamExecute 在 004 的 modGlobalFunction.15）
+'公用过程：日志、日期、提示、查询与执行、下拉框与列表的填充、单据号（GetDataResult、SqlCommandExecute、ChangePJBState 与带参数的 ParamTable/ParamScalar/ParamExecute 在 004 的 modGlobalFunction.15）
 Partial Module modGlobalFunction
 
     'getDateAndTime 的第三个参数：按传入的日期（而不是服务器的当前时间）
@@ -43,22 +43,6 @@ Partial Module modGlobalFunction
         MsgBox(strMsg, MsgBoxStyle.Information, "系统提示")
     End Sub
 
-    '去掉 OLE DB 的 Provider 部分，供 SqlClient 使用
-    Private Function SqlConnString() As String
-        Return strConStr.Replace("Provider=sqloledb;", "")
-    End Function
-
-    '查询结果（SqlClient）
-    Public Function GetDataResult(ByVal strSQL As String) As DataSet
-        Dim ds As New DataSet
-        Using conn As New SqlConnection(SqlConnString())
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            ada.SelectCommand.CommandTimeout = 200
-            ada.Fill(ds)
-        End Using
-        Return ds
-    End Function
-
     Public Function GetDataResult1(ByVal strSQL As String) As DataTable
         Return GetDataResult(strSQL).Tables(0)
     End Function
@@ -68,22 +52,6 @@ Partial Module modGlobalFunction
         cnnGlobal.Execute(strSQL)
     End Sub
 
-    '用 SqlCommand 执行，成功返回 True
-    Public Function SqlCommandExecute(ByVal strSQL As String) As Boolean
-        Try
-            Using conn As New SqlConnection(SqlConnString())
-                conn.Open()
-                Dim cmd As New SqlCommand(strSQL, conn)
-                cmd.ExecuteNonQuery()
-            End Using
-            Return True
-        Catch ex As Exception
-            MsgBox(ex.Message)
-            WriteErrLogFile("modGlobalFunction", "SqlCommandExecute", ex.Message)
-            Return False
-        End Try
-    End Function
-
     '第一列填入下拉框；intKind=1 时首项为 "全部"
     Public Sub ResultToCBO(ByVal cbo As ComboBox, ByVal strSQL As String, Optional ByVal intKind As Integer = 0)
         cbo.Items.Clear()
@@ -92,19 +60,6 @@ Partial Module modGlobalFunction
             If Not IsDBNull(dr(0)) Then cbo.Items.Add(dr(0))
         Next
     End Sub
-
-    '领料申请审核状态的中文
-    Public Function ChangePJBState(ByVal intState As Object) As String
-        Select Case Val(intState & "")
-            Case 0 : Return "未审批"
-            Case 1 : Return "审批中"
-            Case 2 : Return "已审批"
-            Case 3 : Return "可出库"
-            Case 4 : Return "已出库"
-            Case 99 : Return "未通过"
-        End Select
-        Return ""
-    End Function
 
     '金额的中文大写，如 1005.5 为 壹仟零伍元伍角（0 及负数为空）
     Public Function ConvertToChineseNum(ByVal InputString As String) As String

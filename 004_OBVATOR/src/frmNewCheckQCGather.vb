@@ -58,8 +58,8 @@ Public Class frmNewCheckQCGather
 
         SqlItem = ""
 
-        If Me.cboPBigKind.Text <> "" Then Where1 += " And Sp.KindID =(Select ID From StanderKind Where Name='" + Me.cboPBigKind.Text.Replace("'", "''") + "') "
-        If Me.cboPKind.Text <> "" Then Where1 += " And P.Kind ='" + Me.cboPKind.Text.Replace("'", "''") + "' "
+        If Me.cboPBigKind.Text <> "" And Me.cboPBigKind.Text <> "全部" Then Where1 += " And Sp.KindID =(Select ID From StanderKind Where Name='" + Me.cboPBigKind.Text.Replace("'", "''") + "') "
+        If Me.cboPKind.Text <> "" And Me.cboPKind.Text <> "全部" Then Where1 += " And P.Kind ='" + Me.cboPKind.Text.Replace("'", "''") + "' "
         If Me.txtFNo.Text <> "" Then Where1 += " And m.FactureNo='" + Me.txtFNo.Text.Replace("'", "''") + "'"
         If Me.rdbOutput.Checked = True Then
             ' OutProcedure is already quoted, so it is inserted as it is.
@@ -75,7 +75,7 @@ Public Class frmNewCheckQCGather
         ' StanderKindContent by department. Unchanged, it filters StanderCheck. This way the
         ' content columns only come from the standards of the chosen procedures.
         Sql = "select distinct  skc.Content  from ( select ID,KindID,Content from StanderKindContent  " & _
-            vbTab & vbTab & "where ID>0 " & SqlItem.Replace("sc.CheckProcedure", "Dept") & ") skc  join ( select  mid ,StanderKindContentID " & _
+            vbTab & vbTab & "where ID>0 " & SqlItem.Replace("sc.CheckProcedure", "Dept") & ") skc  join ( select  mid ,scd.StanderKindContentID " & _
             vbTab & vbTab & "from StanderCheck sc " & _
             vbTab & vbTab & "join StanderCheckdetail scd on sc.id=scd.StanderCheckID " & _
             vbTab & vbTab & "where OperatTime Between '" & dateStart & "' And '" & dateEnd & "'  " & SqlItem & " ) sc on sc.StanderKindContentID=skc.id " & _
@@ -109,7 +109,7 @@ Public Class frmNewCheckQCGather
             "  join  (select distinct toothkind ,mid  from mdetail ) md on m.id=md.mid   and m.ID =" & Me.dgwSet.Rows.Item(RowTemp).Cells("MID").Value & _
             " join StanderCheck sc on sc.mid=m.id  and sc.ID =" & Me.dgwSet.Rows.Item(RowTemp).Cells("SCID").Value & _
             " join StanderCheckdetail scd on sc.id=scd.StanderCheckID   " & _
-            " join StanderKindContent skc on skc.id=StanderKindContentID   " & _
+            " join StanderKindContent skc on skc.id=scd.StanderKindContentID   " & _
             " join StanderProduct sp on skc.kindID=sp.KindID  " & _
             " join Product p on p.id=sp.productID and p.Name=md.toothkind  ", 0, 1)
         Next
@@ -210,7 +210,7 @@ Public Class frmNewCheckQCGather
         sql += " from mechanic m  join  (select distinct toothkind ,mid,Count(ID) as Coun from mdetail Group by toothkind,mid) md on m.id=md.mid  "
         sql += " join StanderCheck sc on sc.mid=m.id "
         sql += " join StanderCheckdetail scd on sc.id=scd.StanderCheckID  "
-        sql += " join StanderKindContent skc on skc.id=StanderKindContentID "
+        sql += " join StanderKindContent skc on skc.id=scd.StanderKindContentID "
         sql += " join StanderProduct sp on skc.kindID=sp.KindID "
         sql += " join Product p on p.id=sp.productID and p.Name=md.toothkind " & _
                " Where OperatTime Between '" + dateStart + "' And '" + dateEnd + "' "

@@ -75,6 +75,12 @@ Public Class frmReProS
             Me.dtpEnd.Enabled = False
             ' The range defaults to the past month up to now.
             Me.dtpStart.Value = Now.AddMonths(-1)
+            '表格的列（SearchMain 的 12 个字段，第 10 列为牙位）
+            Dim strHeads() As String = {"", "部门", "责任人", "内返时间", "制作单号", "盒号", "产品", "内返数量", "返工工序", "工序数量", "牙位", "内返原因", "内返类别"}
+            msgResult.Cols = strHeads.Length
+            For i As Integer = 0 To strHeads.Length - 1
+                msgResult.TextMatrix(0, i) = strHeads(i)
+            Next
 
             ' set.xml must sit in the startup folder, and ReadXML needs it loaded first.
             xmlInfo.Load(Application.StartupPath + "\set.xml")

@@ -16,7 +16,7 @@ sealed class Translator
     public readonly Dictionary<string, string> Assigned = new(StringComparer.OrdinalIgnoreCase);
     readonly Dictionary<string, TableInfo> aliases = new(StringComparer.OrdinalIgnoreCase);
     readonly List<TableInfo> tables = new();
-    readonly HashSet<TSqlFragment> dateLiterals = new(), unionMembers = new(), noName = new();
+    readonly HashSet<TSqlFragment> dateLiterals = new(), numberLiterals = new(), unionMembers = new(), noName = new();
 
     public Translator(Session session, string text) { s = session; src = text; }
 
@@ -45,17 +45,21 @@ sealed class Translator
         foreach (var n in nodes)
         {
             if (n is BinaryQueryExpression bq) { unionMembers.Add(bq.FirstQueryExpression); unionMembers.Add(bq.SecondQueryExpression); }
-            else if (n is BooleanComparisonExpression bc) { MarkDate(bc.FirstExpression, bc.SecondExpression); MarkDate(bc.SecondExpression, bc.FirstExpression); }
-            else if (n is BooleanTernaryExpression bt) { MarkDate(bt.SecondExpression, bt.FirstExpression); MarkDate(bt.ThirdExpression, bt.FirstExpression); }
-            else if (n is InPredicate ip && ip.Values != null) foreach (var v in ip.Values) MarkDate(v, ip.Expression);
+            else if (n is BooleanComparisonExpression bc) { MarkLiteral(bc.FirstExpression, bc.SecondExpression); MarkLiteral(bc.SecondExpression, bc.FirstExpression); }
+            else if (n is BooleanTernaryExpression bt) { MarkLiteral(bt.SecondExpression, bt.FirstExpression); MarkLiteral(bt.ThirdExpression, bt.FirstExpression); }
+            else if (n is InPredicate ip && ip.Values != null) foreach (var v in ip.Values) MarkLiteral(v, ip.Expression);
+            else if (n is SimpleCaseExpression sc) foreach (var w in sc.WhenClauses) MarkLiteral(w.WhenExpression, sc.InputExpression);
         }
     }
 
-    void MarkDate(ScalarExpression lit, ScalarExpression other)
+    /// <summary>A text literal compared with a date or a number is read as one, as SQL Server converts it.</summary>
+    void MarkLiteral(ScalarExpression lit, ScalarExpression other)
     {
         bool dateText = lit is StringLiteral sl && Values.LooksLikeDate(sl.Value.Trim())
             || lit is VariableReference v && s.VarType(v.Name)?.IsText == true && s.VarValue(v.Name) is string vs && Values.LooksLikeDate(vs.Trim());
         if (dateText && Type(other) is ColType t && t.IsDate) dateLiterals.Add(lit);
+        if (lit is StringLiteral ns && decimal.TryParse(ns.Value.Trim(), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, out _)
+            && Type(other) is ColType n && n.IsNumber) numberLiterals.Add(lit);
     }
 
     /// <summary>Marks the unnamed expression columns of a result so that they come back without a name, as in SQL Server.</summary>
@@ -257,7 +261,7 @@ sealed class Translator
         FunctionCall f => f.CallTarget != null || !PassFunctions.Contains(f.FunctionName.Value) || f.FunctionName.Value.Equals("AVG", StringComparison.OrdinalIgnoreCase),
         ConvertCall or CastCall or TryConvertCall or TryCastCall or LeftFunctionCall or RightFunctionCall or IIfCall or ParameterlessCall => true,
         GlobalVariableExpression or VariableReference => true,
-        StringLiteral sl => sl.IsNational || dateLiterals.Contains(sl),
+        StringLiteral sl => sl.IsNational || dateLiterals.Contains(sl) || numberLiterals.Contains(sl),
         BinaryExpression b => b.BinaryExpressionType is BinaryExpressionType.Add or BinaryExpressionType.Subtract && !(Type(b.FirstExpression)?.IsNumber == true && Type(b.SecondExpression)?.IsNumber == true),
         QuerySpecification q => q.TopRowFilter != null,
         QueryParenthesisExpression qp => unionMembers.Contains(qp),
@@ -307,7 +311,8 @@ sealed class Translator
                     return Bind("__" + g.Name.TrimStart('@').ToLowerInvariant(), value, type);
                 }
             case StringLiteral sl:
-                return dateLiterals.Contains(sl) ? Quote(Values.FormatDate(Values.ToDate(sl.Value.Trim()).Value)) : Quote(sl.Value);
+                return dateLiterals.Contains(sl) ? Quote(Values.FormatDate(Values.ToDate(sl.Value.Trim()).Value))
+                    : numberLiterals.Contains(sl) ? sl.Value.Trim().Replace(",", "") : Quote(sl.Value);
             case BinaryExpression b:
                 {
                     var ta = Type(b.FirstExpression); var tb = Type(b.SecondExpression);

@@ -197,7 +197,6 @@ Partial Class frmSpecial
         Me.dgvDetail.AllowUserToResizeRows = False
         Me.dgvDetail.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvDetail.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.fac, Me.ProName, Me.Count, Me.工序1, Me.时间1, Me.工序2, Me.时间2})
-        Me.dgvDetail.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvDetail.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvDetail.Location = New System.Drawing.Point(3, 47)
         Me.dgvDetail.Name = "dgvDetail"

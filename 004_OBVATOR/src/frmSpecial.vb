@@ -302,8 +302,8 @@ Public Class frmSpecial
             dgvDetail.Rows(i).Cells("ProName").Value = dtb.Rows(i)("toothkind")
             dgvDetail.Rows(i).Cells("Count").Value = dtb.Rows(i)("ProCount")
             ' The order id lives in the row header. Row headers are hidden, so it is only storage
-            ' for CellClick and the step query.
-            dgvDetail.Rows(i).HeaderCell.Value = dtb.Rows(i)("MID")
+            ' for CellClick and the step query. It is kept as text: Mono's header cell takes only strings.
+            dgvDetail.Rows(i).HeaderCell.Value = dtb.Rows(i)("MID") & ""
         Next
         ProgressBar1.Visible = True
         ProgressBar1.Value = 0

@@ -225,7 +225,7 @@ Public Class frmToothCC
         Next
         For rowI = 0 To ListView.Items.Count - 1 '行数
             For actCol = 0 To ListView.Columns.Count - 1
-                If IsDBNull(ListView.Items(rowI).SubItems(actCol).Text) Or ListView.Items(rowI).SubItems(actCol).Text Is Nothing Then
+                If actCol >= ListView.Items(rowI).SubItems.Count OrElse IsDBNull(ListView.Items(rowI).SubItems(actCol).Text) OrElse ListView.Items(rowI).SubItems(actCol).Text Is Nothing Then
                     xlsApp.Cells(rowI + 2, actCol + 1).FormulaR1C1 = ""
                 Else
                     xlsApp.Cells(rowI + 2, actCol + 1).FormulaR1C1 = Trim(ListView.Items(rowI).SubItems(actCol).Text.ToString)

@@ -64,6 +64,10 @@ Public Class frmWasteSearch
 
             End If
 
+            '上报记录的列（上报时间、上报人）
+            msgUpLoad.Cols = 3
+            msgUpLoad.TextMatrix(0, 1) = "上报时间"
+            msgUpLoad.TextMatrix(0, 2) = "上报人"
             ' The material headings are shown before any kind is chosen.
             clsResult0()
 

@@ -10,10 +10,9 @@ Public Class MainMenuTests
     End Sub
 
     ''' <summary>Items that open a modal dialog, a web page or nothing (mnuPJSet, hidden), exit, or (tsmiAuditing) open only
-    ''' when the hospital interface answers. mnuToothCC: its form's grid (AutoSizeColumnsMode AllCells, bound in Load) throws
-    ''' in Mono's DataGridView on every layout, which does not end.</summary>
+    ''' when the hospital interface answers.</summary>
     Private Shared ReadOnly NotMdi As String() = {"mnuClose", "mnuLock", "mnuLog", "mnuAbout", "mnuPassWord", "mnuReg", "MenuItem4",
-        "MenuItem7", "mnuBackUp", "mnuRestore", "mnuHelp", "mnuWebSite", "mnuPJSet", "tsmiAuditing", "mnuToothCC"}
+        "MenuItem7", "mnuBackUp", "mnuRestore", "mnuHelp", "mnuWebSite", "mnuPJSet", "tsmiAuditing"}
 
     <Fact>
     Public Sub EveryMenuItem_OpensOneChildForm_ASecondClickBringsItForward()

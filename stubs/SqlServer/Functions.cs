@@ -40,6 +40,8 @@ static class Functions
 
     public static void Register(SqliteConnection c)
     {
+        // Text columns compare as Chinese_PRC_CI_AS does: case-insensitive, trailing blanks ignored ('a' = 'A ').
+        c.CreateCollation("NOCASE", (x, y) => string.Compare(x.TrimEnd(' '), y.TrimEnd(' '), StringComparison.OrdinalIgnoreCase));
         c.CreateFunction("tsql_getdate", () => Values.FormatDate(DateTime.Now));
         c.CreateFunction("tsql_getutcdate", () => Values.FormatDate(DateTime.UtcNow));
         c.CreateFunction("tsql_dt", (object v) => Null(v) ? null : Values.FormatDate(Date(v)), true);

@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports System.Runtime.InteropServices
 
 Partial Public Class ClassExcel
-    Dim listToothkind As List(Of String)
+    Dim listToothkind As New List(Of String)
     Dim StarToothKindIndex As Integer
     Dim listMatailName As List(Of String)
     Dim LastRow As Integer

@@ -3,8 +3,8 @@ Imports System.Data.SqlClient
 Imports OBVATOR.ModCommon
 Imports System.Text
 Partial Public Class ClassExcel
-    Private orderList As List(Of String)
-    Private ListProduct As List(Of Integer)
+    Private orderList As New List(Of String)
+    Private ListProduct As New List(Of Integer)
     ''' <summary>
     ''' Sheet columns set by GetFormFill and kept across calls. A value of 0 means the template has
     ''' no such field.

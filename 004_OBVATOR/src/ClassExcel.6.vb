@@ -9,7 +9,7 @@ Partial Public Class ClassExcel
 
 #Region "全局数据"
 
-    Private listNumBer As List(Of String)
+    Private listNumBer As New List(Of String)
     ''' <summary>
     ''' EuropetoUSA writes positions in this array, not its values. When a value appears twice, the
     ''' first position wins.

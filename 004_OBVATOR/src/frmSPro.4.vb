@@ -21,7 +21,7 @@ Partial Public Class frmSPro
             ResultToCBO(cboCusKind, "select distinct CusKind from Hospital where Isnull(CusKind,'')<>'' order by CusKind", 1)
             ResultToCBO(cboProKind, "select Value1 from SystemSet where Kind='ProKind' and Isnull(Value1,'')<>''", 1)
             ResultToCBO(cboPro, "select Name from Product where Isnull(Name,'')<>'' order by Name", 1)
-            ResultToCBO(cmbMBname, "select MBName from tb_mb order by mbid")
+            ResultToCBO(cmbMBname, "select FormworkName from ExcelFormwork where formworkkind=0 order by ID")
             cboApt.Items.Clear()
             If IO.Directory.Exists(Application.StartupPath & "\report") Then
                 For Each strFile As String In IO.Directory.GetFiles(Application.StartupPath & "\report", "*.apt")
@@ -517,13 +517,15 @@ Partial Public Class frmSPro
         ExcelOutToExcel(dgwDetail)
     End Sub
 
-    '自定义导出：所选模板（tb_mb）的列
+    '自定义导出：统计出的订单填入所选的 Excel 模板（设置Excel模板，ExcelFormwork）
     Private Sub btnZDYExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnZDYExport.Click
         If cmbMBname.Text = "" Then
             MsgBox("请先选择导出模板！")
             Exit Sub
         End If
-        ExcelOutToExcel(dgwDetail)
+        If listID.Count = 0 Then Exit Sub
+        Dim clsExcel As New ClassExcel
+        clsExcel.CreateFile(CInt(ParamScalar("select ID from ExcelFormwork where FormworkName=@p0 and formworkkind=0", cmbMBname.Text)), listID.Cast(Of Integer)().ToList(), intIsPrintPrice = 1, ColOrderBy)
     End Sub
 
     '报表打印：用所选的报表格式（report 目录下的 .apt）预览统计结果

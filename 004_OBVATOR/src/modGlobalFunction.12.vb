@@ -186,16 +186,6 @@ Partial Module modGlobalFunction
 #End Region
 
 #Region "填充控件"
-    '第一列填入下拉框；intKind=1 时首项为 "全部"
-    Public Sub ResultToCBO(ByVal cbo As ComboBox, ByVal strSQL As String, Optional ByVal intKind As Integer = 0)
-        Dim dt As DataTable = DataS(strSQL)
-        cbo.Items.Clear()
-        If intKind = 1 Then cbo.Items.Add("全部")
-        For Each dr As DataRow In dt.Rows
-            If Not IsDBNull(dr(0)) Then cbo.Items.Add(dr(0))
-        Next
-    End Sub
-
     Public Sub ResultToList(ByVal lst As ListBox, ByVal strSQL As String)
         Dim dt As DataTable = DataS(strSQL)
         lst.Items.Clear()

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-'数据库读写，004 与 014 共用：带参数的（语句中的 @p0、@p1 … 依次取 values 中的值）与直接执行的；领料单状态的中文
+'数据库读写，004 与 014 共用：带参数的（语句中的 @p0、@p1 … 依次取 values 中的值）与直接执行的，查询结果填入下拉框；领料单状态的中文
 Partial Module modGlobalFunction
 
     Private Function ParamCommand(ByVal conn As SqlConnection, ByVal strSQL As String, ByVal values() As Object) As SqlCommand
@@ -83,4 +83,22 @@ Partial Module modGlobalFunction
         End Select
         Return ""
     End Function
+
+    '第一列填入下拉框；intKind=1 时首项为 "全部"
+    Public Sub ResultToCBO(ByVal cbo As ComboBox, ByVal strSQL As String, Optional ByVal intKind As Integer = 0)
+        FillCBO(cbo, GetDataResult(strSQL).Tables(0), intKind)
+    End Sub
+
+    '带参数的查询结果第一列填入下拉框；intKind=1 时首项为 "全部"
+    Public Sub ParResultToCBO(ByVal cbo As ComboBox, ByVal strSQL As String, ByVal intKind As Integer, ByVal ParamArray arrValue() As Object)
+        FillCBO(cbo, ParamTable(strSQL, arrValue), intKind)
+    End Sub
+
+    Private Sub FillCBO(ByVal cbo As ComboBox, ByVal dt As DataTable, ByVal intKind As Integer)
+        cbo.Items.Clear()
+        If intKind = 1 Then cbo.Items.Add("全部")
+        For Each dr As DataRow In dt.Rows
+            If Not IsDBNull(dr(0)) Then cbo.Items.Add(dr(0))
+        Next
+    End Sub
 End Module

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Data.SqlClient
 
-'公用过程：日志、日期、提示、查询与执行、下拉框与列表的填充、单据号（GetDataResult、SqlCommandExecute、ChangePJBState 与带参数的 ParamTable/ParamScalar/ParamExecute 在 004 的 modGlobalFunction.15）
+'公用过程：日志、日期、提示、查询与执行、下拉框与列表的填充、单据号（GetDataResult、SqlCommandExecute、ChangePJBState、ResultToCBO/ParResultToCBO 与带参数的 ParamTable/ParamScalar/ParamExecute 在 004 的 modGlobalFunction.15）
 Partial Module modGlobalFunction
 
     'getDateAndTime 的第三个参数：按传入的日期（而不是服务器的当前时间）
@@ -50,15 +50,6 @@ Partial Module modGlobalFunction
     '在全局连接上执行（与 cnnGlobal 上的事务同在）
     Public Sub execSQL(ByVal strSQL As String)
         cnnGlobal.Execute(strSQL)
-    End Sub
-
-    '第一列填入下拉框；intKind=1 时首项为 "全部"
-    Public Sub ResultToCBO(ByVal cbo As ComboBox, ByVal strSQL As String, Optional ByVal intKind As Integer = 0)
-        cbo.Items.Clear()
-        If intKind = 1 Then cbo.Items.Add("全部")
-        For Each dr As DataRow In GetDataResult1(strSQL).Rows
-            If Not IsDBNull(dr(0)) Then cbo.Items.Add(dr(0))
-        Next
     End Sub
 
     '金额的中文大写，如 1005.5 为 壹仟零伍元伍角（0 及负数为空）
@@ -135,23 +126,15 @@ Partial Module modGlobalFunction
 
     '某大类下物品的种类（PJ.Kind）填入下拉框；strFirst 为空时列出全部
     Public Sub GetKind(ByVal cbo As ComboBox, ByVal strFirst As String, ByVal intKind As Integer)
-        FillCBO(cbo, "select distinct Kind from PJ where Isnull(IsDelete,0)=0 and Isnull(Kind,'')<>''" & _
+        ParResultToCBO(cbo, "select distinct Kind from PJ where Isnull(IsDelete,0)=0 and Isnull(Kind,'')<>''" & _
                 IIf(strFirst = "" Or strFirst = "全部", "", " and Kindid in (select ID from PJKinds where Name=@p0)") & " order by Kind", intKind, strFirst)
     End Sub
 
     '物品名称填入下拉框，按大类、种类筛选（为空时不限）
     Public Sub GetName(ByVal cbo As ComboBox, ByVal strFirst As String, ByVal strKind As String, ByVal intKind As Integer)
-        FillCBO(cbo, "select distinct Name from PJ where Isnull(IsDelete,0)=0" & _
+        ParResultToCBO(cbo, "select distinct Name from PJ where Isnull(IsDelete,0)=0" & _
                 IIf(strFirst = "" Or strFirst = "全部", "", " and Kindid in (select ID from PJKinds where Name=@p0)") & _
                 IIf(strKind = "" Or strKind = "全部", "", " and Kind=@p1") & " order by Name", intKind, strFirst, strKind)
-    End Sub
-
-    Private Sub FillCBO(ByVal cbo As ComboBox, ByVal strSQL As String, ByVal intKind As Integer, ByVal ParamArray arrValue() As Object)
-        cbo.Items.Clear()
-        If intKind = 1 Then cbo.Items.Add("全部")
-        For Each dr As DataRow In ParamTable(strSQL, arrValue).Rows
-            If Not IsDBNull(dr(0)) Then cbo.Items.Add(dr(0))
-        Next
     End Sub
 
     '字段的小数位数，如 Detail.Price（money）为 4

@@ -401,16 +401,7 @@ Partial Public Class frmFinished
     '双击打开订单
     Private Sub msgResult_DblClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles msgResult.DblClick
         If RowMID(msgResult.Row) <= 0 Then Exit Sub
-        If Not blnInputInfo Then
-            g_frmInputInfo = New frmInputInfo
-            g_frmInputInfo.MdiParent = g_frmMain
-            g_frmInputInfo.Show()
-            blnInputInfo = True
-        End If
-        ShowChildform(g_frmInputInfo)
-        g_frmInputInfo.clsAll()
-        g_frmInputInfo.txtID.Text = msgResult.get_TextMatrix(msgResult.Row, 1)
-        g_frmInputInfo.readInfo(0)
+        ShowOrder(msgResult.get_TextMatrix(msgResult.Row, 1))
         ActiveFNO()
     End Sub
 

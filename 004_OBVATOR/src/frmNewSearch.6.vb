@@ -249,16 +249,7 @@ Partial Public Class frmNewSearch
         Try
             Dim strId As String = MouseOrderId()
             If strId = "" Or gUserPurview.Substring(0, 1) = "0" Then Exit Sub
-            If Not blnInputInfo Then
-                blnInputInfo = True
-                g_frmInputInfo = New frmInputInfo
-                g_frmInputInfo.MdiParent = g_frmMain
-                g_frmInputInfo.Show()
-            End If
-            ShowChildform(g_frmInputInfo)
-            g_frmInputInfo.clsAll()
-            g_frmInputInfo.txtID.Text = getSetRightButtonMenuDB().getOrderNoById(strId)
-            g_frmInputInfo.readInfo(0)
+            ShowOrder(getSetRightButtonMenuDB().getOrderNoById(strId))
         Catch ex As Exception
             MessageBox.Show(ex.ToString())
         End Try

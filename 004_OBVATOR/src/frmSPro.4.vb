@@ -331,16 +331,7 @@ Partial Public Class frmSPro
     '双击打开订单
     Private Sub dgwDetail_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgwDetail.DoubleClick
         If dgwDetail.CurrentRow Is Nothing Then Exit Sub
-        If Not blnInputInfo Then
-            g_frmInputInfo = New frmInputInfo
-            g_frmInputInfo.MdiParent = g_frmMain
-            g_frmInputInfo.Show()
-            blnInputInfo = True
-        End If
-        ShowChildform(g_frmInputInfo)
-        g_frmInputInfo.clsAll()
-        g_frmInputInfo.txtID.Text = SelectedFNo()
-        g_frmInputInfo.readInfo(0)
+        ShowOrder(SelectedFNo())
         ActiveFNO()
     End Sub
 

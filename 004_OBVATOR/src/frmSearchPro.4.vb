@@ -400,16 +400,7 @@ Partial Public Class frmSearchPro
 
     Private Sub OpenOrder(ByVal strFNo As String)
         If strFNo = "" Or gUserPurview.Substring(0, 1) = "0" Then Exit Sub
-        If Not blnInputInfo Then
-            blnInputInfo = True
-            g_frmInputInfo = New frmInputInfo
-            g_frmInputInfo.MdiParent = g_frmMain
-            g_frmInputInfo.Show()
-        End If
-        ShowChildform(g_frmInputInfo)
-        g_frmInputInfo.clsAll()
-        g_frmInputInfo.txtID.Text = strFNo
-        g_frmInputInfo.readInfo(0)
+        ShowOrder(strFNo)
     End Sub
 
     Private Sub ShowProcedure(ByVal intMID As Integer)

@@ -5,4 +5,18 @@ Partial Module modGlobalFunction
         If obj Is Nothing Then Return ""
         Return obj.ToString
     End Function
+
+    '在订单录入窗口中打开单号为 strFNo 的订单
+    Public Sub ShowOrder(ByVal strFNo As String)
+        If Not blnInputInfo Then
+            g_frmInputInfo = New frmInputInfo
+            g_frmInputInfo.MdiParent = g_frmMain
+            g_frmInputInfo.Show()
+            blnInputInfo = True
+        End If
+        ShowChildform(g_frmInputInfo)
+        g_frmInputInfo.clsAll()
+        g_frmInputInfo.txtID.Text = strFNo
+        g_frmInputInfo.readInfo(0)
+    End Sub
 End Module

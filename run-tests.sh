@@ -8,13 +8,20 @@ dotnet build Enterprise.sln -v q -nologo || exit 1
 
 # The SQL Server stand-in, on 127.0.0.1:1433 with a fresh data folder.
 data=$(mktemp -d)
+spid=; xpid=
+trap 'kill $spid $xpid 2>/dev/null; rm -rf "$data"' EXIT
 server=stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll
 if [ -f "$server" ]; then
   dotnet "$server" --data "$data" > "$data/server.log" 2>&1 &
   spid=$!
-  trap 'kill $spid 2>/dev/null; rm -rf "$data"' EXIT
   for _ in $(seq 100); do grep -q listening "$data/server.log" && break; sleep 0.2; done
 fi
+
+# One virtual display for every test run; Xvfb picks a free display number itself and writes it once it is ready.
+Xvfb -displayfd 1 -screen 0 1280x1024x24 -nolisten tcp > "$data/display" 2> "$data/xvfb.log" &
+xpid=$!
+for _ in $(seq 100); do [ -s "$data/display" ] && break; sleep 0.2; done
+export DISPLAY=:$(head -n 1 "$data/display")
 export PATH="$PWD/stubs/osql:$PATH"
 
 # The console runner is copied beside each test dll, so that Application.StartupPath, where the programs keep their
@@ -26,7 +33,7 @@ for dll in [0-9]*/tests/bin/Debug/*.Tests.dll; do
   echo "== $dll"
   cp -n "$runner"/xunit.* "$(dirname "$dll")/"
   # A part that talks over the network (009) runs its tests in a network namespace of its own.
-  wrap="xvfb-run -a"; [ -x "${dll%%/*}/run-isolated.sh" ] && wrap="${dll%%/*}/run-isolated.sh"
+  wrap=; [ -x "${dll%%/*}/run-isolated.sh" ] && wrap="${dll%%/*}/run-isolated.sh"
   out=$($wrap mono "$(dirname "$dll")/xunit.console.exe" "$dll" -parallel none -noshadow 2>&1); rc=$?
   echo "$out" | grep -vE '^\s*$' | tail -n 40
   line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -n 1)

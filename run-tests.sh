@@ -17,8 +17,9 @@ if [ -f "$server" ]; then
   for _ in $(seq 100); do grep -q listening "$data/server.log" && break; sleep 0.2; done
 fi
 
-# One virtual display for every test run; Xvfb picks a free display number itself and writes it once it is ready.
-Xvfb -displayfd 1 -screen 0 1280x1024x24 -nolisten tcp > "$data/display" 2> "$data/xvfb.log" &
+# One virtual display for every test run; Xvfb picks a free display number itself and writes it once it is ready. It
+# does not reset when its last client leaves (-noreset): a program that connects during a reset cannot open the display.
+Xvfb -displayfd 1 -screen 0 1280x1024x24 -nolisten tcp -noreset > "$data/display" 2> "$data/xvfb.log" &
 xpid=$!
 for _ in $(seq 100); do [ -s "$data/display" ] && break; sleep 0.2; done
 export DISPLAY=:$(head -n 1 "$data/display")

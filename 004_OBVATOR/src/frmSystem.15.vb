@@ -292,44 +292,42 @@ Partial Public Class frmSystem
 #End Region
 
 #Region "直出工序、消毒主材、过程质检工序、供应商评价"
-    Private Sub cboDirectOut_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDirectOut.SelectedIndexChanged
+    '把 item 作为 Kind=strKind 的一项存入 SystemSet 并列入 lst；已列出的不再存
+    Private Sub AddSetItem(ByVal lst As ListBox, ByVal strKind As String, ByVal item As Object)
         Try
-            If cboDirectOut.SelectedItem Is Nothing OrElse lstDirectOut.Items.IndexOf(cboDirectOut.SelectedItem) >= 0 Then Exit Sub
-            ParamExecute("insert into SystemSet (Kind,Value1) values ('DirectOut',@p0)", cboDirectOut.SelectedItem.ToString)
-            lstDirectOut.Items.Add(cboDirectOut.SelectedItem)
+            If item Is Nothing OrElse lst.Items.IndexOf(item) >= 0 Then Exit Sub
+            ParamExecute("insert into SystemSet (Kind,Value1) values (@p0,@p1)", strKind, item.ToString)
+            lst.Items.Add(item)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+    End Sub
+
+    '删去 lst 选中的项和它在 SystemSet 里 Kind=strKind 的记录
+    Private Sub RemoveSetItem(ByVal lst As ListBox, ByVal strKind As String)
+        Try
+            If lst.SelectedItem Is Nothing Then Exit Sub
+            ParamExecute("delete from SystemSet where Kind=@p0 and Value1=@p1", strKind, lst.SelectedItem.ToString)
+            lst.Items.Remove(lst.SelectedItem)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub cboDirectOut_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDirectOut.SelectedIndexChanged
+        AddSetItem(lstDirectOut, "DirectOut", cboDirectOut.SelectedItem)
     End Sub
 
     Private Sub lstDirectOut_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstDirectOut.MouseUp
-        Try
-            If e.Button <> MouseButtons.Right Or lstDirectOut.SelectedItem Is Nothing Then Exit Sub
-            ParamExecute("delete from SystemSet where Kind='DirectOut' and Value1=@p0", lstDirectOut.SelectedItem.ToString)
-            lstDirectOut.Items.Remove(lstDirectOut.SelectedItem)
-        Catch ex As Exception
-            MsgBox(ex.Message)
-        End Try
+        If e.Button = MouseButtons.Right Then RemoveSetItem(lstDirectOut, "DirectOut")
     End Sub
 
     Private Sub cboMainMaterial_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMainMaterial.SelectedIndexChanged
-        Try
-            If cboMainMaterial.SelectedItem Is Nothing OrElse lstMainMaterial.Items.IndexOf(cboMainMaterial.SelectedItem) >= 0 Then Exit Sub
-            ParamExecute("insert into SystemSet (Kind,Value1) values ('MainMaterial',@p0)", cboMainMaterial.SelectedItem.ToString)
-            lstMainMaterial.Items.Add(cboMainMaterial.SelectedItem)
-        Catch ex As Exception
-            MsgBox(ex.Message)
-        End Try
+        AddSetItem(lstMainMaterial, "MainMaterial", cboMainMaterial.SelectedItem)
     End Sub
 
     Private Sub lstMainMaterial_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstMainMaterial.MouseUp
-        Try
-            If e.Button <> MouseButtons.Right Or lstMainMaterial.SelectedItem Is Nothing Then Exit Sub
-            ParamExecute("delete from SystemSet where Kind='MainMaterial' and Value1=@p0", lstMainMaterial.SelectedItem.ToString)
-            lstMainMaterial.Items.Remove(lstMainMaterial.SelectedItem)
-        Catch ex As Exception
-            MsgBox(ex.Message)
-        End Try
+        If e.Button = MouseButtons.Right Then RemoveSetItem(lstMainMaterial, "MainMaterial")
     End Sub
 
     '过程质检工序：从全部工序移入/移出，保存时写 Dept.ISQC
@@ -372,13 +370,7 @@ Partial Public Class frmSystem
     End Sub
 
     Private Sub mnuProInfoDel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuProInfoDel.Click
-        Try
-            If ProviderJudgeListBox.SelectedItem Is Nothing Then Exit Sub
-            ParamExecute("delete from SystemSet where Kind='ProviderJudge' and Value1=@p0", ProviderJudgeListBox.SelectedItem.ToString)
-            ProviderJudgeListBox.Items.Remove(ProviderJudgeListBox.SelectedItem)
-        Catch ex As Exception
-            MsgBox(ex.Message)
-        End Try
+        RemoveSetItem(ProviderJudgeListBox, "ProviderJudge")
     End Sub
 #End Region
 

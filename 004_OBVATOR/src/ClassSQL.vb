@@ -7,29 +7,6 @@ Public Class ClassSQL
         Return strConStr.Replace("Provider=sqloledb;", "")
     End Function
 
-    Public Function Query(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(ConnString())
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
-    Public Function Execute(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As Integer
-        Using conn As New SqlConnection(ConnString())
-            conn.Open()
-            Dim cmd As New SqlCommand(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            Return cmd.ExecuteNonQuery()
-        End Using
-    End Function
-
     '保存一次入厂质检：结果 0 合格，1 让步接收，2 待问，3 退模；lstContent 为质检内容ID，lstQualified 为对应的是否合格
     Public Function SaveIncomingQC(ByVal intMID As Integer, ByVal intResult As Integer, ByVal intOperatorID As Integer, ByVal intIsUpdate As Integer, _
                                    ByVal intFirstInputID As Integer, ByVal lstContent As ArrayList, ByVal lstQualified As ArrayList) As Integer

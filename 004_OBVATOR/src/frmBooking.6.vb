@@ -5,18 +5,6 @@ Partial Public Class frmBooking
 
     Private Const intPageRows As Integer = 50
 
-    Private Function BookingQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
     '读取领料申请列表：intPage 为要显示的页（0 为当前页），intKind=1 时保留当前页的选择部门；strWhere 为附加条件
     Private Sub GetBRecord(ByVal intPage As Integer, ByVal intKind As Integer, ByVal strWhere As String)
         Dim strSQL As String = "select n.PName,n.Person,n.Phone,WareName,WareType,n.Num,n.BDate," & _
@@ -35,7 +23,7 @@ Partial Public Class frmBooking
         End If
         strSQL &= strWhere & " order by n.Saled,n.PName,n.WareName,n.WareType"
         StrTempSQL = strWhere
-        Dim dt As DataTable = BookingQuery(strSQL, SelectNodeText, Now.AddDays(-30).ToString("yyyy-MM-dd"))
+        Dim dt As DataTable = ParamTable(strSQL, SelectNodeText, Now.AddDays(-30).ToString("yyyy-MM-dd"))
 
         MaxPage = Math.Max(1, (dt.Rows.Count + intPageRows - 1) \ intPageRows)
         If intPage > 0 Then Me.intPage = intPage
@@ -156,13 +144,13 @@ Partial Public Class frmBooking
         txtNum.Text = dgvRow.Cells("实发").Value & ""
         txtRemark.Text = dgvRow.Cells("备注").Value & ""
         lb_pjid.Text = dgvRow.Cells("PJID").Value & ""
-        Dim dt As DataTable = BookingQuery("select Isnull(Unit,''),Isnull(Formula,1) from Unit where ID=@p0", Val(dgvRow.Cells("UnitID").Value & ""))
+        Dim dt As DataTable = ParamTable("select Isnull(Unit,''),Isnull(Formula,1) from Unit where ID=@p0", Val(dgvRow.Cells("UnitID").Value & ""))
         Dim decFormula As Decimal = 1
         If dt.Rows.Count > 0 Then
             txtUnit.Text = dt.Rows(0)(0)
             If dt.Rows(0)(1) > 0 Then decFormula = dt.Rows(0)(1)
         End If
-        dt = BookingQuery("select W.Name,Isnull(N.Num,0) from WareHousePJNum N join Warehouse W on W.ID=N.WHID where N.PJID=@p0 and N.Num>0 order by W.ID", Val(lb_pjid.Text))
+        dt = ParamTable("select W.Name,Isnull(N.Num,0) from WareHousePJNum N join Warehouse W on W.ID=N.WHID where N.PJID=@p0 and N.Num>0 order by W.ID", Val(lb_pjid.Text))
         cbo_Storage.Items.Clear()
         For Each dr As DataRow In dt.Rows
             cbo_Storage.Items.Add(dr(0))

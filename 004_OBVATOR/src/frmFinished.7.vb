@@ -1,20 +1,7 @@
-Imports System.Data.SqlClient
 Imports System.Drawing.Printing
 
 Partial Public Class frmFinished
     Inherits System.Windows.Forms.Form
-
-    Private Function FinishedQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
 
     '表格行 intRow 的订单ID（附加行为 0）
     Private Function RowMID(ByVal intRow As Integer) As Integer
@@ -101,7 +88,7 @@ Partial Public Class frmFinished
     Private Sub txtENo_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtENo.KeyUp
         If e.KeyCode <> Keys.Enter Then Exit Sub
         If Trim(txtENo.Text) = "" Then Exit Sub
-        Dim dt As DataTable = FinishedQuery("select Isnull(OtherName,'') OtherName,Isnull(Dept,'') Dept from Employ where Name=@p0 and Worked='在职'", Trim(txtENo.Text))
+        Dim dt As DataTable = ParamTable("select Isnull(OtherName,'') OtherName,Isnull(Dept,'') Dept from Employ where Name=@p0 and Worked='在职'", Trim(txtENo.Text))
         If dt.Rows.Count = 0 Then
             MsgBox("出货员编号【" & txtENo.Text & "】不存在！")
             txtENo.SelectAll()
@@ -167,7 +154,7 @@ Partial Public Class frmFinished
             If chkOnlyNeedSend.Checked Then strSQL &= " and Isnull(NeedSend,0)<>2"
             strSQL &= " order by FactureNo"
             Dim strID As String = ""
-            For Each dr As DataRow In FinishedQuery(strSQL, dtpStart.Value.Date, dtpEnd.Value.Date.AddDays(1), cboArea.Text, cboHName.Text, cboSalesMan.Text).Rows
+            For Each dr As DataRow In ParamTable(strSQL, dtpStart.Value.Date, dtpEnd.Value.Date.AddDays(1), cboArea.Text, cboHName.Text, cboSalesMan.Text).Rows
                 strID &= IIf(strID = "", "", ",") & dr(0)
             Next
             clsResult()
@@ -200,7 +187,7 @@ Partial Public Class frmFinished
             Label7.Visible = False
             Exit Sub
         End If
-        Dim dt As DataTable = FinishedQuery("select count(ID),sum(case when Finished in (1,5) then 1 else 0 end),sum(case when NeedSend=2 then 1 else 0 end) from Mechanic " & _
+        Dim dt As DataTable = ParamTable("select count(ID),sum(case when Finished in (1,5) then 1 else 0 end),sum(case when NeedSend=2 then 1 else 0 end) from Mechanic " & _
             "where HName=@p0 and Isnull(IsCancel,0)=0 and Isnull(TryState,0)<>1 and Isnull(TryState,0)<>2 and " & strTimeKind & ">=@p1 and " & strTimeKind & "<@p2", cboHName.Text, dtpStart.Value.Date, dtpEnd.Value.Date.AddDays(1))
         Label7.Text = "当前客户需要发货的共" & dt.Rows(0)(0) & "份，其中通过质检的有" & Val(dt.Rows(0)(1) & "") & "份," & Val(dt.Rows(0)(2) & "") & "份已发货。"
         Label7.Visible = True
@@ -263,7 +250,7 @@ Partial Public Class frmFinished
     '取消质检：已发货的须先取消送货
     Private Sub mnuBackFinish_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBackFinish.Click
         For Each intRow As Integer In SelectedRows()
-            Dim dt As DataTable = FinishedQuery("select Isnull(Finished,0),Isnull(NeedSend,0),FactureNo from Mechanic where ID=@p0", RowMID(intRow))
+            Dim dt As DataTable = ParamTable("select Isnull(Finished,0),Isnull(NeedSend,0),FactureNo from Mechanic where ID=@p0", RowMID(intRow))
             If dt.Rows(0)(1) = 2 Then
                 MsgBox("订单【" & dt.Rows(0)(2) & "】已经" & strContrastS & "，请先取消" & strContrastS & "！")
                 Continue For
@@ -285,7 +272,7 @@ Partial Public Class frmFinished
     '取消送货：订单回到已质检待发货
     Private Sub mnuBackSend_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBackSend.Click
         For Each intRow As Integer In SelectedRows()
-            Dim dt As DataTable = FinishedQuery("select Isnull(NeedSend,0),FactureNo from Mechanic where ID=@p0", RowMID(intRow))
+            Dim dt As DataTable = ParamTable("select Isnull(NeedSend,0),FactureNo from Mechanic where ID=@p0", RowMID(intRow))
             If dt.Rows(0)(0) <> 2 Then
                 MsgBox("订单【" & dt.Rows(0)(1) & "】还没有" & strContrastS & "！")
                 Continue For
@@ -447,7 +434,7 @@ Partial Public Class frmFinished
                 e.HasMorePages = True
                 Exit Sub
             End If
-            Dim dt As DataTable = FinishedQuery("select FactureNo,HName,DName,PName,Isnull(Sub,0) Sub,(select count(ID) from MDetail where MID=m.ID) Num," & _
+            Dim dt As DataTable = ParamTable("select FactureNo,HName,DName,PName,Isnull(Sub,0) Sub,(select count(ID) from MDetail where MID=m.ID) Num," & _
                 "(select top 1 ToothKind from MDetail where MID=m.ID) Kind from Mechanic m where ID=@p0", listPrintMID(intCurrentRowNum))
             If dt.Rows.Count > 0 Then
                 Dim dr As DataRow = dt.Rows(0)
@@ -473,10 +460,10 @@ Partial Public Class frmFinished
         Dim intLeft As Integer = intCardLeft * 3.94
         If intCurrentRowNum < listPrintMID.Count Then
             Dim intMID As Integer = listPrintMID(intCurrentRowNum)
-            Dim dt As DataTable = FinishedQuery("select FactureNo,HName,DName,PName,BoxNo from Mechanic where ID=@p0", intMID)
+            Dim dt As DataTable = ParamTable("select FactureNo,HName,DName,PName,BoxNo from Mechanic where ID=@p0", intMID)
             If dt.Rows.Count > 0 Then
                 Dim strPro As String = ""
-                For Each dr As DataRow In FinishedQuery("select ToothKind,count(ID) from MDetail where MID=@p0 group by ToothKind", intMID).Rows
+                For Each dr As DataRow In ParamTable("select ToothKind,count(ID) from MDetail where MID=@p0 group by ToothKind", intMID).Rows
                     strPro &= IIf(strPro = "", "", "，") & dr(0) & dr(1) & "个"
                 Next
                 Dim strLine() As String = {"单号:" & dt.Rows(0)("FactureNo") & "  盒号:" & dt.Rows(0)("BoxNo"), "医院:" & dt.Rows(0)("HName"), _

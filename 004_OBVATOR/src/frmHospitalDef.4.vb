@@ -1,19 +1,5 @@
-Imports System.Data.SqlClient
-
 Partial Public Class frmHospitalDef
     Inherits System.Windows.Forms.Form
-
-    Private Function HospitalQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
 
     '清空客户资料：intKind=0（删除后）同时刷新客户树，1 为新建
     Private Sub InitAll(ByVal intKind As Integer)
@@ -76,7 +62,7 @@ Partial Public Class frmHospitalDef
 
     '读取客户 HID 的资料、医生和产品价格
     Public Sub GetAllHospitalInfo()
-        Dim dt As DataTable = HospitalQuery("select * from Hospital where ID=@p0", HID)
+        Dim dt As DataTable = ParamTable("select * from Hospital where ID=@p0", HID)
         If dt.Rows.Count = 0 Then Exit Sub
         Dim dr As DataRow = dt.Rows(0)
         txtName.Text = dr("Name") & ""
@@ -108,7 +94,7 @@ Partial Public Class frmHospitalDef
         txtLostPercent.Text = dr("LostPercent") & ""
 
         dgvDoctor.Rows.Clear()
-        For Each drDoc As DataRow In HospitalQuery("select * from Doctor where HID=@p0 order by ID", HID).Rows
+        For Each drDoc As DataRow In ParamTable("select * from Doctor where HID=@p0 order by ID", HID).Rows
             Dim n As Integer = dgvDoctor.Rows.Add()
             With dgvDoctor.Rows(n)
                 .Cells("colDoctorNm").Value = drDoc("Name") & ""
@@ -125,7 +111,7 @@ Partial Public Class frmHospitalDef
         Next
 
         dgvPrice.Rows.Clear()
-        For Each drPrice As DataRow In HospitalQuery("select v.*,Isnull(p.Kind,'') Kind from PValue v left join Product p on p.Name=v.PName where v.HID=@p0 order by v.PName", HID).Rows
+        For Each drPrice As DataRow In ParamTable("select v.*,Isnull(p.Kind,'') Kind from PValue v left join Product p on p.Name=v.PName where v.HID=@p0 order by v.PName", HID).Rows
             Dim n As Integer = dgvPrice.Rows.Add()
             With dgvPrice.Rows(n)
                 .Cells("Product").Value = drPrice("PName") & ""

@@ -5,7 +5,7 @@ Partial Public Class frmIncomingQC
             '入厂质检工序（系统设置 IncomingQC）及其质检内容；没有定义时用默认内容
             dept = GetFirstRecord("select Isnull(Value1,'') from SystemSet where Kind='IncomingQC'", 0, 0)
             dgvQC.Rows.Clear()
-            For Each dr As DataRow In cls.Query("select ID,Content from StanderKindContent where Dept=@p0 and Isnull(Content,'')<>'' order by ID", dept).Rows
+            For Each dr As DataRow In ParamTable("select ID,Content from StanderKindContent where Dept=@p0 and Isnull(Content,'')<>'' order by ID", dept).Rows
                 dgvQC.Rows.Add(dr("ID"), dr("Content"), "", "")
             Next
             If dgvQC.Rows.Count <= 1 Then
@@ -16,11 +16,11 @@ Partial Public Class frmIncomingQC
             ResultToCBO(cmbHospital, "select Name from Hospital order by Name")
             ResultToCBO(cmbArea, "select distinct Area from Hospital where Isnull(Area,'')<>'' order by Area")
             colMAnnex.Items.Clear()
-            For Each dr As DataRow In cls.Query("select distinct Value1 from SystemSet where Kind='MAnnex' and Isnull(Value1,'')<>''").Rows
+            For Each dr As DataRow In ParamTable("select distinct Value1 from SystemSet where Kind='MAnnex' and Isnull(Value1,'')<>''").Rows
                 colMAnnex.Items.Add(dr(0) & "")
             Next
             义齿.Items.Clear()
-            For Each dr As DataRow In cls.Query("select distinct Name from Product where Isnull(Name,'')<>'' order by Name").Rows
+            For Each dr As DataRow In ParamTable("select distinct Name from Product where Isnull(Name,'')<>'' order by Name").Rows
                 义齿.Items.Add(dr(0) & "")
             Next
             ClearOrder()
@@ -77,7 +77,7 @@ Partial Public Class frmIncomingQC
             Dim strFNo As String = Trim(txtFactureNo.Text)
             If strFNo = "" Then Exit Sub
             ClearOrder()
-            Dim dt As DataTable = cls.Query("select * from Mechanic where FactureNo=@p0 and Isnull(IsCancel,0)<>1", strFNo)
+            Dim dt As DataTable = ParamTable("select * from Mechanic where FactureNo=@p0 and Isnull(IsCancel,0)<>1", strFNo)
             If dt.Rows.Count = 0 Then
                 MsgBox("订单号【" & strFNo & "】不存在！")
                 txtFactureNo.SelectAll()
@@ -95,10 +95,10 @@ Partial Public Class frmIncomingQC
             txtSalesMan.Text = dr("SendMan") & ""
             If Not IsDBNull(dr("AcceptDate")) Then DTPAccTime.Value = dr("AcceptDate")
             If Not IsDBNull(dr("DeliverDate")) Then DTPDeTime.Value = dr("DeliverDate")
-            For Each drDetail As DataRow In cls.Query("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", Mid).Rows
+            For Each drDetail As DataRow In ParamTable("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", Mid).Rows
                 dgvFnoDetail.Rows.Add(drDetail("ToothKind"), drDetail("Color"), drDetail("ToothKind"), drDetail("Color"), Create_OutBmp(Mid, drDetail("ToothKind") & ""), drDetail("Num"), 0, "")
             Next
-            For Each drAnnex As DataRow In cls.Query("select Annex,Isnull(Num,0) Num from MAnnex where MID=@p0", Mid).Rows
+            For Each drAnnex As DataRow In ParamTable("select Annex,Isnull(Num,0) Num from MAnnex where MID=@p0", Mid).Rows
                 If colMAnnex.Items.IndexOf(drAnnex("Annex") & "") < 0 Then colMAnnex.Items.Add(drAnnex("Annex") & "")
                 DgvMAnnex.Rows.Add(drAnnex("Annex") & "", drAnnex("Num"), drAnnex("Annex") & "", drAnnex("Num"), 0)
             Next
@@ -192,17 +192,17 @@ Partial Public Class frmIncomingQC
                 If lstNew(i) <> OldOrderInfo(i) Then MIDInfoChage = 1
             Next
             If MIDInfoChage = 1 Then
-                cls.Execute("update Mechanic set HName=@p0,Area=@p1,DName=@p2,PName=@p3,BoxNo=@p4,Remark=@p5,DeliverDate=@p6 where ID=@p7", _
+                ParamExecute("update Mechanic set HName=@p0,Area=@p1,DName=@p2,PName=@p3,BoxNo=@p4,Remark=@p5,DeliverDate=@p6 where ID=@p7", _
                     cmbHospital.Text, cmbArea.Text, cmbDoctorName.Text, txtPatientName.Text, txtBoxNo.Text, txtRemark.Text, DTPDeTime.Value, Mid)
             End If
             '产品
             For Each dgvRow As DataGridViewRow In dgvFnoDetail.Rows
                 If dgvRow.IsNewRow Then Continue For
                 If Val(dgvRow.Cells("IsDelete").Value & "") = 1 Then
-                    cls.Execute("delete from MDetail where MID=@p0 and ToothKind=@p1", Mid, dgvRow.Cells("OldToothkind").Value & "")
+                    ParamExecute("delete from MDetail where MID=@p0 and ToothKind=@p1", Mid, dgvRow.Cells("OldToothkind").Value & "")
                     MIDInfoChage = 1
                 ElseIf dgvRow.Cells("义齿").Value & "" <> dgvRow.Cells("OldToothkind").Value & "" Or dgvRow.Cells("颜色").Value & "" <> dgvRow.Cells("OldColor").Value & "" Then
-                    cls.Execute("update MDetail set ToothKind=@p0,Color=@p1 where MID=@p2 and ToothKind=@p3", dgvRow.Cells("义齿").Value & "", dgvRow.Cells("颜色").Value & "", Mid, dgvRow.Cells("OldToothkind").Value & "")
+                    ParamExecute("update MDetail set ToothKind=@p0,Color=@p1 where MID=@p2 and ToothKind=@p3", dgvRow.Cells("义齿").Value & "", dgvRow.Cells("颜色").Value & "", Mid, dgvRow.Cells("OldToothkind").Value & "")
                     MIDInfoChage = 1
                 End If
             Next
@@ -211,13 +211,13 @@ Partial Public Class frmIncomingQC
                 If dgvRow.IsNewRow Then Continue For
                 If dgvRow.Cells("OldMannex").Value & "" = "" Then
                     If dgvRow.Cells("colMAnnex").Value & "" = "" Then Continue For
-                    cls.Execute("insert into MAnnex (MID,Annex,Num) values (@p0,@p1,@p2)", Mid, dgvRow.Cells("colMAnnex").Value & "", Val(dgvRow.Cells("MannexNum").Value & ""))
+                    ParamExecute("insert into MAnnex (MID,Annex,Num) values (@p0,@p1,@p2)", Mid, dgvRow.Cells("colMAnnex").Value & "", Val(dgvRow.Cells("MannexNum").Value & ""))
                     MIDInfoChage = 1
                 ElseIf Val(dgvRow.Cells("MannIsDelete").Value & "") = 1 Then
-                    cls.Execute("delete from MAnnex where MID=@p0 and Annex=@p1", Mid, dgvRow.Cells("OldMannex").Value & "")
+                    ParamExecute("delete from MAnnex where MID=@p0 and Annex=@p1", Mid, dgvRow.Cells("OldMannex").Value & "")
                     MIDInfoChage = 1
                 ElseIf dgvRow.Cells("colMAnnex").Value & "" <> dgvRow.Cells("OldMannex").Value & "" Or Val(dgvRow.Cells("MannexNum").Value & "") <> Val(dgvRow.Cells("OldMannexNum").Value & "") Then
-                    cls.Execute("update MAnnex set Annex=@p0,Num=@p1 where MID=@p2 and Annex=@p3", dgvRow.Cells("colMAnnex").Value & "", Val(dgvRow.Cells("MannexNum").Value & ""), Mid, dgvRow.Cells("OldMannex").Value & "")
+                    ParamExecute("update MAnnex set Annex=@p0,Num=@p1 where MID=@p2 and Annex=@p3", dgvRow.Cells("colMAnnex").Value & "", Val(dgvRow.Cells("MannexNum").Value & ""), Mid, dgvRow.Cells("OldMannex").Value & "")
                     MIDInfoChage = 1
                 End If
             Next
@@ -227,7 +227,7 @@ Partial Public Class frmIncomingQC
             Dim strResult As String = Choose(intResult + 1, "入厂质检合格", "让步接收", "待问", "退模")
             If intResult = 2 Then
                 '待问：进入延期待问
-                cls.Execute("insert into AskQues (MID,ComeProcedureID,AcceptEID,AcceptTime,AQState) values (@p0,(select top 1 ID from Dept where Name=@p1),@p2,getdate(),0)", Mid, dept, gUserDID)
+                ParamExecute("insert into AskQues (MID,ComeProcedureID,AcceptEID,AcceptTime,AQState) values (@p0,(select top 1 ID from Dept where Name=@p1),@p2,getdate(),0)", Mid, dept, gUserDID)
             End If
             If intResult <= 1 And dept <> "" Then SaveOneMprocedure(Mid, dept, gUserName, strResult, dept)
             SaveBLog("入厂质检", Mid, strFNo, strResult, "")

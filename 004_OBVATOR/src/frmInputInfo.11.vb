@@ -4,30 +4,6 @@ Imports System.Drawing.Printing
 Partial Public Class frmInputInfo
     Inherits System.Windows.Forms.Form
 
-    Private Function OrderQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
-    '带参数执行（@p0、@p1 …），返回受影响的行数
-    Private Function OrderExecute(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As Integer
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            conn.Open()
-            Dim cmd As New SqlCommand(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            Return cmd.ExecuteNonQuery()
-        End Using
-    End Function
-
 #Region "清空与读取"
     '清空录入内容，开始一张新单
     Public Sub clsAll()
@@ -84,7 +60,7 @@ Partial Public Class frmInputInfo
 
     '按制作单号（txtID）读取订单和明细
     Public Sub readInfo(ByVal intKind As Integer)
-        Dim dt As DataTable = OrderQuery("select * from Mechanic where FactureNo=@p0", Trim(txtID.Text))
+        Dim dt As DataTable = ParamTable("select * from Mechanic where FactureNo=@p0", Trim(txtID.Text))
         If dt.Rows.Count = 0 Then
             MsgBox("没有找到制作单号为【" & txtID.Text & "】的订单！")
             Exit Sub
@@ -134,10 +110,10 @@ Partial Public Class frmInputInfo
         If chkReDo.Checked And Not IsDBNull(dr("ReDoKind")) Then cboReDoKind.SelectedIndex = IIf(CInt(dr("ReDoKind")) = 0, 0, 1)
         chkTry.Checked = Val(dr("TryState") & "") > 0
         If Val(dr("TryState") & "") > 0 And Val(dr("TryState") & "") <= cboTryKind.Items.Count Then cboTryKind.SelectedIndex = CInt(dr("TryState")) - 1
-        txtMSub.Text = Val(OrderQuery("select Isnull(sum(MSub),0) from BInMaterial where MID=@p0", intMID).Rows(0)(0) & "")
+        txtMSub.Text = Val(ParamTable("select Isnull(sum(MSub),0) from BInMaterial where MID=@p0", intMID).Rows(0)(0) & "")
 
         listDetail = New ArrayList
-        Dim dtDetail As DataTable = OrderQuery("select ToothKind,TPosition,Isnull(Color,'') Color,Isnull(Material,'') Material,Isnull(Price,0) Price,Isnull(RPrice,0) RPrice,Isnull(IsCard,0) IsCard,Isnull(Remark,'') Remark from MDetail where MID=@p0 order by ID", intMID)
+        Dim dtDetail As DataTable = ParamTable("select ToothKind,TPosition,Isnull(Color,'') Color,Isnull(Material,'') Material,Isnull(Price,0) Price,Isnull(RPrice,0) RPrice,Isnull(IsCard,0) IsCard,Isnull(Remark,'') Remark from MDetail where MID=@p0 order by ID", intMID)
         For Each drDetail As DataRow In dtDetail.Rows
             Dim intIndex As Integer = -1
             For i As Integer = 0 To listDetail.Count - 1
@@ -164,7 +140,7 @@ Partial Public Class frmInputInfo
             If intIndex < 0 Then listDetail.Add(mc) Else listDetail(intIndex) = mc
         Next
         listBLDetail = New ArrayList
-        For Each drBL As DataRow In OrderQuery("select Isnull(Kind,0) Kind,Isnull(Start,0) Start,Isnull(PosEnd,0) PosEnd,Isnull(ProName,'') ProName from BridgeAndLost where MID=@p0", intMID).Rows
+        For Each drBL As DataRow In ParamTable("select Isnull(Kind,0) Kind,Isnull(Start,0) Start,Isnull(PosEnd,0) PosEnd,Isnull(ProName,'') ProName from BridgeAndLost where MID=@p0", intMID).Rows
             Dim bal As BrigeAndLost
             bal.intKind = drBL("Kind")
             bal.intStart = drBL("Start")
@@ -240,7 +216,7 @@ Partial Public Class frmInputInfo
         If strPro = "" Then strPro = ExCbo.AccessibleDescription
         listPriceRange.Clear()
         listRPriceRange.Clear()
-        For Each dr As DataRow In OrderQuery("select SNum,ENum,Price from HospitalPriceRange where PName=@p0 and Hid in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1) order by SNum", strPro, cboHName.Text).Rows
+        For Each dr As DataRow In ParamTable("select SNum,ENum,Price from HospitalPriceRange where PName=@p0 and Hid in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1) order by SNum", strPro, cboHName.Text).Rows
             listPriceRange.Add(dr("SNum") & "," & dr("ENum") & "," & dr("Price"))
         Next
     End Sub
@@ -251,14 +227,14 @@ Partial Public Class frmInputInfo
         decPrice = 0
         decRPrice = 0
         Dim intCount As Integer = mc.listPos.Count
-        Dim dt As DataTable = OrderQuery("select Price from HospitalPriceRange where PName=@p0 and SNum<=@p2 and ENum>=@p2 and Hid in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1)", mc.strPName, strHName, intCount)
+        Dim dt As DataTable = ParamTable("select Price from HospitalPriceRange where PName=@p0 and SNum<=@p2 and ENum>=@p2 and Hid in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1)", mc.strPName, strHName, intCount)
         If dt.Rows.Count > 0 Then
             blnRange = True
             decPrice = Val(dt.Rows(0)(0) & "")
             decRPrice = decPrice
             Exit Sub
         End If
-        dt = OrderQuery("select Isnull(Price,0),Isnull(RPrice,0) from PValue where PName=@p0 and HID in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1)", mc.strPName, strHName)
+        dt = ParamTable("select Isnull(Price,0),Isnull(RPrice,0) from PValue where PName=@p0 and HID in (select ID from Hospital where Name=@p1 and isnull(isexist,0)<>1)", mc.strPName, strHName)
         If dt.Rows.Count > 0 Then
             decPrice = dt.Rows(0)(0)
             decRPrice = dt.Rows(0)(1)
@@ -391,7 +367,7 @@ Partial Public Class frmInputInfo
                     strHead &= datNow.ToString("yyMMdd")
             End Select
             Dim intNo As Integer = 0
-            For Each dr As DataRow In OrderQuery("select FactureNo from Mechanic where FactureNo like @p0", strHead & "%").Rows
+            For Each dr As DataRow In ParamTable("select FactureNo from Mechanic where FactureNo like @p0", strHead & "%").Rows
                 Dim strTail As String = (dr(0) & "").Substring(strHead.Length)
                 If strTail <> "" AndAlso IsNumeric(strTail) AndAlso CInt(strTail) > intNo Then intNo = CInt(strTail)
             Next

@@ -44,7 +44,7 @@ Partial Public Class frmInputInfo
             End If
             If MsgBox("确定要删除制作单号为【" & Trim(txtID.Text) & "】的订单吗？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "温馨提示") <> MsgBoxResult.Yes Then Exit Sub
             SaveBLog("删除", intMID.ToString, Trim(txtID.Text), "删除订单", "")
-            OrderExecute("delete from MDDetail where MDID in (select ID from MDetail where MID=@p0) delete from MDetail where MID=@p0 " & _
+            ParamExecute("delete from MDDetail where MDID in (select ID from MDetail where MID=@p0) delete from MDetail where MID=@p0 " & _
                          "delete from MProcedure where MID=@p0 delete from MAnnex where MID=@p0 delete from BridgeAndLost where MID=@p0 " & _
                          "delete from MReason where MID=@p0 delete from ReDoPos where MID=@p0 delete from ReasonPerson where RDMID=@p0 " & _
                          "delete from BInMaterial where MID=@p0 delete from CertificateMaterial where MID=@p0 delete from Mechanic where ID=@p0", intMID)
@@ -167,7 +167,7 @@ Partial Public Class frmInputInfo
     Private Sub txtOldNum_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOldNum.KeyUp
         Try
             If e.KeyCode <> Keys.Enter Or Trim(txtOldNum.Text) = "" Then Exit Sub
-            Dim dt As DataTable = OrderQuery("select top 1 convert(varchar(10),FinishDate,120) from Mechanic where FactureNo=@p0 and (Isnull(Finished,0)=1 or Isnull(Finished,0)=5) order by ID", Trim(txtOldNum.Text))
+            Dim dt As DataTable = ParamTable("select top 1 convert(varchar(10),FinishDate,120) from Mechanic where FactureNo=@p0 and (Isnull(Finished,0)=1 or Isnull(Finished,0)=5) order by ID", Trim(txtOldNum.Text))
             If dt.Rows.Count = 0 Then
                 MsgBox("没有找到已交货的原订单【" & Trim(txtOldNum.Text) & "】！")
                 txtOldNum.SelectAll()
@@ -469,7 +469,7 @@ Partial Public Class frmInputInfo
                 ExCbo.AccessibleDescription = ExCbo.Text
                 selectMaterial(ExCbo.AccessibleDescription)
             End If
-            If intAllowUnDefPro = 1 AndAlso OrderQuery("select ID from Product where IsInvalid<>1 and Name=@p0", ExCbo.Text).Rows.Count = 0 Then
+            If intAllowUnDefPro = 1 AndAlso ParamTable("select ID from Product where IsInvalid<>1 and Name=@p0", ExCbo.Text).Rows.Count = 0 Then
                 MsgBox("您刚才输入的产品信息没有定义，请和管理员联系。")
                 ExCbo.Text = ""
                 ExCbo.AccessibleDescription = ""
@@ -693,26 +693,26 @@ Partial Public Class frmInputInfo
             Dim dt As DataTable
             Select Case dgwReasonDetail.Columns(e.ColumnIndex).Name
                 Case "部门"
-                    dt = OrderQuery("select ID from NewDept where DName=@p0", strValue)
+                    dt = ParamTable("select ID from NewDept where DName=@p0", strValue)
                     row.Cells("DID").Value = IIf(dt.Rows.Count > 0, dt.Rows(0)(0), 0)
                     Dim cellE As DataGridViewComboBoxCell = CType(row.Cells("责任人"), DataGridViewComboBoxCell)
                     cellE.Items.Clear()
-                    For Each dr As DataRow In OrderQuery("select OtherName from Employ where Dept=@p0 and Worked<>'离职' and OtherName is not null", strValue).Rows
+                    For Each dr As DataRow In ParamTable("select OtherName from Employ where Dept=@p0 and Worked<>'离职' and OtherName is not null", strValue).Rows
                         cellE.Items.Add(dr(0))
                     Next
                     Dim cellP As DataGridViewComboBoxCell = CType(row.Cells("工序"), DataGridViewComboBoxCell)
                     cellP.Items.Clear()
-                    For Each dr As DataRow In OrderQuery("select NDName from NewDeptProcedure where NewDID in (select ID from NewDept where DName=@p0) and NDName is not null", strValue).Rows
+                    For Each dr As DataRow In ParamTable("select NDName from NewDeptProcedure where NewDID in (select ID from NewDept where DName=@p0) and NDName is not null", strValue).Rows
                         cellP.Items.Add(dr(0))
                     Next
                 Case "责任人"
-                    dt = OrderQuery("select ID from Employ where OtherName=@p0", strValue)
+                    dt = ParamTable("select ID from Employ where OtherName=@p0", strValue)
                     row.Cells("EID").Value = IIf(dt.Rows.Count > 0, dt.Rows(0)(0), 0)
                 Case "工序"
-                    dt = OrderQuery("select PID from NewDeptProcedure where NDName=@p0", strValue)
+                    dt = ParamTable("select PID from NewDeptProcedure where NDName=@p0", strValue)
                     row.Cells("PID").Value = IIf(dt.Rows.Count > 0, dt.Rows(0)(0), 0)
                 Case "原因"
-                    dt = OrderQuery("select ID from ReasonReDo where Reason=@p0", strValue)
+                    dt = ParamTable("select ID from ReasonReDo where Reason=@p0", strValue)
                     If dt.Rows.Count > 0 Then row.Cells("ReasonID").Value = dt.Rows(0)(0) Else row.Cells("ReasonID").Value = Nothing
             End Select
         Catch ex As Exception
@@ -755,7 +755,7 @@ Partial Public Class frmInputInfo
     Private Sub ShowOrderPic()
         listShowID.Clear()
         If intMID > 0 Then
-            For Each dr As DataRow In OrderQuery("select ID from MPicture where MID=@p0 and Isnull(IsPicture,1)=1 order by ID desc", intMID).Rows
+            For Each dr As DataRow In ParamTable("select ID from MPicture where MID=@p0 and Isnull(IsPicture,1)=1 order by ID desc", intMID).Rows
                 listShowID.Add(dr(0))
             Next
         End If
@@ -767,7 +767,7 @@ Partial Public Class frmInputInfo
             pics(i).Tag = Nothing
             lbls(i).Text = ""
             If hang + i < listShowID.Count Then
-                Dim dt As DataTable = OrderQuery("select MPic,MDate from MPicture where ID=@p0", listShowID(hang + i))
+                Dim dt As DataTable = ParamTable("select MPic,MDate from MPicture where ID=@p0", listShowID(hang + i))
                 If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)(0)) Then
                     pics(i).Image = Image.FromStream(New IO.MemoryStream(CType(dt.Rows(0)(0), Byte())))
                     pics(i).Tag = listShowID(hang + i)

@@ -3,18 +3,6 @@ Imports System.Data.SqlClient
 Partial Public Class frmNewInnerRedo
     Inherits System.Windows.Forms.Form
 
-    Private Function RedoQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(connStr)
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
     Private Sub frmNewInnerRedo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             Showdgworder()
@@ -24,9 +12,9 @@ Partial Public Class frmNewInnerRedo
             Timer1.Interval = 100
             '内返原因：大类下列出可用于内返的原因
             tvReason.Nodes.Clear()
-            For Each drClass As DataRow In RedoQuery("select ID,ReasonClass from ReasonClass where Isnull(IsDelete,0)<>1 order by ID").Rows
+            For Each drClass As DataRow In ParamTable("select ID,ReasonClass from ReasonClass where Isnull(IsDelete,0)<>1 order by ID").Rows
                 Dim nodeClass As TreeNode = tvReason.Nodes.Add(drClass("ReasonClass") & "")
-                For Each drReason As DataRow In RedoQuery("select ID,Reason from ReasonReDo where ClassID=@p0 and Isnull(inter,0)=1 and Isnull(IsDelete,0)<>1 order by ID", drClass("ID")).Rows
+                For Each drReason As DataRow In ParamTable("select ID,Reason from ReasonReDo where ClassID=@p0 and Isnull(inter,0)=1 and Isnull(IsDelete,0)<>1 order by ID", drClass("ID")).Rows
                     nodeClass.Nodes.Add(drReason("Reason") & "").Tag = drReason("ID")
                 Next
             Next
@@ -74,7 +62,7 @@ Partial Public Class frmNewInnerRedo
             End If
             inputstr = ""
             If Trim(txtEID.Text) = "" Then Exit Sub
-            Dim dt As DataTable = RedoQuery("select ID,Isnull(OtherName,'') OtherName,Isnull(Dept,'') Dept from Employ where Name=@p0 and Worked='在职'", Trim(txtEID.Text))
+            Dim dt As DataTable = ParamTable("select ID,Isnull(OtherName,'') OtherName,Isnull(Dept,'') Dept from Employ where Name=@p0 and Worked='在职'", Trim(txtEID.Text))
             If dt.Rows.Count = 0 Then
                 txtEName.Clear()
                 txtDept.Clear()
@@ -104,7 +92,7 @@ Partial Public Class frmNewInnerRedo
                 Exit Sub
             End If
             txtFactureNO.Clear()
-            Dim dt As DataTable = RedoQuery("select ID,Isnull(HName,'') HName,Isnull(DName,'') DName from Mechanic where FactureNo=@p0 and Isnull(IsCancel,0)<>1", strFNo)
+            Dim dt As DataTable = ParamTable("select ID,Isnull(HName,'') HName,Isnull(DName,'') DName from Mechanic where FactureNo=@p0 and Isnull(IsCancel,0)<>1", strFNo)
             If dt.Rows.Count = 0 Then
                 MsgBox("订单号【" & strFNo & "】不存在！")
                 Exit Sub
@@ -114,7 +102,7 @@ Partial Public Class frmNewInnerRedo
             lstMID.Add(intMID)
             LstFactureno.Add(strFNo)
             Dim intRedoCount As Integer = CInt(ParFirst("select count(ID) from " & NowTable & "InternalRedo where OrderID=@p0", intMID))
-            For Each dr As DataRow In RedoQuery("select ID,ToothKind,Isnull(Color,'') Color,TPosition from MDetail where MID=@p0 order by ToothKind,TPosition", intMID).Rows
+            For Each dr As DataRow In ParamTable("select ID,ToothKind,Isnull(Color,'') Color,TPosition from MDetail where MID=@p0 order by ToothKind,TPosition", intMID).Rows
                 Dim intRow As Integer = -1
                 For i As Integer = 0 To dgwDetail.Rows.Count - 2
                     If dgwDetail.Rows(i).Cells("MID").Value = intMID And dgwDetail.Rows(i).Cells("义齿类型").Value = dr("ToothKind") & "" Then intRow = i
@@ -144,7 +132,7 @@ Partial Public Class frmNewInnerRedo
             Next
             ShowOrderProcess(intMID)
             '订单做过的工序：接收工序和责任工序从中选择
-            For Each dr As DataRow In RedoQuery("select DProcedure from " & NowTable & "MProcedure where MID=@p0 and DProcedure in (select Name from Dept where Isnull(IsExist,0)<>1) group by DProcedure order by min(ID)", intMID).Rows
+            For Each dr As DataRow In ParamTable("select DProcedure from " & NowTable & "MProcedure where MID=@p0 and DProcedure in (select Name from Dept where Isnull(IsExist,0)<>1) group by DProcedure order by min(ID)", intMID).Rows
                 If lstProcedure.Items.IndexOf(dr(0) & "") < 0 Then lstProcedure.Items.Add(dr(0) & "")
                 If lstRProcedure.Items.IndexOf(dr(0) & "") < 0 Then lstRProcedure.Items.Add(dr(0) & "")
             Next
@@ -156,7 +144,7 @@ Partial Public Class frmNewInnerRedo
 
     '订单的制作流程
     Private Sub ShowOrderProcess(ByVal intMID As Integer)
-        dgwOrder.DataSource = RedoQuery("select DProcedure 工序,EName 制作人,FTime 完成时间 from " & NowTable & "MProcedure where MID=@p0 order by ID", intMID)
+        dgwOrder.DataSource = ParamTable("select DProcedure 工序,EName 制作人,FTime 完成时间 from " & NowTable & "MProcedure where MID=@p0 order by ID", intMID)
     End Sub
 
     Private Sub dgwDetail_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgwDetail.Click
@@ -194,7 +182,7 @@ Partial Public Class frmNewInnerRedo
     '接收工序：列出做这道工序的员工
     Private Sub lstProcedure_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstProcedure.SelectedIndexChanged
         If lstProcedure.SelectedIndex < 0 Then Exit Sub
-        lstReceivePerson.DataSource = RedoQuery("select e.OtherName,e.ID from Employ e join EmployProduce ep on ep.EID=e.ID join Dept d on d.ID=ep.PID where d.Name=@p0 and e.Worked='在职' order by e.Name", lstProcedure.Text)
+        lstReceivePerson.DataSource = ParamTable("select e.OtherName,e.ID from Employ e join EmployProduce ep on ep.EID=e.ID join Dept d on d.ID=ep.PID where d.Name=@p0 and e.Worked='在职' order by e.Name", lstProcedure.Text)
         lstReceivePerson.DisplayMember = "OtherName"
     End Sub
 
@@ -206,7 +194,7 @@ Partial Public Class frmNewInnerRedo
         For Each intID As Integer In lstMID
             strMID &= IIf(strMID = "", "", ",") & intID
         Next
-        For Each dr As DataRow In RedoQuery("select EName from " & NowTable & "MProcedure where MID in (" & strMID & ") and DProcedure=@p0 and Isnull(EName,'')<>'' group by EName order by max(ID) desc", lstRProcedure.Text).Rows
+        For Each dr As DataRow In ParamTable("select EName from " & NowTable & "MProcedure where MID in (" & strMID & ") and DProcedure=@p0 and Isnull(EName,'')<>'' group by EName order by max(ID) desc", lstRProcedure.Text).Rows
             lstResponP.Items.Add(dr(0) & "")
         Next
         If lstResponP.Items.Count > 0 Then lstResponP.SelectedIndex = 0

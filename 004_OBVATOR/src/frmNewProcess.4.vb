@@ -4,18 +4,6 @@ Imports ZedGraph
 Partial Public Class frmNewProcess
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function ProcessQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
 #Region "清空"
     'intKind=0 全部清空（员工、审核人、订单）；1 只清空订单
     Private Sub ClsAll(ByVal intKind As Integer)
@@ -48,7 +36,7 @@ Partial Public Class frmNewProcess
 #Region "员工与工序"
     '按员工编号取员工姓名、ID 和部门ID
     Private Sub getEmp()
-        Dim dt As DataTable = ProcessQuery("select e.ID,Isnull(e.OtherName,'') OtherName,Isnull((select top 1 ID from NewDept where DName=e.Dept and Isnull(IsExist,0)<>1),0) DID from Employ e where e.Name=@p0 and Worked='在职'", Trim(txtEID.Text))
+        Dim dt As DataTable = ParamTable("select e.ID,Isnull(e.OtherName,'') OtherName,Isnull((select top 1 ID from NewDept where DName=e.Dept and Isnull(IsExist,0)<>1),0) DID from Employ e where e.Name=@p0 and Worked='在职'", Trim(txtEID.Text))
         If dt.Rows.Count > 0 Then
             EID = dt.Rows(0)("ID")
             DID = dt.Rows(0)("DID")
@@ -67,7 +55,7 @@ Partial Public Class frmNewProcess
             MsgBox("员工编号【" & txtEID.Text & "】不存在！")
             Return False
         End If
-        For Each dr As DataRow In ProcessQuery("select d.Name from EmployProduce ep join Dept d on d.ID=ep.PID where ep.EID=@p0 and Isnull(d.IsExist,0)<>1 order by d.DOrder", EID).Rows
+        For Each dr As DataRow In ParamTable("select d.Name from EmployProduce ep join Dept d on d.ID=ep.PID where ep.EID=@p0 and Isnull(d.IsExist,0)<>1 order by d.DOrder", EID).Rows
             chklstProcess.Items.Add(dr(0) & "")
         Next
         If chklstProcess.Items.Count = 1 Then chklstProcess.SetItemChecked(0, True)
@@ -78,7 +66,7 @@ Partial Public Class frmNewProcess
     Private Sub SetchklstChecked(ByVal strCode As String)
         Dim strName As String = strCode
         If IsNumeric(strCode) Then
-            Dim dt As DataTable = ProcessQuery("select Name from Dept where ID=@p0", CInt(strCode))
+            Dim dt As DataTable = ParamTable("select Name from Dept where ID=@p0", CInt(strCode))
             If dt.Rows.Count > 0 Then strName = dt.Rows(0)(0) & ""
         End If
         For i As Integer = 0 To chklstProcess.Items.Count - 1
@@ -91,7 +79,7 @@ Partial Public Class frmNewProcess
 #Region "订单"
     '加入一份订单
     Private Sub AddFNo(ByVal strFNo As String)
-        Dim dt As DataTable = ProcessQuery("select ID,Isnull(BoxNo,'') BoxNo,Isnull(HName,'') HName,Isnull(DName,'') DName,Isnull(Remark,'') Remark,AcceptDate,DeliverDate," & _
+        Dim dt As DataTable = ParamTable("select ID,Isnull(BoxNo,'') BoxNo,Isnull(HName,'') HName,Isnull(DName,'') DName,Isnull(Remark,'') Remark,AcceptDate,DeliverDate," & _
             "Isnull(Finished,0) Finished,Isnull(TryState,0) TryState,Isnull(ReDoProcedure,'') ReDoProcedure from Mechanic where FactureNo=@p0 and Isnull(IsCancel,0)<>1", strFNo)
         txtFactureNO.Clear()
         If dt.Rows.Count = 0 Then
@@ -103,7 +91,7 @@ Partial Public Class frmNewProcess
         If lstMID.IndexOf(intMID) >= 0 Then Exit Sub
         '工序已完成且不是再做、重做或数量不足的，不能再次扫描
         For Each strProcedure As String In chklstProcess.CheckedItems
-            If ProcessQuery("select ID from " & NowTable & "MProcedure where MID=@p0 and DProcedure=@p1 and IsFinished=1", intMID, strProcedure).Rows.Count > 0 _
+            If ParamTable("select ID from " & NowTable & "MProcedure where MID=@p0 and DProcedure=@p1 and IsFinished=1", intMID, strProcedure).Rows.Count > 0 _
                 AndAlso Not cheReBackDo(intMID, strProcedure) AndAlso Not cheReDo(intMID, strProcedure, 0) AndAlso cheMddetailCount(intMID, strProcedure) Then
                 MsgBox("订单号【" & strFNo & "】的工序【" & strProcedure & "】已经完成，不能再次扫描！")
                 Exit Sub
@@ -125,7 +113,7 @@ Partial Public Class frmNewProcess
         lstFactureNO.Add(strFNo)
         lstMID.Add(intMID)
         lstMIDLastTime.Add(Val(GetFirstRecord("select max(ID) from MProcedure where MID=" & intMID, 1, 0)))
-        For Each drDetail As DataRow In ProcessQuery("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", intMID).Rows
+        For Each drDetail As DataRow In ParamTable("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", intMID).Rows
             Dim n As Integer = dgwDetail.Rows.Add()
             With dgwDetail.Rows(n)
                 .Cells("DataGridViewTextBoxColumn4").Value = strFNo
@@ -151,10 +139,10 @@ Partial Public Class frmNewProcess
 
     '订单的客户、产品和备注
     Private Sub getMIDRemark(ByVal intMID As Integer)
-        Dim dt As DataTable = ProcessQuery("select Isnull(HName,'') HName,Isnull(PName,'') PName,Isnull(Remark,'') Remark from Mechanic where ID=@p0", intMID)
+        Dim dt As DataTable = ParamTable("select Isnull(HName,'') HName,Isnull(PName,'') PName,Isnull(Remark,'') Remark from Mechanic where ID=@p0", intMID)
         If dt.Rows.Count = 0 Then Exit Sub
         Dim strPro As String = ""
-        For Each dr As DataRow In ProcessQuery("select ToothKind,count(ID) from MDetail where MID=@p0 group by ToothKind", intMID).Rows
+        For Each dr As DataRow In ParamTable("select ToothKind,count(ID) from MDetail where MID=@p0 group by ToothKind", intMID).Rows
             strPro &= IIf(strPro = "", "", "，") & dr(0) & dr(1) & "个"
         Next
         lblCustomInfo.Text = "医院：" & dt.Rows(0)("HName") & "  患者：" & dt.Rows(0)("PName") & vbCrLf & "产品：" & strPro & vbCrLf & "备注：" & dt.Rows(0)("Remark")
@@ -219,7 +207,7 @@ Partial Public Class frmNewProcess
     '按工序自动登记订单各产品的材料
     Private Sub AutoWriteM(ByVal lstMIDs As ArrayList)
         For Each intMID As Integer In lstMIDs
-            For Each dr As DataRow In ProcessQuery("select ToothKind,Isnull(max(Material),'') Material,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", intMID).Rows
+            For Each dr As DataRow In ParamTable("select ToothKind,Isnull(max(Material),'') Material,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", intMID).Rows
                 Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
                     conn.Open()
                     Dim cmd As New SqlCommand("insert into CertificateMaterial (MID,Product,Material,Color,MCount,Dept,Operator,OTime) values (@MID,@Product,@Material,@Color,@Count,@Dept,@Operator,getdate())", conn)
@@ -268,7 +256,7 @@ Partial Public Class frmNewProcess
         myPane.YAxis.Title.Text = "工序数"
         Dim strLabel(6) As String
         Dim dleY(6) As Double
-        Dim dt As DataTable = ProcessQuery("select Convert(varchar(10),FTime,120) D,count(ID) N from MProcedure where EName=@p0 and FTime>=@p1 group by Convert(varchar(10),FTime,120)", txtEName.Text, Today.AddDays(-6))
+        Dim dt As DataTable = ParamTable("select Convert(varchar(10),FTime,120) D,count(ID) N from MProcedure where EName=@p0 and FTime>=@p1 group by Convert(varchar(10),FTime,120)", txtEName.Text, Today.AddDays(-6))
         For i As Integer = 0 To 6
             strLabel(i) = Today.AddDays(i - 6).ToString("MM-dd")
             For Each dr As DataRow In dt.Rows
@@ -286,17 +274,17 @@ Partial Public Class frmNewProcess
 #Region "再次扫描的判断（流程中转）"
     '撤销后需要再做：该工序有未完成的再做记录
     Public Shared Function cheReBackDo(ByVal intMID As Integer, ByVal strDept As String) As Boolean
-        Return ProcessQuery("select ID from MProcedure where MID=@p0 and DProcedure=@p1 and isAgain='1' and Isnull(IsFinished,0)=0", intMID, strDept).Rows.Count > 0
+        Return ParamTable("select ID from MProcedure where MID=@p0 and DProcedure=@p1 and isAgain='1' and Isnull(IsFinished,0)=0", intMID, strDept).Rows.Count > 0
     End Function
 
     '重做：订单有该工序未完成的内返记录
     Public Shared Function cheReDo(ByVal intMID As Integer, ByVal strDept As String, ByVal intMPID As Integer) As Boolean
-        Return ProcessQuery("select d.ID from InternalRedo i join InternalRedoDetail d on i.ID=d.InternalRedoID where i.OrderID=@p0 and d.ProcessName=@p1 and Isnull(d.IsRedo,0)=0", intMID, strDept).Rows.Count > 0
+        Return ParamTable("select d.ID from InternalRedo i join InternalRedoDetail d on i.ID=d.InternalRedoID where i.OrderID=@p0 and d.ProcessName=@p1 and Isnull(d.IsRedo,0)=0", intMID, strDept).Rows.Count > 0
     End Function
 
     '该工序计件的牙数是否已覆盖订单的全部牙位（不足时返回 False，需要再扫描）
     Public Shared Function cheMddetailCount(ByVal intMID As Integer, ByVal strDept As String) As Boolean
-        Dim dt As DataTable = ProcessQuery("select Isnull((select sum(TeethCount) from MDDetail where MID=@p0 and EProcedure=@p1),0),(select count(ID) from MDetail where MID=@p0)", intMID, strDept)
+        Dim dt As DataTable = ParamTable("select Isnull((select sum(TeethCount) from MDDetail where MID=@p0 and EProcedure=@p1),0),(select count(ID) from MDetail where MID=@p0)", intMID, strDept)
         Return Val(dt.Rows(0)(0) & "") >= Val(dt.Rows(0)(1) & "")
     End Function
 #End Region

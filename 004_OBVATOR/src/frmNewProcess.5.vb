@@ -37,7 +37,7 @@ Partial Public Class frmNewProcess
         If e.KeyCode <> Keys.Enter Then Exit Sub
         Try
             If Trim(txtAssessorID.Text) = "" Then Exit Sub
-            Dim dt As DataTable = ProcessQuery("select Isnull(OtherName,'') OtherName,Isnull(Dept,'') Dept from Employ where Name=@p0 and Worked='在职'", Trim(txtAssessorID.Text))
+            Dim dt As DataTable = ParamTable("select Isnull(OtherName,'') OtherName,Isnull(Dept,'') Dept from Employ where Name=@p0 and Worked='在职'", Trim(txtAssessorID.Text))
             If dt.Rows.Count = 0 Then
                 txtAssessorName.Clear()
                 txtDept.Clear()

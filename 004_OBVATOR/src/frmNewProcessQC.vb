@@ -119,27 +119,15 @@ Public Class frmNewProcessQC
         Me.PerformLayout()
     End Sub
 
-    Private Function Query(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
     '按工号（txtAssessorID）取质检员姓名
     Public Sub getAssessor()
-        Dim dt As DataTable = Query("select Isnull(OtherName,'') from Employ where Name=@p0", txtAssessorID.Text.Trim)
+        Dim dt As DataTable = ParamTable("select Isnull(OtherName,'') from Employ where Name=@p0", txtAssessorID.Text.Trim)
         If dt.Rows.Count > 0 Then txtAssessorName.Text = dt.Rows(0)(0) Else txtAssessorName.Text = ""
     End Sub
 
     '订单的产品、颜色和材料
     Public Sub getCMaterialInfo(ByVal intMID As Integer)
-        dgvMaterial.DataSource = Query("select ToothKind 产品,TPosition 牙位,Color 颜色,Material 材料 from MDetail where MID=@p0 order by ID", intMID)
+        dgvMaterial.DataSource = ParamTable("select ToothKind 产品,TPosition 牙位,Color 颜色,Material 材料 from MDetail where MID=@p0 order by ID", intMID)
     End Sub
 
     '订单的工序记录
@@ -149,16 +137,16 @@ Public Class frmNewProcessQC
 
     '质检项目：与 intSID 同一工序记录下的各项及结果
     Public Sub GetQCContent(ByVal intSID As Integer)
-        Dim dt As DataTable = Query("select Isnull(MPID,0) from StanderCheck where ID=@p0", intSID)
+        Dim dt As DataTable = ParamTable("select Isnull(MPID,0) from StanderCheck where ID=@p0", intSID)
         If dt.Rows.Count > 0 Then intMPID = dt.Rows(0)(0)
-        dgvSet.DataSource = Query("select S.ID,S.CheckProcedure 质检工序,K.FirstKind 大类,K.SecKind 小类,K.Content 质检内容," & _
+        dgvSet.DataSource = ParamTable("select S.ID,S.CheckProcedure 质检工序,K.FirstKind 大类,K.SecKind 小类,K.Content 质检内容," & _
             "(case S.Content when 1 then '合格' else '不合格' end) 结果,S.CheckPerson 质检员,S.OperatTime 时间 " & _
             "from StanderCheck S left join StanderKindContent K on K.ID=S.StanderKindContentID where S.MPID=@p0 order by S.ID", intMPID)
     End Sub
 
     '订单概况
     Public Sub getMechanicInfo(ByVal intMID As Integer, ByVal strFactureNo As String)
-        Dim dt As DataTable = Query("select Isnull(HName,''),Isnull(DName,''),Isnull(PName,''),AcceptDate,DeliverDate from Mechanic where ID=@p0", intMID)
+        Dim dt As DataTable = ParamTable("select Isnull(HName,''),Isnull(DName,''),Isnull(PName,''),AcceptDate,DeliverDate from Mechanic where ID=@p0", intMID)
         If dt.Rows.Count = 0 Then Exit Sub
         txtFactureNO.Text = strFactureNo
         lblMechanic.Text = "医院：" & dt.Rows(0)(0) & "    医生：" & dt.Rows(0)(1) & "    患者：" & dt.Rows(0)(2) & _

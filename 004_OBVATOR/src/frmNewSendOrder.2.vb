@@ -6,18 +6,6 @@ Partial Public Class frmNewSendOrder
     '待发货：已质检（交货）未发货、未退模的订单
     Private Const WaitSend As String = " Finished in (1,5) and Isnull(NeedSend,0)<>2 and Isnull(IsCancel,0)=0 "
 
-    Private Function SendQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
     Private Sub frmNewSendOrder_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             IsShowPrice = Val(GetFirstRecord("select Value2 from SystemSet where Kind='ProPriceKind'", 1, 0))
@@ -79,7 +67,7 @@ Partial Public Class frmNewSendOrder
         Dim strField As String = IIf(radArea.Checked, "Area", IIf(radSeller.Checked, "SendMan", "HName"))
         ClearOrders()
         Dim lst As New ArrayList
-        For Each dr As DataRow In SendQuery("select ID from Mechanic where " & WaitSend & " and Isnull(" & strField & ",'')=@p0 order by FactureNo", lstSendItem.Text).Rows
+        For Each dr As DataRow In ParamTable("select ID from Mechanic where " & WaitSend & " and Isnull(" & strField & ",'')=@p0 order by FactureNo", lstSendItem.Text).Rows
             lst.Add(CInt(dr(0)))
         Next
         AddOrders(lst)
@@ -94,7 +82,7 @@ Partial Public Class frmNewSendOrder
     '订单号：回车加入待发货的订单
     Private Sub txtFNo_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFNo.KeyUp
         If e.KeyCode <> Keys.Enter Or Trim(txtFNo.Text) = "" Then Exit Sub
-        Dim dt As DataTable = SendQuery("select ID,Isnull(Finished,0) Finished,Isnull(NeedSend,0) NeedSend from Mechanic where FactureNo=@p0 and Isnull(IsCancel,0)=0", Trim(txtFNo.Text))
+        Dim dt As DataTable = ParamTable("select ID,Isnull(Finished,0) Finished,Isnull(NeedSend,0) NeedSend from Mechanic where FactureNo=@p0 and Isnull(IsCancel,0)=0", Trim(txtFNo.Text))
         If dt.Rows.Count = 0 Then
             MsgBox("订单号【" & txtFNo.Text & "】不存在！")
         ElseIf dt.Rows(0)("NeedSend") = 2 Then
@@ -111,11 +99,11 @@ Partial Public Class frmNewSendOrder
     Public Sub AddOrders(ByVal lst As ArrayList)
         For Each intMID As Integer In lst
             If lstMID.IndexOf(intMID) >= 0 Then Continue For
-            Dim dt As DataTable = SendQuery("select FactureNo,CustomNum,AcceptDate,Area,SendMan,HName,DName,PName,Sub,SendTime,Remark from Mechanic where ID=@p0", intMID)
+            Dim dt As DataTable = ParamTable("select FactureNo,CustomNum,AcceptDate,Area,SendMan,HName,DName,PName,Sub,SendTime,Remark from Mechanic where ID=@p0", intMID)
             If dt.Rows.Count = 0 Then Continue For
             Dim dr As DataRow = dt.Rows(0)
             Dim strPro As String = ""
-            For Each drPro As DataRow In SendQuery("select ToothKind,count(ID) from MDetail where MID=@p0 group by ToothKind", intMID).Rows
+            For Each drPro As DataRow In ParamTable("select ToothKind,count(ID) from MDetail where MID=@p0 group by ToothKind", intMID).Rows
                 strPro &= IIf(strPro = "", "", "，") & drPro(0) & drPro(1) & "个"
             Next
             dgvDetail.Rows.Add(True, intMID, dr("FactureNo") & "", dr("CustomNum") & "", dr("AcceptDate") & "", dr("Area") & "", dr("SendMan") & "", dr("HName") & "", _

@@ -13,18 +13,6 @@ Partial Public Class frmPicture
     Private intSelID As Integer = 0             '选中的照片编号
     Private blnCamera As Boolean = False        '本机是否有摄像头
 
-    Private Function PicQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
     Private Sub frmPicture_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             Me.Top = CInt((sizePForm.Height - Me.Height) / 4)
@@ -53,7 +41,7 @@ Partial Public Class frmPicture
             chkAutoPhoto.Enabled = blnCamera
             ShowPic()
             If MID > 0 Then
-                Dim dtOrder As DataTable = PicQuery("select FactureNo from Mechanic where ID=@p0", MID)
+                Dim dtOrder As DataTable = ParamTable("select FactureNo from Mechanic where ID=@p0", MID)
                 If dtOrder.Rows.Count > 0 Then
                     txtDD.Text = dtOrder.Rows(0)(0) & ""
                     ReadOrder()
@@ -102,7 +90,7 @@ Partial Public Class frmPicture
     End Sub
 
     Private Function ReadOrder() As Boolean
-        Dim dt As DataTable = PicQuery("select top 1 ID,FactureNo,HName,Area,PName from Mechanic where FactureNo=@p0 order by ID desc", Trim(txtDD.Text))
+        Dim dt As DataTable = ParamTable("select top 1 ID,FactureNo,HName,Area,PName from Mechanic where FactureNo=@p0 order by ID desc", Trim(txtDD.Text))
         If dt.Rows.Count = 0 Then
             MsgBox("没有找到订单【" & Trim(txtDD.Text) & "】！")
             txtDD.SelectAll()
@@ -143,7 +131,7 @@ Partial Public Class frmPicture
     Private Sub ShowPic()
         listPicID.Clear()
         If MID > 0 Then
-            For Each dr As DataRow In PicQuery("select ID from MPicture where IsNull(IsPicture,1)=1 and MID=@p0 order by ID", MID).Rows
+            For Each dr As DataRow In ParamTable("select ID from MPicture where IsNull(IsPicture,1)=1 and MID=@p0 order by ID", MID).Rows
                 listPicID.Add(CInt(dr(0)))
             Next
         End If
@@ -156,7 +144,7 @@ Partial Public Class frmPicture
             lbls(i).Text = ""
             If intPage + i < listPicID.Count Then
                 picnumbers(i) = CInt(listPicID(intPage + i))
-                Dim dt As DataTable = PicQuery("select ID,MID,MPic,FNO,MDate from MPicture where ID=@p0", picnumbers(i))
+                Dim dt As DataTable = ParamTable("select ID,MID,MPic,FNO,MDate from MPicture where ID=@p0", picnumbers(i))
                 If dt.Rows.Count > 0 Then
                     Try
                         pics(i).Image = LoadPic(dt.Rows(0))
@@ -310,7 +298,7 @@ Partial Public Class frmPicture
                 Exit Sub
             End If
             If MsgBox("确定要删除选中的照片吗？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "温馨提示") <> MsgBoxResult.Yes Then Exit Sub
-            Dim dt As DataTable = PicQuery("select FNO from MPicture where ID=@p0", intSelID)
+            Dim dt As DataTable = ParamTable("select FNO from MPicture where ID=@p0", intSelID)
             If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)(0)) Then
                 Dim strFile As String = dt.Rows(0)(0) & ""
                 If InStr(strFile, "Picture") = 1 Then strFile = Application.StartupPath & "\" & strFile

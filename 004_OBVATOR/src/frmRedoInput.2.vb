@@ -3,26 +3,14 @@ Imports System.Data.SqlClient
 Partial Public Class frmRedoInput
     Inherits System.Windows.Forms.Form
 
-    Private Function RedoQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
     Private Sub frmRedoInput_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             '外返原因：大类下列出可用于外返的原因
             tvReason.Nodes.Clear()
             返工原因.Items.Clear()
-            For Each drClass As DataRow In RedoQuery("select ID,ReasonClass from ReasonClass where Isnull(IsDelete,0)<>1 order by ID").Rows
+            For Each drClass As DataRow In ParamTable("select ID,ReasonClass from ReasonClass where Isnull(IsDelete,0)<>1 order by ID").Rows
                 Dim nodeClass As TreeNode = tvReason.Nodes.Add(drClass("ReasonClass") & "")
-                For Each drReason As DataRow In RedoQuery("select ID,Reason from ReasonReDo where ClassID=@p0 and Isnull(out,0)=1 and Isnull(IsDelete,0)<>1 order by ID", drClass("ID")).Rows
+                For Each drReason As DataRow In ParamTable("select ID,Reason from ReasonReDo where ClassID=@p0 and Isnull(out,0)=1 and Isnull(IsDelete,0)<>1 order by ID", drClass("ID")).Rows
                     nodeClass.Nodes.Add(drReason("Reason") & "").Tag = drReason("ID")
                     返工原因.Items.Add(drReason("Reason") & "")
                 Next
@@ -58,7 +46,7 @@ Partial Public Class frmRedoInput
     End Sub
 
     Private Sub ReadOrder(ByVal intID As Integer)
-        Dim dt As DataTable = RedoQuery("select * from Mechanic where ID=@p0", intID)
+        Dim dt As DataTable = ParamTable("select * from Mechanic where ID=@p0", intID)
         If dt.Rows.Count = 0 Then Exit Sub
         Dim dr As DataRow = dt.Rows(0)
         intMID = intID
@@ -74,28 +62,28 @@ Partial Public Class frmRedoInput
         txtDocRemark.Text = dr("Instruction") & ""
         txtRemark.Text = dr("Remark") & ""
         dgvFnoDetail.Rows.Clear()
-        For Each drPro As DataRow In RedoQuery("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num,min(ID) ID from MDetail where MID=@p0 group by ToothKind", intID).Rows
+        For Each drPro As DataRow In ParamTable("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num,min(ID) ID from MDetail where MID=@p0 group by ToothKind", intID).Rows
             dgvFnoDetail.Rows.Add(drPro("ToothKind") & "", drPro("Color"), Create_OutBmp(intID, drPro("ToothKind") & ""), drPro("Num"), drPro("ID"), "")
         Next
         '上次订单：已交货的原订单
         intOldMID = Val(ParFirst("select top 1 ID from Mechanic where FactureNo=@p0 and Finished in (1,5) order by ID", txtOldNo.Text))
         txtOldAccept.Text = ParFirst("select AcceptDate from Mechanic where ID=@p0", intOldMID)
         dgvOldProcedure.Rows.Clear()
-        For Each drPro As DataRow In RedoQuery("select p.DName,p.DProcedure,p.EName,p.FTime,(select count(ID) from InternalRedoDetail where ProcessName=p.DProcedure and InternalRedoID in (select ID from InternalRedo where OrderID=@p0)) from MProcedure p where p.MID=@p0 and p.IsFinished=1 order by p.ID", intOldMID).Rows
+        For Each drPro As DataRow In ParamTable("select p.DName,p.DProcedure,p.EName,p.FTime,(select count(ID) from InternalRedoDetail where ProcessName=p.DProcedure and InternalRedoID in (select ID from InternalRedo where OrderID=@p0)) from MProcedure p where p.MID=@p0 and p.IsFinished=1 order by p.ID", intOldMID).Rows
             dgvOldProcedure.Rows.Add(drPro(0) & "", drPro(1) & "", drPro(2) & "", drPro(3) & "", drPro(4) & "")
         Next
         '已有的分析
         OutReDoID = Val(ParFirst("select ID from OutReDo where NewMID=@p0", intID))
         dgvReson.Rows.Clear()
         If OutReDoID > 0 Then
-            Dim drOut As DataRow = RedoQuery("select * from OutReDo where ID=@p0", OutReDoID).Rows(0)
+            Dim drOut As DataRow = ParamTable("select * from OutReDo where ID=@p0", OutReDoID).Rows(0)
             chkDoctor.Checked = Val(drOut("Doctor") & "") = 1
             chkSaleman.Checked = Val(drOut("SaleMan") & "") = 1
             chkWorkman.Checked = Val(drOut("Worker") & "") = 1
             chkNoResponse.Checked = Val(drOut("NoFault") & "") = 1
             rdbRepair.Checked = Val(drOut("Kind") & "") = 1
             rdbRedo.Checked = Not rdbRepair.Checked
-            For Each drReason As DataRow In RedoQuery("select o.*,Isnull(r.Reason,'') Reason from OutReDoReason o left join ReasonReDo r on r.ID=o.ReasonID where o.OutReDoID=@p0 order by o.ID", OutReDoID).Rows
+            For Each drReason As DataRow In ParamTable("select o.*,Isnull(r.Reason,'') Reason from OutReDoReason o left join ReasonReDo r on r.ID=o.ReasonID where o.OutReDoID=@p0 order by o.ID", OutReDoID).Rows
                 dgvReson.Rows.Add(ResponText(Val(drReason("Kind") & "")), drReason("Dept") & "", drReason("ProcedureName") & "", drReason("Employ") & "", drReason("Reason"), "", _
                                   drReason("DeptID") & "", drReason("ProcedureID") & "", drReason("EID") & "", drReason("Kind") & "", drReason("ReasonID") & "")
             Next

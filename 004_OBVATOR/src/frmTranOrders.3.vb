@@ -25,7 +25,7 @@ Partial Public Class frmTranOrders
             setGrid()
             '没有指定网络订单时，调出最早一张还没有转为订单的网络订单
             If TMID = 0 Then
-                Dim dtWait As DataTable = TranQuery("select min(ID) from TryMechanic where cast(ID as varchar(50)) not in (select FontColor from Mechanic where FontColor is not null)")
+                Dim dtWait As DataTable = ParamTable("select min(ID) from TryMechanic where cast(ID as varchar(50)) not in (select FontColor from Mechanic where FontColor is not null)")
                 If dtWait.Rows.Count > 0 AndAlso Not IsDBNull(dtWait.Rows(0)(0)) Then TMID = CInt(dtWait.Rows(0)(0))
             End If
             If TMID > 0 Then

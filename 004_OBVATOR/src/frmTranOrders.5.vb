@@ -4,18 +4,6 @@ Imports System.Data.SqlClient
 Partial Public Class frmTranOrders
     Inherits System.Windows.Forms.Form
 
-    Private Function TranQuery(ByVal strSQL As String, ByVal ParamArray arrValue() As Object) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter(strSQL, conn)
-            For i As Integer = 0 To arrValue.Length - 1
-                ada.SelectCommand.Parameters.AddWithValue("@p" & i, arrValue(i))
-            Next
-            ada.Fill(dt)
-        End Using
-        Return dt
-    End Function
-
     '明细表：序号、产品、牙位、颜色、材料、价格
     Private Sub setGrid()
         msgPrice.Cols = 6
@@ -33,11 +21,11 @@ Partial Public Class frmTranOrders
     Private Function TranPrice(ByVal strPName As String) As Decimal
         Dim decPrice As Decimal = 0
         If intProPriceKind <> 1 Then
-            Dim dt As DataTable = TranQuery("select Isnull(Price,0) from PValue where PName=@p0 and HID in (select ID from Hospital where Name=@p1)", strPName, cboHName.Text)
+            Dim dt As DataTable = ParamTable("select Isnull(Price,0) from PValue where PName=@p0 and HID in (select ID from Hospital where Name=@p1)", strPName, cboHName.Text)
             If dt.Rows.Count > 0 Then decPrice = CDec(dt.Rows(0)(0))
             If intProPriceKind = 0 Or decPrice > 0 Then Return decPrice
         End If
-        Dim dtPro As DataTable = TranQuery("select Isnull(Price,0) from Product where Name=@p0", strPName)
+        Dim dtPro As DataTable = ParamTable("select Isnull(Price,0) from Product where Name=@p0", strPName)
         If dtPro.Rows.Count > 0 Then decPrice = CDec(dtPro.Rows(0)(0))
         Return decPrice
     End Function
@@ -201,12 +189,12 @@ Partial Public Class frmTranOrders
                 MsgBox("请输入明细！")
                 Exit Sub
             End If
-            If TranQuery("select ID from Mechanic where FactureNo=@p0", Trim(txtID.Text)).Rows.Count > 0 Then
+            If ParamTable("select ID from Mechanic where FactureNo=@p0", Trim(txtID.Text)).Rows.Count > 0 Then
                 MsgBox("制作单号【" & Trim(txtID.Text) & "】已经存在！")
                 txtID.Focus()
                 Exit Sub
             End If
-            If TMID > 0 AndAlso TranQuery("select ID from Mechanic where FontColor=@p0", CStr(TMID)).Rows.Count > 0 Then
+            If TMID > 0 AndAlso ParamTable("select ID from Mechanic where FontColor=@p0", CStr(TMID)).Rows.Count > 0 Then
                 MsgBox("该网络订单已经转为订单！")
                 Exit Sub
             End If

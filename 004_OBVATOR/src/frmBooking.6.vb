@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Partial Public Class frmBooking
     Inherits System.Windows.Forms.Form
 
@@ -85,21 +83,13 @@ Partial Public Class frmBooking
                 txtNum.Focus()
                 Exit Sub
             End If
-            strSQL = "update NeedBooking set Num=@Num,Remark=@Remark where ID=@ID"
+            strSQL = "update NeedBooking set Num=@p0,Remark=@p1 where ID=@p3"
         ElseIf intKind = 3 Then
-            strSQL = "update NeedBooking set Saled=99,Remark=@Remark,RDate=getdate(),RPerson=@Person where ID=@ID"
+            strSQL = "update NeedBooking set Saled=99,Remark=@p1,RDate=getdate(),RPerson=@p2 where ID=@p3"
         Else
             Exit Sub
         End If
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            conn.Open()
-            Dim cmd As New SqlCommand(strSQL, conn)
-            cmd.Parameters.AddWithValue("@Num", Val(txtNum.Text))
-            cmd.Parameters.AddWithValue("@Remark", txtRemark.Text)
-            cmd.Parameters.AddWithValue("@Person", gUserName & "")
-            cmd.Parameters.AddWithValue("@ID", intID)
-            cmd.ExecuteNonQuery()
-        End Using
+        ParamExecute(strSQL, Val(txtNum.Text), txtRemark.Text, gUserName & "", intID)
         If intKind = 1 Then
             dgvResult.CurrentRow.Cells("实发").Value = Val(txtNum.Text)
         Else
@@ -118,12 +108,7 @@ Partial Public Class frmBooking
         Next
         If strID = "" AndAlso dgvResult.CurrentRow IsNot Nothing AndAlso IsNumeric(dgvResult.CurrentRow.Cells(15).Value) Then strID = CInt(dgvResult.CurrentRow.Cells(15).Value)
         If strID = "" Then Exit Sub
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            conn.Open()
-            Dim cmd As New SqlCommand("update NeedBooking set Saled=2,RDate=getdate(),RPerson=@Person where ID in (" & strID & ")", conn)
-            cmd.Parameters.AddWithValue("@Person", gUserName & "")
-            cmd.ExecuteNonQuery()
-        End Using
+        ParamExecute("update NeedBooking set Saled=2,RDate=getdate(),RPerson=@p0 where ID in (" & strID & ")", gUserName & "")
         For Each dgvRow As DataGridViewRow In dgvResult.Rows
             If Array.IndexOf(strID.Split(","c), dgvRow.Cells(15).Value & "") < 0 Then Continue For
             dgvRow.Cells("审核状态").Style.BackColor = Color.CornflowerBlue

@@ -383,13 +383,7 @@ Partial Public Class frmInputInfo
     '新的试戴或重做生成的订单记下原订单号
     Private Sub CopyNewOrder(ByVal intTryKind As Integer, ByVal intOld As Integer, ByVal intNew As Integer)
         If intOld <= 0 Or intNew <= 0 Then Exit Sub
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            conn.Open()
-            Dim cmd As New SqlCommand("update Mechanic set OldNum=(select FactureNo from Mechanic where ID=@Old) where ID=@New and Isnull(OldNum,'')=''", conn)
-            cmd.Parameters.AddWithValue("@Old", intOld)
-            cmd.Parameters.AddWithValue("@New", intNew)
-            cmd.ExecuteNonQuery()
-        End Using
+        ParamExecute("update Mechanic set OldNum=(select FactureNo from Mechanic where ID=@p0) where ID=@p1 and Isnull(OldNum,'')=''", intOld, intNew)
     End Sub
 #End Region
 

@@ -30,15 +30,8 @@ Public Class frmNewControl
     End Sub
 
     Public Shared Function GetProcedureRecord(ByVal intMID As Integer, ByVal strDept As String) As DataTable
-        Dim dt As New DataTable
-        Using conn As New SqlClient.SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlClient.SqlDataAdapter("select DProcedure 工序,DName 部门,EName 操作员,Accepter 接收人,Assessor 质检员,STime 开始时间,FTime 完成时间," & _
-                "(case Isnull(IsFinished,0) when 1 then '完成' else '未完成' end) 状态,Remark 备注 from MProcedure where MID=@MID" & _
-                IIf(strDept = "", "", " and DName=@Dept") & " order by ID", conn)
-            ada.SelectCommand.Parameters.AddWithValue("@MID", intMID)
-            ada.SelectCommand.Parameters.AddWithValue("@Dept", strDept)
-            ada.Fill(dt)
-        End Using
-        Return dt
+        Return ParamTable("select DProcedure 工序,DName 部门,EName 操作员,Accepter 接收人,Assessor 质检员,STime 开始时间,FTime 完成时间," & _
+            "(case Isnull(IsFinished,0) when 1 then '完成' else '未完成' end) 状态,Remark 备注 from MProcedure where MID=@p0" & _
+            IIf(strDept = "", "", " and DName=@p1") & " order by ID", intMID, strDept)
     End Function
 End Class

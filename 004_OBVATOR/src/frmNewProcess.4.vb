@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports ZedGraph
 
 Partial Public Class frmNewProcess
@@ -208,18 +207,8 @@ Partial Public Class frmNewProcess
     Private Sub AutoWriteM(ByVal lstMIDs As ArrayList)
         For Each intMID As Integer In lstMIDs
             For Each dr As DataRow In ParamTable("select ToothKind,Isnull(max(Material),'') Material,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", intMID).Rows
-                Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-                    conn.Open()
-                    Dim cmd As New SqlCommand("insert into CertificateMaterial (MID,Product,Material,Color,MCount,Dept,Operator,OTime) values (@MID,@Product,@Material,@Color,@Count,@Dept,@Operator,getdate())", conn)
-                    cmd.Parameters.AddWithValue("@MID", intMID)
-                    cmd.Parameters.AddWithValue("@Product", dr("ToothKind") & "")
-                    cmd.Parameters.AddWithValue("@Material", dr("Material"))
-                    cmd.Parameters.AddWithValue("@Color", dr("Color"))
-                    cmd.Parameters.AddWithValue("@Count", dr("Num"))
-                    cmd.Parameters.AddWithValue("@Dept", Trim(txtDept.Text))
-                    cmd.Parameters.AddWithValue("@Operator", txtEName.Text)
-                    cmd.ExecuteNonQuery()
-                End Using
+                ParamExecute("insert into CertificateMaterial (MID,Product,Material,Color,MCount,Dept,Operator,OTime) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,getdate())",
+                             intMID, dr("ToothKind") & "", dr("Material"), dr("Color"), dr("Num"), Trim(txtDept.Text), txtEName.Text)
             Next
         Next
     End Sub

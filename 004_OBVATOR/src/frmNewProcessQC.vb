@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 '过程质检：显示订单的材料、工序记录和质检项目，选择结果后保存
 Public Class frmNewProcessQC
     Inherits System.Windows.Forms.Form
@@ -161,15 +159,8 @@ Public Class frmNewProcessQC
                 MsgBox("请选择质检结果！")
                 Exit Sub
             End If
-            Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-                conn.Open()
-                Dim cmd As New SqlCommand("update StanderCheck set Content=@Content,CheckPerson=@Person,OperatPerson=@Operator,OperatTime=getdate() where MPID=@MPID", conn)
-                cmd.Parameters.AddWithValue("@Content", IIf(radNextResultOk.Checked, 1, 0))
-                cmd.Parameters.AddWithValue("@Person", txtAssessorName.Text)
-                cmd.Parameters.AddWithValue("@Operator", gUserName & "")
-                cmd.Parameters.AddWithValue("@MPID", intMPID)
-                cmd.ExecuteNonQuery()
-            End Using
+            ParamExecute("update StanderCheck set Content=@p0,CheckPerson=@p1,OperatPerson=@p2,OperatTime=getdate() where MPID=@p3",
+                         IIf(radNextResultOk.Checked, 1, 0), txtAssessorName.Text, gUserName & "", intMPID)
             showMSG("保存成功！", 0)
             Me.Close()
         Catch ex As Exception

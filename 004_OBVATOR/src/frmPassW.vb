@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 '授权验证：输入用户名和密码，用户存在且（intPos>0 时）有该位权限则 IsRight 为 True；UName 为 True 时用户名固定为 strUName
 Public Class frmPassW
     Inherits System.Windows.Forms.Form
@@ -70,13 +68,7 @@ Public Class frmPassW
     End Sub
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
-        Dim dt As New DataTable
-        Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-            Dim ada As New SqlDataAdapter("select Isnull(Users.UPurview,'') from Users,Employ where Users.PID=Employ.ID and Worked='在职' and (Users.UName=@Name or Employ.Name=@Name or Employ.OtherName=@Name) and Users.UPass=@Pass", conn)
-            ada.SelectCommand.Parameters.AddWithValue("@Name", txtName.Text.Trim)
-            ada.SelectCommand.Parameters.AddWithValue("@Pass", txtPass.Text)
-            ada.Fill(dt)
-        End Using
+        Dim dt As DataTable = ParamTable("select Isnull(Users.UPurview,'') from Users,Employ where Users.PID=Employ.ID and Worked='在职' and (Users.UName=@p0 or Employ.Name=@p0 or Employ.OtherName=@p0) and Users.UPass=@p1", txtName.Text.Trim, txtPass.Text)
         If dt.Rows.Count = 0 Then
             MsgBox("用户名或密码错误！")
             txtPass.SelectAll()

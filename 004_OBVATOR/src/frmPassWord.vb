@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 '修改当前用户的登录密码
 Public Class frmPassWord
     Inherits System.Windows.Forms.Form
@@ -88,16 +86,10 @@ Public Class frmPassWord
                 txtConfirm.Focus()
                 Exit Sub
             End If
-            Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-                conn.Open()
-                Dim cmd As New SqlCommand("update Users set UPass=@Pass where ID=@ID", conn)
-                cmd.Parameters.AddWithValue("@Pass", txtNew.Text)
-                cmd.Parameters.AddWithValue("@ID", gUserID)
-                If cmd.ExecuteNonQuery() = 0 Then
-                    MsgBox("当前用户不能修改密码！")
-                    Exit Sub
-                End If
-            End Using
+            If ParamExecute("update Users set UPass=@p0 where ID=@p1", txtNew.Text, gUserID) = 0 Then
+                MsgBox("当前用户不能修改密码！")
+                Exit Sub
+            End If
             gUserPass = txtNew.Text
             showMSG("密码修改成功！", 0)
             Me.Close()

@@ -304,12 +304,7 @@ Partial Public Class frmPicture
                 If InStr(strFile, "Picture") = 1 Then strFile = Application.StartupPath & "\" & strFile
                 If File.Exists(strFile) Then File.Delete(strFile)
             End If
-            Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-                conn.Open()
-                Dim cmd As New SqlCommand("delete from MPicture where ID=@ID", conn)
-                cmd.Parameters.AddWithValue("@ID", intSelID)
-                cmd.ExecuteNonQuery()
-            End Using
+            ParamExecute("delete from MPicture where ID=@p0", intSelID)
             SaveBLog("订单照片", CStr(MID), dingdanhaoma, "删除照片", "")
             intSelID = 0
             picBox.Image = Nothing

@@ -276,12 +276,7 @@ Partial Public Class frmTranOrders
         Try
             If TMID <= 0 Then Exit Sub
             If MsgBox("确定要删除该网络订单吗？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "温馨提示") <> MsgBoxResult.Yes Then Exit Sub
-            Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
-                conn.Open()
-                Dim cmd As New SqlCommand("delete from TryMDetail where MID=@ID delete from TryMechanic where ID=@ID", conn)
-                cmd.Parameters.AddWithValue("@ID", TMID)
-                cmd.ExecuteNonQuery()
-            End Using
+            ParamExecute("delete from TryMDetail where MID=@p0 delete from TryMechanic where ID=@p0", TMID)
             TMID = 0
             clsAll()
             setGrid()

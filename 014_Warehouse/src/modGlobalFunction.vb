@@ -104,14 +104,8 @@ Partial Module modGlobalFunction
         Dim lst As ListBox = IIf(intKind = 0, lstFrom, lstTo)
         If lst.SelectedItem Is Nothing Then Exit Sub
         Dim strItem As String = lst.SelectedItem.ToString
-        Using conn As New SqlConnection(SqlConnString())
-            conn.Open()
-            Dim cmd As New SqlCommand(IIf(intKind = 0, "if not exists (select ID from SystemSet where Kind=@Kind and Value1=@Value1) insert into SystemSet (Kind,Value1) values (@Kind,@Value1)", _
-                                          "delete from SystemSet where Kind=@Kind and Value1=@Value1"), conn)
-            cmd.Parameters.AddWithValue("@Kind", strKind)
-            cmd.Parameters.AddWithValue("@Value1", strItem)
-            cmd.ExecuteNonQuery()
-        End Using
+        ParamExecute(IIf(intKind = 0, "if not exists (select ID from SystemSet where Kind=@p0 and Value1=@p1) insert into SystemSet (Kind,Value1) values (@p0,@p1)", _
+                         "delete from SystemSet where Kind=@p0 and Value1=@p1"), strKind, strItem)
         If intKind = 0 Then
             If Not lstTo.Items.Contains(strItem) Then lstTo.Items.Add(strItem)
         Else

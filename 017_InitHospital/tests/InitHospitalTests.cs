@@ -10,7 +10,7 @@ using Xunit;
 public class InitHospitalTests : System.IDisposable
 {
     readonly string regedit = Application.StartupPath + "/regedit.xml";
-    readonly TestDb db = new TestDb();
+    readonly Db db = new Db();
     readonly frmLogincs login;
 
     public InitHospitalTests()
@@ -29,7 +29,7 @@ public class InitHospitalTests : System.IDisposable
 
     void Connect(string database)
     {
-        Ui.Get<TextBox>(login, "txtserver").Text = TestDb.Server;
+        Ui.Get<TextBox>(login, "txtserver").Text = Db.Server;
         Ui.Get<TextBox>(login, "txtuid").Text = "sa";
         Ui.Get<TextBox>(login, "txtpwd").Text = "sa";
         Ui.Get<TextBox>(login, "txtDB").Text = database;

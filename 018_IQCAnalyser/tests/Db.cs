@@ -6,12 +6,12 @@ using System.Linq;
 using System.Text.RegularExpressions;
 
 /// <summary>
-/// A database of its own on the SQL Server stand-in, made as 004 makes one (CREATE DATABASE on master, then Heng9.sql),
-/// handed to 011 the way the host does (SQLHelper.ConnectionString).
+/// A database of its own on the SQL Server stand-in, made as 004 makes one (CREATE DATABASE on master, then Heng9.sql).
+/// The test projects of 005, 017, 018, 019 and 021 share this file; Created() is where a project hands the database on.
 /// </summary>
-sealed class Db : IDisposable
+sealed partial class Db : IDisposable
 {
-    static readonly string Server = "127.0.0.1" + ("," + Environment.GetEnvironmentVariable("SQLSERVER_PORT")).TrimEnd(',');
+    public static readonly string Server = "127.0.0.1" + ("," + Environment.GetEnvironmentVariable("SQLSERVER_PORT")).TrimEnd(',');
     public readonly string Name = "t" + Guid.NewGuid().ToString("N").Substring(0, 12);
     public string ConnStr { get { return "Data Source=" + Server + ";Initial Catalog=" + Name + ";User Id=sa;Password=sa"; } }
 
@@ -23,8 +23,10 @@ sealed class Db : IDisposable
         {
             if (batch.Trim() != "") Exec(Name, batch);
         }
-        DAL.SQLHelper.ConnectionString = ConnStr;
+        Created();
     }
+
+    partial void Created();
 
     object Exec(string db, string sql, params object[] args)
     {

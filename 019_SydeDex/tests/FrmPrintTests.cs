@@ -10,7 +10,7 @@ using Xunit;
 public class FrmPrintTests : IDisposable
 {
     readonly string regedit = Application.StartupPath + "/regedit.xml";
-    readonly TestDb db = new TestDb();
+    readonly Db db = new Db();
     readonly FrmPrint form;
     readonly int mbid;
 
@@ -21,7 +21,7 @@ public class FrmPrintTests : IDisposable
         mbid = db.Insert("insert into tb_mb (mbname,zzid,rowpicth,pricelx) values ('发货单',@p0,1.5,'实价')", zzid);
         db.Insert("insert into tb_xmys (mbid,xmid,x,y,xmsizeh,xmsizew,ztid,size,underline,bold,othername,isnewline,timeLX) " +
                   "values (@p0,1,10,20,5,30,'宋体',9,0,1,'元素',0,'')", mbid);
-        new ClassSQL().CreateXml(regedit, TestDb.Server, "sa", "sa", db.Name);
+        new ClassSQL().CreateXml(regedit, Db.Server, "sa", "sa", db.Name);
         XMLRead.SQLconn_str = ClassSQL.M_str_sqlcon = "";
         form = new FrmPrint();
         form.Show();
@@ -97,7 +97,7 @@ public class FrmPrintTests : IDisposable
     [Fact]
     public void CheckingForUpdatesPullsThePrintItemsFromTheUpdateServer()
     {
-        using (var server = new TestDb())
+        using (var server = new Db())
         {
             server.Insert("insert into tb_xm (xmid,xmname,xmdata,lxid,xmnum) values (1,'医院名称','Mechanic.HName',1,1)");
             server.Insert("insert into tb_xm (xmid,xmname,xmdata,lxid,xmnum) values (67,'条码号','Mechanic.FactureNo',1,2)");

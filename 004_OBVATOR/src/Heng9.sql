@@ -518,7 +518,9 @@ CREATE TABLE [dbo].[Dept] (
     [Days] int NULL,
     [Hours] int NULL,
     [Mins] int NULL,
-    [RemindDays] int NULL
+    [RemindDays] int NULL,
+    [Remark] nvarchar(500) NULL,
+    [PlanPercent] decimal(18, 4) NULL
 )
 GO
 

@@ -1,4 +1,4 @@
-'工序定义：工序（Dept）的名称、编号、质检、工作量计算方式、计划用时，以及工序可做的产品（DProduct）
+'工序定义：工序（Dept）的名称、编号、备注、质检、工作量计算方式、计划用时及其比例，以及工序可做的产品（DProduct）
 Partial Class frmDefDept
 
     Private Sub frmDefDept_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -51,6 +51,8 @@ Partial Class frmDefDept
             txtName.Text = dr("Name") & ""
             txtFName.Text = dr("FName") & ""
             txtNum.Text = dr("Dorder") & ""
+            txtRemark.Text = dr("Remark") & ""
+            txtPercent.Text = Val(dr("PlanPercent") & "")
             txtDay.Text = Val(dr("Days") & "")
             txtHour.Text = Val(dr("Hours") & "")
             txtMin.Text = Val(dr("Mins") & "")
@@ -90,11 +92,11 @@ Partial Class frmDefDept
             End If
             Dim intModle As Integer = IIf(rdbModle.Checked, 1, IIf(rdbFacNum.Checked, 2, 0))
             Dim values() As Object = {txtName.Text.Trim, txtFName.Text.Trim, IIf(txtNum.Text.Trim = "", DBNull.Value, Val(txtNum.Text)), CInt(Val(txtDay.Text)), CInt(Val(txtHour.Text)),
-                                      CInt(Val(txtMin.Text)), IIf(ChkQCDept.Checked, 1, 0), intModle, intID}
+                                      CInt(Val(txtMin.Text)), IIf(ChkQCDept.Checked, 1, 0), intModle, intID, txtRemark.Text.Trim, Val(txtPercent.Text)}
             If intID = 0 Then
-                intID = CInt(ParamScalar("insert into Dept (Name,FName,Dorder,Days,Hours,Mins,ISQC,IsModle,IsExist) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0) select SCOPE_IDENTITY()", values))
+                intID = CInt(ParamScalar("insert into Dept (Name,FName,Dorder,Days,Hours,Mins,ISQC,IsModle,IsExist,Remark,PlanPercent) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,@p9,@p10) select SCOPE_IDENTITY()", values))
             Else
-                ParamExecute("update Dept set Name=@p0,FName=@p1,Dorder=@p2,Days=@p3,Hours=@p4,Mins=@p5,ISQC=@p6,IsModle=@p7 where ID=@p8", values)
+                ParamExecute("update Dept set Name=@p0,FName=@p1,Dorder=@p2,Days=@p3,Hours=@p4,Mins=@p5,ISQC=@p6,IsModle=@p7,Remark=@p9,PlanPercent=@p10 where ID=@p8", values)
             End If
             ParamExecute("delete from DProduct where DID=@p0", intID)
             For Each strPro As String In lstDeptPro.Items

@@ -342,7 +342,8 @@ Partial Module modGlobalFunction
         ElseIf PName <> "" Then
             strSQL = " And Name ='" & Replace(PName, "'", "''") & "'"
         End If
-        dt = DataS("select AcceptDays,(Case Isnull(AcceptTime,'') When '' then '0' else Isnull(AcceptTime,'') end) AcceptTime, EndDays,(Case Isnull(EndTime,'') When '' then '0' else Isnull(EndTime,'') end) EndTime,Isnull(Days,0) Days,Isnull(Hours,0) Hours,Isnull(Mins,0) Mins   from Dept Where ISNull(IsExist,0)=0 " & strSQL)
+        ' A step with no EndDays (工序定义 offers none) counts as 1, the accept day itself.
+        dt = DataS("select AcceptDays,(Case Isnull(AcceptTime,'') When '' then '0' else Isnull(AcceptTime,'') end) AcceptTime, Isnull(EndDays,1) EndDays,(Case Isnull(EndTime,'') When '' then '0' else Isnull(EndTime,'') end) EndTime,Isnull(Days,0) Days,Isnull(Hours,0) Hours,Isnull(Mins,0) Mins   from Dept Where ISNull(IsExist,0)=0 " & strSQL)
         If dt.Rows.Count > 0 Then
             If dt.Rows(0)("EndTime") = "0" Then '结束时间为0，按照零点
                 ' EndTime "0" keeps the time of day of AcceptDate. Example: accepted at 09:15 on

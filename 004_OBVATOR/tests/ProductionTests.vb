@@ -16,11 +16,11 @@ Public Class ProductionTests
 
 #Region "helpers"
     ''' <summary>Raises an event of a control the way the user's action does (OnKeyUp, OnDoubleClick, OnCellClick…).</summary>
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+    Friend Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
     End Sub
 
-    Private Shared Sub Enter(ByVal txt As Control, ByVal text As String)
+    Friend Shared Sub Enter(ByVal txt As Control, ByVal text As String)
         txt.Text = text
         Raise(txt, "OnKeyUp", New KeyEventArgs(Keys.Enter))
     End Sub

@@ -1,0 +1,55 @@
+''' <summary>
+''' Issue 28: faults met in production, shipping and order statistics — a step made by 工序定义 done in 制作流程, the
+''' sent count of 订单统计, the first opening of 卡片指定, the captions of 质检发货's buttons; each form opened from the main
+''' window's menu as the program opens it, then its controls or the database read back.
+''' </summary>
+<Collection("OBVATOR")>
+Public Class ProductionFaultTests
+    Private ReadOnly fx As ObvatorFixture
+    Private ReadOnly sfx As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+
+    Public Sub New(ByVal fx As ObvatorFixture)
+        Me.fx = fx
+    End Sub
+
+    Private Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
+        Return CInt(fx.Query(sql & " select @@identity", args).Rows(0)(0))
+    End Function
+
+    <Fact>
+    Public Sub DefDept_StepSavedWithRemarkAndRatio_IsDoneInProcess()
+        Using dlg As New Dialogs("OK")
+            fx.Main.mnuDefDept.PerformClick()
+            Dim d As frmDefDept = g_frmDefDept
+            d.txtName.Text = "抛光" & sfx
+            d.txtRemark.Text = "细抛"
+            d.txtPercent.Text = "15"
+            d.cmdSave.PerformClick()
+            d.lstDept.SelectedItem = "抛光" & sfx
+            Assert.Equal({"细抛", "15"}, {d.txtRemark.Text, d.txtPercent.Text})
+            d.Close()
+            Assert.Equal({"保存成功！"}, dlg.Texts)
+        End Using
+        Dim dept As DataTable = fx.Query("select ID,Remark,PlanPercent from Dept where Name=@p0", "抛光" & sfx)
+        Assert.Equal({"细抛", "15"}, {CStr(dept.Rows(0)("Remark")), Val(dept.Rows(0)("PlanPercent") & "").ToString()})
+        Dim eid As Integer = Id("insert into Employ (Name,OtherName,Dept,Worked) values (@p0,@p1,'生产部','在职')", "W" & sfx, "员工W" & sfx)
+        fx.Query("insert into EmployProduce (EID,PID) values (@p0,@p1)", eid, dept.Rows(0)("ID"))
+        Dim mid As Integer = Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel) " &
+                                "values (@p0,'医院','医生','患者',getdate(),dateadd(dd,3,getdate()),0,0,0,0)", "W1" & sfx)
+        fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color,Price) values (@p0,'烤瓷冠',11,'A2',100)", mid)
+        fx.Main.mnuProcess.PerformClick()
+        Dim f As frmNewProcess = g_frmProcess
+        Using dlg As New Dialogs("OK")
+            ProductionTests.Enter(f.txtAssessorID, "W" & sfx)
+            ProductionTests.Enter(f.txtEID, "W" & sfx)
+            f.chklstProcess.SetItemChecked(f.chklstProcess.Items.IndexOf("抛光" & sfx), True)
+            ProductionTests.Enter(f.txtFactureNO, "W1" & sfx)
+            f.cmdPassOk.PerformClick()
+            Assert.Equal({"保存成功！"}, dlg.Texts)
+        End Using
+        f.Close()
+        '没有清货天数的工序：计划结束时间就是收模时间
+        Dim done As DataTable = fx.Query("select p.ETime,m.AcceptDate from MProcedure p join Mechanic m on m.ID=p.MID where p.MID=@p0 and p.DProcedure=@p1", mid, "抛光" & sfx)
+        Assert.Equal(CDate(done.Rows(0)(1)).ToString("yyyy-MM-dd HH:mm"), CDate(done.Rows(0)(0)).ToString("yyyy-MM-dd HH:mm"))
+    End Sub
+End Class

@@ -93,7 +93,7 @@ Partial Public Class frmSPro
         Dim intSend As Integer = 0
         For Each dr As DataRow In dtSearch.Rows
             listID.Add(CInt(dr("ID")))
-            If Not IsDBNull(dr("发货时间")) Then intSend += 1
+            If Not IsDBNull(dr("发货时间")) AndAlso dr("发货时间") < #9/9/9990# Then intSend += 1 '未发货的订单发货时间为 9990-09-09
         Next
         lblShowRows.Text = "共" & dtSearch.Rows.Count & "条：" & intSend & "条已发货记录；" & dtSearch.Rows.Count - intSend & "条未发货记录。"
     End Sub

@@ -52,4 +52,23 @@ Public Class ProductionFaultTests
         Dim done As DataTable = fx.Query("select p.ETime,m.AcceptDate from MProcedure p join Mechanic m on m.ID=p.MID where p.MID=@p0 and p.DProcedure=@p1", mid, "抛光" & sfx)
         Assert.Equal(CDate(done.Rows(0)(1)).ToString("yyyy-MM-dd HH:mm"), CDate(done.Rows(0)(0)).ToString("yyyy-MM-dd HH:mm"))
     End Sub
+
+    <Fact>
+    Public Sub SPro_AnOrderAwaitingShipment_CountsAsUnsent()
+        fx.Query("insert into Hospital (Name,Area) values (@p0,'华南')", "发货统计" & sfx)
+        '订单录入把新订单的发货时间存成 9990-09-09（frmInputInfo），发货后才是真实时间
+        For Each strSend As String In {"9990-09-09", Today.ToString("yyyy-MM-dd")}
+            fx.Query("insert into Mechanic (FactureNo,HName,AcceptDate,Finished,NeedSend,SendTime,IsCancel) values (@p0,@p1,getdate(),0,@p2,@p3,0)",
+                     "T" & strSend & sfx, "发货统计" & sfx, IIf(strSend.StartsWith("9990"), 0, 2), strSend)
+        Next
+        If blnSPro Then g_frmSPro.Close()
+        fx.Main.mnuSPro.PerformClick()
+        Dim f As frmSPro = g_frmSPro
+        f.cboHName.SelectedItem = "发货统计" & sfx
+        f.cboTimeKind.SelectedIndex = 0
+        f.radDates.Checked = True
+        f.btnSearch.PerformClick()
+        Assert.Equal("共2条：1条已发货记录；1条未发货记录。", f.lblShowRows.Text)
+        f.Close()
+    End Sub
 End Class

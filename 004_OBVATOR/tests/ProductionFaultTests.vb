@@ -71,4 +71,23 @@ Public Class ProductionFaultTests
         Assert.Equal("共2条：1条已发货记录；1条未发货记录。", f.lblShowRows.Text)
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub CardHP_FirstOpening_ShowsAKindsProductsPerHospital()
+        Dim pid As Integer = Id("insert into Product (Name,Kind,IsInvalid) values (@p0,@p1,0)", "卡片冠" & sfx, "卡片类" & sfx)
+        Dim hid As Integer = Id("insert into Hospital (Name,Area,IsExist) values (@p0,@p1,0)", "卡片医院" & sfx, "卡片区" & sfx)
+        fx.Query("insert into ProductNotCard (HID,PID,IsNotCard) values (@p0,@p1,1)", hid, pid)
+        If blnfrmCardHP Then g_frmCardHP.Close()
+        Using dlg As New Dialogs()
+            fx.Main.mnuCardNotPrint.PerformClick()
+            Dim f As frmCardHP = g_frmCardHP
+            f.tvHospital.SelectedNode = f.tvHospital.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "卡片区" & sfx)
+            f.tvProduct.SelectedNode = f.tvProduct.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "卡片类" & sfx)
+            Assert.Empty(dlg.Texts)
+            Assert.Equal({"卡片冠" & sfx}, f.dgvDetail.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText).ToArray())
+            Assert.Equal("卡片医院" & sfx, f.dgvDetail.Rows(0).HeaderCell.Value)
+            Assert.Equal("√", f.dgvDetail.Rows(0).Cells(0).Value)
+            f.Close()
+        End Using
+    End Sub
 End Class

@@ -81,6 +81,7 @@ Partial Class frmFinished
         '
         'cmdClose
         '
+        Me.cmdClose.AutoSize = True
         Me.cmdClose.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.cmdClose.Location = New System.Drawing.Point(898, 591)
         Me.cmdClose.Name = "cmdClose"
@@ -176,6 +177,7 @@ Partial Class frmFinished
         '
         'cmdReDoTo
         '
+        Me.cmdReDoTo.AutoSize = True
         Me.cmdReDoTo.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.cmdReDoTo.Location = New System.Drawing.Point(895, 548)
         Me.cmdReDoTo.Name = "cmdReDoTo"
@@ -186,6 +188,7 @@ Partial Class frmFinished
         '
         'cmdPCard
         '
+        Me.cmdPCard.AutoSize = True
         Me.cmdPCard.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.cmdPCard.Location = New System.Drawing.Point(746, 548)
         Me.cmdPCard.Name = "cmdPCard"
@@ -204,6 +207,7 @@ Partial Class frmFinished
         '
         'cmdClear
         '
+        Me.cmdClear.AutoSize = True
         Me.cmdClear.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.cmdClear.Location = New System.Drawing.Point(590, 548)
         Me.cmdClear.Name = "cmdClear"
@@ -464,6 +468,7 @@ Partial Class frmFinished
         '
         'cmdSearch
         '
+        Me.cmdSearch.AutoSize = True
         Me.cmdSearch.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.cmdSearch.Location = New System.Drawing.Point(512, 548)
         Me.cmdSearch.Name = "cmdSearch"
@@ -483,6 +488,7 @@ Partial Class frmFinished
         '
         'cmdPrintTable
         '
+        Me.cmdPrintTable.AutoSize = True
         Me.cmdPrintTable.Enabled = False
         Me.cmdPrintTable.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.cmdPrintTable.Location = New System.Drawing.Point(668, 548)
@@ -584,6 +590,7 @@ Partial Class frmFinished
         '
         'cmdSaveAs
         '
+        Me.cmdSaveAs.AutoSize = True
         Me.cmdSaveAs.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.cmdSaveAs.Location = New System.Drawing.Point(817, 591)
         Me.cmdSaveAs.Name = "cmdSaveAs"

@@ -90,4 +90,21 @@ Public Class ProductionFaultTests
             f.Close()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Finished_ButtonsUnderTheGrid_ShowTheirCaptions()
+        fx.Main.mnuFinished.PerformClick()
+        Dim f As frmFinished = g_frmFinished
+        Dim blank As New List(Of String)
+        For Each btn As Button In {f.cmdClear, f.cmdPCard, f.cmdReDoTo, f.cmdSearch, f.cmdPrintTable, f.cmdSaveAs, f.cmdClose}
+            Using bmp As New Drawing.Bitmap(btn.Width, btn.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
+                ProductionTests.Raise(btn, "OnPaint", New PaintEventArgs(g, btn.ClientRectangle))
+                '边框以内（四周各 4 点）有与底色不同的点，即画出了标题
+                Dim back As Drawing.Color = bmp.GetPixel(4, 4)
+                If Not (From x In Enumerable.Range(4, btn.Width - 8) From y In Enumerable.Range(4, btn.Height - 8) Where bmp.GetPixel(x, y) <> back).Any() Then blank.Add(btn.Text)
+            End Using
+        Next
+        f.Close()
+        Assert.Empty(blank)
+    End Sub
 End Class

@@ -741,7 +741,8 @@ GO
 CREATE TABLE [dbo].[StanderProduct] (
     [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     [KindID] int NULL,
-    [ProductID] int NULL
+    [ProductID] int NULL,
+    [Name] nvarchar(100) NULL
 )
 GO
 

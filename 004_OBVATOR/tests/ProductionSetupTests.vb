@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 27 (生产管理): 成品检验, 领料剩余 and 领料申请, each opened from its menu item, driven
+''' Issue 27 (生产管理): 成品检验, 领料剩余, 领料申请, 质检产品设置 and 质检内容定义, each opened from its menu item, driven
 ''' through its controls, then read back where the rest of the program reads what it wrote.
 ''' </summary>
 <Collection("OBVATOR")>
@@ -151,5 +151,76 @@ Public Class ProductionSetupTests
         Dim dr As DataRow = fx.Query("select Num,RealNum,Saled from NeedBooking where WareName=@p0", ware).Rows(0)
         Assert.Equal({5D, 5D, 1D}, {CDec(dr(0)), CDec(dr(1)), CDec(dr(2))})
         s.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ProductKind_KindWithAProduct_IsOfferedByTheQCSearch()
+        Dim kind As String = "质检类别" & sfx, product As String = "类别冠" & sfx
+        fx.Query("insert into Product (Name,Kind,Price,IsInvalid) values (@p0,'类别类',100,0)", product)
+        fx.Main.mnuProductKind.PerformClick()
+        Dim f As frmProductKind = g_frmProductKind
+        Using dlg As New Dialogs("OK")
+            f.txtKindName.Text = kind
+            f.txtKindRemark.Text = "按行业标准"
+            f.cmdSaveKind.PerformClick()
+            f.cboProduct.Text = product
+            f.cmdAdd.PerformClick()
+            Assert.Equal({"保存成功！"}, dlg.Texts.ToArray())
+        End Using
+        f.Close()
+        Dim dr As DataRow = fx.Query("select k.Remark,p.Name,sp.Name from StanderKind k join StanderProduct sp on sp.KindID=k.ID join Product p on p.ID=sp.ProductID where k.Name=@p0", kind).Rows(0)
+        Assert.Equal({"按行业标准", product, product}, dr.ItemArray)
+        fx.Main.mnuSearchQC.PerformClick()
+        Assert.Contains(kind, g_frmCheckQCGather.cboPBigKind.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+        g_frmCheckQCGather.Close()
+    End Sub
+
+    <Fact>
+    Public Sub QCContent_ItemDefinedAndCopiedToAStep_IsAColumnOfThatStepsQCSearch()
+        Dim kind As String = "内容类别" & sfx, product As String = "内容冠" & sfx, step1 As String = "预检" & sfx, step2 As String = "复检" & sfx, item As String = "咬合" & sfx
+        Dim kid As Integer = Id("insert into StanderKind (Name) values (@p0)", kind)
+        Dim pid As Integer = Id("insert into Product (Name,Kind,Price,IsInvalid) values (@p0,'内容类',100,0)", product)
+        fx.Query("insert into StanderProduct (KindID,ProductID,Name) values (@p0,@p1,@p2)", kid, pid, product)
+        fx.Query("insert into Dept (Name,Dorder,IsExist) values (@p0,91,0) insert into Dept (Name,Dorder,IsExist) values (@p1,92,0)", step1, step2)
+        fx.Main.mnuQCContent.PerformClick()
+        Dim f As frmQCContent = g_frmQCContent
+        Using dlg As New Dialogs("OK", "OK")
+            f.cboKind.Text = kind
+            f.cboDept.Text = step1
+            f.txtFirstKind.Text = "5.2"
+            f.txtSecKind.Text = "外观"
+            f.txtContent.Text = item
+            f.txtResult.Text = "无高点"
+            f.cmdSave.PerformClick()
+            Raise(f.dgvList, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
+            OnModal(Of frmDeptAdd)(Sub(w)
+                                       w.cboDept.Text = step2
+                                       w.benAdd.PerformClick()
+                                   End Sub, Sub() f.cmdCopy.PerformClick())
+            Assert.Equal({"保存成功！", "复制成功！"}, dlg.Texts.ToArray())
+        End Using
+        f.Close()
+        Dim copy As DataTable = fx.Query("select ID,KindID,FirstKind,SecKind,QCYear from StanderKindContent where Dept=@p0 and Content=@p1", step2, item)
+        Assert.Equal({kid.ToString(), "5.2", "外观", Today.Year.ToString()}, copy.Rows(0).ItemArray.Skip(1).Select(Function(v) v.ToString()).ToArray())
+        '质检查询（按工序汇总）：复检工序上按该内容检查过的一张订单，内容是其中一列
+        Dim day As New Date(2011, 6, 13)
+        Dim scid As Integer = Id("insert into StanderCheck (MID,CheckProcedure,CheckPerson,OperatTime,Content) values (@p0,@p1,'质检员',@p2,1)", NewOrder("QC", product, day), step2, day)
+        fx.Query("insert into StanderCheckdetail (StanderCheckID,StanderKindContentID,Content) values (@p0,@p1,1)", scid, copy.Rows(0)("ID"))
+        fx.Query("insert into SystemSet (Kind,Value1) values ('DirectOut',@p0)", "出厂" & sfx)
+        Try
+            fx.Main.mnuSearchQC.PerformClick()
+            Dim q As frmNewCheckQCGather = g_frmCheckQCGather
+            q.cboKind.SelectedIndex = 1
+            q.dtpStart.Value = day
+            q.dtpend.Value = day
+            q.rdbProcess.Checked = True
+            q.lstProcedure.SelectedItem = step2
+            q.cmdSearch.PerformClick()
+            Dim row As DataGridViewRow = q.dgwSet.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("订单号").Value & "" = "QC" & sfx)
+            Assert.Equal("√", row.Cells(item).Value)
+            q.Close()
+        Finally
+            fx.Query("delete from SystemSet where Kind='DirectOut' and Value1=@p0", "出厂" & sfx)
+        End Try
     End Sub
 End Class

@@ -224,9 +224,9 @@ Public Class frmPJDef
                 rstTemp.Close()
 
                 showMSG("修改成功！", 0)
-                ' Hiding does not raise Closed, so blnPJDef and g_blnSearch keep their values
-                ' until the form is actually closed.
-                Me.Visible = False
+                ' 改完即关闭，Closed 复位 blnPJDef 与 g_blnSearch。只隐藏时，Mono 下以 ShowDialog
+                ' 打开它的程序其余窗口一直不可用。
+                Me.Close()
             Else
                 '添加
                 strSQL = "select * from PJ where Name='" & Replace(txtName.Text, "'", "''") & "'and Type='" & Replace(txtType.Text, "'", "''") & "'"

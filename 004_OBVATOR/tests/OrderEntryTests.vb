@@ -22,7 +22,7 @@ Public Class OrderEntryTests
         fx.Query("insert into PValue (HID,PName,Price,RPrice) values (@p0,'烤瓷冠',120,90)", hid)
     End Sub
 
-    Private Shared Sub Key(ByVal ctl As Control, ByVal k As Keys)
+    Friend Shared Sub Key(ByVal ctl As Control, ByVal k As Keys)
         GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {New KeyEventArgs(k)})
     End Sub
 
@@ -59,7 +59,7 @@ Public Class OrderEntryTests
         frm.chkUp.Checked = True
     End Sub
 
-    Private Shared Function Save(ByVal frm As frmInputInfo, ByVal ParamArray answers() As String) As List(Of String)
+    Friend Shared Function Save(ByVal frm As frmInputInfo, ByVal ParamArray answers() As String) As List(Of String)
         Using dlg As New Dialogs(answers)
             frm.cmdSave.PerformClick()
             Pump(frm)

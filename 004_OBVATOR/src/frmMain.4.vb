@@ -18,13 +18,12 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub mnuInterOuterRedoDetailSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInterOuterRedoDetailSearch.Click
         Try
-            If blnfrmInterOuterRedoDetailSearch = False Then
-                g_frmInterOuterRedoDetailSearch = New frmInterOuterRedoDetailSearch
-                g_frmInterOuterRedoDetailSearch.MdiParent = Me
-                g_frmInterOuterRedoDetailSearch.Show()
-                blnfrmInterOuterRedoDetailSearch = True
+            '外返明细（权限 111）：frmBackReason 显示明细；内返明细（权限 112）：frmReProS 逐条列出
+            If gUserPurview.Substring(111, 1) = "1" Then
+                ShowChild(g_frmBackReason, blnBackReason, "mnuReProS_Click")
+                g_frmBackReason.chkShowDetail.Checked = True
             End If
-            ShowChildform(g_frmInterOuterRedoDetailSearch)
+            If gUserPurview.Substring(112, 1) = "1" Then ShowChild(g_frmReProS, blnReProS, "mnuReProS_Click")
         Catch ex As Exception
             ' Inside the Catch, Err reflects the caught exception. The user's button choice is
             ' ignored.

@@ -227,9 +227,10 @@ Partial Public Class frmMain
         ShowChild(g_frmSearchPro, blnSearchPro, "mnuSearchPro_Click")
     End Sub
 
-    '内/外返分析
+    '内/外返分析：外返汇总（权限 43）frmBackReason，内返汇总（权限 91）frmReProS
     Private Sub mnuInterOuterRedoSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInterOuterRedoSearch.Click
-        ShowChild(g_frmReProS, blnReProS, "mnuInterOuterRedoSearch_Click")
+        If gUserPurview.Substring(43, 1) = "1" Then ShowChild(g_frmBackReason, blnBackReason, "mnuInterOuterRedoSearch_Click")
+        If gUserPurview.Substring(91, 1) = "1" Then ShowChild(g_frmReProS, blnReProS, "mnuInterOuterRedoSearch_Click")
     End Sub
 
     '义齿材料统计

@@ -13,6 +13,8 @@ Public Class MainMenuTests
     ''' when the hospital interface answers.</summary>
     Private Shared ReadOnly NotMdi As String() = {"mnuClose", "mnuLock", "mnuLog", "mnuAbout", "mnuPassWord", "mnuReg", "MenuItem4",
         "MenuItem7", "mnuBackUp", "mnuRestore", "mnuHelp", "mnuWebSite", "mnuPJSet", "tsmiAuditing"}
+    ''' <summary>Items that open two windows: 内/外返's outer half (frmBackReason) and inner half (frmReProS).</summary>
+    Private Shared ReadOnly TwoHalves As String() = {"mnuInterOuterRedoSearch", "mnuInterOuterRedoDetailSearch"}
 
     <Fact>
     Public Sub EveryMenuItem_OpensOneChildForm_ASecondClickBringsItForward()
@@ -28,7 +30,8 @@ Public Class MainMenuTests
                 Dim opened As Integer = main.MdiChildren.Length
                 item.PerformClick()
                 Application.DoEvents()
-                If opened <> 1 OrElse main.MdiChildren.Length <> 1 Then failed.Add(name & ":" & opened & "," & main.MdiChildren.Length)
+                Dim expected As Integer = If(TwoHalves.Contains(name), 2, 1)
+                If opened <> expected OrElse main.MdiChildren.Length <> expected Then failed.Add(name & ":" & opened & "," & main.MdiChildren.Length)
                 CloseChildren()
             End Using
         Next

@@ -22,7 +22,7 @@ Public Class WorkLoadDB
 
     Public Function getWorkLoadList(ByVal selectVariable As String, ByVal selectCondition As String, _
                                     ByVal isStatBridge As Boolean, ByVal bridgeProcedure As String, _
-                                    ByVal isStatByLost As Boolean, ByVal lostProcedure As String) As ArrayList
+                                    ByVal isStatByLost As Boolean, ByVal lostProcedure As String, ByVal ParamArray values() As Object) As ArrayList
 
         Dim sqlCommand As SqlCommand
         Dim conn As New SqlConnection()
@@ -140,7 +140,7 @@ Public Class WorkLoadDB
             strSQL &= "GROUP BY " & Left(Trim(selectVariable), Len(Trim(selectVariable)) - 1) & " "
             strSQL &= "ORDER BY " & groupbyVariable
 
-            sqlCommand = New SqlCommand(strSQL, conn)
+            sqlCommand = ParamCommand(conn, strSQL, values)
             Dim reader As SqlDataReader
             reader = sqlCommand.ExecuteReader()
             Dim j As Integer
@@ -239,8 +239,8 @@ Public Class WorkLoadDB
             sSQL &= "DECLARE @byDATE datetime "
             sSQL &= "SET @byDate = DATEDIFF(DAY, 0, @inputDate); "
 
-            sSQL &= "INSERT INTO employwork "
-            sSQL &= "SELECT dept, ename, toothkind, ISNULL(SUM(toothcount * pcount), 0) AS tcount, ISNULL(SUM(epcount * toothcount * pcount), 0) AS cep, @byDate, Price "
+            sSQL &= "INSERT INTO employwork (Dept, Employ, Product, ToothCount, EWDate) "
+            sSQL &= "SELECT dept, ename, toothkind, ISNULL(SUM(toothcount * pcount), 0) AS tcount, @byDate "
 
             sSQL &= "FROM ("
             sSQL &= "SELECT dd.id, dd.mid, dd.ename, dd.dept, dd.pcount, ISNULL(dd.eprocedure, '') AS eprocedure, dd.epcount, dd.dotime, "

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 '数据库读写，004 与 014 共用：带参数的（语句中的 @p0、@p1 … 依次取 values 中的值）与直接执行的，查询结果填入下拉框；领料单状态的中文
 Partial Module modGlobalFunction
 
-    Private Function ParamCommand(ByVal conn As SqlConnection, ByVal strSQL As String, ByVal values() As Object) As SqlCommand
+    Friend Function ParamCommand(ByVal conn As SqlConnection, ByVal strSQL As String, ByVal values() As Object) As SqlCommand
         Dim cmd As New SqlCommand(strSQL, conn)
         For i As Integer = 0 To values.Length - 1
             cmd.Parameters.AddWithValue("@p" & i, If(values(i) Is Nothing, DBNull.Value, values(i)))

@@ -4,6 +4,8 @@
 #   $OBVATOR_DATA (default ~/.local/share/obvator/sqldata), and stopped again when the program ends.
 # - When the server has no database of the name regedit.xml gives (heng9), it is made the way frmCreatDB makes it:
 #   CREATE DATABASE on master, then osql with Heng9.sql, then osql with Heng9Data.sql (its starting rows).
+# - When it has no database PrintItems, which the print-template designer's 检查更新 (019) reads its item catalogue
+#   from, it is made too: Heng9.sql's tb_xm, holding the catalogue of the database above.
 # - The program runs under Mono with MONO_IOMAP=all, inside xvfb-run when there is no display.
 set -u
 root=$(cd "$(dirname "$0")/.." && pwd)
@@ -33,6 +35,12 @@ if [[ "$db" =~ ^[A-Za-z0-9_]+$ ]] && ! sql -Q "select count(*) from sysdatabases
   sql -Q "CREATE DATABASE $db" >/dev/null
   sql -d "$db" -i "$bin/Heng9.sql" >/dev/null
   sql -d "$db" -i "$bin/Heng9Data.sql" >/dev/null
+fi
+if [[ "$db" =~ ^[A-Za-z0-9_]+$ ]] && ! sql -Q "select count(*) from sysdatabases where name='PrintItems'" | tr -d ' ' | grep -qx 1; then
+  echo "creating database PrintItems"
+  sql -Q "CREATE DATABASE PrintItems" >/dev/null
+  sql -d PrintItems -Q "$(sed -n '/CREATE TABLE \[dbo\]\.\[tb_xm\]/,/^)/p' "$bin/Heng9.sql")" >/dev/null
+  sql -d PrintItems -Q "INSERT INTO tb_xm SELECT * FROM $db.dbo.tb_xm" >/dev/null
 fi
 
 cd "$bin"

@@ -185,7 +185,7 @@ namespace DentalLibrary
         internal static Dictionary<string, string> orderValues(PrintOrderModel md)
         {
             Dictionary<string, string> values = new Dictionary<string, string>();
-            add(values, md.OrderId, "订单号", "单号");
+            add(values, md.OrderId, "订单号", "单号", "订单编号");
             add(values, md.Hospital, "医院名称", "医院");
             add(values, md.Doctor, "医生");
             add(values, md.Patient, "患者", "病人");
@@ -199,7 +199,7 @@ namespace DentalLibrary
             add(values, md.District, "地区");
             add(values, md.CustomNum, "客户号");
             add(values, md.AllCount, "金额", "合计");
-            add(values, md.Operators, "操作员");
+            add(values, md.Operators, "操作员", "系统操作员");
             add(values, md.DRemark, "医生习惯");
             return values;
         }

@@ -1,0 +1,147 @@
+Imports System.ComponentModel
+Imports System.IO
+Imports System.Reflection
+Imports Microsoft.Office.Interop
+
+''' <summary>
+''' Issue 30: the settings behind the exports and printouts, made in their own windows as a user makes them: an Excel
+''' template in 自定义导出设置 (FormExcel) used by 订单统计's 自定义导出.
+''' </summary>
+Partial Public Class ReportSearchTests
+#Region "自定义导出设置 FormExcel"
+    ''' <summary>Raises an event of a control (On + name) as the control would.</summary>
+    Private Shared Sub Raise(ByVal c As Object, ByVal name As String, ByVal e As EventArgs)
+        c.GetType().GetMethod("On" & name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>A field dragged from 字段内容 and dropped on 已选内容.</summary>
+    Private Shared Sub DropField(ByVal f As FormExcel, ByVal name As String)
+        Raise(f.lbchoosed, "DragDrop", New DragEventArgs(New DataObject(name), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
+    ''' <summary>A workbook whose first row holds the given headings; returns its path.</summary>
+    Private Function HeadingFile(ByVal ParamArray headings() As String) As String
+        Dim file As String = Path.Combine(Path.GetTempPath(), "tpl" & sfx & ".xls")
+        Dim book As Excel.Workbook = New Excel.Application().Workbooks.Add()
+        Dim sheet As Excel.Worksheet = book.Worksheets(1)
+        For c As Integer = 1 To headings.Length
+            sheet.Cells(1, c) = headings(c - 1)
+        Next
+        book.SaveAs(file)
+        Return file
+    End Function
+
+    <Fact>
+    Public Sub ExcelTemplate_MadeInItsWindow_IsFilledBy自定义导出()
+        NewOrder("XT1", "导出医院", Today, "烤瓷冠", 100, 11)
+        NewOrder("XT2", "导出医院", Today, "全瓷冠", 300, 21)
+        fx.Query("insert into Hospital (Name,Area) values (@p0,'华东')", "导出医院" & sfx)
+        fx.Main.mnuOutput.PerformClick()
+        Dim f As FormExcel = g_frmexcel
+        Assert.Contains("订单编号", f.lbColums.Items.Cast(Of String)())
+        Assert.DoesNotContain("line", f.lbColums.Items.Cast(Of String)())
+        '新建：医院名称、订单编号拖入已选内容，订单编号上移到第一列
+        f.TabControl1.SelectedTab = f.TabPage2
+        f.txtMBname.Text = "导出模板" & sfx
+        DropField(f, "医院名称")
+        DropField(f, "订单编号")
+        DropField(f, "医院名称")
+        f.lbchoosed.SelectedIndex = 1
+        f.btnUp.PerformClick()
+        Assert.Equal({"订单编号", "医院名称"}, f.lbchoosed.Items.Cast(Of String)().ToArray())
+        f.chkHName.Checked = True
+        Using dlg As New Dialogs("OK")
+            f.btnSave.PerformClick()
+            Assert.Equal({"保存成功！"}, dlg.Texts.ToArray())
+        End Using
+        Assert.Equal("导出模板" & sfx, f.tvName.SelectedNode.Text)
+        Assert.Equal({"2 1 订单编号", "2 2 医院名称"}, f.dgvFormwork.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                     Select(Function(r) r.Cells(0).Value & " " & r.Cells(1).Value & " " & r.Cells(2).Value).ToArray())
+        Assert.Equal(1, CInt(fx.Query("select FKind from ExcelFormwork where FormworkName=@p0", "导出模板" & sfx).Rows(0)(0)))
+        '导入模板文件：第一行为列名
+        Dim file As String = HeadingFile("单号", "医院")
+        f.OpenFileDialog1.FileName = file
+        Using dlg As New Dialogs("OK")
+            Raise(f.OpenFileDialog1, "FileOk", New CancelEventArgs())
+            Assert.Equal({"导入成功！"}, dlg.Texts.ToArray())
+        End Using
+        f.btnClosed.PerformClick()
+        Assert.False(blnfrmExcel)
+        '订单统计查出该医院的订单，自定义导出按模板逐单填写（分医院：每家医院一张表）
+        If blnSPro Then g_frmSPro.Close()
+        fx.Main.mnuSPro.PerformClick()
+        Dim s As frmSPro = g_frmSPro
+        s.cboHName.SelectedItem = "导出医院" & sfx
+        s.cboTimeKind.SelectedIndex = 0
+        s.radDates.Checked = True
+        s.btnSearch.PerformClick()
+        s.cmbMBname.SelectedItem = "导出模板" & sfx
+        Dim start As Date = Now.AddSeconds(-1)
+        Using dlg As New Dialogs("OK")
+            s.btnZDYExport.PerformClick()
+            Assert.Equal({"文件创建成功,准备导出"}, dlg.Texts.ToArray())
+        End Using
+        s.Close()
+        Dim book As Excel.Workbook = New Excel.Application().Workbooks.Open(LastShownWorkbook(start))
+        Dim sheet As Excel.Worksheet = book.Worksheets(2)
+        Assert.Equal(" 导出医院" & sfx, sheet.Name)
+        Dim rows As String() = Enumerable.Range(1, 3).Select(Function(r) CStr(sheet.Cells(r, 1).Value & "|" & sheet.Cells(r, 2).Value)).ToArray()
+        Assert.Equal("单号|医院", rows(0))
+        Assert.Equal({"XT1" & sfx & "|导出医院" & sfx, "XT2" & sfx & "|导出医院" & sfx}, rows.Skip(1).OrderBy(Function(r) r).ToArray())
+        IO.File.Delete(file)
+        IO.File.Delete(Path.Combine(Application.StartupPath, "导出模板" & sfx & ".xls"))
+    End Sub
+
+    <Fact>
+    Public Sub ExcelTemplate_RowsEditedRenamedAndDeleted_InItsWindow()
+        fx.Main.mnuOutput.PerformClick()
+        Dim f As FormExcel = g_frmexcel
+        f.TabControl1.SelectedTab = f.TabPage2
+        f.txtMBname.Text = "改模板" & sfx
+        For Each name As String In {"订单编号", "患者", "合计"}
+            DropField(f, name)
+        Next
+        Using dlg As New Dialogs("OK", "OK")
+            f.btnSave.PerformClick()
+            f.TabControl1.SelectedTab = f.TabPage2
+            f.txtMBname.Text = "改模板" & sfx
+            DropField(f, "患者")
+            f.btnSave.PerformClick()
+            Assert.Equal({"保存成功！", "模板名已存在！"}, dlg.Texts.ToArray())
+        End Using
+        Dim id As Integer = CInt(f.tvName.SelectedNode.Tag)
+        '已有模板：删去患者一行，合计改为表尾第9行第3列，未填列号的行不存
+        f.TabControl1.SelectedTab = f.TabPage1
+        f.dgvFormwork.CurrentCell = f.dgvFormwork.Rows(1).Cells(0)
+        f.CTSMdelete.PerformClick()
+        With f.dgvFormwork.Rows(1)
+            .Cells(0).Value = "9"
+            .Cells(1).Value = "3"
+            .Cells(3).Value = f.ColumnKind.Items(1)
+        End With
+        f.dgvFormwork.Rows(0).Cells(1).Value = ""
+        Using dlg As New Dialogs("OK", "OK")
+            f.btnSave.PerformClick()
+            f.dgvFormwork.Rows(0).Cells(1).Value = "1"
+            f.btnSave.PerformClick()
+            Assert.Equal({"请填写第1行的行号、列号和字段内容！", "保存成功！"}, dlg.Texts.ToArray())
+        End Using
+        Assert.Equal({"订单编号 0 2 1", "合计 1 9 3"}, fx.Query("select t.xmname,d.FieldKind,d.X,d.Y from ExcelFormworkDetail d join tb_xm t on t.xmid=d.FieldID where d.FID=@p0 order by d.FieldKind", id).
+                     Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
+        '右键改名、删除（两个模板树都跟着变）
+        f.ContextMenuStrip1.Show(f.tvName, New Drawing.Point(5, 5))
+        f.tsmChangeName.PerformClick()
+        Raise(f.tvName, "AfterLabelEdit", New NodeLabelEditEventArgs(f.tvName.SelectedNode, "新名" & sfx))
+        Assert.Equal("新名" & sfx, CStr(fx.Query("select FormworkName from ExcelFormwork where ID=@p0", id).Rows(0)(0)))
+        Assert.Contains("新名" & sfx, f.tvNewName.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        Using dlg As New Dialogs("Yes")
+            f.TsmDelete.PerformClick()
+            Assert.Equal({"确定删除模板[新名" & sfx & "]？"}, dlg.Texts.ToArray())
+        End Using
+        f.ContextMenuStrip1.Close()
+        Assert.Equal(0, fx.Query("select ID from ExcelFormwork where ID=@p0 union select FID from ExcelFormworkDetail where FID=@p0", id).Rows.Count)
+        Assert.DoesNotContain("新名" & sfx, f.tvName.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        f.Close()
+    End Sub
+#End Region
+End Class

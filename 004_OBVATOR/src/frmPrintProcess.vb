@@ -206,6 +206,7 @@ Public Class frmPrintProcess
                 MsgBox("请先设置要打印的工序！")
                 Dim frmSet As New frmProSetting
                 frmSet.ShowDialog()
+                LoadProductList()
                 Exit Sub
             End If
 

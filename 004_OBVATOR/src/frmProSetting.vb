@@ -1,6 +1,6 @@
 Imports System.Xml
 
-'设置要打印的工序：勾选的工序ID串（逗号分隔）保存在本机 Set.xml 第二节点下第5组的第16项
+'设置要打印的工序：勾选的工序ID串（逗号分隔）保存在本机 set.xml 第5组（Print）的第16项；文件其余内容原样保留
 Public Class frmProSetting
     Inherits System.Windows.Forms.Form
 
@@ -43,18 +43,22 @@ Public Class frmProSetting
     End Sub
 
     Private Function GetSettingNode(ByVal xmlDoc As XmlDocument) As XmlNode
-        Dim nodeGroup As XmlNode = xmlDoc.ChildNodes(1).ChildNodes(4)
-        While nodeGroup.ChildNodes.Count < 16
-            nodeGroup.AppendChild(xmlDoc.CreateElement("PrintProcess" & nodeGroup.ChildNodes.Count))
+        Dim nodeGroup As XmlNode = xmlDoc.DocumentElement.SelectNodes("*")(4)
+        While nodeGroup.SelectNodes("*").Count < 16
+            nodeGroup.AppendChild(xmlDoc.CreateElement("PrintProcess" & nodeGroup.SelectNodes("*").Count))
         End While
-        Return nodeGroup.ChildNodes(15)
+        Return nodeGroup.SelectNodes("*")(15)
+    End Function
+
+    Private Function LoadSetting() As XmlDocument
+        Dim xmlDoc As New XmlDocument With {.PreserveWhitespace = True}
+        xmlDoc.Load(Application.StartupPath & "\set.xml")
+        Return xmlDoc
     End Function
 
     Private Sub frmProSetting_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Dim xmlDoc As New XmlDocument
-            xmlDoc.Load(Application.StartupPath & "\Set.xml")
-            Dim lstChecked As New ArrayList(GetSettingNode(xmlDoc).InnerText.Trim.Split(","c))
+            Dim lstChecked As New ArrayList(GetSettingNode(LoadSetting()).InnerText.Trim.Split(","c))
             Dim dt As DataTable = DataS("select ID,Name from Dept where Isnull(IsExist,0)<>1 order by DOrder")
             For Each dr As DataRow In dt.Rows
                 lstDeptID.Add(dr("ID").ToString)
@@ -73,10 +77,9 @@ Public Class frmProSetting
                 If strID <> "" Then strID &= ","
                 strID &= lstDeptID(i)
             Next
-            Dim xmlDoc As New XmlDocument
-            xmlDoc.Load(Application.StartupPath & "\Set.xml")
+            Dim xmlDoc As XmlDocument = LoadSetting()
             GetSettingNode(xmlDoc).InnerText = strID
-            xmlDoc.Save(Application.StartupPath & "\Set.xml")
+            xmlDoc.Save(Application.StartupPath & "\set.xml")
             Me.Close()
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -5,7 +5,7 @@ Imports Microsoft.Office.Interop
 
 ''' <summary>
 ''' Issue 30: the settings behind the exports and printouts, made in their own windows as a user makes them: an Excel
-''' template in 自定义导出设置 (FormExcel) used by 订单统计's 自定义导出.
+''' template in 自定义导出设置 (FormExcel) used by 订单统计's 自定义导出; the steps 流程打印 prints, chosen in its setting.
 ''' </summary>
 Partial Public Class ReportSearchTests
 #Region "自定义导出设置 FormExcel"
@@ -142,6 +142,50 @@ Partial Public Class ReportSearchTests
         Assert.Equal(0, fx.Query("select ID from ExcelFormwork where ID=@p0 union select FID from ExcelFormworkDetail where FID=@p0", id).Rows.Count)
         Assert.DoesNotContain("新名" & sfx, f.tvName.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
         f.Close()
+    End Sub
+#End Region
+
+#Region "流程打印 frmPrintProcess：设置要打印的工序 frmProSetting"
+    <Fact>
+    Public Sub PrintProcess_StepsChosenWhenAskedFor_FindTheProcessSheet()
+        Dim day As Date = Today.AddDays(-87), product As String = "设置冠" & sfx, dept As String = "设置车瓷" & sfx
+        TreeProduct(product)
+        StepDept(dept, 1, product)
+        ScannedStep(NewOrder("PS1", "设置医院", day, product, 100, 11), dept, "甲", day.AddHours(9))
+        Dim file As String = Path.Combine(Application.StartupPath, "set.xml")
+        Dim saved As String = IO.File.ReadAllText(file)
+        Try
+            fx.Main.mnuProcessPrint.PerformClick()
+            Dim f As frmPrintProcess = g_frmPrintProcess
+            '查询时尚未设置：先问，在设置窗中勾选工序并保存
+            Using dlg As New Dialogs("OK"), tmr As New Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         For Each w As frmProSetting In Application.OpenForms.OfType(Of frmProSetting)().Where(Function(x) x.Visible).ToArray()
+                                             w.clbDept.SetItemChecked(w.clbDept.Items.IndexOf(dept), True)
+                                             w.cmdSave.PerformClick()
+                                         Next
+                                     End Sub
+                tmr.Start()
+                f.btnSearch.PerformClick()
+                Assert.Equal({"请先设置要打印的工序！"}, dlg.Texts.ToArray())
+            End Using
+            ProductNode(f.tvProduct.Nodes, product).Checked = True
+            f.radOneDay.Checked = True
+            f.dtpOneDay.Value = day
+            Using dlg As New Dialogs()
+                f.btnSearch.PerformClick()
+                Assert.Empty(dlg.Texts)
+            End Using
+            Assert.Equal({"PS1" & sfx & " 甲"}, f.dgwList.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                         Select(Function(r) CStr(r.Cells("订单号").Value & " " & r.Cells(dept).Value)).ToArray())
+            f.Close()
+            '本机设置文件只改这一项
+            Dim text As String = IO.File.ReadAllText(file)
+            Assert.Equal(saved, text.Replace(text.Substring(text.IndexOf("<p16>"), text.IndexOf("</p16>") - text.IndexOf("<p16>")), "<p16>"))
+            Assert.DoesNotContain("Set.xml", Directory.GetFiles(Application.StartupPath).Select(Function(n) Path.GetFileName(n)))
+        Finally
+            IO.File.WriteAllText(file, saved)
+        End Try
     End Sub
 #End Region
 End Class

@@ -7,10 +7,11 @@ Partial Public Class frmOperationControl
             IsDateChanging = True
             Me.Top = 0
             Me.Left = 0
+            '主窗体比本窗体矮时不压低（主窗体里上下滚动），左边的查询条件和查询按钮不被截去
             If g_frmMain.tlbMain.Visible = True Then
-                Me.Height = gHeight - 47
+                Me.Height = Math.Max(Me.Height, gHeight - 47)
             Else
-                Me.Height = gHeight - 30
+                Me.Height = Math.Max(Me.Height, gHeight - 30)
             End If
             Me.Width = gWidth - 4
             ResultToCBO(cboCountry, "select Distinct HCountry from Hospital where HCountry<>''", 0)

@@ -5,7 +5,8 @@ Imports Microsoft.Office.Interop
 
 ''' <summary>
 ''' Issue 30: the settings behind the exports and printouts, made in their own windows as a user makes them: an Excel
-''' template in 自定义导出设置 (FormExcel) used by 订单统计's 自定义导出; the steps 流程打印 prints, chosen in its setting.
+''' template in 自定义导出设置 (FormExcel) used by 订单统计's 自定义导出; the steps 流程打印 prints, chosen in its setting;
+''' 业务量监控's conditions, whole in a main window lower than it.
 ''' </summary>
 Partial Public Class ReportSearchTests
 #Region "自定义导出设置 FormExcel"
@@ -186,6 +187,32 @@ Partial Public Class ReportSearchTests
         Finally
             IO.File.WriteAllText(file, saved)
         End Try
+    End Sub
+#End Region
+
+#Region "业务量监控 frmOperationControl"
+    <Fact>
+    Public Sub OperationControl_WholePanelInTheMainWindow_CountsAProductsTeethAndMoney()
+        Dim day As Date = Today.AddDays(-63), product As String = "监控冠" & sfx
+        TreeProduct(product)
+        NewOrder("OP1", "监控医院", day.AddHours(9), product, 100, 11, 12)
+        NewOrder("OP2", "监控医院", day.AddHours(15), product, 300, 21)
+        fx.Main.mnuOperationControl.PerformClick()
+        Dim f As frmOperationControl = g_frmOperationControl
+        '左边的条件区：查询按钮和订单状态都在窗体里
+        For Each c As Control In New Control() {f.btnSearch, f.Panel1}
+            Assert.True(f.grpLeft.ClientRectangle.Contains(c.Bounds), c.Name & " " & c.Bounds.ToString() & " " & f.grpLeft.ClientSize.ToString())
+        Next
+        '按义齿：该产品当天的牙数与金额
+        f.TabKind.SelectedIndex = 1
+        ProductNode(f.tvSB.Nodes, product).Checked = True
+        f.rdbDay.Checked = True
+        f.dtpStar.Value = day
+        f.dtpEnd.Value = day
+        f.btnSearch.PerformClick()
+        Dim row As DataGridViewRow = f.dgwDetail.Rows.Cast(Of DataGridViewRow)().First(Function(r) (r.Cells(2).Value & "") = product)
+        Assert.Equal({"3", "500"}, {CDec(row.Cells(day.ToString("MM-dd") & " 数量").Value).ToString("0.##"), CDec(row.Cells(day.ToString("MM-dd") & " 金额").Value).ToString("0.##")})
+        f.Close()
     End Sub
 #End Region
 End Class

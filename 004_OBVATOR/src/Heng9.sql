@@ -1885,6 +1885,7 @@ GO
 
 CREATE TABLE [dbo].[printpanel] (
     [id] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [PanelName] nvarchar(100) NULL,
     [PaperName] nvarchar(100) NULL,
     [PaperSize] int NULL,
     [HorRoVer] int NULL DEFAULT 0,

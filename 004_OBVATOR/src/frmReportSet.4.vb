@@ -36,6 +36,7 @@ Partial Public Class frmReportSet
             LabelExp.AutoSize = True
             LabelExp.Visible = False
             picTableTitle.Controls.Add(LabelExp)
+            ListPanel()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmReportSet", "frmReportSet_Load", Err.Description)

@@ -6,7 +6,8 @@ Imports Microsoft.Office.Interop
 ''' <summary>
 ''' Issue 30: the settings behind the exports and printouts, made in their own windows as a user makes them: an Excel
 ''' template in 自定义导出设置 (FormExcel) used by 订单统计's 自定义导出; the steps 流程打印 prints, chosen in its setting;
-''' 业务量监控's conditions, whole in a main window lower than it.
+''' 业务量监控's conditions, whole in a main window lower than it; a report template of 报表设置 (frmReportSet) printed by
+''' frmReport.
 ''' </summary>
 Partial Public Class ReportSearchTests
 #Region "自定义导出设置 FormExcel"
@@ -212,6 +213,76 @@ Partial Public Class ReportSearchTests
         f.btnSearch.PerformClick()
         Dim row As DataGridViewRow = f.dgwDetail.Rows.Cast(Of DataGridViewRow)().First(Function(r) (r.Cells(2).Value & "") = product)
         Assert.Equal({"3", "500"}, {CDec(row.Cells(day.ToString("MM-dd") & " 数量").Value).ToString("0.##"), CDec(row.Cells(day.ToString("MM-dd") & " 金额").Value).ToString("0.##")})
+        f.Close()
+    End Sub
+#End Region
+
+#Region "报表设置 frmReportSet"
+    <Fact>
+    Public Sub ReportSet_TemplateSaved_IsReadBackPrintedAndDeleted()
+        NewOrder("RS1", "模版医院", Today, "烤瓷冠", 100, 11)
+        If fx.Query("select ID from tablerelation where MainTablename='mechanic' and SendTableName='mdetail'").Rows.Count = 0 Then
+            fx.Query("insert into tablerelation (MainTablename,MainKey,SendTableName,SMainKey) values ('mechanic','ID','mdetail','MID')")
+        End If
+        Dim name As String = "模版" & sfx
+        fx.Main.mnuReport.PerformClick()
+        Dim f As frmReportSet = g_frmReportSet
+        f.cboPrintName.Text = name
+        '表头：公司名称；表尾：生产地址，末页显示
+        f.TSMCompanyName.PerformClick()
+        f.TSMLCompanyAddress.PerformClick()
+        Dim tail As Label = f.picTableTail.Controls.OfType(Of Label)().Single(Function(l) l.Visible)
+        Raise(tail, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        Raise(tail, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        f.rdbEnd.Checked = True
+        '表内容：双击加入订单号、医院名称两列，订单号列宽 8
+        For Each col As String In {"订单号", "医院名称"}
+            f.lsvAll.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = col).Selected = True
+            Raise(f.lsvAll, "DoubleClick", EventArgs.Empty)
+        Next
+        f.lsvCurrent.Items(0).Selected = True
+        f.txtWeight.Text = "8"
+        f.lsvCurrent.Items(1).Selected = True
+        f.txtWeight.Text = "12"
+        f.rdbLeftRight.Checked = True
+        f.TxtLeftMargin.Text = "1.5"
+        Using dlg As New Dialogs("OK")
+            f.btnSave.PerformClick()
+            Assert.Equal({"保存成功！"}, dlg.Texts.ToArray())
+        End Using
+        f.Close()
+        '重开，选该模版：设置、标签、列读回
+        fx.Main.mnuReport.PerformClick()
+        f = g_frmReportSet
+        f.cboPrintName.SelectedItem = name
+        Assert.Equal({"公司名称"}, f.picTableTitle.Controls.OfType(Of Label)().Where(Function(l) l.Visible).Select(Function(l) l.Text).ToArray())
+        Assert.Equal({"生产地址 End"}, f.picTableTail.Controls.OfType(Of Label)().Where(Function(l) l.Visible).Select(Function(l) l.Text & " " & l.Tag).ToArray())
+        Assert.True(f.rdbLeftRight.Checked)
+        Assert.Equal("1.5", f.TxtLeftMargin.Text)
+        Assert.Equal({"订单号 FactureNo", "医院名称 HName"}, f.lsvCurrent.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.Tag).ToArray())
+        f.lsvCurrent.Items(0).Selected = True
+        Assert.Equal("8", f.txtWeight.Text)
+        '报表按模版打印
+        Dim panel As Integer = CInt(fx.Query("select id from printpanel where PanelName=@p0", name).Rows(0)(0))
+        Dim rpt As New frmReport With {.PanelID = panel, .PublicWhere = " and mechanic.FactureNo='RS1" & sfx & "'"}
+        Using dlg As New Dialogs()
+            rpt.Show()
+            Application.DoEvents()
+            Assert.Empty(dlg.Texts)
+        End Using
+        Dim doc As Object = rpt.AxGRPrintViewer1.Document
+        Dim text As String = CStr(doc.GetType().GetProperty("Text").GetValue(doc))
+        Dim lines As String() = text.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) String.Join(" ", l.Split({vbTab}, StringSplitOptions.RemoveEmptyEntries).Select(Function(c) c.Trim()))).ToArray()
+        Assert.Contains("订单号 医院名称", lines)
+        Assert.Contains("RS1" & sfx & " 模版医院" & sfx, lines)
+        rpt.Close()
+        '删
+        Using dlg As New Dialogs("Yes")
+            f.btnDelete.PerformClick()
+            Assert.Equal({"确定删除模版[" & name & "]？"}, dlg.Texts.ToArray())
+        End Using
+        Assert.Equal(0, fx.Query("select id from printpanel where id=@p0 union select PanelID from printItems where PanelID=@p0 union select panelID from printTable where panelID=@p0", panel).Rows.Count)
+        Assert.DoesNotContain(name, f.cboPrintName.Items.Cast(Of Object)().Select(Function(i) CStr(i)))
         f.Close()
     End Sub
 #End Region

@@ -125,7 +125,7 @@ Partial Public Class FormExcel
                 End If
                 intID = ParamScalar("insert into ExcelFormwork (FormworkName,formworkkind) values (@p0,0) select @@identity", txtMBname.Text.Trim)
                 For i As Integer = 0 To lbchoosed.Items.Count - 1
-                    ParamExecute("insert into ExcelFormworkDetail (FID,FieldID,FieldKind,ColKind,X,Y) select @p0,xmid,0,0,2,@p1 from tb_xm where xmname=@p2 and lxid in (1,2,5,6)", intID, i + 1, lbchoosed.Items(i))
+                    ParamExecute("insert into ExcelFormworkDetail (FID,FieldID,FieldKind,ColKind,X,Y) select top 1 @p0,xmid,0,0,2,@p1 from tb_xm where xmname=@p2 and lxid in (1,2,5,6) order by xmid", intID, i + 1, lbchoosed.Items(i))
                 Next
                 txtMBname.Text = ""
                 lbchoosed.Items.Clear()
@@ -145,7 +145,7 @@ Partial Public Class FormExcel
                 ParamExecute("delete from ExcelFormworkDetail where FID=@p0", intID)
                 For Each row As DataGridViewRow In dgvFormwork.Rows
                     If row.IsNewRow Then Continue For
-                    ParamExecute("insert into ExcelFormworkDetail (FID,FieldID,FieldKind,ColKind,X,Y,Dtimestyle) select @p0,xmid,@p1,@p2,@p3,@p4,@p5 from tb_xm where xmname=@p6 and lxid in (1,2,5,6)", _
+                    ParamExecute("insert into ExcelFormworkDetail (FID,FieldID,FieldKind,ColKind,X,Y,Dtimestyle) select top 1 @p0,xmid,@p1,@p2,@p3,@p4,@p5 from tb_xm where xmname=@p6 and lxid in (1,2,5,6) order by xmid", _
                                  intID, ColumnKind.Items.IndexOf(row.Cells(ColumnKind.Index).Value), ColumnAtt.Items.IndexOf(row.Cells(ColumnAtt.Index).Value), _
                                  CInt(row.Cells(Column1.Index).Value), CInt(row.Cells(Column2.Index).Value), Val(row.Cells(Time.Index).Value & ""), row.Cells(ColumnName.Index).Value)
                 Next

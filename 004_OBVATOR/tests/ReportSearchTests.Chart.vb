@@ -67,8 +67,10 @@ Partial Public Class ReportSearchTests
 #End Region
 
 #Region "Excel模板 FormExcel，订单统计的自定义导出 frmSPro"
-    ''' <summary>A field of the Excel templates (tb_xm): its name and the column it reads; returns its ID.</summary>
+    ''' <summary>A field of the Excel templates (tb_xm): the shipped item of that name, else a new one reading the given column; returns its ID.</summary>
     Private Function XmField(ByVal name As String, ByVal data As String) As Integer
+        Dim shipped As DataTable = fx.Query("select xmid from tb_xm where xmname=@p0", name)
+        If shipped.Rows.Count > 0 Then Return CInt(shipped.Rows(0)(0))
         Dim xmid As Integer = CInt(fx.Query("select isnull(max(xmid),0)+1 from tb_xm").Rows(0)(0))
         fx.Query("insert into tb_xm (xmid,xmname,xmdata,lxid) values (@p0,@p1,@p2,1)", xmid, name, data)
         Return xmid

@@ -182,8 +182,8 @@ Partial Public Class ReportSearchTests
                          Select(Function(r) CStr(r.Cells("订单号").Value & " " & r.Cells(dept).Value)).ToArray())
             f.Close()
             '本机设置文件只改这一项
-            Dim text As String = IO.File.ReadAllText(file)
-            Assert.Equal(saved, text.Replace(text.Substring(text.IndexOf("<p16>"), text.IndexOf("</p16>") - text.IndexOf("<p16>")), "<p16>"))
+            Dim withoutSteps As Func(Of String, String) = Function(t) Text.RegularExpressions.Regex.Replace(t, "<p16>[^<]*</p16>", "<p16/>")
+            Assert.Equal(withoutSteps(saved), withoutSteps(IO.File.ReadAllText(file)))
             Assert.DoesNotContain("Set.xml", Directory.GetFiles(Application.StartupPath).Select(Function(n) Path.GetFileName(n)))
         Finally
             IO.File.WriteAllText(file, saved)

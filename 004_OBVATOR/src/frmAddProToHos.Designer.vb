@@ -46,6 +46,9 @@
         Me.msgProduct.Location = New System.Drawing.Point(0, 0)
         Me.msgProduct.Name = "msgProduct"
         Me.msgProduct.OcxState = CType(resources.GetObject("msgProduct.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgProduct.Cols = 3
+        Me.msgProduct.set_TextMatrix(0, 1, "产品")
+        Me.msgProduct.set_TextMatrix(0, 2, "厂名")
         Me.msgProduct.Size = New System.Drawing.Size(273, 272)
         Me.msgProduct.TabIndex = 36
         '

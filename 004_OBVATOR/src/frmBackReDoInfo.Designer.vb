@@ -147,6 +147,12 @@ Partial Class frmBackReDoInfo
         Me.msgDetail.Location = New System.Drawing.Point(2, 14)
         Me.msgDetail.Name = "msgDetail"
         Me.msgDetail.OcxState = CType(resources.GetObject("msgDetail.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgDetail.Cols = 5
+        Me.msgDetail.set_TextMatrix(0, 0, "序号")
+        Me.msgDetail.set_TextMatrix(0, 1, "产品")
+        Me.msgDetail.set_TextMatrix(0, 2, "牙位")
+        Me.msgDetail.set_TextMatrix(0, 3, "颜色")
+        Me.msgDetail.set_TextMatrix(0, 4, "材料")
         Me.msgDetail.Size = New System.Drawing.Size(285, 353)
         Me.msgDetail.TabIndex = 17
         '
@@ -239,6 +245,12 @@ Partial Class frmBackReDoInfo
         Me.msgReDoDetail.Location = New System.Drawing.Point(2, 14)
         Me.msgReDoDetail.Name = "msgReDoDetail"
         Me.msgReDoDetail.OcxState = CType(resources.GetObject("msgReDoDetail.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgReDoDetail.Cols = 5
+        Me.msgReDoDetail.set_TextMatrix(0, 0, "序号")
+        Me.msgReDoDetail.set_TextMatrix(0, 1, "产品")
+        Me.msgReDoDetail.set_TextMatrix(0, 2, "牙位")
+        Me.msgReDoDetail.set_TextMatrix(0, 3, "颜色")
+        Me.msgReDoDetail.set_TextMatrix(0, 4, "材料")
         Me.msgReDoDetail.Size = New System.Drawing.Size(297, 353)
         Me.msgReDoDetail.TabIndex = 17
         '

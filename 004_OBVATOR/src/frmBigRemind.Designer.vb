@@ -225,6 +225,9 @@ Partial Class frmBigRemind
 		Me.msgStr.Location = New System.Drawing.Point(8, 117)
 		Me.msgStr.Name = "msgStr"
 		Me.msgStr.OcxState = CType(resources.GetObject("msgStr.OcxState"), System.Windows.Forms.AxHost.State)
+		Me.msgStr.Cols = 3
+		Me.msgStr.set_TextMatrix(0, 1, "提醒日期")
+		Me.msgStr.set_TextMatrix(0, 2, "提醒内容")
 		Me.msgStr.Size = New System.Drawing.Size(605, 264)
 		Me.msgStr.TabIndex = 1
 		'
@@ -371,6 +374,12 @@ Partial Class frmBigRemind
 		Me.msgAllRemind.Location = New System.Drawing.Point(3, 76)
 		Me.msgAllRemind.Name = "msgAllRemind"
 		Me.msgAllRemind.OcxState = CType(resources.GetObject("msgAllRemind.OcxState"), System.Windows.Forms.AxHost.State)
+		Me.msgAllRemind.Cols = 6
+		Me.msgAllRemind.set_TextMatrix(0, 1, "提醒日期")
+		Me.msgAllRemind.set_TextMatrix(0, 2, "提醒内容")
+		Me.msgAllRemind.set_TextMatrix(0, 3, "操作员")
+		Me.msgAllRemind.set_TextMatrix(0, 4, "处理时间")
+		Me.msgAllRemind.set_TextMatrix(0, 5, "处理人")
 		Me.msgAllRemind.Size = New System.Drawing.Size(610, 304)
 		Me.msgAllRemind.TabIndex = 2
 		'

@@ -32,6 +32,10 @@ Partial Class frmBoxsColor
         Me.msgResult.Location = New System.Drawing.Point(7, 4)
         Me.msgResult.Name = "msgResult"
         Me.msgResult.OcxState = CType(resources.GetObject("msgResult.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgResult.Cols = 3
+        Me.msgResult.set_TextMatrix(0, 0, "序号")
+        Me.msgResult.set_TextMatrix(0, 1, "盒子颜色")
+        Me.msgResult.set_TextMatrix(0, 2, "订单数")
         Me.msgResult.Size = New System.Drawing.Size(622, 444)
         Me.msgResult.TabIndex = 3
         '

@@ -880,6 +880,13 @@ Partial Class frmDefHospital
         Me.msgDoctor.Location = New System.Drawing.Point(3, 17)
         Me.msgDoctor.Name = "msgDoctor"
         Me.msgDoctor.OcxState = CType(resources.GetObject("msgDoctor.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgDoctor.Cols = 7
+        Me.msgDoctor.set_TextMatrix(0, 1, "医生")
+        Me.msgDoctor.set_TextMatrix(0, 2, "性别")
+        Me.msgDoctor.set_TextMatrix(0, 3, "电话")
+        Me.msgDoctor.set_TextMatrix(0, 4, "手机")
+        Me.msgDoctor.set_TextMatrix(0, 5, "备注")
+        Me.msgDoctor.set_TextMatrix(0, 6, "主要联系人")
         Me.msgDoctor.Size = New System.Drawing.Size(542, 180)
         Me.msgDoctor.TabIndex = 0
         Me.msgDoctor.TabStop = False
@@ -927,6 +934,12 @@ Partial Class frmDefHospital
         Me.msgPrice.Location = New System.Drawing.Point(3, 17)
         Me.msgPrice.Name = "msgPrice"
         Me.msgPrice.OcxState = CType(resources.GetObject("msgPrice.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgPrice.Cols = 6
+        Me.msgPrice.set_TextMatrix(0, 1, "产品")
+        Me.msgPrice.set_TextMatrix(0, 2, "规格")
+        Me.msgPrice.set_TextMatrix(0, 3, "单价")
+        Me.msgPrice.set_TextMatrix(0, 4, "返价")
+        Me.msgPrice.set_TextMatrix(0, 5, "是否计卡")
         Me.msgPrice.Size = New System.Drawing.Size(314, 523)
         Me.msgPrice.TabIndex = 0
         Me.msgPrice.TabStop = False

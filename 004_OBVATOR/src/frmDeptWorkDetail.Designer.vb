@@ -429,6 +429,9 @@ Partial Class frmDeptWorkDetail
         Me.msgProCount.Location = New System.Drawing.Point(289, 15)
         Me.msgProCount.Name = "msgProCount"
         Me.msgProCount.OcxState = CType(resources.GetObject("msgProCount.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgProCount.Cols = 3
+        Me.msgProCount.set_TextMatrix(0, 1, "产品")
+        Me.msgProCount.set_TextMatrix(0, 2, "数量")
         Me.msgProCount.Size = New System.Drawing.Size(275, 288)
         Me.msgProCount.TabIndex = 13
         Me.msgProCount.TabStop = False
@@ -500,6 +503,11 @@ Partial Class frmDeptWorkDetail
         Me.msgMechanicDetail.Location = New System.Drawing.Point(4, 15)
         Me.msgMechanicDetail.Name = "msgMechanicDetail"
         Me.msgMechanicDetail.OcxState = CType(resources.GetObject("msgMechanicDetail.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgMechanicDetail.Cols = 5
+        Me.msgMechanicDetail.set_TextMatrix(0, 1, "制作单号")
+        Me.msgMechanicDetail.set_TextMatrix(0, 2, "盒号")
+        Me.msgMechanicDetail.set_TextMatrix(0, 3, "盒子颜色")
+        Me.msgMechanicDetail.set_TextMatrix(0, 4, "部门")
         Me.msgMechanicDetail.Size = New System.Drawing.Size(284, 288)
         Me.msgMechanicDetail.TabIndex = 70
         Me.msgMechanicDetail.TabStop = False

@@ -36,6 +36,11 @@ Partial Class frmLog
         Me.msgResult.Location = New System.Drawing.Point(3, 8)
         Me.msgResult.Name = "msgResult"
         Me.msgResult.OcxState = CType(resources.GetObject("msgResult.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgResult.Cols = 4
+        Me.msgResult.Rows = 1
+        Me.msgResult.set_TextMatrix(0, 1, "员工")
+        Me.msgResult.set_TextMatrix(0, 2, "登陆时间")
+        Me.msgResult.set_TextMatrix(0, 3, "退出时间")
         Me.msgResult.Size = New System.Drawing.Size(434, 416)
         Me.msgResult.TabIndex = 0
         '

@@ -36,6 +36,7 @@
         Me.msgDetail.Location = New System.Drawing.Point(1, 1)
         Me.msgDetail.Name = "msgDetail"
         Me.msgDetail.OcxState = CType(resources.GetObject("msgDetail.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgDetail.Cols = 8
         Me.msgDetail.Size = New System.Drawing.Size(560, 575)
         Me.msgDetail.TabIndex = 0
         '

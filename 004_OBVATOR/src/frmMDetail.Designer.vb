@@ -32,6 +32,15 @@ Partial Class frmMDetail
         Me.msgMdetail.Location = New System.Drawing.Point(0, 0)
         Me.msgMdetail.Name = "msgMdetail"
         Me.msgMdetail.OcxState = CType(resources.GetObject("msgMdetail.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgMdetail.Cols = 8
+        Me.msgMdetail.set_TextMatrix(0, 0, "制作单号")
+        Me.msgMdetail.set_TextMatrix(0, 1, "医生姓名")
+        Me.msgMdetail.set_TextMatrix(0, 2, "患者姓名")
+        Me.msgMdetail.set_TextMatrix(0, 3, "金属种类")
+        Me.msgMdetail.set_TextMatrix(0, 4, "重量")
+        Me.msgMdetail.set_TextMatrix(0, 5, "单价")
+        Me.msgMdetail.set_TextMatrix(0, 6, "材料费")
+        Me.msgMdetail.set_TextMatrix(0, 7, "已付")
         Me.msgMdetail.Size = New System.Drawing.Size(538, 342)
         Me.msgMdetail.TabIndex = 0
         '

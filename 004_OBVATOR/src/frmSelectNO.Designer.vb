@@ -68,6 +68,17 @@ Partial Class frmSelectNO
         Me.msgSelect.Location = New System.Drawing.Point(0, 4)
         Me.msgSelect.Name = "msgSelect"
         Me.msgSelect.OcxState = CType(resources.GetObject("msgSelect.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgSelect.Cols = 12
+        Me.msgSelect.Rows = 1
+        Me.msgSelect.set_TextMatrix(0, 1, "编号")
+        Me.msgSelect.set_TextMatrix(0, 2, "制作单号")
+        Me.msgSelect.set_TextMatrix(0, 3, "医院")
+        Me.msgSelect.set_TextMatrix(0, 4, "医生")
+        Me.msgSelect.set_TextMatrix(0, 5, "录入日期")
+        Me.msgSelect.set_TextMatrix(0, 6, "备注")
+        Me.msgSelect.set_TextMatrix(0, 7, "收模日期")
+        Me.msgSelect.set_TextMatrix(0, 8, "预交货时间")
+        Me.msgSelect.set_TextMatrix(0, 9, "产品")
         Me.msgSelect.Size = New System.Drawing.Size(791, 227)
         Me.msgSelect.TabIndex = 0
         '

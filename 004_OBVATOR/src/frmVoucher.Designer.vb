@@ -191,6 +191,18 @@ Partial Class frmVoucher
         Me.msgDetail.Location = New System.Drawing.Point(1, -2)
         Me.msgDetail.Name = "msgDetail"
         Me.msgDetail.OcxState = CType(resources.GetObject("msgDetail.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.msgDetail.Cols = 11
+        Me.msgDetail.set_TextMatrix(0, 0, "序号")
+        Me.msgDetail.set_TextMatrix(0, 1, "业务员")
+        Me.msgDetail.set_TextMatrix(0, 2, "订单号")
+        Me.msgDetail.set_TextMatrix(0, 3, "地区")
+        Me.msgDetail.set_TextMatrix(0, 4, "医院")
+        Me.msgDetail.set_TextMatrix(0, 5, "医生")
+        Me.msgDetail.set_TextMatrix(0, 6, "患者")
+        Me.msgDetail.set_TextMatrix(0, 7, "数量")
+        Me.msgDetail.set_TextMatrix(0, 8, "产品")
+        Me.msgDetail.set_TextMatrix(0, 9, "金额")
+        Me.msgDetail.set_TextMatrix(0, 10, "凭证号")
         Me.msgDetail.Size = New System.Drawing.Size(689, 555)
         Me.msgDetail.TabIndex = 6
         '

@@ -640,6 +640,9 @@ Partial Class frmSystem
         Place(flppnlProduce, Me.GroupBox4, "GroupBox4")
         Dim flpGroupBox4 As System.Windows.Forms.FlowLayoutPanel = NewFlow(Me.GroupBox4)
         Place(flpGroupBox4, Me.msgDeptPeople, "msgDeptPeople")
+        Me.msgDeptPeople.Cols = 3
+        Me.msgDeptPeople.set_TextMatrix(0, 1, "系统用户")
+        Me.msgDeptPeople.set_TextMatrix(0, 2, "登陆用户")
         Place(flpGroupBox4, Me.cboDeptOperator, "cboDeptOperator")
         Place(flpGroupBox4, Me.txtIP, "txtIP")
         Place(flpGroupBox4, Me.chkDivision, "chkDivision")
@@ -812,6 +815,9 @@ Partial Class frmSystem
         Place(flpGroupBox11, Me.txtSendNum, "txtSendNum")
         Place(flpGroupBox11, Me.txtSendCom, "txtSendCom")
         Place(flpGroupBox11, Me.msgSendCom, "msgSendCom")
+        Me.msgSendCom.Cols = 3
+        Me.msgSendCom.set_TextMatrix(0, 1, "单号前三位")
+        Me.msgSendCom.set_TextMatrix(0, 2, "快递公司")
         Place(flpGroupBox11, Me.Label126, "Label126")
         Place(flpGroupBox11, Me.Label127, "Label127")
         Place(flpGroupBox11, Me.Label128, "Label128")

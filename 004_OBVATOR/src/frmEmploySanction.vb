@@ -46,7 +46,7 @@ Public Class frmEmploySanction
         cboReason.Text = ""
         txtMoney.Text = ""
         txtRemark.Text = ""
-        dtpOrder.Text = Now
+        dtpOrder.Value = Now
         ' Only the 30 most recent records of this employee are shown, newest first.
         strSql = "select top 30 ID,Dept 部门,EName 员工,Items 奖惩事由,Price 金额,Operator 操作员,OTime 操作时间,OrderTime 开单时间,Notifier 申报人,Isnull(Remark,'') 备注 " & _
                 " from RAPRecord where EName='" & Replace(employName, "'", "''") & "' order by id desc "
@@ -117,9 +117,9 @@ Public Class frmEmploySanction
         txtRemark.Text = dgvDetail.CurrentRow.Cells("备注").Value
         txtOperator.Text = dgvDetail.CurrentRow.Cells("操作员").Value
         If IsDBNull(dgvDetail.CurrentRow.Cells("开单时间").Value) Then
-            dtpOrder.Text = Now
+            dtpOrder.Value = Now
         Else
-            dtpOrder.Text = dgvDetail.CurrentRow.Cells("开单时间").Value
+            dtpOrder.Value = dgvDetail.CurrentRow.Cells("开单时间").Value
         End If
         txtID.Text = dgvDetail.CurrentRow.Cells("ID").Value
 
@@ -246,7 +246,7 @@ Public Class frmEmploySanction
                 txtOperator.Text = gUserName
                 txtID.Text = ""
                 btnSave.Text() = "保存(&S)"
-                dtpOrder.Text = Now
+                dtpOrder.Value = Now
                 Exit Sub
             End If
             btnSave.Text() = "修改(&R)"

@@ -92,6 +92,15 @@ Partial Public Class frmEmploy
         dtpLeave.Enabled = chkWorked.Checked
     End Sub
 
+    '选中的部门、直属部门显示在盖住下拉框的文本框中
+    Private Sub cboDept_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDept.SelectedIndexChanged
+        txtDept.Text = cboDept.Text
+    End Sub
+
+    Private Sub cboBigDept_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboBigDept.SelectedIndexChanged
+        txtBigDept.Text = cboBigDept.Text
+    End Sub
+
     '选择工序加入列表，右键删除
     Private Sub cboProduce_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboProduce.SelectedIndexChanged
         If cboProduce.SelectedItem Is Nothing Then Exit Sub

@@ -16,6 +16,9 @@ Partial Module modGlobalFunction
         If frm.WindowState = FormWindowState.Minimized Then
             frm.WindowState = FormWindowState.Normal
         End If
+        '比主窗体工作区大的子窗体，左上角仍在工作区内
+        If frm.Left < 0 Then frm.Left = 0
+        If frm.Top < 0 Then frm.Top = 0
         frm.Activate()
         ' DoEvents lets the restore and activation be processed before the caller continues.
         System.Windows.Forms.Application.DoEvents()

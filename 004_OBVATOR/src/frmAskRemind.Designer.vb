@@ -268,7 +268,7 @@ Partial Class frmAskRemind
         Me.Controls.Add(Me.TabControl1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "frmAskRemind"
-        Me.Text = "frmAskRemind"
+        Me.Text = "待问提醒"
         Me.TabControl1.ResumeLayout(False)
         Me.TabPage1.ResumeLayout(False)
         CType(Me.dgvDate, System.ComponentModel.ISupportInitialize).EndInit()

@@ -35,7 +35,7 @@ Public Class ReportSearchTests
     End Function
 
     ''' <summary>A control the designer declared Private WithEvents (VB keeps it behind a property of its name).</summary>
-    Private Shared Function Ctl(Of T)(ByVal f As Form, ByVal name As String) As T
+    Friend Shared Function Ctl(Of T)(ByVal f As Form, ByVal name As String) As T
         Return CType(f.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), T)
     End Function
 

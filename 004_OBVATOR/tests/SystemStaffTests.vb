@@ -13,7 +13,7 @@ Public Class SystemStaffTests
     End Sub
 
     ''' <summary>Runs action once on the first shown form of type T (a window opened with ShowDialog).</summary>
-    Private NotInheritable Class OnForm(Of T As Form)
+    Friend NotInheritable Class OnForm(Of T As Form)
         Implements IDisposable
         Private ReadOnly action As Action(Of T)
         Private WithEvents tmr As New Timer With {.Interval = 100}

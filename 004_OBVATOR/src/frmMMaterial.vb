@@ -133,7 +133,6 @@ Public Class frmMMaterial
             frm.strSQL = "select BInMaterial.ID,FactureNo,HName,DName,ProName,MName,MCount,BInMaterial.inputDate from BInMaterial join Mechanic on BInMaterial.MID=Mechanic.ID" & _
                 " where BInMaterial.ID in (" & String.Join(",", lstID.ToArray) & ") order by BInMaterial.ID"
             Dim strHeads() As String = {"", "订单号", "医院", "医生", "产品", "材料", "重量", "录入日期"}
-            frm.msgDetail.Cols = strHeads.Length
             For i As Integer = 0 To strHeads.Length - 1
                 frm.msgDetail.TextMatrix(0, i) = strHeads(i)
             Next

@@ -221,8 +221,10 @@ Public Class frmPictureEdit
     Private Sub 顺时针旋转ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 顺时针旋转ToolStripMenuItem.Click
         Try
             If Not IsNothing(curImage) Then
-                ' RotateFlip changes curImage in place. The menu items and the two buttons share
+                ' RotateFlip turns a copy of curImage, which then takes its place: libgdiplus crashes
+                ' turning an image it has already drawn. The menu items and the two buttons share
                 ' this same behaviour.
+                curImage = CType(curImage.Clone(), Image)
                 curImage.RotateFlip(RotateFlipType.Rotate90FlipNone)
 
                 PaintPic()
@@ -238,6 +240,7 @@ Public Class frmPictureEdit
     Private Sub 逆时针旋转ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 逆时针旋转ToolStripMenuItem.Click
         Try
             If Not IsNothing(curImage) Then
+                curImage = CType(curImage.Clone(), Image)
                 curImage.RotateFlip(RotateFlipType.Rotate270FlipNone)
 
                 PaintPic()
@@ -253,6 +256,7 @@ Public Class frmPictureEdit
     Private Sub btnLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLeft.Click
         Try
             If Not IsNothing(curImage) Then
+                curImage = CType(curImage.Clone(), Image)
                 curImage.RotateFlip(RotateFlipType.Rotate270FlipNone)
 
                 PaintPic()
@@ -268,6 +272,7 @@ Public Class frmPictureEdit
     Private Sub btnRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRight.Click
         Try
             If Not IsNothing(curImage) Then
+                curImage = CType(curImage.Clone(), Image)
                 curImage.RotateFlip(RotateFlipType.Rotate90FlipNone)
 
                 PaintPic()

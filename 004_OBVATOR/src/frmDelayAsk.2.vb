@@ -9,7 +9,7 @@ Partial Public Class frmDelayAsk
         Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
             Dim ada As New SqlDataAdapter("select * from Mechanic where ID=@MID;" & _
                 "select Isnull(Tel,'') from Hospital where Name=(select HName from Mechanic where ID=@MID);" & _
-                "select Isnull(Phone,''),Isnull(Mobile,'') from Doctor where Name=(select DName from Mechanic where ID=@MID) and HID in (select ID from Hospital where Name=(select HName from Mechanic where ID=@MID));" & _
+                "select Isnull(Mobile,''),Isnull(Phone,'') from Doctor where Name=(select DName from Mechanic where ID=@MID) and HID in (select ID from Hospital where Name=(select HName from Mechanic where ID=@MID));" & _
                 "select d.ID,d.QuesID,d.AnserID,q.Content Ques,a.Content Anser,d.AnserTime from AskQuesDetail d left join AskQuesContent q on q.ID=d.QuesID left join AskQuesContent a on a.ID=d.AnserID " & _
                 "where d.ADID=(select max(ID) from AskQues where MID=@MID and Isnull(AQState,0)=0) order by d.ID", conn)
             ada.SelectCommand.Parameters.AddWithValue("@MID", MID)
@@ -31,7 +31,12 @@ Partial Public Class frmDelayAsk
             txtDTel.Text = ds.Tables(2).Rows(0)(0)
             txtDPhone.Text = ds.Tables(2).Rows(0)(1)
         End If
-        dgvProcedureDetail.DataSource = frmNewControl.GetProcedureRecord(MID, "")
+        frmIncomingQC.ShowFnoDetail(dgvFnoDetail, MID)
+        '流程：部门、工序、制作人、完成时间和该工序的内返次数
+        dgvProcedureDetail.Rows.Clear()
+        For Each drPro As DataRow In ParamTable("select p.DName,p.DProcedure,p.EName,p.FTime,(select count(ID) from InternalRedoDetail where ProcessName=p.DProcedure and InternalRedoID in (select ID from InternalRedo where OrderID=@p0)) from MProcedure p where p.MID=@p0 order by p.ID", MID).Rows
+            dgvProcedureDetail.Rows.Add(drPro(0) & "", drPro(1) & "", drPro(2) & "", drPro(3) & "", drPro(4) & "")
+        Next
         '当前待问的问题和回复
         ADID = Val(ParFirst("select max(ID) from AskQues where MID=@p0 and Isnull(AQState,0)=0", MID))
         dgvAskAnswer.Rows.Clear()

@@ -49,6 +49,82 @@ Partial Public Class frmDelayAsk
         getFacInfo()
     End Sub
 
+    '右键菜单：问题页（State 0）编辑问题树，回答页（State 1）编辑回答树
+    Private Function MenuTree() As TreeView
+        Return IIf(TabControl1.SelectedIndex = 0, tvQuestion, tvAnswer)
+    End Function
+
+    '大类选择窗口：选定或新增的大类 ID，关闭时为 0
+    Private Function SelectKind() As Integer
+        Dim frm As New frmKindSelect
+        frm.Kind = TabControl1.SelectedIndex
+        frm.ShowDialog()
+        Return frm.strSelectKindID
+    End Function
+
+    '增加大类
+    Private Sub tsmniAddKind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmniAddKind.Click
+        If SelectKind() > 0 Then FillTree(MenuTree(), TabControl1.SelectedIndex)
+    End Sub
+
+    '增加结点：所选大类下增加一条内容，随即编辑它
+    Private Sub tsmniAddSecondKind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmniAddSecondKind.Click
+        Dim tv As TreeView = MenuTree()
+        If tv.SelectedNode Is Nothing Then Exit Sub
+        Dim nodeKind As TreeNode = IIf(tv.SelectedNode.Level = 0, tv.SelectedNode, tv.SelectedNode.Parent)
+        Dim node As TreeNode = nodeKind.Nodes.Add("新结点")
+        node.Tag = CInt(ParamScalar("insert into AskQuesContent (KindID,Content) values (@p0,@p1) select @@identity", nodeKind.Tag, node.Text))
+        tv.SelectedNode = node
+        tsmniModify_Click(sender, e)
+    End Sub
+
+    '修改：编辑所选结点的名称
+    Private Sub tsmniModify_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmniModify.Click
+        Dim tv As TreeView = MenuTree()
+        If tv.SelectedNode Is Nothing Then Exit Sub
+        tv.LabelEdit = True
+        tv.SelectedNode.BeginEdit()
+    End Sub
+
+    '改好的名称存入大类或内容
+    Private Sub tv_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles tvQuestion.AfterLabelEdit, tvAnswer.AfterLabelEdit
+        CType(sender, TreeView).LabelEdit = False
+        If e.Label Is Nothing OrElse e.Label = "" Then
+            e.CancelEdit = True
+        ElseIf e.Node.Level = 0 Then
+            ParamExecute("update AskQuesKind set AQKindName=@p0 where ID=@p1", e.Label, e.Node.Tag)
+        Else
+            ParamExecute("update AskQuesContent set Content=@p0 where ID=@p1", e.Label, e.Node.Tag)
+        End If
+    End Sub
+
+    '删除：大类记为删除（增加同名大类时恢复），内容直接删除
+    Private Sub tsmniDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmniDelete.Click
+        Dim tv As TreeView = MenuTree()
+        If tv.SelectedNode Is Nothing Then Exit Sub
+        If tv.SelectedNode.Level = 0 Then
+            ParamExecute("update AskQuesKind set IsDelete=1 where ID=@p0", tv.SelectedNode.Tag)
+        Else
+            ParamExecute("delete from AskQuesContent where ID=@p0", tv.SelectedNode.Tag)
+        End If
+        tv.SelectedNode.Remove()
+    End Sub
+
+    '修改所属大类：所选内容移到选定的大类下
+    Private Sub tsmiModifyKind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiModifyKind.Click
+        Dim tv As TreeView = MenuTree()
+        If tv.SelectedNode Is Nothing OrElse tv.SelectedNode.Level <> 1 Then Exit Sub
+        Dim intKindID As Integer = SelectKind()
+        If intKindID = 0 Then Exit Sub
+        ParamExecute("update AskQuesContent set KindID=@p0 where ID=@p1", intKindID, tv.SelectedNode.Tag)
+        FillTree(tv, TabControl1.SelectedIndex)
+    End Sub
+
+    '订单照片
+    Private Sub btnPicture_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPicture.Click
+        If MID > 0 Then ShowOrderPicture(MID)
+    End Sub
+
     '双击问题加入表格
     Private Sub tvQuestion_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvQuestion.DoubleClick
         If tvQuestion.SelectedNode Is Nothing OrElse tvQuestion.SelectedNode.Level <> 1 Then Exit Sub

@@ -95,9 +95,7 @@ Partial Public Class frmIncomingQC
             txtSalesMan.Text = dr("SendMan") & ""
             If Not IsDBNull(dr("AcceptDate")) Then DTPAccTime.Value = dr("AcceptDate")
             If Not IsDBNull(dr("DeliverDate")) Then DTPDeTime.Value = dr("DeliverDate")
-            For Each drDetail As DataRow In ParamTable("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", Mid).Rows
-                dgvFnoDetail.Rows.Add(drDetail("ToothKind"), drDetail("Color"), drDetail("ToothKind"), drDetail("Color"), Create_OutBmp(Mid, drDetail("ToothKind") & ""), drDetail("Num"), 0, "")
-            Next
+            ShowFnoDetail(dgvFnoDetail, Mid)
             For Each drAnnex As DataRow In ParamTable("select Annex,Isnull(Num,0) Num from MAnnex where MID=@p0", Mid).Rows
                 If colMAnnex.Items.IndexOf(drAnnex("Annex") & "") < 0 Then colMAnnex.Items.Add(drAnnex("Annex") & "")
                 DgvMAnnex.Rows.Add(drAnnex("Annex") & "", drAnnex("Num"), drAnnex("Annex") & "", drAnnex("Num"), 0)
@@ -112,6 +110,14 @@ Partial Public Class frmIncomingQC
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")
             WriteErrLogFile("frmIncomingQC", "txtFactureNo_KeyUp", Err.Description)
         End Try
+    End Sub
+
+    '订单的义齿（同产品合为一行）：原产品、原颜色、产品、颜色、牙位图、数量、删除标记、新牙位；延期待问的义齿表格同样
+    Friend Shared Sub ShowFnoDetail(ByVal dgv As DataGridView, ByVal intMID As Integer)
+        dgv.Rows.Clear()
+        For Each drDetail As DataRow In ParamTable("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num from MDetail where MID=@p0 group by ToothKind", intMID).Rows
+            dgv.Rows.Add(drDetail("ToothKind"), drDetail("Color"), drDetail("ToothKind"), drDetail("Color"), Create_OutBmp(intMID, drDetail("ToothKind") & ""), drDetail("Num"), 0, "")
+        Next
     End Sub
 
     '订单信息（医院、地区、医生、患者、盒号、备注、预交货）

@@ -414,13 +414,7 @@ Partial Public Class frmSPro
     '订单照片
     Private Sub cmnuViewPic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuViewPic.Click
         If dgwDetail.CurrentRow Is Nothing Then Exit Sub
-        If blnfrmPicture Then g_frmPicture.Close()
-        frmPicture.MID = CInt(dgwDetail.CurrentRow.Cells("ID").Value)
-        g_frmPicture = New frmPicture
-        g_frmPicture.MdiParent = g_frmMain
-        g_frmPicture.Show()
-        blnfrmPicture = True
-        ShowChildform(g_frmPicture)
+        ShowOrderPicture(CInt(dgwDetail.CurrentRow.Cells("ID").Value))
     End Sub
 
     '质检发货：所选订单转到质检发货界面

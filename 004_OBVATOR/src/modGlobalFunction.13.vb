@@ -19,4 +19,15 @@ Partial Module modGlobalFunction
         g_frmInputInfo.txtID.Text = strFNo
         g_frmInputInfo.readInfo(0)
     End Sub
+
+    '在订单照片窗口中打开订单 intMID 的照片
+    Public Sub ShowOrderPicture(ByVal intMID As Integer)
+        If blnfrmPicture Then g_frmPicture.Close()
+        frmPicture.MID = intMID
+        g_frmPicture = New frmPicture
+        g_frmPicture.MdiParent = g_frmMain
+        g_frmPicture.Show()
+        blnfrmPicture = True
+        ShowChildform(g_frmPicture)
+    End Sub
 End Module

@@ -5,7 +5,7 @@ Partial Public Class frmBooking
 
     '读取领料申请列表：intPage 为要显示的页（0 为当前页），intKind=1 时保留当前页的选择部门；strWhere 为附加条件
     Private Sub GetBRecord(ByVal intPage As Integer, ByVal intKind As Integer, ByVal strWhere As String)
-        Dim strSQL As String = "select n.PName,n.Person,n.Phone,WareName,WareType,n.Num,n.BDate," & _
+        Dim strSQL As String = "select n.PName,n.Person,PJ.Price,WareName,WareType,n.Num,n.BDate," & _
                                 "RDate,AppNum,RPerson,Saled,n.Remark,n.ID,n.RealNum, " & _
                                 "(select max(SDate) from Sale,Detail where Sale.ID=Detail.SID and Detail.Name=n.WareName " & _
                                 "and Detail.Type=n.WareType and CName=n.PName)," & _

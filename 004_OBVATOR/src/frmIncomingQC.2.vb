@@ -2,7 +2,7 @@ Partial Public Class frmIncomingQC
 
     Private Sub frmIncomingQC_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            '入厂质检工序（系统设置 IncomingQC）及其质检内容；没有定义时用默认内容
+            '入厂质检工序（系统设置 IncomingQC）及其质检内容；没有定义时把默认内容定义为该工序的质检内容
             dept = GetFirstRecord("select Isnull(Value1,'') from SystemSet where Kind='IncomingQC'", 0, 0)
             dgvQC.Rows.Clear()
             For Each dr As DataRow In ParamTable("select ID,Content from StanderKindContent where Dept=@p0 and Isnull(Content,'')<>'' order by ID", dept).Rows
@@ -10,7 +10,7 @@ Partial Public Class frmIncomingQC
             Next
             If dgvQC.Rows.Count <= 1 Then
                 For Each strText As String In DefaultQCText
-                    dgvQC.Rows.Add(0, strText, "", "")
+                    dgvQC.Rows.Add(ParamScalar("insert into StanderKindContent (Dept,Content) values (@p0,@p1) select @@identity", dept, strText), strText, "", "")
                 Next
             End If
             ResultToCBO(cmbHospital, "select Name from Hospital order by Name")

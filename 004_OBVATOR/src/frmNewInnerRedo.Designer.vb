@@ -479,6 +479,7 @@ Partial Class frmNewInnerRedo
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.dgwOrder.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle3
+        Me.dgwOrder.ColumnHeadersHeight = 30
         Me.dgwOrder.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgwOrder.Location = New System.Drawing.Point(0, 78)
         Me.dgwOrder.Name = "dgwOrder"

@@ -168,6 +168,7 @@ Partial Class frmPictureEdit
         Me.Controls.Add(Me.ComboBox1)
         Me.DoubleBuffered = True
         Me.Name = "frmPictureEdit"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "图片处理"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.GroupBox1.ResumeLayout(False)

@@ -174,6 +174,27 @@ Public Class DelayPhotoTests
     End Sub
 
     <Fact>
+    Public Sub PictureEdit_OpenedAgainAndAgain_KeepsItsListAndButtonsOnTheScreen()
+        OrderWithPhoto("E")
+        fx.Main.mnuOrderPicture.PerformClick()
+        Dim p As frmPicture = g_frmPicture
+        ProductionTests.Enter(p.txtDD, "E" & sfx)
+        ProductionTests.Raise(p.picOne, "OnClick", EventArgs.Empty)
+        Dim off As New List(Of String)
+        Using New Modal(Of frmPictureEdit)(Sub(ed)
+                                               If Not {ed.GroupBox1, ed.pnlMenu}.All(Function(c) Screen.PrimaryScreen.Bounds.Contains(ed.RectangleToScreen(c.Bounds))) Then off.Add(ed.Bounds.ToString())
+                                               ed.Close()
+                                           End Sub)
+            '每次编辑都是新窗口
+            For i As Integer = 1 To 20
+                p.btnEdit.PerformClick()
+            Next
+        End Using
+        p.Close()
+        Assert.Empty(off)
+    End Sub
+
+    <Fact>
     Public Sub Booking_ReferencePrice_IsTheItemsPrice()
         Dim ware As String = "参考瓷块" & sfx, dept As String = "参考部" & sfx
         Dim pjid As Integer = Id("insert into PJ (Name,Type,Kind,Unit,Price,Num,IsDelete) values (@p0,'A2','瓷块','块',12.5,10,0)", ware)

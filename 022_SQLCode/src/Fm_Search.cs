@@ -227,23 +227,13 @@ namespace SQLCode
                         tc_show.TabPages.Remove(tp_show);
                         dt = dbData.getConnection(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname,method);
 
-                        // No result sets means the text is sent again through ExecuteSql to report
-                        // the affected-row count.
+                        // No result sets means the message tab reports the rows the statements
+                        // affected, counted while getConnection ran them.
                         if (dt.Tables.Count < 1)
                         {
                             tc_show.TabPages.Add(tp_message);
                             tc_show.SelectedIndex = 1;
-                            try
-                            {
-                                int i = dbData.ExecuteSql(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname, method);
-                                lbl_message.Text = i.ToString() + "行受影响";
-                            }
-                            catch (SqlException e)
-                            {
-                                lbl_message.Text = e.Message;
-                                lbl_message.Width = 300;
-                                lbl_message.AutoSize = false;
-                            }
+                            lbl_message.Text = dt.ExtendedProperties["RecordsAffected"] + "行受影响";
                         }
 
                         else
@@ -253,10 +243,6 @@ namespace SQLCode
                                 tc_show.TabPages.Add(tp_show);
                                 // Drops the tabs from the previous run before adding the new ones.
                                 tc_db.TabPages.Clear();
-                                // The query is run again here and its result sets replace the ones
-                                // from the first call.
-                                dt = dbData.getConnection(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname, method);
-
 
                                 for (int i = 0; i < dt.Tables.Count; i++)
                                 {
@@ -277,11 +263,10 @@ namespace SQLCode
                     }
                     catch (SqlException ex)
                     {
-                        // Server errors from either call are shown on the message tab instead of a
-                        // dialog.
+                        // Server errors are shown on the message tab instead of a dialog.
                         tc_show.TabPages.Add(tp_message);
-                        lbl_message.Width = 300;
                         lbl_message.AutoSize = false;
+                        lbl_message.Width = 300;
                         lbl_message.Text = ex.Message;
 
                     }

@@ -121,6 +121,45 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
     }
 
     [Fact]
+    public void AStatementRunsOnceWithOrWithoutRows()
+    {
+        string db = sql.NewDb();
+        using (var f = Search())
+        {
+            Ui.Get<ComboBox>(f, "cmb_selectdb").SelectedItem = db;
+            Ui.Get<TextBox>(f, "txt_WritrSQl").Text = "update goods set id = id + 10";
+            Ui.Call(f, "pcb_run_Click", null, EventArgs.Empty);
+            Assert.Equal("2行受影响", Ui.Get<Label>(f, "lbl_message").Text);
+            Assert.Equal(23, sql.Scalar(db, "select sum(id) from goods"));
+
+            Ui.Get<TextBox>(f, "txt_WritrSQl").Text = "update goods set id = id + 10 select id from goods order by id";
+            Ui.Call(f, "pcb_run_Click", null, EventArgs.Empty);
+            var grid = (DataGridView)Ui.Get<TabControl>(f, "tc_db").TabPages[0].Controls[0];
+            Assert.Equal(new object[] { 21, 22 }, ((System.Data.DataTable)grid.DataSource).Rows.Cast<System.Data.DataRow>().Select(r => r[0]));
+            Ui.Quit(f);
+        }
+    }
+
+    [Fact]
+    public void MessagesShowAfterAFailedStatement()
+    {
+        string db = sql.NewDb();
+        using (var f = Search())
+        {
+            var label = Ui.Get<Label>(f, "lbl_message");
+            Ui.Get<ComboBox>(f, "cmb_selectdb").SelectedItem = db;
+            foreach (string text in new[] { "update nosuch set name = 'x'", "update goods set name = 'pen' where id = 1" })
+            {
+                Ui.Get<TextBox>(f, "txt_WritrSQl").Text = text;
+                Ui.Call(f, "pcb_run_Click", null, EventArgs.Empty);
+                Assert.InRange(TextRenderer.MeasureText(label.Text, label.Font).Width, 1, label.Width);
+            }
+            Assert.Equal("1行受影响", label.Text);
+            Ui.Quit(f);
+        }
+    }
+
+    [Fact]
     public void DetachThenAttachTheDatabaseFile()
     {
         string db = sql.NewDb();

@@ -33,11 +33,14 @@ namespace SQLCode_Data
                 conn = "server=" + serverID + "; Initial Catalog=" + dbname + ";Integrated Security=True"; //连接字符串
             }
             // Fill opens and closes the connection itself, and using disposes it even when Fill
-            // throws.
+            // throws. The rows the statements affected are kept in the DataSet's RecordsAffected.
             using (SqlConnection connection = new SqlConnection(conn))
             {
                 System.Data.SqlClient.SqlDataAdapter ada = new SqlDataAdapter(sql, connection);
+                int k = 0;
+                ada.SelectCommand.StatementCompleted += (s, e) => k += e.RecordCount;
                 ada.Fill(ds);
+                ds.ExtendedProperties["RecordsAffected"] = k;
             }
             return ds;
         }

@@ -152,7 +152,7 @@ namespace SydeDex
         }
 
         /// <summary>
-        /// 能连上时记下连接并返回 true
+        /// 能连上时记下连接并返回 true；连不上时提示原因并返回 false
         /// </summary>
         public bool sqlState(string server, string uid, string pwd, string db)
         {
@@ -168,8 +168,9 @@ namespace SydeDex
                     c.Open();
                 }
             }
-            catch (Exception)
+            catch (Exception ex)
             {
+                MessageBox.Show(ex.Message);
                 return false;
             }
             M_str_sqlcon = sb.ConnectionString;

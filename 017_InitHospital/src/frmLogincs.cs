@@ -52,7 +52,7 @@ namespace InitHospital
         private void btnCon_Click(object sender, EventArgs e)
         {
             // Settings are saved and the next form opened only when sqlState returns true.
-            // Otherwise nothing happens.
+            // Otherwise sqlState has said why, and this window stays.
             if (CLsql.sqlState(txtserver.Text, txtuid.Text, txtpwd.Text, txtDB.Text))
             {
                 CLsql.writeXML(Application.StartupPath + "/regedit.xml", txtserver.Text, txtuid.Text, txtpwd.Text, txtDB.Text);

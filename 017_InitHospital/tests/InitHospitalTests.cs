@@ -91,7 +91,7 @@ public class InitHospitalTests : System.IDisposable
         var opened = new System.Collections.Generic.List<Form>();
         var texts = Ui.Answer(() => Ui.Get<Button>(login, "btnCon").PerformClick(), form => { opened.Add(form); form.Close(); });
 
-        Assert.Empty(texts);
+        Assert.Contains("nosuchdb", Assert.Single(texts));
         Assert.Empty(opened);
         Assert.True(login.Visible);
         Assert.Equal(before, File.ReadAllText(regedit));

@@ -2,6 +2,7 @@ Partial Public Class frmPJOut
     Inherits System.Windows.Forms.Form
 
     Private components As System.ComponentModel.IContainer
+    Friend WithEvents btnSave As System.Windows.Forms.Button
 
     Public Sub New()
         InitializeComponent()
@@ -18,7 +19,7 @@ Partial Public Class frmPJOut
         Me.EndUseDateTimePicker = New DateTimePicker : Me.ProduceDateTimePicker = New DateTimePicker : Me.dtpDate = New DateTimePicker
         Me.SaleRadioButton = New RadioButton : Me.GetRadioButton = New RadioButton : Me.rdoRefunding = New RadioButton : Me.RdoNormal = New RadioButton
         Me.chkIsback = New CheckBox : Me.chkAutoPrint = New CheckBox
-        Me.btnSelect = New Button : Me.btnCls = New Button
+        Me.btnSelect = New Button : Me.btnCls = New Button : Me.btnSave = New Button
         Me.Label8 = New Label : Me.Label15 = New Label : Me.Label16 = New Label : Me.Label17 = New Label : Me.Label18 = New Label
         Me.Label19 = New Label : Me.Label20 = New Label : Me.Label21 = New Label : Me.Label22 = New Label : Me.Label23 = New Label
         Me.Label24 = New Label : Me.Label25 = New Label : Me.Label26 = New Label : Me.Label27 = New Label : Me.Label28 = New Label
@@ -77,6 +78,7 @@ Partial Public Class frmPJOut
         Place(flpTK, Me.RdoNormal, "出库") : Place(flpTK, Me.rdoRefunding, "退库") : Place(flpTK, Me.Label36, "退库数量") : Place(flpTK, Me.txtTKNum, , 60)
         Place(flpTK, Me.lblTKUnit)
         Place(flpItem, Me.btnSelect, "加入(&A)") : Place(flpItem, Me.btnCls, "清除(&C)")
+        Place(NewFlow(Me, DockStyle.Bottom, 36), Me.btnSave, "保存(&S)")
         Me.ProduceDateTimePicker.Enabled = False
         Me.EndUseDateTimePicker.Enabled = False
         Me.txtPostilPJNum.ReadOnly = True
@@ -127,6 +129,7 @@ Partial Public Class frmPJOut
         If dt.Rows.Count = 0 Then Exit Sub
         txtSaleNo.Text = dt.Rows(0)(0) & ""
         txtNO.Text = dt.Rows(0)(1) & ""
+        If Val(dt.Rows(0)(7) & "") = 1 Then SaleRadioButton.Checked = True Else GetRadioButton.Checked = True
         cboCustom.Text = dt.Rows(0)(2) & ""
         If Not IsDBNull(dt.Rows(0)(3)) Then dtpDate.Value = dt.Rows(0)(3)
         cbo_Storage.Text = dt.Rows(0)(4) & ""

@@ -163,12 +163,13 @@ Partial Public Class frmPJOut
                 Exit Sub
             End If
             Dim decReal As Decimal = CDec(Val(txtRealPrice.Text))
-            Dim dtUnit As DataTable = ParamTable("select (select Type from PJ where ID=@p0),(select top 1 ID from Unit where PJID=@p0 and Unit=@p1)", intPJID, cboUnit.Text)
+            Dim dtUnit As DataTable = ParamTable("select (select Type from PJ where ID=@p0),(select top 1 ID from Unit where PJID=@p0 and Unit=@p1)," & _
+                                                 "(select top 1 ID from BDetail where PJID=@p0 and CurrentNum>0 and Isnull(PostilNumber,'')=@p2 order by ID)", intPJID, cboUnit.Text, cboPostil.Text)
             dgv_Result.Rows.Add(txtPCoder.Text, cboName.Text, dtUnit.Rows(0)(0) & "", cboUnit.Text, txtPJAmount.Text, _
                                 Val(txtOneSum.Text), Val(txtPercent.Text), decReal, Math.Round(CDec(txtPJAmount.Text) * decReal, AmountDigit), BarcodeTextBox.Text, _
                                 ProducerComboBox.Text, cboPostil.Text, ApprovePostilTextBox.Text, "", EndUseDateTimePicker.Value.ToString("yyyy-MM-dd"), _
                                 OutputRemarkTextBoxTextBox.Text, intPJID, dtUnit.Rows(0)(1), _
-                                "", txtPostilPJNum.Text, IIf(rdoRefunding.Checked, 1, 0), "")
+                                dtUnit.Rows(0)(2), txtPostilPJNum.Text, IIf(rdoRefunding.Checked, 1, 0), "")
             btnCls_Click(sender, e)
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -212,6 +213,50 @@ Partial Public Class frmPJOut
 
     Private Sub mnuDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
         If dgv_Result.CurrentRow IsNot Nothing Then dgv_Result.Rows.Remove(dgv_Result.CurrentRow)
+    End Sub
+
+    '保存：新单先取出库单号（CK，退货为 TK），未保存的明细记入 Detail，其批号（_BID）、物品与仓库的库存按出库数量（折成基本单位）减少，
+    '再写出库单的客户、日期、仓库、合计与已付款（IsSell：1 销售，0 领用）；勾选自动打印时打印出库清单
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        If dgv_Result.Rows.Count = 0 Then
+            MsgBox("请加入出库信息！")
+            Exit Sub
+        End If
+        If cboCustom.Text = "" Then
+            MsgBox(IIf(SaleRadioButton.Checked, "请选择客户！", "请选择部门！"))
+            cboCustom.Focus()
+            Exit Sub
+        End If
+        Try
+            Dim intSID As Integer = Val(strID)
+            If intSID = 0 Then
+                Dim strBillNo As String = AutoGetBillNo(intSID, 1, chkIsback.Checked)
+                If txtSaleNo.Text.Trim = "" Then txtSaleNo.Text = strBillNo
+            End If
+            For Each dgvRow As DataGridViewRow In dgv_Result.Rows
+                If dgvRow.Cells("ID").Value & "" <> "" Then Continue For
+                With dgvRow
+                    .Cells("ID").Value = ParamScalar("declare @n decimal(18,4) set @n=@p7*Isnull((select Formula from Unit where ID=@p6),1) " & _
+                        "update BDetail set CurrentNum=CurrentNum-@n where ID=@p1 update PJ set Num=Num-@n where ID=@p2 " & _
+                        "update WareHousePJNum set Num=Num-@n where PJID=@p2 and WHID=@p19 " & _
+                        "insert into Detail (SID,BID,PJID,Name,Type,Unit,UnitID,Num,Price,PayPercent,OneSum,RealPrice,Kind,ProCoder,Barcode,Producer,PostilNumber,EndUseDateTime,InputRemark) " & _
+                        "values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16,@p17,@p18) select SCOPE_IDENTITY()", _
+                        intSID, .Cells("_BID").Value, .Cells("PJID").Value, .Cells("名称").Value, .Cells("规格").Value, .Cells("单位").Value, .Cells("UnitID").Value, _
+                        Val(.Cells("数量").Value & ""), Val(.Cells("单价").Value & ""), Val(.Cells("折扣").Value & ""), Val(.Cells("折后单价").Value & ""), _
+                        Val(.Cells("金额").Value & ""), .Cells("ISKind").Value, .Cells("物品编码").Value, .Cells("条形码").Value, .Cells("生产厂家").Value, _
+                        .Cells("批号").Value, .Cells("有效期").Value, .Cells("备注").Value, cbo_Storage.SelectedValue)
+                End With
+            Next
+            ParamExecute("update Sale set BillNo=@p1,Invoice=@p2,SDate=@p3,CName=@p4,EName=@p5,WHID=@p6,Sub=(select sum(RealPrice) from Detail where SID=@p0)," & _
+                         "Priced=@p7,IsSell=@p8,OTime=getdate(),Remark=@p9 where ID=@p0", intSID, txtSaleNo.Text.Trim, txtNO.Text.Trim, dtpDate.Value, cboCustom.Text, _
+                         gUserName, cbo_Storage.SelectedValue, Val(txtPriced.Text), IIf(SaleRadioButton.Checked, 1, 0), txtRemark.Text.Trim)
+            strID = intSID
+            showMSG("出库成功")
+            If chkAutoPrint.Checked Then pdoc.Print()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            WriteErrLogFile("frmPJOut", "btnSave_Click", ex.Message)
+        End Try
     End Sub
 
     '出库清单：客户、明细（名称、规格、单位、数量、折后单价、金额、批号）与合计

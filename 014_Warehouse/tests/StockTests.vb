@@ -48,6 +48,36 @@ Public Class StockTests
     End Sub
 
     <Fact>
+    Public Sub GoodsAreIssuedAndStockFallsByTheAmountInBaseUnits()
+        Insert("insert into Hospital (Name,IsExist) values ('仁爱医院',0)")
+        Insert("insert into Unit (PJID,Unit,Formula) values (@p0,'箱',10)", pjid)
+        Dim bdid As Integer = CInt(Scalar("select ID from BDetail where PJID=@p0", pjid))
+        Dim frm As frmPJOut = Open(Of frmPJOut)(Main.mnuPJOut)
+        frm.cboCustom.Text = "仁爱医院"
+        frm.txtNO.Text = "FP-0701"
+        frm.cboName.SelectedItem = "纱布"
+        frm.cboUnit.SelectedItem = "箱"
+        Assert.Equal("10", frm.txtPostilPJNum.Text)
+        frm.txtPJAmount.Text = "2"
+        frm.txtRealPrice.Text = "30"
+        Raise(frm, "btnSelect_Click", Nothing, EventArgs.Empty)
+        Run(Sub() frm.btnSave.PerformClick())
+
+        Assert.Equal({"出库成功"}, Messages)
+        Assert.Equal(80D, CDec(Scalar("select CurrentNum from BDetail where ID=@p0", bdid)))
+        Assert.Equal(80D, CDec(Scalar("select Num from PJ where ID=@p0", pjid)))
+        Assert.Equal(80D, CDec(Scalar("select Num from WareHousePJNum where PJID=@p0 and WHID=@p1", pjid, whid)))
+        Assert.Equal(1, CInt(Scalar("select count(*) from Sale where BillNo=@p0 and BillNo like 'CK%' and Invoice='FP-0701' and CName='仁爱医院' and WHID=@p1 and Sub=60 and IsSell=1 and EName='王库管'",
+                                    frm.txtSaleNo.Text, whid)))
+        frm.dgv_Result.Rows.Clear()
+        Raise(frm, "txtNO_KeyUp", frm.txtNO, Enter)
+        With frm.dgv_Result.Rows.Cast(Of DataGridViewRow)().Single()
+            Assert.Equal({"纱布", "箱", "B1", bdid}, {.Cells("名称").Value, .Cells("单位").Value, .Cells("批号").Value, .Cells("_BID").Value})
+            Assert.Equal({2D, 30D, 60D}, {CDec(.Cells("数量").Value), CDec(.Cells("折后单价").Value), CDec(.Cells("金额").Value)})
+        End With
+    End Sub
+
+    <Fact>
     Public Sub RequestsAreApproved()
         Dim a As Integer = Request("技工部", 5, 0), b As Integer = Request("技工部", 8, 0)
         Dim bk As frmBooking = Open(Of frmBooking)(Main.mnuBooking)

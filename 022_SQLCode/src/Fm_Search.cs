@@ -222,7 +222,9 @@ namespace SQLCode
                     try
                     {
                         // Both result tabs are removed and only the one that fits the outcome is
-                        // added back.
+                        // added back. No tab is selected first: Mono's TabControl fails to remove
+                        // the selected tab while a control on it (a result grid) holds the focus.
+                        tc_show.SelectedIndex = -1;
                         tc_show.TabPages.Remove(tp_message);
                         tc_show.TabPages.Remove(tp_show);
                         dt = dbData.getConnection(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname,method);
@@ -263,10 +265,10 @@ namespace SQLCode
                     }
                     catch (SqlException ex)
                     {
-                        // Server errors are shown on the message tab instead of a dialog.
+                        // Server errors are shown on the message tab instead of a dialog; the label
+                        // keeps sizing itself to its text (this and later messages), wrapping at 300.
                         tc_show.TabPages.Add(tp_message);
-                        lbl_message.AutoSize = false;
-                        lbl_message.Width = 300;
+                        lbl_message.MaximumSize = new Size(300, 0);
                         lbl_message.Text = ex.Message;
 
                     }

@@ -141,18 +141,21 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
     }
 
     [Fact]
-    public void MessagesShowAfterAFailedStatement()
+    public void MessagesShowAfterAResultGridAndAfterAFailedStatement()
     {
         string db = sql.NewDb();
         using (var f = Search())
         {
             var label = Ui.Get<Label>(f, "lbl_message");
             Ui.Get<ComboBox>(f, "cmb_selectdb").SelectedItem = db;
+            Ui.Get<TextBox>(f, "txt_WritrSQl").Text = "select name from goods";
+            Ui.Call(f, "pcb_run_Click", null, EventArgs.Empty);
             foreach (string text in new[] { "update nosuch set name = 'x'", "update goods set name = 'pen' where id = 1" })
             {
                 Ui.Get<TextBox>(f, "txt_WritrSQl").Text = text;
-                Ui.Call(f, "pcb_run_Click", null, EventArgs.Empty);
-                Assert.InRange(TextRenderer.MeasureText(label.Text, label.Font).Width, 1, label.Width);
+                Assert.Empty(Ui.Answer(() => Ui.Call(f, "pcb_run_Click", null, EventArgs.Empty)));
+                var need = label.PreferredSize;
+                Assert.True(label.Visible && label.Text != "" && need.Width <= label.Width && need.Height <= label.Height, label.Text + " in " + label.Size);
             }
             Assert.Equal("1行受影响", label.Text);
             Ui.Quit(f);

@@ -222,28 +222,20 @@ namespace SQLCode
                     try
                     {
                         // Both result tabs are removed and only the one that fits the outcome is
-                        // added back.
+                        // added back. No tab is selected first: Mono's TabControl fails to remove
+                        // the selected tab while a control on it (a result grid) holds the focus.
+                        tc_show.SelectedIndex = -1;
                         tc_show.TabPages.Remove(tp_message);
                         tc_show.TabPages.Remove(tp_show);
                         dt = dbData.getConnection(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname,method);
 
-                        // No result sets means the text is sent again through ExecuteSql to report
-                        // the affected-row count.
+                        // No result sets means the message tab reports the rows the statements
+                        // affected, counted while getConnection ran them.
                         if (dt.Tables.Count < 1)
                         {
                             tc_show.TabPages.Add(tp_message);
                             tc_show.SelectedIndex = 1;
-                            try
-                            {
-                                int i = dbData.ExecuteSql(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname, method);
-                                lbl_message.Text = i.ToString() + "行受影响";
-                            }
-                            catch (SqlException e)
-                            {
-                                lbl_message.Text = e.Message;
-                                lbl_message.Width = 300;
-                                lbl_message.AutoSize = false;
-                            }
+                            lbl_message.Text = dt.ExtendedProperties["RecordsAffected"] + "行受影响";
                         }
 
                         else
@@ -253,10 +245,6 @@ namespace SQLCode
                                 tc_show.TabPages.Add(tp_show);
                                 // Drops the tabs from the previous run before adding the new ones.
                                 tc_db.TabPages.Clear();
-                                // The query is run again here and its result sets replace the ones
-                                // from the first call.
-                                dt = dbData.getConnection(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname, method);
-
 
                                 for (int i = 0; i < dt.Tables.Count; i++)
                                 {
@@ -277,11 +265,10 @@ namespace SQLCode
                     }
                     catch (SqlException ex)
                     {
-                        // Server errors from either call are shown on the message tab instead of a
-                        // dialog.
+                        // Server errors are shown on the message tab instead of a dialog; the label
+                        // keeps sizing itself to its text (this and later messages), wrapping at 300.
                         tc_show.TabPages.Add(tp_message);
-                        lbl_message.Width = 300;
-                        lbl_message.AutoSize = false;
+                        lbl_message.MaximumSize = new Size(300, 0);
                         lbl_message.Text = ex.Message;
 
                     }

@@ -145,7 +145,7 @@ Public Class frmDisinfect
                 FNOC = CType(listOk(k), FNOContent)
 
                 intMPID = saveOne(FNOC.FNO, txtDept.Text, txtAssessorName.Text, txtAssessorName.Text, CDate(txtStartTime.Text), CDate(txtEndTime.Text), cboOperatKind.Text, "", -1, -1, 0, -1, 0, 0, txtProduce.Text, 0, "", 0, "")
-                saveResult(FNOC.FNO, 1, txtDept.Text, txtAssessorName.Text, txtAssessorName.Text, 0, 0, 0D, 0)
+                saveResult(FNOC.FNO, 1, txtDept.Text, txtAssessorName.Text, txtAssessorName.Text, 0, intMPID, 0D, 0)
                 ' The Disinfect inserts are collected into one string and run once after the loop.
                 ' If the loop fails partway, earlier saveOne and saveResult calls have already run
                 ' but no Disinfect row is written. OperateKind stores the combo index: 0 for

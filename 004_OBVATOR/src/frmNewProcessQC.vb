@@ -3,6 +3,7 @@ Public Class frmNewProcessQC
     Inherits System.Windows.Forms.Form
 
     Private intMPID As Integer = 0
+    Private intMID As Integer = 0
     Friend WithEvents lblFactureNO As System.Windows.Forms.Label
     Friend WithEvents lblAssessor As System.Windows.Forms.Label
     Friend WithEvents lblDept As System.Windows.Forms.Label
@@ -137,9 +138,9 @@ Public Class frmNewProcessQC
     Public Sub GetQCContent(ByVal intSID As Integer)
         Dim dt As DataTable = ParamTable("select Isnull(MPID,0) from StanderCheck where ID=@p0", intSID)
         If dt.Rows.Count > 0 Then intMPID = dt.Rows(0)(0)
-        dgvSet.DataSource = ParamTable("select S.ID,S.CheckProcedure 质检工序,K.FirstKind 大类,K.SecKind 小类,K.Content 质检内容," & _
-            "(case S.Content when 1 then '合格' else '不合格' end) 结果,S.CheckPerson 质检员,S.OperatTime 时间 " & _
-            "from StanderCheck S left join StanderKindContent K on K.ID=S.StanderKindContentID where S.MPID=@p0 order by S.ID", intMPID)
+        dgvSet.DataSource = ParamTable("select D.ID,S.CheckProcedure 质检工序,K.FirstKind 大类,K.SecKind 小类,K.Content 质检内容," & _
+            "(case D.Content when 1 then '合格' else '不合格' end) 结果,S.CheckPerson 质检员,S.OperatTime 时间 " & _
+            "from StanderCheck S join StanderCheckdetail D on D.StanderCheckID=S.ID left join StanderKindContent K on K.ID=D.StanderKindContentID where S.MPID=@p0 order by D.ID", intMPID)
     End Sub
 
     '订单概况
@@ -151,13 +152,52 @@ Public Class frmNewProcessQC
                            "    收模：" & dt.Rows(0)(3) & "    交货：" & dt.Rows(0)(4)
     End Sub
 
-    '保存质检结果
+    '出厂质检菜单打开的窗体标题为出厂质检
+    Private Sub frmNewProcessQC_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If Me Is g_frmEndQC Then Me.Text = "出厂质检"
+    End Sub
+
+    '扫描订单：读出订单、工序记录，订单最近的一道质检工序（出厂质检：直出工序；过程质检：其余设为过程质检的工序）及其质检项目
+    Private Sub txtFactureNO_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFactureNO.KeyDown
+        If e.KeyCode <> Keys.Enter Or Trim(txtFactureNO.Text) = "" Then Exit Sub
+        intMPID = 0
+        intMID = Val(ParFirst("select top 1 ID from Mechanic where FactureNo=@p0 order by ID desc", Trim(txtFactureNO.Text)))
+        If intMID = 0 Then
+            MsgBox("订单号【" & txtFactureNO.Text & "】不存在！")
+            Exit Sub
+        End If
+        txtDept.Text = ParFirst("select top 1 DProcedure from MProcedure where MID=@p0 and DProcedure " & IIf(Me Is g_frmEndQC, "in", "not in") & _
+            " (select Value1 from SystemSet where Kind='DirectOut')" & IIf(Me Is g_frmEndQC, "", " and DProcedure in (select Name from Dept where ISQC=1)") & " order by ID desc", intMID)
+        getCMaterialInfo(intMID)
+        getReCount(intMID, "")
+        getMechanicInfo(intMID, Trim(txtFactureNO.Text))
+        '质检项目与 QCItems 所记的相同：订单产品所属质检大类在本工序、最新年度的内容，默认合格
+        Dim dt As DataTable = ParamTable("select ID,FirstKind 大类,SecKind 小类,Content 质检内容,Isnull(Result,'') 标准 from StanderKindContent where KindID in " & _
+            "(select KindID from StanderProduct where ProductID in (select ID from Product where Name in (select ToothKind from MDetail where MID=@p0))) " & _
+            "and Dept=@p1 and QCYear=(select top 1 QCYear from StanderKindContent order by QCYear desc) order by KindID", intMID, txtDept.Text)
+        dt.Columns.Add("合格", GetType(Boolean))
+        For Each dr As DataRow In dt.Rows
+            dr("合格") = True
+        Next
+        dgvSet.DataSource = dt
+        If txtDept.Text = "" Then MsgBox("订单号【" & txtFactureNO.Text & "】没有" & Me.Text & "工序！")
+    End Sub
+
+    '保存质检结果：新扫描的订单如部门自动质检记下质检工序和各项（RecordProcess、QCItems），再写入不合格的项目和所选结果
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         Try
-            If intMPID = 0 Then Exit Sub
+            If txtDept.Text = "" Then Exit Sub
             If Not radNextResultOk.Checked And Not radNextResultBad.Checked Then
                 MsgBox("请选择质检结果！")
                 Exit Sub
+            End If
+            If intMPID = 0 Then
+                intMPID = RecordProcess(intMID, ParFirst("select Dept from Employ where Name=@p0", txtAssessorID.Text.Trim), txtAssessorName.Text, txtAssessorName.Text, txtDept.Text, 0, 0, 0)
+                QCItems(intMID, txtDept.Text, 3, txtAssessorName.Text, intMPID, 0)
+                dgvSet.EndEdit()
+                For Each dr As DataRow In CType(dgvSet.DataSource, DataTable).Rows
+                    If Not dr("合格") Then ParamExecute("update StanderCheckdetail set Content=0 where StanderKindContentID=@p0 and StanderCheckID in (select ID from StanderCheck where MPID=@p1)", dr("ID"), intMPID)
+                Next
             End If
             ParamExecute("update StanderCheck set Content=@p0,CheckPerson=@p1,OperatPerson=@p2,OperatTime=getdate() where MPID=@p3",
                          IIf(radNextResultOk.Checked, 1, 0), txtAssessorName.Text, gUserName & "", intMPID)

@@ -520,7 +520,7 @@ Mark:
     End Function
 
     '根据指定产品保存质检记录
-    Private Sub QCItems(ByVal MID As Integer, ByVal QCProcedure As String, ByVal Kind As Integer, ByVal CheckPerson As String, ByVal MPID As Integer, ByVal OpTime As Decimal)
+    Public Sub QCItems(ByVal MID As Integer, ByVal QCProcedure As String, ByVal Kind As Integer, ByVal CheckPerson As String, ByVal MPID As Integer, ByVal OpTime As Decimal)
         Dim SQL As String = ""
         Dim Content As DataTable = New DataTable
         Dim intPart1, intPart2, StanderCheckID As Integer
@@ -609,7 +609,7 @@ Mark:
 
     '过程质检函数
     '参数 QCDept 质检部门
-    Private Function RecordProcess(ByVal MID As Integer, ByVal Dept As String, ByVal Accerper As String _
+    Public Function RecordProcess(ByVal MID As Integer, ByVal Dept As String, ByVal Accerper As String _
         , ByVal QCPerson As String, ByVal QCDept As String, ByVal DifferenceTime As Decimal, ByVal NTime As Decimal, ByVal BlnTime As Decimal, Optional ByVal Assessor As String = "") As Integer
 
         Dim MPID As Integer = 0

@@ -53,7 +53,7 @@ Partial Public Class frmNewSendOrder
             lstSendItem.Items.Add(dr(0) & "")
             intAll += dr(1)
         Next
-        lblAllCount.Text = GetFirstRecord("select count(ID) from SendInfo where Convert(varchar(10),Accepttime,120)=Convert(varchar(10),getdate(),120)", 1, 0) & "份发货单" & _
+        lblAllCount.Text = GetFirstRecord("select count(ID) from SendInfo where Convert(varchar(10),ETime,120)=Convert(varchar(10),getdate(),120)", 1, 0) & "份发货单" & _
             intAll & "份订单待发货，当前显示" & lstMID.Count & "份订单"
     End Sub
 
@@ -120,13 +120,21 @@ Partial Public Class frmNewSendOrder
         dgvDetail.Rows.Remove(dgvDetail.CurrentRow)
     End Sub
 
-    '发货：勾选的订单装箱成一张送货单
+    '表格中勾选的订单
+    Private Function CheckedMIDs() As List(Of String)
+        Return dgvDetail.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso CBool(r.Cells("chk").Value)).Select(Function(r) CStr(r.Cells("MID").Value)).ToList()
+    End Function
+
+    '快递单：勾选的订单按本机设置的快递单格式打印
+    Private Sub btnPrintDeliver_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrintDeliver.Click
+        If CheckedMIDs().Count > 0 Then PrintSendNum(CheckedMIDs(), PrintPreviewDialog1)
+    End Sub
+
+    '发货：勾选的订单装箱成一张送货单（盒号写入各订单），按所选打印发货单、快递单
     Private Sub cmdSend_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSend.Click
         Try
-            Dim lstSend As New ArrayList
-            For Each dgvRow As DataGridViewRow In dgvDetail.Rows
-                If Not dgvRow.IsNewRow AndAlso CBool(dgvRow.Cells("chk").Value) Then lstSend.Add(CInt(dgvRow.Cells("MID").Value))
-            Next
+            Dim lstPrint As List(Of String) = CheckedMIDs()
+            Dim lstSend As New ArrayList(lstPrint.ConvertAll(Function(s) CInt(s)))
             If lstSend.Count = 0 Then
                 MsgBox("请选择要发货的订单！")
                 Exit Sub
@@ -134,14 +142,15 @@ Partial Public Class frmNewSendOrder
             Using conn As New SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
                 conn.Open()
                 Dim tran As SqlTransaction = conn.BeginTransaction()
-                Dim cmd As New SqlCommand("insert into SendInfo (sendnum,SendKind,CustomName,DeliveryNum,Accepttime,IsSend) values (@Num,0,(select HName from Mechanic where ID=@MID),@Deliver,getdate(),1) select @@identity", conn, tran)
+                Dim cmd As New SqlCommand("insert into SendInfo (sendnum,SendKind,CustomName,DeliveryNum,ETime,IsSend) values (@Num,0,(select HName from Mechanic where ID=@MID),@Deliver,getdate(),1) select @@identity", conn, tran)
                 cmd.Parameters.AddWithValue("@Num", txtSendNum.Text)
                 cmd.Parameters.AddWithValue("@MID", lstSend(0))
                 cmd.Parameters.AddWithValue("@Deliver", txtDeliveryNum.Text)
                 intSIID = CInt(cmd.ExecuteScalar())
                 For Each intMID As Integer In lstSend
-                    cmd = New SqlCommand("insert into SendDetail (SIID,MID) values (@SIID,@MID) update Mechanic set NeedSend=2,SendTime=getdate() where ID=@MID", conn, tran)
+                    cmd = New SqlCommand("insert into SendDetail (SIID,MID) values (@SIID,@MID) update Mechanic set NeedSend=2,SendTime=getdate(),BoxNo=(case when @Box='' then BoxNo else @Box end) where ID=@MID", conn, tran)
                     cmd.Parameters.AddWithValue("@SIID", intSIID)
+                    cmd.Parameters.AddWithValue("@Box", Trim(txtBoxNo.Text))
                     cmd.Parameters.AddWithValue("@MID", intMID)
                     cmd.ExecuteNonQuery()
                 Next
@@ -158,8 +167,11 @@ Partial Public Class frmNewSendOrder
                 If Not dgvDetail.Rows(i).IsNewRow AndAlso lstSend.Contains(CInt(dgvDetail.Rows(i).Cells("MID").Value)) Then dgvDetail.Rows.RemoveAt(i)
             Next
             showMSG("送货单【" & txtSendNum.Text & "】已发货，共" & lstSend.Count & "份订单！", 0)
+            If chkSend.Checked Then PrintSendNum(lstPrint, PrintPreviewDialog1, "Invoice")
+            If chkDeliverNo.Checked Then PrintSendNum(lstPrint, PrintPreviewDialog1)
             chkTryWithShelf.Checked = False
             txtDeliveryNum.Clear()
+            txtBoxNo.Clear()
             NewSendNum()
             FillSendItem()
         Catch ex As Exception

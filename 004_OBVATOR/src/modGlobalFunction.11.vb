@@ -228,7 +228,8 @@ gotoL:
         End If
     End Function
 
-    Public Sub PrintSendNum(ByVal MidlistForthis As List(Of String), ByVal printPreview As System.Windows.Forms.PrintPreviewDialog)
+    '按本机设置的单据格式（set.xml SendPrint 下的 strKind：DeliverNo 快递单，Invoice 发货单）打印订单
+    Public Sub PrintSendNum(ByVal MidlistForthis As List(Of String), ByVal printPreview As System.Windows.Forms.PrintPreviewDialog, Optional ByVal strKind As String = "DeliverNo")
         Try
             Dim i As Integer
             Dim NowPrint As Integer = 0
@@ -240,8 +241,8 @@ gotoL:
             If xmlFile.IsExistsXmlNode("DeliverPrint") Then DeliverPrint = xmlFile.ReadXmlNodeValue("SendPrint", "DeliverPrint")
             ' The layout number must exist, be non-zero and match an mbid in tb_mb, or nothing is
             ' printed.
-            If xmlFile.IsExistsXmlNode("DeliverNo") Then
-                NowPrint = xmlFile.ReadXmlNodeValue("SendPrint", "DeliverNo")
+            If xmlFile.IsExistsXmlNode(strKind) Then
+                NowPrint = Val(xmlFile.ReadXmlNodeValue("SendPrint", strKind))
             Else
                 MsgBox("未指定打印格式，请在本机设置中进行指定！")
                 Exit Sub

@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Drawing.Printing
 
 Partial Public Class frmRedoInput
     Inherits System.Windows.Forms.Form
@@ -62,7 +63,7 @@ Partial Public Class frmRedoInput
         txtDocRemark.Text = dr("Instruction") & ""
         txtRemark.Text = dr("Remark") & ""
         dgvFnoDetail.Rows.Clear()
-        For Each drPro As DataRow In ParamTable("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num,min(ID) ID from MDetail where MID=@p0 group by ToothKind", intID).Rows
+        For Each drPro As DataRow In ParamTable("select ToothKind,Isnull(max(Color),'') Color,count(ID) Num,(select min(ID) from Product where Name=MDetail.ToothKind) ID from MDetail where MID=@p0 group by ToothKind", intID).Rows
             dgvFnoDetail.Rows.Add(drPro("ToothKind") & "", drPro("Color"), Create_OutBmp(intID, drPro("ToothKind") & ""), drPro("Num"), drPro("ID"), "")
         Next
         '上次订单：已交货的原订单
@@ -182,6 +183,45 @@ Partial Public Class frmRedoInput
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")
             WriteErrLogFile("frmRedoInput", "btnSave_Click", Err.Description)
+        End Try
+    End Sub
+
+    '打印：本次订单和外返分析按本机设置的外返单格式（set.xml SendPrint/OuterPrint）预览打印
+    Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        If intMID <= 0 Then
+            MsgBox("请输入本次单号！")
+            txtFactureNo.Focus()
+            Exit Sub
+        End If
+        If Val(ParFirst("select count(mbid) from tb_mb where mbid=@p0", Val(ReadTheOneXmlNode("SendPrint", "OuterPrint")))) = 0 Then
+            MsgBox("未指定打印格式，请在本机设置中进行指定！")
+            Exit Sub
+        End If
+        PrintPreviewDialog1.Document = pdocYDA
+        PrintPreviewDialog1.ShowDialog()
+    End Sub
+
+    '外返单：订单、产品和牙位，返工类型、原单号、原因、责任部门和责任人，质检建议作外返备注
+    Private Sub pdocYDA_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles pdocYDA.PrintPage
+        Try
+            Dim md As New DentalLibrary.PrintOrderModel With {.MID = intMID, .OrderId = txtFactureNo.Text, .Hospital = txtHName.Text, .Doctor = txtDName.Text, .Patient = txtPName.Text, _
+                .AcceptDate = txtAcceptDate.Text, .PlanDateTime = txtDeliverDate.Text, .Remark = txtRemark.Text, .Sendman = txtSendMan.Text, .CustomNum = txtCustomNum.Text, .Operators = gUserName}
+            For Each dgvRow As DataGridViewRow In dgvFnoDetail.Rows
+                If dgvRow.IsNewRow Then Continue For
+                md.Product.Add(New SydeDex.Product With {.ProductName = dgvRow.Cells("义齿").Value & "", .Pcolor = dgvRow.Cells("牙色").Value & "", .ProNum = dgvRow.Cells("数量").Value & "", _
+                    .TPosition = ParamTable("select TPosition from MDetail where MID=@p0 and ToothKind=@p1", intMID, dgvRow.Cells("义齿").Value & "").Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString).ToArray()})
+            Next
+            Dim redo As New DentalLibrary.PrintRedoModel With {.RedoKind = IIf(rdbRepair.Checked, "返修", "重做"), .OldOrder = txtOldNo.Text, .RedoRemark = txtFirstAdvice.Text}
+            For Each dgvRow As DataGridViewRow In dgvReson.Rows
+                If dgvRow.IsNewRow Then Continue For
+                redo.RedoReason &= dgvRow.Cells("返工原因").Value & " "
+                redo.Dept &= dgvRow.Cells("部门_").Value & " "
+                redo.Ename &= dgvRow.Cells("责任人").Value & " "
+            Next
+            e.Graphics.PageUnit = GraphicsUnit.Millimeter
+            Call New DentalLibrary.GetFormwork().OrderDirect(New DentalLibrary.GetMBModel With {.Mbid = Val(ReadTheOneXmlNode("SendPrint", "OuterPrint")), .gpi = e.Graphics}, md, redo)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class

@@ -36,13 +36,9 @@ Public Class DelayPhotoTests
         End Sub
     End Class
 
-    Private Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
-        Return CInt(fx.Query(sql & " select @@identity", args).Rows(0)(0))
-    End Function
-
     ''' <summary>An order with two crowns and a 200×100 photo whose left half is red; returns its ID.</summary>
     Private Function OrderWithPhoto(ByVal fno As String) As Integer
-        Dim mid As Integer = Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,IsCancel) " &
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,IsCancel) " &
                                 "values (@p0,'医院','医生','患者',getdate(),getdate(),0,0,0)", fno & sfx)
         fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color) values (@p0,'烤瓷冠',11,'A2') insert into MDetail (MID,ToothKind,TPosition,Color) values (@p0,'烤瓷冠',12,'A2')", mid)
         Using bmp As New Drawing.Bitmap(200, 100), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp), ms As New MemoryStream
@@ -97,8 +93,8 @@ Public Class DelayPhotoTests
 
     <Fact>
     Public Sub DelayAsk_TreeMenu_RenamesMovesAndDeletes()
-        Dim k1 As Integer = Id("insert into AskQuesKind (AQKindName,State,IsDelete) values (@p0,0,0)", "旧类" & sfx)
-        Dim q As Integer = Id("insert into AskQuesContent (KindID,Content) values (@p0,@p1)", k1, "旧问题" & sfx)
+        Dim k1 As Integer = fx.Id("insert into AskQuesKind (AQKindName,State,IsDelete) values (@p0,0,0)", "旧类" & sfx)
+        Dim q As Integer = fx.Id("insert into AskQuesContent (KindID,Content) values (@p0,@p1)", k1, "旧问题" & sfx)
         Dim f As frmDelayAsk = OpenDelayAsk()
         Dim tv As TreeView = f.tvQuestion
         tv.SelectedNode = Node(Node(tv.Nodes, "旧类" & sfx).Nodes, "旧问题" & sfx)
@@ -125,7 +121,7 @@ Public Class DelayPhotoTests
     Public Sub DelayAsk_AnOrder_ShowsItsStepsAndProductsInTheGridsColumns()
         Dim mid As Integer = OrderWithPhoto("G")
         fx.Query("insert into MProcedure (MID,DName,DProcedure,EName,FTime,IsFinished) values (@p0,'生产部',@p1,'王工',getdate(),1)", mid, "车瓷" & sfx)
-        fx.Query("insert into InternalRedoDetail (InternalRedoID,ProcessName) values (@p0,@p1)", Id("insert into Internalredo (OrderID) values (@p0)", mid), "车瓷" & sfx)
+        fx.Query("insert into InternalRedoDetail (InternalRedoID,ProcessName) values (@p0,@p1)", fx.Id("insert into Internalredo (OrderID) values (@p0)", mid), "车瓷" & sfx)
         Dim f As frmDelayAsk = OpenDelayAsk("G")
         Assert.Equal(5, f.dgvProcedureDetail.Columns.Count)
         Dim r As DataGridViewRow = f.dgvProcedureDetail.Rows(0)
@@ -154,14 +150,14 @@ Public Class DelayPhotoTests
         fx.Main.mnuOrderPicture.PerformClick()
         Dim p As frmPicture = g_frmPicture
         ProductionTests.Enter(p.txtDD, "T" & sfx)
-        ProductionTests.Raise(p.picOne, "OnClick", EventArgs.Empty)
+        Raise(p.picOne, "OnClick", EventArgs.Empty)
         Dim widths As New List(Of String)
         Using New Modal(Of frmPictureEdit)(Sub(ed)
                                                Using bmp As New Drawing.Bitmap(ed.Width, ed.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
-                                                   ProductionTests.Raise(ed, "OnPaint", New PaintEventArgs(g, ed.ClientRectangle))
+                                                   Raise(ed, "OnPaint", New PaintEventArgs(g, ed.ClientRectangle))
                                                    widths.Add(ed.ComboBox1.Text)
                                                    ed.顺时针旋转ToolStripMenuItem.PerformClick()
-                                                   ProductionTests.Raise(ed, "OnPaint", New PaintEventArgs(g, ed.ClientRectangle))
+                                                   Raise(ed, "OnPaint", New PaintEventArgs(g, ed.ClientRectangle))
                                                    widths.Add(ed.ComboBox1.Text)
                                                End Using
                                                ed.Close()
@@ -179,7 +175,7 @@ Public Class DelayPhotoTests
         fx.Main.mnuOrderPicture.PerformClick()
         Dim p As frmPicture = g_frmPicture
         ProductionTests.Enter(p.txtDD, "E" & sfx)
-        ProductionTests.Raise(p.picOne, "OnClick", EventArgs.Empty)
+        Raise(p.picOne, "OnClick", EventArgs.Empty)
         Dim off As New List(Of String)
         Using New Modal(Of frmPictureEdit)(Sub(ed)
                                                If Not {ed.GroupBox1, ed.pnlMenu}.All(Function(c) Screen.PrimaryScreen.Bounds.Contains(ed.RectangleToScreen(c.Bounds))) Then off.Add(ed.Bounds.ToString())
@@ -197,7 +193,7 @@ Public Class DelayPhotoTests
     <Fact>
     Public Sub Booking_ReferencePrice_IsTheItemsPrice()
         Dim ware As String = "参考瓷块" & sfx, dept As String = "参考部" & sfx
-        Dim pjid As Integer = Id("insert into PJ (Name,Type,Kind,Unit,Price,Num,IsDelete) values (@p0,'A2','瓷块','块',12.5,10,0)", ware)
+        Dim pjid As Integer = fx.Id("insert into PJ (Name,Type,Kind,Unit,Price,Num,IsDelete) values (@p0,'A2','瓷块','块',12.5,10,0)", ware)
         fx.Query("insert into NeedBooking (PJID,PName,WareName,WareType,Num,RealNum,Person,Phone,BDate,Saled) values (@p0,@p1,@p2,'A2',3,3,'申领人','13800000000',getdate(),1)", pjid, dept, ware)
         fx.Main.mnuBooking.PerformClick()
         Dim b As frmBooking = g_frmBooking
@@ -213,7 +209,7 @@ Public Class DelayPhotoTests
         Dim f As frmIncomingQC = g_frmIncomingQc
         Using dlg As New Dialogs("OK")
             ProductionTests.Enter(f.txtFactureNo, "Q" & sfx)
-            ProductionTests.Raise(f.dgvQC, "OnCellClick", New DataGridViewCellEventArgs(f.dgvQC.Columns("NotQua").Index, 1))
+            Raise(f.dgvQC, "OnCellClick", New DataGridViewCellEventArgs(f.dgvQC.Columns("NotQua").Index, 1))
             f.btnCR.PerformClick()
             Assert.Equal({"订单【Q" & sfx & "】让步接收！"}, dlg.Texts)
         End Using
@@ -226,13 +222,13 @@ Public Class DelayPhotoTests
 
     <Fact>
     Public Sub InnerRedo_StepGrid_DrawsItsColumnHeaders()
-        ProductionTests.Raise(fx.Main.tlbMain, "OnButtonClick", New ToolBarButtonClickEventArgs(fx.Main.tlbInnerReDo))
+        Raise(fx.Main.tlbMain, "OnButtonClick", New ToolBarButtonClickEventArgs(fx.Main.tlbInnerReDo))
         Dim f As frmNewInnerRedo = fx.Main.MdiChildren.OfType(Of frmNewInnerRedo)().Last()
         Dim grid As DataGridView = f.dgwOrder
         Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(0, -1, False)
         Dim drawn As Boolean
         Using bmp As New Drawing.Bitmap(grid.Width, grid.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
-            ProductionTests.Raise(grid, "OnPaint", New PaintEventArgs(g, grid.ClientRectangle))
+            Raise(grid, "OnPaint", New PaintEventArgs(g, grid.ClientRectangle))
             '“工序”表头边框以内有与底色不同的点，即画出了标题
             Dim back As Drawing.Color = bmp.GetPixel(cell.Left + 3, cell.Top + 3)
             drawn = (From x In Enumerable.Range(cell.Left + 3, cell.Width - 6) From y In Enumerable.Range(cell.Top + 3, cell.Height - 6) Where bmp.GetPixel(x, y) <> back).Any()

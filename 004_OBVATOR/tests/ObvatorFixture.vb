@@ -53,6 +53,11 @@ Public NotInheritable Class ObvatorFixture
         End Using
     End Function
 
+    ''' <summary>Runs an insert as Query does; returns the identity it made.</summary>
+    Public Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
+        Return CInt(Query(sql & " select @@identity", args).Rows(0)(0))
+    End Function
+
     ''' <summary>regedit.xml as the program reads it by position (item 3 IsShow Yes: frmReg shows; 8-11 the server).</summary>
     Private Sub WriteRegedit()
         Dim values() As String = {"", "", "", "Yes", "No", "DraraVo", "", "Client", Server, DBName, "sa", ""}

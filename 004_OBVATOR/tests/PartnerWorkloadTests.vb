@@ -13,13 +13,9 @@ Public Class PartnerWorkloadTests
         Me.fx = fx
     End Sub
 
-    Private Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
-        Return CInt(fx.Query(sql & " select @@identity", args).Rows(0)(0))
-    End Function
-
     ''' <summary>An order (not sent out) accepted on the day with one tooth of the product per position; returns its ID.</summary>
     Private Function NewOrder(ByVal fno As String, ByVal accept As Date, ByVal product As String, ByVal ParamArray positions() As Integer) As Integer
-        Dim mid As Integer = Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel) values (@p0,@p1,'医生','患者',@p2,@p3,0,0,0,0)",
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel) values (@p0,@p1,'医生','患者',@p2,@p3,0,0,0,0)",
                                 fno & sfx, "合作医院" & sfx, accept, accept.AddDays(3))
         For Each pos As Integer In positions
             fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color,Price) values (@p0,@p1,@p2,'A2',100)", mid, product, pos)
@@ -144,10 +140,10 @@ Public Class PartnerWorkloadTests
     Public Sub SearchIncomeQC_ListsTheDaysRecordsAndTheOrdersRecordWithItsItems()
         Dim day As Date = Today.AddDays(-40)
         Dim mid As Integer = NewOrder("IQ1", day, "冠", 11)
-        Dim op As Integer = Id("insert into Employ (Name,OtherName,Worked) values (@p0,@p1,'在职')", "Q" & sfx, "质检员" & sfx)
-        Dim qc As Integer = Id("insert into TB_IncomingQC (MID,QCtime,QCResult,OperatorID,IsUpdate,FirstInputID) values (@p0,@p1,1,@p2,1,0)", mid, day.AddHours(9), op)
+        Dim op As Integer = fx.Id("insert into Employ (Name,OtherName,Worked) values (@p0,@p1,'在职')", "Q" & sfx, "质检员" & sfx)
+        Dim qc As Integer = fx.Id("insert into TB_IncomingQC (MID,QCtime,QCResult,OperatorID,IsUpdate,FirstInputID) values (@p0,@p1,1,@p2,1,0)", mid, day.AddHours(9), op)
         For Each item As Object() In {New Object() {"模型完整" & sfx, 1}, New Object() {"附件齐全" & sfx, 0}}
-            Dim cid As Integer = Id("insert into StanderKindContent (Dept,Content) values ('入厂质检',@p0)", item(0))
+            Dim cid As Integer = fx.Id("insert into StanderKindContent (Dept,Content) values ('入厂质检',@p0)", item(0))
             fx.Query("insert into TB_IncomingQCDetail (INQCID,QCContent,IsQualified) values (@p0,@p1,@p2)", qc, cid, item(1))
         Next
         fx.Main.MnuInQCSearch.PerformClick()

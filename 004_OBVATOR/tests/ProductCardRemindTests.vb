@@ -23,10 +23,6 @@ Public Class ProductCardRemindTests
         fx.Query("insert into Product (Name,Type,NetCode,Kind,ShortKind,Price,IsInvalid) values (@p0,'KP26','KP','固定','K',100,0)", Product)
     End Sub
 
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {e})
-    End Sub
-
     ''' <summary>An order of the customer, one 卡片冠26 at 11, with its dates.</summary>
     Private Function NewOrder(ByVal fno As String, ByVal day As Date, Optional ByVal finished As Integer = 0, Optional ByVal needSend As Integer = 0, Optional ByVal cancel As Integer = 0, Optional ByVal tryState As Integer = 0) As Integer
         Dim id As Integer = CInt(fx.Query("insert into Mechanic (FactureNo,HName,Area,DName,PName,AcceptDate,DeliverDate,FinishDate,Finished,NeedSend,IsCancel,TryState) " &

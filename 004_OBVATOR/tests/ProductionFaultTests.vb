@@ -12,10 +12,6 @@ Public Class ProductionFaultTests
         Me.fx = fx
     End Sub
 
-    Private Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
-        Return CInt(fx.Query(sql & " select @@identity", args).Rows(0)(0))
-    End Function
-
     <Fact>
     Public Sub DefDept_StepSavedWithRemarkAndRatio_IsDoneInProcess()
         Using dlg As New Dialogs("OK")
@@ -32,9 +28,9 @@ Public Class ProductionFaultTests
         End Using
         Dim dept As DataTable = fx.Query("select ID,Remark,PlanPercent from Dept where Name=@p0", "抛光" & sfx)
         Assert.Equal({"细抛", "15"}, {CStr(dept.Rows(0)("Remark")), Val(dept.Rows(0)("PlanPercent") & "").ToString()})
-        Dim eid As Integer = Id("insert into Employ (Name,OtherName,Dept,Worked) values (@p0,@p1,'生产部','在职')", "W" & sfx, "员工W" & sfx)
+        Dim eid As Integer = fx.Id("insert into Employ (Name,OtherName,Dept,Worked) values (@p0,@p1,'生产部','在职')", "W" & sfx, "员工W" & sfx)
         fx.Query("insert into EmployProduce (EID,PID) values (@p0,@p1)", eid, dept.Rows(0)("ID"))
-        Dim mid As Integer = Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel) " &
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel) " &
                                 "values (@p0,'医院','医生','患者',getdate(),dateadd(dd,3,getdate()),0,0,0,0)", "W1" & sfx)
         fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color,Price) values (@p0,'烤瓷冠',11,'A2',100)", mid)
         fx.Main.mnuProcess.PerformClick()
@@ -74,8 +70,8 @@ Public Class ProductionFaultTests
 
     <Fact>
     Public Sub CardHP_FirstOpening_ShowsAKindsProductsPerHospital()
-        Dim pid As Integer = Id("insert into Product (Name,Kind,IsInvalid) values (@p0,@p1,0)", "卡片冠" & sfx, "卡片类" & sfx)
-        Dim hid As Integer = Id("insert into Hospital (Name,Area,IsExist) values (@p0,@p1,0)", "卡片医院" & sfx, "卡片区" & sfx)
+        Dim pid As Integer = fx.Id("insert into Product (Name,Kind,IsInvalid) values (@p0,@p1,0)", "卡片冠" & sfx, "卡片类" & sfx)
+        Dim hid As Integer = fx.Id("insert into Hospital (Name,Area,IsExist) values (@p0,@p1,0)", "卡片医院" & sfx, "卡片区" & sfx)
         fx.Query("insert into ProductNotCard (HID,PID,IsNotCard) values (@p0,@p1,1)", hid, pid)
         If blnfrmCardHP Then g_frmCardHP.Close()
         Using dlg As New Dialogs()
@@ -98,7 +94,7 @@ Public Class ProductionFaultTests
         Dim blank As New List(Of String)
         For Each btn As Button In {f.cmdClear, f.cmdPCard, f.cmdReDoTo, f.cmdSearch, f.cmdPrintTable, f.cmdSaveAs, f.cmdClose}
             Using bmp As New Drawing.Bitmap(btn.Width, btn.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
-                ProductionTests.Raise(btn, "OnPaint", New PaintEventArgs(g, btn.ClientRectangle))
+                Raise(btn, "OnPaint", New PaintEventArgs(g, btn.ClientRectangle))
                 '边框以内（四周各 4 点）有与底色不同的点，即画出了标题
                 Dim back As Drawing.Color = bmp.GetPixel(4, 4)
                 If Not (From x In Enumerable.Range(4, btn.Width - 8) From y In Enumerable.Range(4, btn.Height - 8) Where bmp.GetPixel(x, y) <> back).Any() Then blank.Add(btn.Text)

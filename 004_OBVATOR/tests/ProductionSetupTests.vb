@@ -13,35 +13,13 @@ Public Class ProductionSetupTests
         Me.fx = fx
     End Sub
 
-    Private Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
-        Return CInt(fx.Query(sql & " select @@identity", args).Rows(0)(0))
-    End Function
-
     ''' <summary>An order of this test's hospital accepted on the given day, with one tooth of the product.</summary>
     Private Function NewOrder(ByVal fno As String, ByVal product As String, ByVal day As Date) As Integer
-        Dim mid As Integer = Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel) " &
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel) " &
                                 "values (@p0,@p1,'医生','患者',@p2,@p2,0,0,0,0)", fno & sfx, "医院" & sfx, day)
         fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color,Price) values (@p0,@p1,11,'A2',100)", mid, product)
         Return mid
     End Function
-
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
-    End Sub
-
-    ''' <summary>Runs body; the first window of type T it shows modally gets action.</summary>
-    Private Shared Sub OnModal(Of T As Form)(ByVal action As Action(Of T), ByVal body As Action)
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     Dim w As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                     If w Is Nothing Then Exit Sub
-                                     tmr.Stop()
-                                     action(w)
-                                 End Sub
-            tmr.Start()
-            body()
-        End Using
-    End Sub
 
     <Fact>
     Public Sub ProductFinish_ScannedOrderIsMarkedChecked_ASecondScanIsRefused()
@@ -97,8 +75,8 @@ Public Class ProductionSetupTests
     <Fact>
     Public Sub PJBooking_RequestMade_IsListedForApprovalAsPending()
         Dim ware As String = "申领瓷块" & sfx, dept As String = "申领部" & sfx
-        Dim pjid As Integer = Id("insert into PJ (Name,Type,Kind,Unit,Price,Num,IsDelete) values (@p0,'A2','瓷块','块',50,10,0)", ware)
-        Dim unitID As Integer = Id("insert into Unit (PJID,Unit,Formula) values (@p0,'块',1)", pjid)
+        Dim pjid As Integer = fx.Id("insert into PJ (Name,Type,Kind,Unit,Price,Num,IsDelete) values (@p0,'A2','瓷块','块',50,10,0)", ware)
+        Dim unitID As Integer = fx.Id("insert into Unit (PJID,Unit,Formula) values (@p0,'块',1)", pjid)
         fx.Main.mnuPJBooking.PerformClick()
         Dim f As frmPJBooking = g_frmPJBooking
         Using dlg As New Dialogs("OK")
@@ -125,7 +103,7 @@ Public Class ProductionSetupTests
     <Fact>
     Public Sub PJBooking_OpenedFromTheSearch_ShowsThatRequestAndSavesItsChange()
         Dim ware As String = "查询瓷块" & sfx, person As String = "查询人" & sfx
-        Dim pjid As Integer = Id("insert into PJ (Name,Type,Kind,Unit,Price,Num,IsDelete) values (@p0,'A3','瓷块','块',50,10,0)", ware)
+        Dim pjid As Integer = fx.Id("insert into PJ (Name,Type,Kind,Unit,Price,Num,IsDelete) values (@p0,'A3','瓷块','块',50,10,0)", ware)
         fx.Query("insert into NeedBooking (PJID,PName,WareName,WareType,Num,RealNum,Person,BDate,Saled) values (@p0,'查询部',@p1,'A3',2,2,@p2,getdate(),1)", pjid, ware, person)
         fx.Main.mnuSearch.PerformClick()
         Dim s As frmSearch = g_frmSearch
@@ -178,8 +156,8 @@ Public Class ProductionSetupTests
     <Fact>
     Public Sub QCContent_ItemDefinedAndCopiedToAStep_IsAColumnOfThatStepsQCSearch()
         Dim kind As String = "内容类别" & sfx, product As String = "内容冠" & sfx, step1 As String = "预检" & sfx, step2 As String = "复检" & sfx, item As String = "咬合" & sfx
-        Dim kid As Integer = Id("insert into StanderKind (Name) values (@p0)", kind)
-        Dim pid As Integer = Id("insert into Product (Name,Kind,Price,IsInvalid) values (@p0,'内容类',100,0)", product)
+        Dim kid As Integer = fx.Id("insert into StanderKind (Name) values (@p0)", kind)
+        Dim pid As Integer = fx.Id("insert into Product (Name,Kind,Price,IsInvalid) values (@p0,'内容类',100,0)", product)
         fx.Query("insert into StanderProduct (KindID,ProductID,Name) values (@p0,@p1,@p2)", kid, pid, product)
         fx.Query("insert into Dept (Name,Dorder,IsExist) values (@p0,91,0) insert into Dept (Name,Dorder,IsExist) values (@p1,92,0)", step1, step2)
         fx.Main.mnuQCContent.PerformClick()
@@ -204,7 +182,7 @@ Public Class ProductionSetupTests
         Assert.Equal({kid.ToString(), "5.2", "外观", Today.Year.ToString()}, copy.Rows(0).ItemArray.Skip(1).Select(Function(v) v.ToString()).ToArray())
         '质检查询（按工序汇总）：复检工序上按该内容检查过的一张订单，内容是其中一列
         Dim day As New Date(2011, 6, 13)
-        Dim scid As Integer = Id("insert into StanderCheck (MID,CheckProcedure,CheckPerson,OperatTime,Content) values (@p0,@p1,'质检员',@p2,1)", NewOrder("QC", product, day), step2, day)
+        Dim scid As Integer = fx.Id("insert into StanderCheck (MID,CheckProcedure,CheckPerson,OperatTime,Content) values (@p0,@p1,'质检员',@p2,1)", NewOrder("QC", product, day), step2, day)
         fx.Query("insert into StanderCheckdetail (StanderCheckID,StanderKindContentID,Content) values (@p0,@p1,1)", scid, copy.Rows(0)("ID"))
         fx.Query("insert into SystemSet (Kind,Value1) values ('DirectOut',@p0)", "出厂" & sfx)
         Try

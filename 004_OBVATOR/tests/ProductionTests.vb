@@ -15,23 +15,14 @@ Public Class ProductionTests
     End Sub
 
 #Region "helpers"
-    ''' <summary>Raises an event of a control the way the user's action does (OnKeyUp, OnDoubleClick, OnCellClick…).</summary>
-    Friend Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
-    End Sub
-
     Friend Shared Sub Enter(ByVal txt As Control, ByVal text As String)
         txt.Text = text
         Raise(txt, "OnKeyUp", New KeyEventArgs(Keys.Enter))
     End Sub
 
-    Private Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
-        Return CInt(fx.Query(sql & " select @@identity", args).Rows(0)(0))
-    End Function
-
     ''' <summary>An employee (number = name) of the department, who can do the given steps; returns his number.</summary>
     Private Function Employee(ByVal name As String, ByVal ParamArray steps() As Integer) As String
-        Dim eid As Integer = Id("insert into Employ (Name,OtherName,Dept,Worked) values (@p0,@p1,'生产部','在职')", name & sfx, "员工" & name & sfx)
+        Dim eid As Integer = fx.Id("insert into Employ (Name,OtherName,Dept,Worked) values (@p0,@p1,'生产部','在职')", name & sfx, "员工" & name & sfx)
         For Each stepId As Integer In steps
             fx.Query("insert into EmployProduce (EID,PID) values (@p0,@p1)", eid, stepId)
         Next
@@ -39,12 +30,12 @@ Public Class ProductionTests
     End Function
 
     Private Function StepId(ByVal name As String, ByVal order As Integer) As Integer
-        Return Id("insert into Dept (Name,Dorder,IsExist,EndDays) values (@p0,@p1,0,1)", name & sfx, order)
+        Return fx.Id("insert into Dept (Name,Dorder,IsExist,EndDays) values (@p0,@p1,0,1)", name & sfx, order)
     End Function
 
     ''' <summary>An order of the hospital with two crowns (11, 12) accepted today; returns its ID.</summary>
     Private Function NewOrder(ByVal fno As String, Optional ByVal hname As String = "医院") As Integer
-        Dim mid As Integer = Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel,Sub) " &
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel,Sub) " &
                                 "values (@p0,@p1,'医生','患者',getdate(),dateadd(dd,3,getdate()),0,0,0,0,200)", fno & sfx, hname & sfx)
         For Each pos As Integer In New Integer() {11, 12}
             fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color,Price) values (@p0,'烤瓷冠',@p1,'A2',100)", mid, pos)
@@ -110,7 +101,7 @@ Public Class ProductionTests
         Dim worker As String = Employee("I", s1)
         Dim mid As Integer = NewOrder("I1")
         fx.Query("insert into MProcedure (MID,DProcedure,EName,FTime,IsFinished) values (@p0,@p1,@p2,getdate(),1)", mid, "堆瓷" & sfx, "员工" & worker)
-        Dim cls As Integer = Id("insert into ReasonClass (ReasonClass) values (@p0)", "瓷层" & sfx)
+        Dim cls As Integer = fx.Id("insert into ReasonClass (ReasonClass) values (@p0)", "瓷层" & sfx)
         fx.Query("insert into ReasonReDo (ClassID,Reason,inter) values (@p0,@p1,1)", cls, "崩瓷" & sfx)
         Raise(fx.Main.tlbMain, "OnButtonClick", New ToolBarButtonClickEventArgs(fx.Main.tlbInnerReDo))
         Dim f As frmNewInnerRedo = Child(Of frmNewInnerRedo)()
@@ -189,8 +180,8 @@ Public Class ProductionTests
     <Fact>
     Public Sub DelayAsk_QuestionAndNewDeliveryDateRecorded()
         Dim mid As Integer = NewOrder("D1")
-        Dim kind As Integer = Id("insert into AskQuesKind (AQKindName,State,IsDelete) values (@p0,0,0)", "颜色" & sfx)
-        Dim ques As Integer = Id("insert into AskQuesContent (KindID,Content) values (@p0,@p1)", kind, "比色不清" & sfx)
+        Dim kind As Integer = fx.Id("insert into AskQuesKind (AQKindName,State,IsDelete) values (@p0,0,0)", "颜色" & sfx)
+        Dim ques As Integer = fx.Id("insert into AskQuesContent (KindID,Content) values (@p0,@p1)", kind, "比色不清" & sfx)
         fx.Main.mnuDelayOrAsk.PerformClick()
         Dim f As frmDelayAsk = g_frmDelayOrAsk
         Using dlg As New Dialogs("OK")

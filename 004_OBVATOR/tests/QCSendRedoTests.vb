@@ -19,10 +19,6 @@ Public Class QCSendRedoTests
     End Sub
 
 #Region "helpers"
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
-    End Sub
-
     ''' <summary>Types text into the box and presses Enter (KeyDown and KeyUp, as the keyboard raises them).</summary>
     Private Shared Sub Enter(ByVal txt As Control, ByVal text As String)
         txt.Text = text
@@ -30,13 +26,9 @@ Public Class QCSendRedoTests
         Raise(txt, "OnKeyUp", New KeyEventArgs(Keys.Enter))
     End Sub
 
-    Private Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
-        Return CInt(fx.Query(sql & " select @@identity", args).Rows(0)(0))
-    End Function
-
     ''' <summary>An order of one product on teeth 11 and 12, accepted today; returns its ID.</summary>
     Private Function NewOrder(ByVal fno As String, ByVal product As String, Optional ByVal finished As Integer = 0) As Integer
-        Dim mid As Integer = Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel,Sub,BoxNo) " &
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel,Sub,BoxNo) " &
                                 "values (@p0,@p1,'医生','患者',getdate(),dateadd(dd,3,getdate()),@p2,0,0,0,200,'B01')", fno & sfx, "质检医院" & sfx, finished)
         For Each pos As Integer In {11, 12}
             fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color,Price) values (@p0,@p1,@p2,'A2',100)", mid, product, pos)
@@ -45,7 +37,7 @@ Public Class QCSendRedoTests
     End Function
 
     Private Function OpenStep(ByVal mid As Integer, ByVal dept As String, ByVal procedure As String) As Integer
-        Return Id("insert into MProcedure (MID,DName,DProcedure,EName,STime,IsFinished) values (@p0,@p1,@p2,'',getdate(),0)", mid, dept, procedure)
+        Return fx.Id("insert into MProcedure (MID,DName,DProcedure,EName,STime,IsFinished) values (@p0,@p1,@p2,'',getdate(),0)", mid, dept, procedure)
     End Function
 
     ''' <summary>Pumps the message loop until done() or 10 s.</summary>
@@ -126,8 +118,8 @@ Public Class QCSendRedoTests
 
     ''' <summary>A print template (tb_mb) of one item, the hospital's name; returns its mbid.</summary>
     Private Function Template(ByVal name As String) As Integer
-        Dim paper As Integer = Id("insert into tb_paper (zzname,zsizew,zsizeh) values ('A5',148,210)")
-        Dim mbid As Integer = Id("insert into tb_mb (mbname,zzid,rowpicth) values (@p0,@p1,8)", name & sfx, paper)
+        Dim paper As Integer = fx.Id("insert into tb_paper (zzname,zsizew,zsizeh) values ('A5',148,210)")
+        Dim mbid As Integer = fx.Id("insert into tb_mb (mbname,zzid,rowpicth) values (@p0,@p1,8)", name & sfx, paper)
         fx.Query("insert into tb_xmys (mbid,xmid,x,y,xmsizeh,xmsizew,ztid,size) values (@p0,0,5,5,1,100,'Arial',12)", mbid)
         Return mbid
     End Function
@@ -136,10 +128,10 @@ Public Class QCSendRedoTests
 #Region "过程质检 / 出厂质检 frmNewProcessQC"
     ''' <summary>QC kind of the product with two items at the step, in the latest year; returns the items' IDs.</summary>
     Private Function QCItems(ByVal product As String, ByVal dept As String) As Integer()
-        Dim pid As Integer = Id("insert into Product (Name) values (@p0)", product)
-        Dim kind As Integer = Id("insert into StanderKind (Name,Remark) values (@p0,'')", "质检大类" & sfx)
+        Dim pid As Integer = fx.Id("insert into Product (Name) values (@p0)", product)
+        Dim kind As Integer = fx.Id("insert into StanderKind (Name,Remark) values (@p0,'')", "质检大类" & sfx)
         fx.Query("insert into StanderProduct (KindID,ProductID) values (@p0,@p1)", kind, pid)
-        Return {"边缘密合", "咬合接触"}.Select(Function(c) Id("insert into StanderKindContent (KindID,Dept,FirstKind,SecKind,Content,QCYear,Result) values (@p0,@p1,'外观',@p2,@p3,'9999','符合')",
+        Return {"边缘密合", "咬合接触"}.Select(Function(c) fx.Id("insert into StanderKindContent (KindID,Dept,FirstKind,SecKind,Content,QCYear,Result) values (@p0,@p1,'外观',@p2,@p3,'9999','符合')",
                                                             kind, dept, c, c & sfx)).ToArray()
     End Function
 
@@ -232,8 +224,8 @@ Public Class QCSendRedoTests
     <Fact>
     Public Sub Disinfect_FinishesItsOwnStep_NotAnotherOpenStepOfTheDepartment()
         Dim stepName As String = "进厂消毒" & sfx, dept As String = "消毒部" & sfx
-        Dim sid As Integer = Id("insert into Dept (Name,Dorder,IsExist,EndDays) values (@p0,1,0,1)", stepName)
-        Dim eid As Integer = Id("insert into Employ (Name,OtherName,Dept,Worked) values (@p0,@p1,@p2,'在职')", "XD" & sfx, "消毒员" & sfx, dept)
+        Dim sid As Integer = fx.Id("insert into Dept (Name,Dorder,IsExist,EndDays) values (@p0,1,0,1)", stepName)
+        Dim eid As Integer = fx.Id("insert into Employ (Name,OtherName,Dept,Worked) values (@p0,@p1,@p2,'在职')", "XD" & sfx, "消毒员" & sfx, dept)
         fx.Query("insert into EmployProduce (EID,PID) values (@p0,@p1)", eid, sid)
         fx.Query("insert into SystemSet (Kind,Value1,PID) values ('DisinfectDept','1',@p0)", sid)
         fx.Query("insert into SystemSet (Kind,Value1) values ('DisinfectTime','0.02')")       '1.2 秒
@@ -318,7 +310,7 @@ Public Class QCSendRedoTests
         Dim product As String = "外返冠" & sfx
         Dim mid As Integer = NewOrder("WF1", product)
         fx.Query("insert into Product (Name) values (@p0)", "别的" & product)            '产品与订单明细的 ID 不同
-        Dim pid As Integer = Id("insert into Product (Name) values (@p0)", product)
+        Dim pid As Integer = fx.Id("insert into Product (Name) values (@p0)", product)
         fx.Main.mnuBackReason.PerformClick()
         Dim f As frmRedoInput = g_frmRedoInput
         Enter(f.txtFactureNo, "WF1" & sfx)

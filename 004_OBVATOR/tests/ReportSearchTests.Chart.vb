@@ -6,7 +6,7 @@ Partial Public Class ReportSearchTests
 #Region "返工对比 frmChartCanClick"
     ''' <summary>An inner redo of an order (as frmNewInnerRedo saves it): its teeth of one product and one reason.</summary>
     Private Sub ChartRedo(ByVal mid As Integer, ByVal product As String, ByVal reason As String, ByVal ParamArray positions() As Integer)
-        Dim rid As Integer = Id("insert into InternalRedo (OrderID,RedoContent,RedoTime) values (@p0,'返修',getdate())", mid)
+        Dim rid As Integer = fx.Id("insert into InternalRedo (OrderID,RedoContent,RedoTime) values (@p0,'返修',getdate())", mid)
         For Each pos As Integer In positions
             fx.Query("insert into InternalRedoProduct (InternalRedoID,OrderDetailID,TeethName,TeethPosition) values (@p0,@p1,@p2,@p3)", rid, mid, product, pos)
         Next
@@ -47,7 +47,7 @@ Partial Public Class ReportSearchTests
         For Each h As String In {"外返医院", "别的外返医院"}
             fx.Query("insert into Hospital (Name,Area,IsVip,IsExist) values (@p0,'地区',0,0)", h & sfx)
         Next
-        Dim rid As Integer = Id("insert into InterOuterReason (Reason,ReasonKind,ReasonDept,IsExit) values (@p0,'外返','车瓷',0)", "咬合高" & sfx)
+        Dim rid As Integer = fx.Id("insert into InterOuterReason (Reason,ReasonKind,ReasonDept,IsExit) values (@p0,'外返','车瓷',0)", "咬合高" & sfx)
         For Each o As Object() In {New Object() {NewOrder("CO1", "外返医院", Today, crown, 100, 11, 12), 11, 12}, New Object() {NewOrder("CO2", "别的外返医院", Today, crown, 100, 21), 21}}
             fx.Query("insert into MReason (MID,OReasonID) values (@p0,@p1)", o(0), rid)
             For Each pos As Object In o.Skip(1)
@@ -89,7 +89,7 @@ Partial Public Class ReportSearchTests
             sheet.Cells(2, c) = {"单号", "产品", "数量", "小计"}(c - 1)
         Next
         book.SaveAs(file)
-        Dim fid As Integer = Id("insert into ExcelFormwork (FormworkName,FormworkFile,formworkkind,FKind,ToothKind) values (@p0,@p1,0,0,0)", "模板" & sfx, IO.File.ReadAllBytes(file))
+        Dim fid As Integer = fx.Id("insert into ExcelFormwork (FormworkName,FormworkFile,formworkkind,FKind,ToothKind) values (@p0,@p1,0,0,0)", "模板" & sfx, IO.File.ReadAllBytes(file))
         '字段：表头的医院（第1行第2列），明细的单号（每单一格）、产品、数量、小计（每个产品一行），从第3行起
         For Each d As Object() In {New Object() {XmField("医院" & sfx, "Mechanic.HName"), 1, 1, 2, 0}, New Object() {XmField("订单编号", ""), 0, 3, 1, 0},
                                    New Object() {XmField("产品" & sfx, "MDetail.ToothKind"), 0, 3, 2, 1}, New Object() {XmField("数量", ""), 0, 3, 3, 1}, New Object() {XmField("小计", ""), 0, 3, 4, 1}}

@@ -1,21 +1,4 @@
-Imports System.Reflection
-
 Partial Public Class ReportSearchTests
-    ''' <summary>Runs read on the first visible window of type T the next timer tick finds (a modal one), then closes it.</summary>
-    Private Shared Sub OnModal(Of T As Form)(ByVal read As Action(Of T), ByVal show As Action)
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     Dim w As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-                                     If w Is Nothing Then Exit Sub
-                                     tmr.Stop()
-                                     read(w)
-                                     w.Close()
-                                 End Sub
-            tmr.Start()
-            show()
-        End Using
-    End Sub
-
 #Region "义齿材料统计 frmMMaterial"
     <Fact>
     Public Sub MMaterial_SumsThePeriodsMaterialPerDoctor_AndShowsARowsRecords()
@@ -42,8 +25,8 @@ Partial Public Class ReportSearchTests
                                             For i As Integer = 1 To w.msgDetail.Rows - 1
                                                 If w.msgDetail.TextMatrix(i, 1) <> "" Then detail.Add(w.msgDetail.TextMatrix(i, 1) & " " & w.msgDetail.TextMatrix(i, 5) & " " & CDec(w.msgDetail.TextMatrix(i, 6)).ToString("0.#"))
                                             Next
-                                        End Sub,
-                                    Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.dgvResult, {New DataGridViewCellEventArgs(0, 0)}))
+                                            w.Close()
+                                        End Sub, Sub() Raise(f.dgvResult, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0)))
             Assert.Empty(dlg.Texts)
         End Using
         Assert.Equal({"MM1" & sfx & " 金" & sfx & " 2.5", "MM2" & sfx & " 金" & sfx & " 1.5"}, detail)
@@ -65,13 +48,10 @@ Partial Public Class ReportSearchTests
         fx.Query("insert into MProcedure (MID,DProcedure,DName,EName,STime,IsFinished) values (@p0,'车瓷','瓷部','技师',getdate(),0)", mid)
         fx.Main.mnuControl.PerformClick()
         Dim f As frmNewControl = g_frmControl
-        Dim enter = Sub() GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.txtFNo, {New KeyEventArgs(Keys.Enter)})
-        f.txtFNo.Text = "CT1" & sfx
-        enter()
+        ProductionTests.Enter(f.txtFNo, "CT1" & sfx)
         Assert.Equal({"模型 完成", "车瓷 未完成"}, f.dgvProduce.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("工序").Value & " " & r.Cells("状态").Value).ToArray())
-        f.txtFNo.Text = "CT0" & sfx
         Using dlg As New Dialogs("OK")
-            enter()
+            ProductionTests.Enter(f.txtFNo, "CT0" & sfx)
             Assert.Equal({"订单号无效！"}, dlg.Texts)
         End Using
         f.Close()

@@ -6,7 +6,7 @@ Partial Public Class ReportSearchTests
 #Region "产量变化 frmToothCC"
     ''' <summary>An employee of a department of the test's own; returns its ID.</summary>
     Private Function ChangeWorker(ByVal name As String, ByVal dept As String) As Integer
-        Return Id("insert into Employ (Name,OtherName,Dept) values (@p0,@p0,@p1)", name & sfx, dept & sfx)
+        Return fx.Id("insert into Employ (Name,OtherName,Dept) values (@p0,@p0,@p1)", name & sfx, dept & sfx)
     End Function
 
     ''' <summary>A change of an order's tooth count (kind 1 添加, -1 删除, 0 修改) by a worker on a day.</summary>
@@ -95,21 +95,21 @@ Partial Public Class ReportSearchTests
 #Region "订单流程 frmSpecial"
     ''' <summary>A product of a first and second kind of its own, so it stands in the product trees.</summary>
     Private Sub TreeProduct(ByVal product As String)
-        Dim first As Integer = Id("insert into FirstKind (FirstKindName) values (@p0)", "大类" & product)
-        Dim second As Integer = Id("insert into SecondKind (FirstKindID,KindName) values (@p0,@p1)", first, "小类" & product)
+        Dim first As Integer = fx.Id("insert into FirstKind (FirstKindName) values (@p0)", "大类" & product)
+        Dim second As Integer = fx.Id("insert into SecondKind (FirstKindID,KindName) values (@p0,@p1)", first, "小类" & product)
         fx.Query("insert into Product (Name,Kind,KindID,IsInvalid) values (@p0,@p1,@p2,0)", product, "小类" & product, second)
     End Sub
 
     ''' <summary>A department that makes the product; returns its ID.</summary>
     Private Function StepDept(ByVal name As String, ByVal order As Integer, ByVal product As String) As Integer
-        Dim did As Integer = Id("insert into Dept (Name,Dorder,IsExist) values (@p0,@p1,0)", name, order)
+        Dim did As Integer = fx.Id("insert into Dept (Name,Dorder,IsExist) values (@p0,@p1,0)", name, order)
         fx.Query("insert into DProduct (DID,PName) values (@p0,@p1)", did, product)
         Return did
     End Function
 
     ''' <summary>A scanned step of an order; returns its ID.</summary>
     Private Function ScannedStep(ByVal mid As Integer, ByVal dept As String, ByVal ename As String, ByVal time As Date) As Integer
-        Return Id("insert into MProcedure (MID,DProcedure,DName,EName,STime,FTime,OTime,IsFinished,IsRedo) values (@p0,@p1,@p1,@p2,@p3,@p3,@p3,1,0)", mid, dept, ename, time)
+        Return fx.Id("insert into MProcedure (MID,DProcedure,DName,EName,STime,FTime,OTime,IsFinished,IsRedo) values (@p0,@p1,@p1,@p2,@p3,@p3,@p3,1,0)", mid, dept, ename, time)
     End Function
 
     Private Shared Function ProductNode(ByVal nodes As TreeNodeCollection, ByVal text As String) As TreeNode

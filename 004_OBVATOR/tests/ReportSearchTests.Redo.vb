@@ -6,7 +6,7 @@ Partial Public Class ReportSearchTests
     ''' <summary>An inner redo of an order as frmNewInnerRedo saves it (返修: the responsible process redoes it), on the
     ''' given day, with its teeth, reason and responsible person.</summary>
     Private Sub InnerRedo(ByVal mid As Integer, ByVal day As Date, ByVal process As String, ByVal person As String, ByVal reason As String, ByVal ParamArray positions() As Integer)
-        Dim rid As Integer = Id("insert into InternalRedo (OrderID,RedoContent,RedoTime) values (@p0,'返修',@p1)", mid, day)
+        Dim rid As Integer = fx.Id("insert into InternalRedo (OrderID,RedoContent,RedoTime) values (@p0,'返修',@p1)", mid, day)
         For Each pos As Integer In positions
             fx.Query("insert into InternalRedoProduct (InternalRedoID,OrderDetailID,TeethName,TeethPosition) values (@p0,@p1,'烤瓷冠',@p2)", rid, mid, pos)
         Next
@@ -87,8 +87,8 @@ Partial Public Class ReportSearchTests
     ''' <summary>A quality check of an order's process (its MProcedure row made too) on the given day: the overall result
     ''' and one mark per standard content item (content ID, 1 合格 / 0 不合格).</summary>
     Private Sub QCCheck(ByVal mid As Integer, ByVal proc As String, ByVal day As Date, ByVal result As Integer, ByVal ParamArray marks()() As Integer)
-        Dim mpid As Integer = Id("insert into MProcedure (MID,DProcedure,EName,STime,FTime,Accepter,IsFinished) values (@p0,@p1,'技师',@p2,@p2,'接收人',1)", mid, proc, day)
-        Dim scid As Integer = Id("insert into StanderCheck (MID,MPID,CheckProcedure,CheckPerson,OperatTime,Content) values (@p0,@p1,@p2,@p3,@p4,@p5)", mid, mpid, proc, "质检员" & sfx, day, result)
+        Dim mpid As Integer = fx.Id("insert into MProcedure (MID,DProcedure,EName,STime,FTime,Accepter,IsFinished) values (@p0,@p1,'技师',@p2,@p2,'接收人',1)", mid, proc, day)
+        Dim scid As Integer = fx.Id("insert into StanderCheck (MID,MPID,CheckProcedure,CheckPerson,OperatTime,Content) values (@p0,@p1,@p2,@p3,@p4,@p5)", mid, mpid, proc, "质检员" & sfx, day, result)
         For Each m As Integer() In marks
             fx.Query("insert into StanderCheckdetail (StanderCheckID,StanderKindContentID,Content) values (@p0,@p1,@p2)", scid, m(0), m(1))
         Next
@@ -98,11 +98,11 @@ Partial Public Class ReportSearchTests
     ''' the product name and the two content IDs.</summary>
     Private Function QCStandard(ByVal proc As String, ByRef c1 As Integer, ByRef c2 As Integer) As String
         Dim product As String = "质检冠" & sfx
-        Dim pid As Integer = Id("insert into Product (Name,Kind,Price,IsInvalid) values (@p0,@p1,100,0)", product, "质检种类" & sfx)
-        Dim kid As Integer = Id("insert into StanderKind (Name) values (@p0)", "质检大类" & sfx)
+        Dim pid As Integer = fx.Id("insert into Product (Name,Kind,Price,IsInvalid) values (@p0,@p1,100,0)", product, "质检种类" & sfx)
+        Dim kid As Integer = fx.Id("insert into StanderKind (Name) values (@p0)", "质检大类" & sfx)
         fx.Query("insert into StanderProduct (KindID,ProductID) values (@p0,@p1)", kid, pid)
-        c1 = Id("insert into StanderKindContent (KindID,Dept,Content) values (@p0,@p1,@p2)", kid, proc, "边缘密合" & sfx)
-        c2 = Id("insert into StanderKindContent (KindID,Dept,Content) values (@p0,@p1,@p2)", kid, proc, "颜色一致" & sfx)
+        c1 = fx.Id("insert into StanderKindContent (KindID,Dept,Content) values (@p0,@p1,@p2)", kid, proc, "边缘密合" & sfx)
+        c2 = fx.Id("insert into StanderKindContent (KindID,Dept,Content) values (@p0,@p1,@p2)", kid, proc, "颜色一致" & sfx)
         Return product
     End Function
 

@@ -11,14 +11,9 @@ Imports Microsoft.Office.Interop
 ''' </summary>
 Partial Public Class ReportSearchTests
 #Region "自定义导出设置 FormExcel"
-    ''' <summary>Raises an event of a control (On + name) as the control would.</summary>
-    Private Shared Sub Raise(ByVal c As Object, ByVal name As String, ByVal e As EventArgs)
-        c.GetType().GetMethod("On" & name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
-    End Sub
-
     ''' <summary>A field dragged from 字段内容 and dropped on 已选内容.</summary>
     Private Shared Sub DropField(ByVal f As FormExcel, ByVal name As String)
-        Raise(f.lbchoosed, "DragDrop", New DragEventArgs(New DataObject(name), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Raise(f.lbchoosed, "OnDragDrop", New DragEventArgs(New DataObject(name), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
     End Sub
 
     ''' <summary>A workbook whose first row holds the given headings; returns its path.</summary>
@@ -64,7 +59,7 @@ Partial Public Class ReportSearchTests
         Dim file As String = HeadingFile("单号", "医院")
         f.OpenFileDialog1.FileName = file
         Using dlg As New Dialogs("OK")
-            Raise(f.OpenFileDialog1, "FileOk", New CancelEventArgs())
+            Raise(f.OpenFileDialog1, "OnFileOk", New CancelEventArgs())
             Assert.Equal({"导入成功！"}, dlg.Texts.ToArray())
         End Using
         f.btnClosed.PerformClick()
@@ -133,7 +128,7 @@ Partial Public Class ReportSearchTests
         '右键改名、删除（两个模板树都跟着变）
         f.ContextMenuStrip1.Show(f.tvName, New Drawing.Point(5, 5))
         f.tsmChangeName.PerformClick()
-        Raise(f.tvName, "AfterLabelEdit", New NodeLabelEditEventArgs(f.tvName.SelectedNode, "新名" & sfx))
+        Raise(f.tvName, "OnAfterLabelEdit", New NodeLabelEditEventArgs(f.tvName.SelectedNode, "新名" & sfx))
         Assert.Equal("新名" & sfx, CStr(fx.Query("select FormworkName from ExcelFormwork where ID=@p0", id).Rows(0)(0)))
         Assert.Contains("新名" & sfx, f.tvNewName.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
         Using dlg As New Dialogs("Yes")
@@ -232,13 +227,13 @@ Partial Public Class ReportSearchTests
         f.TSMCompanyName.PerformClick()
         f.TSMLCompanyAddress.PerformClick()
         Dim tail As Label = f.picTableTail.Controls.OfType(Of Label)().Single(Function(l) l.Visible)
-        Raise(tail, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
-        Raise(tail, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        Raise(tail, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        Raise(tail, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
         f.rdbEnd.Checked = True
         '表内容：双击加入订单号、医院名称两列，订单号列宽 8
         For Each col As String In {"订单号", "医院名称"}
             f.lsvAll.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = col).Selected = True
-            Raise(f.lsvAll, "DoubleClick", EventArgs.Empty)
+            Raise(f.lsvAll, "OnDoubleClick", EventArgs.Empty)
         Next
         f.lsvCurrent.Items(0).Selected = True
         f.txtWeight.Text = "8"

@@ -83,7 +83,7 @@ Partial Public Class ReportSearchTests
         fx.Query("insert into SystemSet (Kind,Value1) values ('QCContent',@p0)", name)
         fx.Query("insert into UpLoadMaterial (UID,BID,MName,MType,LastAmount) values (0,0,@p0,'A2',7)", name)
         For Each buy As Object() In {New Object() {"供方" & sfx, day}, New Object() {"盘盈入库", day}, New Object() {"供方" & sfx, day.AddDays(-40)}}
-            Dim bid As Integer = Id("insert into Buy (PName,BDate) values (@p0,@p1)", buy(0), buy(1))
+            Dim bid As Integer = fx.Id("insert into Buy (PName,BDate) values (@p0,@p1)", buy(0), buy(1))
             For Each batch As String() In {New String() {"P1", "B001", "2"}, New String() {"P2", "B002", "3"}}
                 fx.Query("insert into BDetail (BID,Name,Type,Num,PostilNumber,Barcode,InputRemark) values (@p0,@p1,'A2',@p2,@p3,@p4,'')", bid, name, CDec(batch(2)), batch(0), batch(1))
             Next
@@ -112,7 +112,7 @@ Partial Public Class ReportSearchTests
         Dim day As Date = Today.AddDays(-95), reason As String = "磨削" & sfx
         fx.Query("insert into UpLoadWasteSteel (UID,WID,WReason,ThisAddAmount) values (0,0,@p0,12.5)", reason)
         For Each d As Date In {day, day.AddDays(-40)}
-            Dim wid As Integer = Id("insert into WasteSteel (InputDate,DealPerson,SupervisePerson) values (@p0,'处理人','监督人')", d)
+            Dim wid As Integer = fx.Id("insert into WasteSteel (InputDate,DealPerson,SupervisePerson) values (@p0,'处理人','监督人')", d)
             fx.Query("insert into WasteSteelDetail (WID,Reason,Amount,DealMethod) values (@p0,@p1,3,'回收')", wid, reason)
         Next
         fx.Main.mnuWasteSearch.PerformClick()
@@ -132,7 +132,7 @@ Partial Public Class ReportSearchTests
         Dim duty As String = "质检员" & sfx
         fx.Query("insert into SystemSet (Kind,Value1) values ('UpDutyInfo',@p0)", duty)
         For Each person As String() In {New String() {"甲" & sfx, "在职"}, New String() {"乙" & sfx, "在职"}, New String() {"丙" & sfx, "离职"}}
-            Dim eid As Integer = Id("insert into Employ (Name,OtherName,Worked) values (@p0,@p0,@p1)", person(0), person(1))
+            Dim eid As Integer = fx.Id("insert into Employ (Name,OtherName,Worked) values (@p0,@p0,@p1)", person(0), person(1))
             fx.Query("insert into Duty (EID,DutyName) values (@p0,@p1)", eid, duty)
         Next
         fx.Main.mnuWasteSearch.PerformClick()
@@ -234,8 +234,8 @@ Partial Public Class ReportSearchTests
     ''' suffix; returns the step's name.</summary>
     Private Function ProductionLine() As String
         Dim proc As String = "车瓷" & sfx
-        Dim line As Integer = Id("insert into NewDept (DName,IsExist) values (@p0,0)", "生产线" & sfx)
-        Dim dept As Integer = Id("insert into Dept (Name,IsExist,RemindDays) values (@p0,0,2)", proc)
+        Dim line As Integer = fx.Id("insert into NewDept (DName,IsExist) values (@p0,0)", "生产线" & sfx)
+        Dim dept As Integer = fx.Id("insert into Dept (Name,IsExist,RemindDays) values (@p0,0,2)", proc)
         fx.Query("insert into DProduct (DID,PName) values (@p0,@p1)", dept, "冠" & sfx)
         fx.Query("insert into NewDeptProcedure (NewDID,PID,NDName) values (@p0,@p1,@p2)", line, dept, "生产线" & sfx)
         Return proc

@@ -17,15 +17,11 @@ Public Class ReportSearchTests
     End Sub
 
 #Region "helpers"
-    Private Function Id(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
-        Return CInt(fx.Query(sql & " select @@identity", args).Rows(0)(0))
-    End Function
-
     ''' <summary>An order of hospital hname (the test's suffix added) accepted on the given day, one tooth per position of
     ''' the product at the price; returns its ID.</summary>
     Private Function NewOrder(ByVal fno As String, ByVal hname As String, ByVal accept As Date, ByVal product As String,
                               ByVal price As Decimal, ByVal ParamArray positions() As Integer) As Integer
-        Dim mid As Integer = Id("insert into Mechanic (FactureNo,HName,Area,DName,PName,SendMan,AcceptDate,DeliverDate,FinishDate,Finished,NeedSend," &
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,Area,DName,PName,SendMan,AcceptDate,DeliverDate,FinishDate,Finished,NeedSend," &
                                 "TryState,IsCancel,IsFree,IsPersonal,MQuality,Sub) values (@p0,@p1,@p2,'医生','患者','业务员' + @p3,@p4,@p5,@p5,0,0,0,0,0,0,'',@p6)",
                                 fno & sfx, hname & sfx, "地区" & sfx, sfx, accept, accept.AddDays(3), price * positions.Length)
         For Each pos As Integer In positions
@@ -301,7 +297,7 @@ Public Class ReportSearchTests
     Public Sub GetOutData_ImportsAWorkbookIntoOrders()
         Dim product As String = "导入冠" & sfx, hname As String = "导入医院" & sfx
         fx.Query("insert into Product (Name,Price,IsInvalid) values (@p0,150,0)", product)
-        Dim hid As Integer = Id("insert into Hospital (Name,Area,IsVip,IsExist) values (@p0,@p1,0,0)", hname, "导入地区" & sfx)
+        Dim hid As Integer = fx.Id("insert into Hospital (Name,Area,IsVip,IsExist) values (@p0,@p1,0,0)", hname, "导入地区" & sfx)
         fx.Query("insert into PValue (HID,PName,Price) values (@p0,@p1,150)", hid, product)
         '表格：第一行表头，第二行起每行一个产品（单号、医院、医生、患者、收件、交货、完成、盒色、星级、备注、颜色、牙位、产品、数量、单价；单价空时取医院价格）
         Dim file As String = Path.Combine(Path.GetTempPath(), "import" & sfx & ".xls")
@@ -341,7 +337,7 @@ Public Class ReportSearchTests
     Public Sub SendInfo_ListsTheShipmentWithItsOrdersAndMoney()
         Dim o1 As Integer = NewOrder("SI1", "发货医院", Today, "烤瓷冠", 100, 11, 12)
         Dim o2 As Integer = NewOrder("SI2", "发货医院", Today, "全瓷冠", 300, 21)
-        Dim siid As Integer = Id("insert into SendInfo (sendnum,SendKind,CustomName,Delivercom,ETime,IsSend) values (@p0,0,@p1,'快递',getdate(),1)", "SH" & sfx, "发货医院" & sfx)
+        Dim siid As Integer = fx.Id("insert into SendInfo (sendnum,SendKind,CustomName,Delivercom,ETime,IsSend) values (@p0,0,@p1,'快递',getdate(),1)", "SH" & sfx, "发货医院" & sfx)
         For Each mid As Integer In {o1, o2}
             fx.Query("insert into SendDetail (SIID,MID) values (@p0,@p1)", siid, mid)
         Next
@@ -387,14 +383,14 @@ Public Class ReportSearchTests
         Dim o2 As Integer = NewOrder("RP2", "报表医院", Today, "全瓷冠", 300, 21)
         NewOrder("RP3", "报表医院", Today, "全瓷冠", 300, 22)
         '打印模版：单号、医院、产品三列，订单与明细按 ID=MID 关联
-        Dim panel As Integer = Id("insert into printpanel (PaperName,PaperSize,HorRoVer,TopMargin,BottomMargin,LeftMargin,RightMargin,RowHeight,startTableX) values ('A4',9,0,1,1,1,1,0.8,0.8)")
+        Dim panel As Integer = fx.Id("insert into printpanel (PaperName,PaperSize,HorRoVer,TopMargin,BottomMargin,LeftMargin,RightMargin,RowHeight,startTableX) values ('A4',9,0,1,1,1,1,0.8,0.8)")
         If fx.Query("select ID from tablerelation where MainTablename='mechanic' and SendTableName='mdetail'").Rows.Count = 0 Then
             fx.Query("insert into tablerelation (MainTablename,MainKey,SendTableName,SMainKey) values ('mechanic','ID','mdetail','MID')")
         End If
         Dim n As Integer = 0
         For Each col As String() In {New String() {"单号", "FactureNo", "mechanic"}, New String() {"医院", "HName", "mechanic"}, New String() {"产品", "ToothKind", "mdetail"}}
             n += 1
-            Dim field As Integer = Id("insert into printField (fieldName,fieldType,tableName,fieldfont,fieldsize,fieldbold,Isposition,fieldState) values (@p0,'Varchar',@p1,'宋体',9,0,0,0)", col(1), col(2))
+            Dim field As Integer = fx.Id("insert into printField (fieldName,fieldType,tableName,fieldfont,fieldsize,fieldbold,Isposition,fieldState) values (@p0,'Varchar',@p1,'宋体',9,0,0,0)", col(1), col(2))
             fx.Query("insert into printTable (panelID,fieldID,colName,ColNum,colWidth,ColumTime,ColumTimeSP,ColumTimeDetail,ColumMerger) values (@p0,@p1,@p2,@p3,10,-1,-1,0,0)", panel, field, col(0), n)
         Next
         Dim f As New frmReport With {.PanelID = panel, .PublicWhere = " and mechanic.ID in (" & o1 & "," & o2 & ")"}

@@ -12,10 +12,6 @@ Public Class StaffGridTests
         Me.fx = fx
     End Sub
 
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
-    End Sub
-
     Private Shared Function GridColumn(ByVal msg As AxMSFlexGridLib.AxMSFlexGrid, ByVal col As Integer) As List(Of String)
         Return Enumerable.Range(1, msg.Rows - 1).Select(Function(r) msg.get_TextMatrix(r, col)).ToList()
     End Function
@@ -43,11 +39,11 @@ Public Class StaffGridTests
         Dim eid As Integer = CInt(fx.Query("insert into Employ (Name,OtherName,Dept,Worked) values ('H29L','h29记录员','h29部','在职') select @@identity").Rows(0)(0))
         fx.Query("insert into Log (Pid,ComputerName,Version,Start,CEnd) values (@p0,'h29','1','2026-03-04 08:05:00','2026-03-04 17:30:00')", eid)
         Dim grid As AxMSFlexGridLib.AxMSFlexGrid = Nothing
-        Using dlg As New Dialogs(), act As New SystemStaffTests.OnForm(Of frmLog)(Sub(f)
-                                                                                     grid = f.msgResult
-                                                                                     f.Close()
-                                                                                 End Sub)
-            fx.Main.mnuLog.PerformClick()
+        Using dlg As New Dialogs()
+            OnModal(Of frmLog)(Sub(f)
+                                   grid = f.msgResult
+                                   f.Close()
+                               End Sub, Sub() fx.Main.mnuLog.PerformClick())
             Assert.Empty(dlg.Texts)
         End Using
         Assert.Equal("H29L", grid.get_TextMatrix(1, 1))       'the newest log first: the employee's number

@@ -12,31 +12,6 @@ Public Class SystemStaffTests
         Me.fx = fx
     End Sub
 
-    ''' <summary>Runs action once on the first shown form of type T (a window opened with ShowDialog).</summary>
-    Friend NotInheritable Class OnForm(Of T As Form)
-        Implements IDisposable
-        Private ReadOnly action As Action(Of T)
-        Private WithEvents tmr As New Timer With {.Interval = 100}
-        Private done As Boolean
-
-        Public Sub New(ByVal action As Action(Of T))
-            Me.action = action
-            tmr.Start()
-        End Sub
-
-        Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
-            If done Then Exit Sub
-            Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-            If frm Is Nothing Then Exit Sub
-            done = True
-            action(frm)
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmr.Dispose()
-        End Sub
-    End Class
-
     ''' <summary>A left click on a grid row, as the mouse raises it.</summary>
     Private Shared Sub ClickRow(ByVal dgv As DataGridView, ByVal intRow As Integer)
         dgv.CurrentCell = dgv.Rows(intRow).Cells(0)
@@ -234,13 +209,13 @@ Public Class SystemStaffTests
             doc.Save(setXml)
             fx.Query("insert into Color (Code) values ('备份前')")
             Dim dialog As Form = Nothing                  'disposed here: Mono's finalizer of an undisposed dialog touches its owner
-            Using dlg As New Dialogs(), act As New OnForm(Of frmBackup)(Sub(f)
-                                                                          dialog = f
-                                                                          f.lblDisplay.Text = dir
-                                                                          f.cmdBackup.PerformClick()
-                                                                          f.Close()
-                                                                      End Sub)
-                fx.Main.mnuBackUp.PerformClick()
+            Using dlg As New Dialogs()
+                OnModal(Of frmBackup)(Sub(f)
+                                          dialog = f
+                                          f.lblDisplay.Text = dir
+                                          f.cmdBackup.PerformClick()
+                                          f.Close()
+                                      End Sub, Sub() fx.Main.mnuBackUp.PerformClick())
                 dialog.Dispose()
                 Assert.Equal({"数据库备份完成"}, dlg.Texts)
             End Using
@@ -248,12 +223,12 @@ Public Class SystemStaffTests
             fx.Query("insert into Color (Code) values ('备份后')")
 
             g_frmMain = Nothing                           'a restore closes the main window for a restart: not the tests' one
-            Using dlg As New Dialogs("Yes", "OK"), act As New OnForm(Of frmRestore)(Sub(f)
-                                                                                      dialog = f
-                                                                                      f.lstBackup.SelectedIndex = 0
-                                                                                      f.cmdRestore.PerformClick()
-                                                                                  End Sub)
-                fx.Main.mnuRestore.PerformClick()
+            Using dlg As New Dialogs("Yes", "OK")
+                OnModal(Of frmRestore)(Sub(f)
+                                           dialog = f
+                                           f.lstBackup.SelectedIndex = 0
+                                           f.cmdRestore.PerformClick()
+                                       End Sub, Sub() fx.Main.mnuRestore.PerformClick())
                 dialog.Dispose()
                 Assert.Equal({"建议您在恢复数据库前做好备份，确实要恢复数据库吗？", "数据库恢复完成，按确定按钮重新启动程序。"}, dlg.Texts)
             End Using

@@ -32,11 +32,7 @@ Partial Public Class frmDelayAsk
             txtDPhone.Text = ds.Tables(2).Rows(0)(1)
         End If
         frmIncomingQC.ShowFnoDetail(dgvFnoDetail, MID)
-        '流程：部门、工序、制作人、完成时间和该工序的内返次数
-        dgvProcedureDetail.Rows.Clear()
-        For Each drPro As DataRow In ParamTable("select p.DName,p.DProcedure,p.EName,p.FTime,(select count(ID) from InternalRedoDetail where ProcessName=p.DProcedure and InternalRedoID in (select ID from InternalRedo where OrderID=@p0)) from MProcedure p where p.MID=@p0 order by p.ID", MID).Rows
-            dgvProcedureDetail.Rows.Add(drPro(0) & "", drPro(1) & "", drPro(2) & "", drPro(3) & "", drPro(4) & "")
-        Next
+        frmRedoInput.ShowProcedureDetail(dgvProcedureDetail, MID, False)
         '当前待问的问题和回复
         ADID = Val(ParFirst("select max(ID) from AskQues where MID=@p0 and Isnull(AQState,0)=0", MID))
         dgvAskAnswer.Rows.Clear()

@@ -69,10 +69,7 @@ Partial Public Class frmRedoInput
         '上次订单：已交货的原订单
         intOldMID = Val(ParFirst("select top 1 ID from Mechanic where FactureNo=@p0 and Finished in (1,5) order by ID", txtOldNo.Text))
         txtOldAccept.Text = ParFirst("select AcceptDate from Mechanic where ID=@p0", intOldMID)
-        dgvOldProcedure.Rows.Clear()
-        For Each drPro As DataRow In ParamTable("select p.DName,p.DProcedure,p.EName,p.FTime,(select count(ID) from InternalRedoDetail where ProcessName=p.DProcedure and InternalRedoID in (select ID from InternalRedo where OrderID=@p0)) from MProcedure p where p.MID=@p0 and p.IsFinished=1 order by p.ID", intOldMID).Rows
-            dgvOldProcedure.Rows.Add(drPro(0) & "", drPro(1) & "", drPro(2) & "", drPro(3) & "", drPro(4) & "")
-        Next
+        ShowProcedureDetail(dgvOldProcedure, intOldMID, True)
         '已有的分析
         OutReDoID = Val(ParFirst("select ID from OutReDo where NewMID=@p0", intID))
         dgvReson.Rows.Clear()
@@ -89,6 +86,15 @@ Partial Public Class frmRedoInput
                                   drReason("DeptID") & "", drReason("ProcedureID") & "", drReason("EID") & "", drReason("Kind") & "", drReason("ReasonID") & "")
             Next
         End If
+    End Sub
+
+    '流程：部门、工序、制作人、完成时间和该工序的内返次数；blnFinished 时只列已完成的工序
+    Friend Shared Sub ShowProcedureDetail(ByVal dgv As DataGridView, ByVal intMID As Integer, ByVal blnFinished As Boolean)
+        dgv.Rows.Clear()
+        For Each drPro As DataRow In ParamTable("select p.DName,p.DProcedure,p.EName,p.FTime,(select count(ID) from InternalRedoDetail where ProcessName=p.DProcedure and InternalRedoID in (select ID from InternalRedo where OrderID=@p0)) from MProcedure p where p.MID=@p0" & _
+                IIf(blnFinished, " and p.IsFinished=1", "") & " order by p.ID", intMID).Rows
+            dgv.Rows.Add(drPro(0) & "", drPro(1) & "", drPro(2) & "", drPro(3) & "", drPro(4) & "")
+        Next
     End Sub
 
     Private Function ResponText(ByVal intKind As Integer) As String

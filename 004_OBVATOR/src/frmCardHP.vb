@@ -30,8 +30,8 @@ Public Class frmCardHP
                     End If
                 End If
             Next
-            tv.Nodes(0).ExpandAll()
         End If
+        tv.Nodes(0).ExpandAll()
     End Sub
 
     Private Sub SetdgwRowCol(Optional ByVal Kind As String = "", Optional ByVal Area As String = "")
@@ -153,9 +153,7 @@ Public Class frmCardHP
             SetTreeview(tvHospital, "Select Distinct Area from Hospital Where Isnull(IsExist,0)<>1 Order by Area")
             ' The hospital node is selected first while tvProduct has no selection, so its
             ' AfterSelect exits early. The grid is then built once, when the product node is
-            ' selected. The first child is chosen, not "全部". With no product or no hospital
-            ' the trees stay empty and there is nothing to select.
-            If tvProduct.Nodes.Count = 0 Or tvHospital.Nodes.Count = 0 Then Exit Sub
+            ' selected. The first child is chosen, not "全部".
             tvHospital.SelectedNode = tvHospital.Nodes(0).Nodes(0)
             tvProduct.SelectedNode = tvProduct.Nodes(0).Nodes(0)
         Catch ex As Exception

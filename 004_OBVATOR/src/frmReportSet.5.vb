@@ -90,7 +90,7 @@ Partial Public Class frmReportSet
                          Val(TxtRightMargin.Text), Val(TxtTopMargin.Text), Val(TxtBottomMargin.Text), Val(txtRowHeight.Text), Val(txtColumnHeight.Text), _
                          Val(txtTitleHeight.Text), Val(txtTailHeight.Text), Val(txtFooter.Text), IIf(chkShowBorder.Checked, 1, 0), IIf(chkShowSumPrice.Checked, 1, 0), _
                          IIf(chkIsFormStyle.Checked, 1, 0), IIf(chkNoBinmaterial.Checked, 1, 0), intID)
-            ParamExecute("delete from printItems where PanelID=@p0", intID)
+            ClearPanel(intID)
             For Each picArea As PictureBox In New PictureBox() {picTableTitle, picTableTail}
                 For Each lbl As Label In picArea.Controls.OfType(Of Label)().Where(Function(l) l.Name.StartsWith("lbl"))
                     Dim strField As String = ItemField(lbl.Name.Substring(3))
@@ -101,8 +101,6 @@ Partial Public Class frmReportSet
                                  IIf(blnTime, cboTime.SelectedIndex, -1), IIf(blnTime, cboSP.SelectedIndex, -1), IIf(blnTime And chkShowTimeDetail.Checked, 1, 0))
                 Next
             Next
-            ParamExecute("delete from printField where id in (select fieldID from printTable where panelID=@p0)", intID)
-            ParamExecute("delete from printTable where panelID=@p0", intID)
             For i As Integer = 0 To lsvCurrent.Items.Count - 1
                 '字段类型、汇总方式由字段定：时间字段 DateTime；小计为金额汇总，产品数量（明细 ID）为个数汇总；牙位为定位列
                 Dim itm As ListViewItem = lsvCurrent.Items(i)
@@ -138,9 +136,7 @@ Partial Public Class frmReportSet
                 Exit Sub
             End If
             If MsgBox("确定删除模版[" & cboPrintName.Text.Trim & "]？", MsgBoxStyle.YesNo + MsgBoxStyle.Question) <> MsgBoxResult.Yes Then Exit Sub
-            ParamExecute("delete from printField where id in (select fieldID from printTable where panelID=@p0)", objID)
-            ParamExecute("delete from printTable where panelID=@p0", objID)
-            ParamExecute("delete from printItems where PanelID=@p0", objID)
+            ClearPanel(objID)
             ParamExecute("delete from printpanel where id=@p0", objID)
             ListPanel()
             cboPrintName.Text = ""
@@ -148,6 +144,13 @@ Partial Public Class frmReportSet
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmReportSet", "btnDelete_Click", Err.Description)
         End Try
+    End Sub
+
+    '模版的标签（printItems）和各列（printTable、printField）：删模版、重存时清掉
+    Private Sub ClearPanel(ByVal intID As Integer)
+        ParamExecute("delete from printItems where PanelID=@p0", intID)
+        ParamExecute("delete from printField where id in (select fieldID from printTable where panelID=@p0)", intID)
+        ParamExecute("delete from printTable where panelID=@p0", intID)
     End Sub
 
     Private Sub ListPanel()

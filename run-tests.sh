@@ -35,8 +35,16 @@ for dll in [0-9]*/tests/bin/Debug/*.Tests.dll; do
   cp -n "$runner"/xunit.* "$(dirname "$dll")/"
   # A part that talks over the network (009) runs its tests in a network namespace of its own.
   wrap=; [ -x "${dll%%/*}/run-isolated.sh" ] && wrap="${dll%%/*}/run-isolated.sh"
-  out=$($wrap mono "$(dirname "$dll")/xunit.console.exe" "$dll" -parallel none -noshadow 2>&1); rc=$?
-  echo "$out" | grep -vE '^\s*$' | tail -n 40
+  # A run that has not ended in ten minutes is stopped, with all it started (timeout signals its whole process group),
+  # and run once more; its output goes to a file, so that nothing it leaves running can hold this script up. -verbose
+  # names each test as it starts, so a stopped run shows where it stood.
+  for try in 1 2; do
+    $wrap timeout -k 10 600 mono "$(dirname "$dll")/xunit.console.exe" "$dll" -parallel none -noshadow -verbose > "$data/out" 2>&1
+    rc=$?; out=$(cat "$data/out")
+    [ "$rc" -eq 124 ] || [ "$rc" -eq 137 ] || break
+    echo "$out" | tail -n 5; echo "(stopped after 600 s, try $try)"
+  done
+  echo "$out" | grep -vE '^\s*$|\[(STARTING|FINISHED)\]' | tail -n 40
   line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -n 1)
   t=$(echo "$line" | sed -nE 's/.*Total: ([0-9]+).*/\1/p'); f=$(echo "$line" | sed -nE 's/.*Failed: ([0-9]+).*/\1/p')
   s=$(echo "$line" | sed -nE 's/.*Skipped: ([0-9]+).*/\1/p')

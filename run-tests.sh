@@ -33,13 +33,16 @@ for dll in [0-9]*/tests/bin/Debug/*.Tests.dll; do
   [ -f "$dll" ] || continue
   echo "== $dll"
   cp -n "$runner"/xunit.* "$(dirname "$dll")/"
+  # The tests run in the runner's own application domain (-appdomains denied), which then reads the test assembly's
+  # settings as its own: Mono can spin for ever unloading a test domain when it aborts that domain's timer thread.
+  [ -f "$dll.config" ] && cp "$dll.config" "$(dirname "$dll")/xunit.console.exe.config"
   # A part that talks over the network (009) runs its tests in a network namespace of its own.
   wrap=; [ -x "${dll%%/*}/run-isolated.sh" ] && wrap="${dll%%/*}/run-isolated.sh"
   # A run that has not ended in ten minutes is stopped, with all it started (timeout signals its whole process group),
   # and run once more; its output goes to a file, so that nothing it leaves running can hold this script up. -verbose
   # names each test as it starts, so a stopped run shows where it stood.
   for try in 1 2; do
-    $wrap timeout -k 10 600 mono "$(dirname "$dll")/xunit.console.exe" "$dll" -parallel none -noshadow -verbose > "$data/out" 2>&1
+    $wrap timeout -k 10 600 mono "$(dirname "$dll")/xunit.console.exe" "$dll" -parallel none -noshadow -appdomains denied -verbose > "$data/out" 2>&1
     rc=$?; out=$(cat "$data/out")
     [ "$rc" -eq 124 ] || [ "$rc" -eq 137 ] || break
     echo "$out" | tail -n 5; echo "(stopped after 600 s, try $try)"

@@ -241,7 +241,7 @@ Partial Public Class frmPJIn
             cboUnit.Text = dt.Rows(0)(1)
             If cboUnit.Text = "" And cboUnit.Items.Count > 0 Then cboUnit.SelectedIndex = 0
             Dim dtOld As DataTable = ParamTable("select top 1 Price from BDetail where PJID=@p0 order by ID desc", dt.Rows(0)(0))
-            txtOldPrice.Text = IIf(dtOld.Rows.Count = 0, "", dtOld.Rows(0)(0) & "")
+            txtOldPrice.Text = If(dtOld.Rows.Count = 0, "", dtOld.Rows(0)(0) & "")
             ProducerComboBox.Items.Clear()
             For Each dr As DataRow In ParamTable("select distinct Producer from BDetail where Isnull(Producer,'')<>'' and PJID=@p0", dt.Rows(0)(0)).Rows
                 ProducerComboBox.Items.Add(dr(0))

@@ -48,6 +48,28 @@ Public Class StockTests
     End Sub
 
     <Fact>
+    Public Sub NewItemComesWithNoLastPriceAndBoughtItemWithItsLast()
+        Insert("insert into PJ (Name,Type,Unit) values ('棉球','小','袋')")
+        Dim frm As frmPJIn = Open(Of frmPJIn)(Main.mnuPJIn)
+        frm.cboPName.Text = "华美供应"
+        frm.cbo_PJInKind.SelectedItem = "采购"
+        For Each item As String() In {New String() {"棉球", "", "5", "1"}, New String() {"纱布", "2.0000", "10", "2.5"}}
+            Run(Sub() frm.cboName.SelectedItem = item(0))
+            Assert.Equal(item(1), frm.txtOldPrice.Text)
+            frm.txtNum.Text = item(2)
+            frm.txtPrice.Text = item(3)
+            Raise(frm, "txtPrice_KeyUp", frm.txtPrice, Enter)
+            Raise(frm, "txtDetailTotal_KeyUp", frm.txtDetailTotal, Enter)
+        Next
+        frm.txtPriced.Text = "0"
+        Raise(frm, "btnpreSave_Click", Nothing, EventArgs.Empty)
+
+        Assert.Equal({"预入库成功"}, Messages)
+        Dim bid As Integer = CInt(Scalar("select ID from prepareBuy where PName='华美供应' and Sub=30"))
+        Assert.Equal(2, CInt(Scalar("select count(*) from prepareBDetail where BID=@p0 and (Name='棉球' and Unit='袋' and Sub=5 or PJID=@p1 and Sub=25)", bid, pjid)))
+    End Sub
+
+    <Fact>
     Public Sub GoodsAreIssuedAndStockFallsByTheAmountInBaseUnits()
         Insert("insert into Hospital (Name,IsExist) values ('仁爱医院',0)")
         Insert("insert into Unit (PJID,Unit,Formula) values (@p0,'箱',10)", pjid)

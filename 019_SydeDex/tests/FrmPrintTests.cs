@@ -95,6 +95,29 @@ public class FrmPrintTests : IDisposable
     }
 
     [Fact]
+    public void PapersImportedFromTheShippedListServeATemplate()
+    {
+        Label import = Ui.Get<Label>(form, "lab_dr");
+        string cwd = Environment.CurrentDirectory;
+        Environment.CurrentDirectory = Application.StartupPath; // as 004's run.sh starts the program
+        var texts = Ui.Answer(() => typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                                        .Invoke(import, new object[] { EventArgs.Empty }), f => f.Close());
+        Environment.CurrentDirectory = cwd;
+
+        Assert.Empty(texts);
+        ComboBox papers = Ui.Get<ComboBox>(form, "cmd_zz");
+        Assert.Equal(new[] { "小票>100*150", "A4>297*210", "A5>210*148", "B5>250*176", "16K>270*195", "TEST>10*10" }, papers.Items.Cast<string>());
+        Assert.False(import.Visible);
+        Element();
+        papers.SelectedItem = "A4>297*210";
+        texts = Ui.Answer(() => Ui.Get<Button>(form, "btn_save").PerformClick(), f => f.Close(), "Yes");
+
+        Assert.Equal("保存成功", texts.Last());
+        Assert.Equal("A4>297*210 297 210", string.Join(" ", db.Query("select zzname,zsizeh,zsizew from tb_paper where zzid=(select zzid from tb_mb where mbid=@p0)", mbid)
+                                                              .Rows[0].ItemArray.Select(v => v is decimal ? ((decimal)v).ToString("0") : v)));
+    }
+
+    [Fact]
     public void CheckingForUpdatesPullsThePrintItemsFromTheUpdateServer()
     {
         using (var server = new Db())

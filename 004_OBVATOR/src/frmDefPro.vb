@@ -209,6 +209,13 @@ Public Class frmDefPro
             frm.ShowDialog()
             frm.Dispose()
             ReadPro()
+            '右边显示改名后的产品
+            For Each row As DataGridViewRow In dgvList.Rows
+                If row.Cells(0).Value & "" = frm.strProName Then
+                    dgvList.CurrentCell = row.Cells(0)
+                    dgvList_CellClick(dgvList, New DataGridViewCellEventArgs(0, row.Index))
+                End If
+            Next
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

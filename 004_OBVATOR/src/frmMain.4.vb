@@ -174,13 +174,13 @@ Partial Public Class frmMain
 #Region "菜单:加工生产/部加工品检测"
     Private Sub mnuInComeAnl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInComeAnl.Click
         Try
-            ' This screen has no flag. A new instance is built when none exists or when its
-            ' caption is empty. Show is called on every click, not only on creation.
+            ' This screen has no flag. A new instance is built when none exists, when it was
+            ' closed or when its caption is empty. Show is called on every click, not only on creation.
             If IsNothing(g_frmInComeAnl) Then
                 g_frmInComeAnl = New IQCAnalyser.FrmMain()
                 g_frmInComeAnl.MdiParent = Me
                 g_frmInComeAnl.StartPosition = FormStartPosition.CenterScreen
-            ElseIf g_frmInComeAnl.Text = "" Then
+            ElseIf g_frmInComeAnl.IsDisposed OrElse g_frmInComeAnl.Text = "" Then
                 g_frmInComeAnl = New IQCAnalyser.FrmMain()
                 g_frmInComeAnl.MdiParent = Me
                 g_frmInComeAnl.StartPosition = FormStartPosition.CenterScreen

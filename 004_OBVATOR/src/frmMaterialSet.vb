@@ -8,7 +8,7 @@ Public Class frmMaterialSet
         Try
             Me.Top = (sizePForm.Height - Me.Height) / 4
             Me.Left = (sizePForm.Width - Me.Width) / 2
-            For Each dr As DataRow In ParamTable("select ID,Name from Product where Isnull(Name,'')<>'' order by Name").Rows
+            For Each dr As DataRow In ParamTable("select ID,Name from Product where Isnull(Name,'')<>'' and IsInvalid<>1 order by Name").Rows
                 listPID.Add(dr("ID"))
                 clbProduct.Items.Add(dr("Name"))
             Next

@@ -48,6 +48,21 @@ Public Class MainMenuTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InComeAnl_ClosedAndChosenAgain_OpensANewWindow()
+        Using New Dialogs()
+            fx.Main.mnuInComeAnl.PerformClick()
+            Application.DoEvents()
+            Dim first As Form = fx.Main.MdiChildren.Single()
+            CloseChildren()
+            fx.Main.mnuInComeAnl.PerformClick()
+            Application.DoEvents()
+            Dim second As Form = fx.Main.MdiChildren.Single()
+            Assert.True(second IsNot first AndAlso second.Visible)
+            CloseChildren()
+        End Using
+    End Sub
+
     Private Sub CloseChildren()
         For Each frm As Form In fx.Main.MdiChildren
             frm.Close()

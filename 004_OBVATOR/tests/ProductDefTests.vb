@@ -164,6 +164,7 @@ Public Class ProductDefTests
                                                               f.cmdOk.PerformClick()
                                                           End Sub)
             Assert.Contains("新名测试冠", Column(frm.dgvList, 0))
+            Assert.Equal("新名测试冠", frm.txtName.Text)
             frm.Close()
             Assert.Equal({"当前操作会影响所有订单，是否继续？", "名称变更完成。"}, dlg.Texts)
         End Using

@@ -187,6 +187,7 @@ namespace SQLCode
             this.Name = "Fm_Login";
             this.Text = "连接到服务器";
             this.Load += new System.EventHandler(this.Fm_Login_Load);
+            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.Fm_Login_FormClosing);
             ((System.ComponentModel.ISupportInitialize)(this.pictureBox1)).EndInit();
             this.ResumeLayout(false);
             this.PerformLayout();

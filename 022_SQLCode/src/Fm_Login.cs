@@ -221,6 +221,7 @@ namespace SQLCode
                 this.Hide();
                 Fm_Search FM_LS = new Fm_Search(serverID, userName, psw,method);
                 FM_LS.ShowDialog();
+                this.Close();
             }
             else
                 MessageBox.Show(error);
@@ -229,6 +230,15 @@ namespace SQLCode
         private void btn_cancel_Click(object sender, EventArgs e)
         {
             this.Close();
+        }
+
+        //窗口关闭
+        private void Fm_Login_FormClosing(object sender, FormClosingEventArgs e)
+        {
+            // Application.Exit called inside the query window is refused here, so that this hidden
+            // form closes itself after it (btn_conn_Click): under Mono that call would dispose it
+            // and leave Application.Run waiting.
+            e.Cancel = e.CloseReason == CloseReason.ApplicationExitCall;
         }
     }
 }

@@ -368,8 +368,13 @@ namespace SQLCode
         #region
         private void Fm_Search_FormClosing(object sender, FormClosingEventArgs e)
         {
-            // Closing this window quits the whole program, not just this form.
-            Application.Exit();
+            // Closing this window quits the whole program, not just this form. Application.Exit
+            // closes this form again (reason ApplicationExitCall); Mono does not guard against
+            // that second call, so it is not repeated.
+            if (e.CloseReason != CloseReason.ApplicationExitCall)
+            {
+                Application.Exit();
+            }
         }
         #endregion
     }

@@ -130,6 +130,7 @@ namespace InitHospital
             this.Name = "frmLogincs";
             this.Text = "连接设置";
             this.Load += new System.EventHandler(this.frmLogincs_Load);
+            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmLogincs_FormClosing);
             this.ResumeLayout(false);
             this.PerformLayout();
 

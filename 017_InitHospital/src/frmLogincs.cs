@@ -58,10 +58,18 @@ namespace InitHospital
                 CLsql.writeXML(Application.StartupPath + "/regedit.xml", txtserver.Text, txtuid.Text, txtpwd.Text, txtDB.Text);
                 Form1 frm = new Form1();
                 // Hidden rather than closed, because this is the form given to Application.Run and
-                // closing it would end the program.
+                // closing it would end the program; it closes, ending the program, once Form1 has closed.
                 this.Hide();
                 frm.ShowDialog();
+                this.Close();
             }
+        }
+
+        private void frmLogincs_FormClosing(object sender, FormClosingEventArgs e)
+        {
+            // Application.Exit called inside Form1 is refused here, so that this form closes itself
+            // after Form1: under Mono that call would dispose it and leave Application.Run waiting.
+            e.Cancel = e.CloseReason == CloseReason.ApplicationExitCall;
         }
     }
 }

@@ -239,11 +239,11 @@ Public Class WorkLoadDB
             sSQL &= "DECLARE @byDATE datetime "
             sSQL &= "SET @byDate = DATEDIFF(DAY, 0, @inputDate); "
 
-            sSQL &= "INSERT INTO employwork (Dept, Employ, Product, ToothCount, EWDate) "
-            sSQL &= "SELECT dept, ename, toothkind, ISNULL(SUM(toothcount * pcount), 0) AS tcount, @byDate "
+            sSQL &= "INSERT INTO employwork (Dept, Employ, Product, EID, PID, ToothCount, EWDate) "
+            sSQL &= "SELECT dept, ename, toothkind, eid, pid, ISNULL(SUM(toothcount * pcount), 0) AS tcount, @byDate "
 
             sSQL &= "FROM ("
-            sSQL &= "SELECT dd.id, dd.mid, dd.ename, dd.dept, dd.pcount, ISNULL(dd.eprocedure, '') AS eprocedure, dd.epcount, dd.dotime, "
+            sSQL &= "SELECT dd.id, dd.mid, dd.ename, dd.dept, dd.eid, dd.pid, dd.pcount, ISNULL(dd.eprocedure, '') AS eprocedure, dd.epcount, dd.dotime, "
             sSQL &= "ISNULL(tmp.toothkind, '') AS toothkind, tmp.toothcount, "
             sSQL &= "e.factureno, e.ispersonal, e.finished, e.trystate, e.iscancel, e.needsend, e.acceptdate, "
             sSQL &= "e.deliverdate, e.finishdate, e.countdate, e.sendtime, e.redokind, ISNULL(b.worktime, e.inputdate) AS inputdateNEW,P.Price "
@@ -257,7 +257,7 @@ Public Class WorkLoadDB
             sSQL &= "LEFT JOIN mechanic e ON tmp.mid = e.id "
             sSQL &= "LEFT JOIN (SELECT factureno, MIN(worktime) AS worktime "
             sSQL &= "FROM bookinginlog GROUP BY factureno) b ON b.factureno = e.factureno "
-            sSQL &= "GROUP BY dd.id, dd.mid, dd.ename, dd.dept, dd.pcount, dd.eprocedure, dd.epcount, dd.dotime, "
+            sSQL &= "GROUP BY dd.id, dd.mid, dd.ename, dd.dept, dd.eid, dd.pid, dd.pcount, dd.eprocedure, dd.epcount, dd.dotime, "
             sSQL &= "tmp.toothkind, tmp.toothcount, "
             sSQL &= "e.factureno, e.ispersonal, e.finished, e.trystate, e.iscancel, e.needsend, e.acceptdate, "
             sSQL &= "e.deliverdate, e.finishdate, e.countdate, e.sendtime, e.redokind,  e.inputdate, b.worktime,P.Price  "
@@ -270,7 +270,7 @@ Public Class WorkLoadDB
             sSQL &= "    WHERE ew.dept = dept AND ew.employ = ename AND ew.product = toothkind "
             sSQL &= "        AND YEAR(ewdate) = YEAR(dotime) AND MONTH(ewdate) = MONTH(dotime) AND DAY(ewdate) = DAY(dotime) "
             sSQL &= ") "
-            sSQL &= "GROUP BY dept, ename, toothkind ,Price "
+            sSQL &= "GROUP BY dept, ename, toothkind, eid, pid ,Price "
             sSQL &= "ORDER BY dept, ename, toothkind"
 
             sqlCommand = New SqlCommand(sSQL, conn)

@@ -11,7 +11,7 @@ Public Class frmNWorkCount
         blnWorkCount = False
     End Sub
 
-    '与存入 employwork 的分组相同：部门、员工、产品
+    '按部门、员工、产品统计；存入 employwork 时再按员工与工序（EID、PID）分行，工资计算按这两列取点数
     Private Sub cmdCount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCount.Click
         Try
             Dim dt As New DataTable

@@ -168,34 +168,52 @@ Public Class PartnerWorkloadTests
 
     <Fact>
     Public Sub WorkCount_ListsTheDaysWorkload_SavesItOnceForTheSalary()
-        Dim day As Date = Today.AddDays(-55), worker As String = "员工" & sfx, dept As String = "车瓷部" & sfx, product As String = "工作量冠" & sfx
+        Dim day As Date = Today.AddDays(-55), dept As String = "车瓷部" & sfx, product As String = "工作量冠" & sfx
+        Dim workers As String() = {"工人A" & sfx, "工人B" & sfx}
+        Dim pdt As Integer = fx.Id("insert into Product (Name,Kind,Price,IsInvalid) values (@p0,'工资类',100,0)", product)
+        Dim pid As Integer = fx.Id("insert into Dept (Name,Dorder,IsExist,IsModle) values (@p0,91,0,0)", "车瓷" & sfx)
+        '产品点数设置：车瓷做这种产品每颗 3 点（员工工速）；产量奖金按员工的工序产品点数，每颗 4 点
+        fx.Query("insert into processproductdot (PID,ProductID,Dot,Standard) values (@p0,@p1,3,0)", pid, pdt)
         Dim mid As Integer = NewOrder("WC1", day, product, 11, 12)
         Dim mdid As Integer = CInt(fx.Query("select min(ID) from MDetail where MID=@p0", mid).Rows(0)(0))
-        fx.Query("insert into MDDetail (MID,MDID,EName,Dept,EProcedure,PCount,epcount,TeethCount,DoTime) values (@p0,@p1,@p2,@p3,'车瓷',1,1.5,2,@p4)", mid, mdid, worker, dept, day.AddHours(10))
+        '制作流程：两个员工各做完这张单的车瓷
+        For i As Integer = 0 To 1
+            Dim eid As Integer = fx.Id("insert into Employ (Name,OtherName,Dept,Worked,WorkDot,Base) values (@p0,@p1,@p2,'在职',2,1000)", "WC" & i & sfx, workers(i), dept)
+            Dim epid As Integer = fx.Id("insert into EmployProduce (EID,PID,Produce) values (@p0,@p1,@p2)", eid, pid, "车瓷" & sfx)
+            fx.Query("insert into EmployProcessProductDot (EPID,ProductID,Dot) values (@p0,@p1,4)", epid, pdt)
+            fx.Query("insert into MDDetail (MID,MDID,EID,PID,EName,Dept,EProcedure,PCount,epcount,TeethCount,DoTime) values (@p0,@p1,@p2,@p3,@p4,@p5,'车瓷',1,1.5,2,@p6)", mid, mdid, eid, pid, workers(i), dept, day.AddHours(10 + i))
+        Next
         fx.Main.mnuWorkCount.PerformClick()
         Dim f As frmNWorkCount = g_frmWorkCount
         f.dtpStart.Value = day
         f.dtpEnd.Value = day
         Using dlg As New Dialogs("OK", "OK")
             f.cmdCount.PerformClick()
-            Assert.Equal({dept & " " & worker & " " & product & " 2 3"}, GridRows(f.dgvList, "部门", "员工", "产品", "颗数", "工作量").Where(Function(r) r.Contains(sfx)).ToArray())
+            Assert.Equal(workers.Select(Function(w) dept & " " & w & " " & product & " 2 3"), GridRows(f.dgvList, "部门", "员工", "产品", "颗数", "工作量").Where(Function(r) r.Contains(sfx)))
             f.cmdSave.PerformClick()
             '再存一次：已存过的不重复
             f.cmdSave.PerformClick()
             Assert.Equal({"保存成功！", "保存成功！"}, dlg.Texts.Select(Function(t) Left(t, 5)))
         End Using
         f.Close()
-        Dim dt As DataTable = fx.Query("select Dept,Product,ToothCount,EWDate from employwork where Employ=@p0", worker)
+        Dim dt As DataTable = fx.Query("select Dept,Product,ToothCount,EWDate,PID from employwork where Employ=@p0", workers(0))
         Assert.Equal(1, dt.Rows.Count)
-        Assert.Equal({dept, product, "2", day.ToString("d")}, {dt.Rows(0)(0), dt.Rows(0)(1), Num(dt.Rows(0)(2)), CDate(dt.Rows(0)(3)).ToString("d")})
+        Assert.Equal({dept, product, "2", day.ToString("d"), pid.ToString()}, {dt.Rows(0)(0), dt.Rows(0)(1), Num(dt.Rows(0)(2)), CDate(dt.Rows(0)(3)).ToString("d"), dt.Rows(0)(4) & ""})
 
-        '工资计算：这一天列出这个员工
-        fx.Main.mnuSalary.PerformClick()
-        Dim s As frmSalary = g_frmSalary
-        s.dtpStart.Value = day
-        s.dtpEnd.Value = day
-        s.btnSearch.PerformClick()
-        Assert.Contains(dept & " " & worker, GridRows(s.dgvDetail, "部门", "员工"))
-        s.Close()
+        '工资计算，员工工速：2 颗 x 3 点 = 6 点，超任务点数 2 点的 4 点 x 每点 5 元 = 20，加底薪 1000；产量奖金：2 颗 x 4 点 = 8 点，(8-2) x 5 = 30
+        Try
+            For Each kind As String() In {New String() {"0", "6 20 1020"}, New String() {"1", "8 30 1030"}}
+                fx.Query("delete from SystemSet where Kind='DotMoney' insert into SystemSet (Kind,Value1,Value2) values ('DotMoney','5',@p0)", kind(0))
+                fx.Main.mnuSalary.PerformClick()
+                Dim s As frmSalary = g_frmSalary
+                s.dtpStart.Value = day
+                s.dtpEnd.Value = day
+                s.btnSearch.PerformClick()
+                Assert.Equal(workers.Select(Function(w) dept & " " & w & " " & kind(1)), GridRows(s.dgvDetail, "部门", "员工", "总点数", "产量奖金", "合计").Where(Function(r) r.Contains(sfx)))
+                s.Close()
+            Next
+        Finally
+            fx.Query("delete from SystemSet where Kind='DotMoney'")
+        End Try
     End Sub
 End Class

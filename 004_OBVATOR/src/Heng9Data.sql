@@ -44,6 +44,18 @@ INSERT INTO SystemSet (Kind, Value1, Value2, Value4) VALUES ('WareOutKind', '0',
 INSERT INTO SystemSet (Kind, Value1, Value2) VALUES ('ModifyLimitTime', '24', '0')
 GO
 
+-- The card format 格式0 (set.xml InPut/CardFormat names it; 质检发货's 打卡格式一 prints in it): PrintSetting rows that
+-- ReadCardDef reads, one an item (Content FNO order number, HName hospital, DName doctor, PName patient, ProKind
+-- products), at x, y in 1/100 inch from the card's top left; IsWhole 1 with an empty Cap prints the built-in label.
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'FNO', '', '宋体', 10, 0, 1, 20, 20)
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'HName', '', '宋体', 10, 0, 1, 20, 45)
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'DName', '', '宋体', 10, 0, 1, 20, 70)
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'PName', '', '宋体', 10, 0, 1, 20, 95)
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'ProKind', '', '宋体', 10, 0, 1, 20, 120)
+-- CardPrintCount: cards a page (Value1), a card's height in mm (Value2).
+INSERT INTO SystemSet (Kind, Value1, Value2) VALUES ('CardPrintCount', '1', '54')
+GO
+
 -- The print and export item catalogue (tb_xm): the items 019's template designer offers (lxid 1 订单信息, 2 基本信息,
 -- 3 内返单信息, 4 外返单信息), the print code fills by name and the Excel export (ClassExcel) fills by name or from
 -- xmdata (table.column, or SystemSet.kind.column); lxid 5 the export's own items; lxid 0 the designer's element

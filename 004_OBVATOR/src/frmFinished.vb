@@ -97,7 +97,6 @@ Partial Public Class frmFinished
 
     Private Function Printting(ByVal intMID As Integer, Optional ByVal strFNO As String = "")
         Dim i As Integer
-        Dim row As Integer
         Dim strSQL As String
         Dim rs As ADODB.Recordset
         '用来保存所有要打印项目的列表
@@ -109,12 +108,9 @@ Partial Public Class frmFinished
         listCP = New ArrayList
         listCPKind = New ArrayList
         listCPKind2 = New ArrayList
-        ' This mapping is the reverse of the one in FinishBIn: listID item i is grid row i+1, and
-        ' column 2 of that row holds the customer name.
-        row = listID.IndexOf(intMID) + 1
         ' Only card-printing products of this customer are taken, from orders with Finished 0 or 1
         ' that are not in trial state 1 or 2.
-        strSQL = "select distinct PName from PValue where IsCard=1 and HID in (select ID from Hospital where Name='" + Replace(msgResult.TextMatrix(row, 2), "'", "''") + "') and PName in (select ToothKind from MDetail,Mechanic where MID=" & intMID & " and MDetail.MID=Mechanic.ID and Finished<=1 and TryState<>1 and TryState<>2)"
+        strSQL = "select distinct PName from PValue where IsCard=1 and HID in (select ID from Hospital where Name='" + Replace(ParamScalar("select HName from Mechanic where ID=@p0", intMID) & "", "'", "''") + "') and PName in (select ToothKind from MDetail,Mechanic where MID=" & intMID & " and MDetail.MID=Mechanic.ID and Finished<=1 and TryState<>1 and TryState<>2)"
         rs = New ADODB.Recordset
         rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
@@ -137,6 +133,7 @@ Partial Public Class frmFinished
                 listCPKind.Add(listCP.Item(i))
             End If
         Next
+        getCardFormat(0, "格式0")        '每页张数、卡片间距和边距
         pdocMDCard.DefaultPageSettings.Margins.Top = 0
         pdocMDCard.DefaultPageSettings.Margins.Bottom = 0
         pdocMDCard.DefaultPageSettings.Margins.Left = 0

@@ -118,8 +118,9 @@ Public Class ProductCardRemindTests
 
     ''' <summary>
     ''' Three orders of one day, the second unticked; a card format 卡片26 that prints the order number at (20, 10), two
-    ''' cards a page 50 mm apart. There is no printer here, so Print stops; the page is drawn on a bitmap by raising the
-    ''' document's PrintPage as the printer would, and must equal the two order numbers drawn in their card slots.
+    ''' cards a page 50 mm apart (the new database's CardPrintCount row changed). There is no printer here, so Print stops;
+    ''' the page is drawn on a bitmap by raising the document's PrintPage as the printer would, and must equal the two
+    ''' order numbers drawn in their card slots.
     ''' </summary>
     <Fact>
     Public Sub PrintCard_ChosenOrdersPrintedInTheChosenFormat()
@@ -129,7 +130,7 @@ Public Class ProductCardRemindTests
             NewOrder(fno, day)
         Next
         fx.Query("insert into PrintSetting (Kind,Content,Cap,Font,FontSize,Bold,IsWhole,x,y) values ('卡片26','FNO','','宋体',12,0,0,20,10)")
-        fx.Query("insert into SystemSet (Kind,Value1,Value2) values ('CardPrintCount','2','50')")
+        fx.Query("update SystemSet set Value1='2',Value2='50' where Kind='CardPrintCount'")
         Dim file As String = Path.Combine(Application.StartupPath, "set.xml")
         Dim saved As String = IO.File.ReadAllText(file)
         Dim actual As New Bitmap(400, 300), expected As New Bitmap(400, 300)
@@ -178,7 +179,59 @@ Public Class ProductCardRemindTests
             Assert.True(ink > 0)
         Finally
             IO.File.WriteAllText(file, saved)
-            fx.Query("delete from SystemSet where Kind='CardPrintCount' delete from PrintSetting where Kind='卡片26'")
+            fx.Query("update SystemSet set Value1='1',Value2='54' where Kind='CardPrintCount' delete from PrintSetting where Kind='卡片26'")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Issue 35: the card of an order finished in 质检发货 with 制卡 ticked (the customer, listed there by its code, has the
+    ''' product as a card product), as the session's first card print, in the card format a new database ships (格式0,
+    ''' named in set.xml). The page, drawn on a bitmap as in PrintCard_…, must equal the order's number, hospital, doctor,
+    ''' patient and product at 格式0's places.
+    ''' </summary>
+    <Fact>
+    Public Sub Finished_CardOfTheFinishedOrder_PrintedInTheNewDatabasesFormat()
+        Dim mid As Integer = NewOrder("ZJ35-1", New Date(2019, 3, 27))
+        fx.Query("insert into PValue (HID,PName,Price,IsCard) values ((select ID from Hospital where Name=@p0),@p1,100,1)", Hospital, Product)
+        fx.Query("insert into Employ (Name,OtherName,Dept,Worked) values ('ZJ35','质检员35','质检部','在职')")
+        DefCard = New DefCardFormat                     '本次运行的第一次制卡
+        listCardTempID.Clear()
+        Dim actual As New Bitmap(400, 300), expected As New Bitmap(400, 300)
+        Try
+            fx.Main.mnuFinished.PerformClick()
+            Dim f As frmFinished = g_frmFinished
+            f.cboFrmKind.SelectedIndex = 0              '质检
+            f.chkPCard.Checked = True
+            Using New Dialogs()
+                ProductionTests.Enter(f.txtENo, "ZJ35")
+                ProductionTests.Enter(f.txtFNo, "ZJ35-1")
+            End Using
+            Assert.Equal(1, CInt(fx.Query("select Finished from Mechanic where ID=@p0", mid).Rows(0)(0)))
+            Using g As Graphics = Graphics.FromImage(actual), dlg As New Dialogs()
+                g.Clear(Color.White)
+                Dim e As New PrintPageEventArgs(g, New Rectangle(0, 0, 400, 300), New Rectangle(0, 0, 400, 300), New PageSettings())
+                Raise(f.pdocKTJC1, "OnPrintPage", e)
+                Assert.Empty(dlg.Texts)
+            End Using
+            f.Close()
+            Dim top As Integer = 3.94 * DefCard.intCardTop
+            Using g As Graphics = Graphics.FromImage(expected), font As New Font("宋体", 10), label As New Font("宋体", 8, FontStyle.Bold)
+                g.Clear(Color.White)
+                Dim lines As String() = {"编号:ZJ35-1", "医院:" & Hospital, "医生:卡医生", "患者:患者"}
+                For i As Integer = 0 To 3
+                    g.DrawString(lines(i), font, Brushes.Black, 20, top + 20 + 25 * i)
+                Next
+                Dim right As Integer = font.Height * 4.6
+                g.DrawString("产品名称:", font, Brushes.Black, New RectangleF(20, top + 120, 320, label.Height * 2 + 5))
+                g.DrawString(Product, font, Brushes.Black, New RectangleF(20 + right, top + 120, 320, label.Height * 2 + 5))
+            End Using
+            For y As Integer = 0 To 299
+                For x As Integer = 0 To 399
+                    Assert.Equal(expected.GetPixel(x, y), actual.GetPixel(x, y))
+                Next
+            Next
+        Finally
+            fx.Query("delete from PValue where PName=@p0", Product)
         End Try
     End Sub
 

@@ -47,11 +47,13 @@ GO
 -- The card format 格式0 (set.xml InPut/CardFormat names it; 质检发货's 打卡格式一 prints in it): PrintSetting rows that
 -- ReadCardDef reads, one an item (Content FNO order number, HName hospital, DName doctor, PName patient, ProKind
 -- products), at x, y in 1/100 inch from the card's top left; IsWhole 1 with an empty Cap prints the built-in label.
-INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'FNO', '', '宋体', 10, 0, 1, 20, 20)
-INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'HName', '', '宋体', 10, 0, 1, 20, 45)
-INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'DName', '', '宋体', 10, 0, 1, 20, 70)
-INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'PName', '', '宋体', 10, 0, 1, 20, 95)
-INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'ProKind', '', '宋体', 10, 0, 1, 20, 120)
+-- The products, drawn in a box two lines high, come first, at the card's top: printing under Mono, libgdiplus clips a
+-- boxed string to the box's corners scaled by 0.72 (points for hundredths of an inch), so only a box near the top shows.
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'FNO', '', '宋体', 10, 0, 1, 20, 35)
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'HName', '', '宋体', 10, 0, 1, 20, 60)
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'DName', '', '宋体', 10, 0, 1, 20, 85)
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'PName', '', '宋体', 10, 0, 1, 20, 110)
+INSERT INTO PrintSetting (Kind, Content, Cap, Font, FontSize, Bold, IsWhole, x, y) VALUES ('格式0', 'ProKind', '', '宋体', 10, 0, 1, 20, 10)
 -- CardPrintCount: cards a page (Value1), a card's height in mm (Value2).
 INSERT INTO SystemSet (Kind, Value1, Value2) VALUES ('CardPrintCount', '1', '54')
 GO

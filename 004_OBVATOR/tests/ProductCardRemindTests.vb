@@ -219,11 +219,11 @@ Public Class ProductCardRemindTests
                 g.Clear(Color.White)
                 Dim lines As String() = {"编号:ZJ35-1", "医院:" & Hospital, "医生:卡医生", "患者:患者"}
                 For i As Integer = 0 To 3
-                    g.DrawString(lines(i), font, Brushes.Black, 20, top + 20 + 25 * i)
+                    g.DrawString(lines(i), font, Brushes.Black, 20, top + 35 + 25 * i)
                 Next
                 Dim right As Integer = font.Height * 4.6
-                g.DrawString("产品名称:", font, Brushes.Black, New RectangleF(20, top + 120, 320, label.Height * 2 + 5))
-                g.DrawString(Product, font, Brushes.Black, New RectangleF(20 + right, top + 120, 320, label.Height * 2 + 5))
+                g.DrawString("产品名称:", font, Brushes.Black, New RectangleF(20, top + 10, 320, label.Height * 2 + 5))
+                g.DrawString(Product, font, Brushes.Black, New RectangleF(20 + right, top + 10, 320, label.Height * 2 + 5))
             End Using
             For y As Integer = 0 To 299
                 For x As Integer = 0 To 399

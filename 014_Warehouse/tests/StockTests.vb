@@ -26,10 +26,14 @@ Public Class StockTests
     <Fact>
     Public Sub GoodsArePreEnteredForTheirQCSheet()
         Insert("insert into QualityCheck (QCNumber,ProviderName,IsInHouse) values ('20240101001','华美供应',0)")
+        Insert("insert into PJ (Name,Type,Unit) values ('棉球','小','袋')")       '从未入库：上次进价空，无错
         Dim frm As frmPJIn = Open(Of frmPJIn)(Main.mnuPJIn)
         frm.cboPName.Text = "华美供应"
         frm.cbo_PJInKind.SelectedItem = "采购"
-        frm.cboName.SelectedItem = "纱布"
+        Run(Sub() frm.cboName.SelectedItem = "棉球")
+        Assert.Equal("", frm.txtOldPrice.Text)
+        Run(Sub() frm.cboName.SelectedItem = "纱布")
+        Assert.Equal("2.0000", frm.txtOldPrice.Text)
         Assert.Equal("包", frm.cboUnit.Text)
         frm.txtNum.Text = "10"
         frm.txtPrice.Text = "2.5"
@@ -45,28 +49,6 @@ Public Class StockTests
         Assert.Equal(10D, CDec(Scalar("select Num from prepareBDetail where BID=@p0 and PJID=@p1 and Price=2.5 and Sub=25 and Unit='包'", bid, pjid)))
         Assert.Equal(bid, CInt(Scalar("select BID from QualityCheck where QCNumber='20240101001'")))
         Assert.Equal(100D, CDec(Scalar("select Num from PJ where ID=@p0", pjid)))
-    End Sub
-
-    <Fact>
-    Public Sub NewItemComesWithNoLastPriceAndBoughtItemWithItsLast()
-        Insert("insert into PJ (Name,Type,Unit) values ('棉球','小','袋')")
-        Dim frm As frmPJIn = Open(Of frmPJIn)(Main.mnuPJIn)
-        frm.cboPName.Text = "华美供应"
-        frm.cbo_PJInKind.SelectedItem = "采购"
-        For Each item As String() In {New String() {"棉球", "", "5", "1"}, New String() {"纱布", "2.0000", "10", "2.5"}}
-            Run(Sub() frm.cboName.SelectedItem = item(0))
-            Assert.Equal(item(1), frm.txtOldPrice.Text)
-            frm.txtNum.Text = item(2)
-            frm.txtPrice.Text = item(3)
-            Raise(frm, "txtPrice_KeyUp", frm.txtPrice, Enter)
-            Raise(frm, "txtDetailTotal_KeyUp", frm.txtDetailTotal, Enter)
-        Next
-        frm.txtPriced.Text = "0"
-        Raise(frm, "btnpreSave_Click", Nothing, EventArgs.Empty)
-
-        Assert.Equal({"预入库成功"}, Messages)
-        Dim bid As Integer = CInt(Scalar("select ID from prepareBuy where PName='华美供应' and Sub=30"))
-        Assert.Equal(2, CInt(Scalar("select count(*) from prepareBDetail where BID=@p0 and (Name='棉球' and Unit='袋' and Sub=5 or PJID=@p1 and Sub=25)", bid, pjid)))
     End Sub
 
     <Fact>

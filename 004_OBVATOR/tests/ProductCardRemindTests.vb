@@ -133,7 +133,7 @@ Public Class ProductCardRemindTests
         fx.Query("update SystemSet set Value1='2',Value2='50' where Kind='CardPrintCount'")
         Dim file As String = Path.Combine(Application.StartupPath, "set.xml")
         Dim saved As String = IO.File.ReadAllText(file)
-        Dim actual As New Bitmap(400, 300), expected As New Bitmap(400, 300)
+        Dim expected As New Bitmap(400, 300)
         Try
             Dim xml As New XmlDocument
             xml.Load(file)
@@ -154,13 +154,7 @@ Public Class ProductCardRemindTests
             End Using
 
             Dim more As Boolean
-            Using g As Graphics = Graphics.FromImage(actual), dlg As New Dialogs()
-                g.Clear(Color.White)
-                Dim e As New PrintPageEventArgs(g, New Rectangle(0, 0, 400, 300), New Rectangle(0, 0, 400, 300), New PageSettings())
-                Raise(f.pdocDefCard, "OnPrintPage", e)
-                more = e.HasMorePages
-                Assert.Empty(dlg.Texts)
-            End Using
+            Dim actual As Bitmap = PrintedPage(f.pdocDefCard, more)
             f.Close()
             Assert.False(more)
             Dim top As Integer = 3.94 * DefCard.intCardTop
@@ -169,14 +163,7 @@ Public Class ProductCardRemindTests
                 g.DrawString(fnos(0), font, Brushes.Black, 20, top + 10)
                 g.DrawString(fnos(2), font, Brushes.Black, 20, top + 10 + 197)
             End Using
-            Dim ink As Integer = 0
-            For y As Integer = 0 To 299
-                For x As Integer = 0 To 399
-                    Assert.Equal(expected.GetPixel(x, y), actual.GetPixel(x, y))
-                    If actual.GetPixel(x, y).GetBrightness() < 0.5 Then ink += 1
-                Next
-            Next
-            Assert.True(ink > 0)
+            AssertSamePage(expected, actual)
         Finally
             IO.File.WriteAllText(file, saved)
             fx.Query("update SystemSet set Value1='1',Value2='54' where Kind='CardPrintCount' delete from PrintSetting where Kind='卡片26'")
@@ -196,7 +183,7 @@ Public Class ProductCardRemindTests
         fx.Query("insert into Employ (Name,OtherName,Dept,Worked) values ('ZJ35','质检员35','质检部','在职')")
         DefCard = New DefCardFormat                     '本次运行的第一次制卡
         listCardTempID.Clear()
-        Dim actual As New Bitmap(400, 300), expected As New Bitmap(400, 300)
+        Dim expected As New Bitmap(400, 300)
         Try
             fx.Main.mnuFinished.PerformClick()
             Dim f As frmFinished = g_frmFinished
@@ -207,12 +194,7 @@ Public Class ProductCardRemindTests
                 ProductionTests.Enter(f.txtFNo, "ZJ35-1")
             End Using
             Assert.Equal(1, CInt(fx.Query("select Finished from Mechanic where ID=@p0", mid).Rows(0)(0)))
-            Using g As Graphics = Graphics.FromImage(actual), dlg As New Dialogs()
-                g.Clear(Color.White)
-                Dim e As New PrintPageEventArgs(g, New Rectangle(0, 0, 400, 300), New Rectangle(0, 0, 400, 300), New PageSettings())
-                Raise(f.pdocKTJC1, "OnPrintPage", e)
-                Assert.Empty(dlg.Texts)
-            End Using
+            Dim actual As Bitmap = PrintedPage(f.pdocKTJC1, Nothing)
             f.Close()
             Dim top As Integer = 3.94 * DefCard.intCardTop
             Using g As Graphics = Graphics.FromImage(expected), font As New Font("宋体", 10), label As New Font("宋体", 8, FontStyle.Bold)
@@ -225,14 +207,38 @@ Public Class ProductCardRemindTests
                 g.DrawString("产品名称:", font, Brushes.Black, New RectangleF(20, top + 10, 320, label.Height * 2 + 5))
                 g.DrawString(Product, font, Brushes.Black, New RectangleF(20 + right, top + 10, 320, label.Height * 2 + 5))
             End Using
-            For y As Integer = 0 To 299
-                For x As Integer = 0 To 399
-                    Assert.Equal(expected.GetPixel(x, y), actual.GetPixel(x, y))
-                Next
-            Next
+            AssertSamePage(expected, actual)
         Finally
             fx.Query("delete from PValue where PName=@p0", Product)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A card document's page as the printer would get it: drawn on a 400 x 300 bitmap by raising its PrintPage, with no
+    ''' message shown; more is whether it asked for another page.
+    ''' </summary>
+    Private Shared Function PrintedPage(ByVal doc As PrintDocument, ByRef more As Boolean) As Bitmap
+        Dim page As New Bitmap(400, 300)
+        Using g As Graphics = Graphics.FromImage(page), dlg As New Dialogs()
+            g.Clear(Color.White)
+            Dim e As New PrintPageEventArgs(g, New Rectangle(0, 0, 400, 300), New Rectangle(0, 0, 400, 300), New PageSettings())
+            Raise(doc, "OnPrintPage", e)
+            more = e.HasMorePages
+            Assert.Empty(dlg.Texts)
+        End Using
+        Return page
+    End Function
+
+    ''' <summary>The printed page equals the expected one pixel for pixel, and is not blank.</summary>
+    Private Shared Sub AssertSamePage(ByVal expected As Bitmap, ByVal actual As Bitmap)
+        Dim ink As Integer = 0
+        For y As Integer = 0 To 299
+            For x As Integer = 0 To 399
+                Assert.Equal(expected.GetPixel(x, y), actual.GetPixel(x, y))
+                If actual.GetPixel(x, y).GetBrightness() < 0.5 Then ink += 1
+            Next
+        Next
+        Assert.True(ink > 0)
     End Sub
 
     <Fact>

@@ -36,6 +36,7 @@ Partial Public Class frmSystem
             GetNetOrder()
             FillCmbInQC()
             getListSet()
+            getDodSet()
 
             lstPar.SelectedIndex = 0
             Me.ActiveControl = lstPar

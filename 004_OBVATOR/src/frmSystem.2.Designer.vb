@@ -548,6 +548,7 @@ Partial Class frmSystem
         Dim flppnlOutSet As System.Windows.Forms.FlowLayoutPanel = NewFlow(Me.pnlOutSet)
         Place(flppnlOutSet, Me.cboOutKind, "cboOutKind")
         Place(flppnlOutSet, Me.Label3, "Label3", "出库方式")
+        Place(flppnlOutSet, Me.chknoWarehouse, "chknoWarehouse", "材料存入原料仓库")
         '
         'pnlReDoReason
         '
@@ -891,11 +892,6 @@ Partial Class frmSystem
         Place(flpGroupBox17, Me.lstRedoEmploy, "lstRedoEmploy")
         Place(flpGroupBox17, Me.chkRedoPerson, "chkRedoPerson", "重做员工输入工号")
         Place(flpGroupBox17, Me.chkSavePName, "chkSavePName", "医生不定义不允许保存")
-        Place(flpPlnAsk, Me.GroupBox18, "GroupBox18", "工资")
-        Dim flpGroupBox18 As System.Windows.Forms.FlowLayoutPanel = NewFlow(Me.GroupBox18)
-        Place(flpGroupBox18, Me.Label23, "Label23", "每点金额")
-        Place(flpGroupBox18, Me.txtMoney, "txtMoney")
-        Place(flpGroupBox18, Me.Label22, "Label22", "元")
         '
         'gpbKindAndFactor
         '
@@ -911,17 +907,22 @@ Partial Class frmSystem
         Place(flpgpbKindAndFactor, Me.Label142, "Label142", "返工")
         Place(flpgpbKindAndFactor, Me.chkRedoAll, "chkRedoAll", "返工保存牙位")
         Place(flpgpbKindAndFactor, Me.chkTryShelf, "chkTryShelf", "发货时可选试戴带架")
-        Place(flpgpbKindAndFactor, Me.GroupBox20, "GroupBox20", "工资计算")
+        '工资计算和每点金额在系数组之外：不按工种系数会停用系数组
+        Dim flpDodSet As System.Windows.Forms.FlowLayoutPanel = NewFlow(tabgpbKindAndFactor)
+        flpDodSet.Dock = System.Windows.Forms.DockStyle.Top
+        flpDodSet.Height = 70
+        Place(flpDodSet, Me.GroupBox20, "GroupBox20", "工资计算")
+        Me.GroupBox20.Size = New System.Drawing.Size(320, 60)
         Dim flpGroupBox20 As System.Windows.Forms.FlowLayoutPanel = NewFlow(Me.GroupBox20)
         Place(flpGroupBox20, Me.rdbLevel, "rdbLevel", "按工种系数")
         Place(flpGroupBox20, Me.Label143, "Label143", "或")
         Place(flpGroupBox20, Me.rdbNoLevel, "rdbNoLevel", "不按工种系数")
-        Place(flpGroupBox20, Me.cboPicSave, "cboPicSave")
-        Place(flpGroupBox20, Me.Label144, "Label144", "远程地址")
-        Place(flpGroupBox20, Me.txtURL, "txtURL")
-        Place(flpGroupBox20, Me.Label146, "Label146", "图片保存位置")
-        Place(flpGroupBox20, Me.Label147, "Label147", "登录用户")
-        Place(flpGroupBox20, Me.Label148, "Label148", "登录密码")
+        Place(flpDodSet, Me.GroupBox18, "GroupBox18", "工资")
+        Me.GroupBox18.Size = New System.Drawing.Size(320, 60)
+        Dim flpGroupBox18 As System.Windows.Forms.FlowLayoutPanel = NewFlow(Me.GroupBox18)
+        Place(flpGroupBox18, Me.Label23, "Label23", "每点金额")
+        Place(flpGroupBox18, Me.txtMoney, "txtMoney")
+        Place(flpGroupBox18, Me.Label22, "Label22", "元")
         '
         'pnlIP
         '
@@ -937,6 +938,12 @@ Partial Class frmSystem
         Place(flppnlIP, Me.chkAutoAccept, "chkAutoAccept", "自动验收")
         Place(flppnlIP, Me.txtProcedureDay, "txtProcedureDay")
         Place(flppnlIP, Me.Label54, "Label54", "工序天数")
+        Place(flppnlIP, Me.Label146, "Label146", "图片保存位置")
+        Place(flppnlIP, Me.cboPicSave, "cboPicSave")
+        Place(flppnlIP, Me.Label144, "Label144", "远程地址")
+        Place(flppnlIP, Me.txtURL, "txtURL")
+        Place(flppnlIP, Me.Label147, "Label147", "登录用户")
+        Place(flppnlIP, Me.Label148, "Label148", "登录密码")
         '
         'Panel1
         '
@@ -1008,7 +1015,6 @@ Partial Class frmSystem
         tabPanelWarehouse.Controls.Add(Me.PanelWarehouse)
         Me.tabSet.TabPages.Add(tabPanelWarehouse)
         Dim flpPanelWarehouse As System.Windows.Forms.FlowLayoutPanel = NewFlow(Me.PanelWarehouse)
-        Place(flpPanelWarehouse, Me.chknoWarehouse, "chknoWarehouse", "材料存入原料仓库")
         Place(flpPanelWarehouse, Me.lstMetal, "lstMetal")
         Place(flpPanelWarehouse, Me.Label2, "Label2", "默认贵金属")
         Place(flpPanelWarehouse, Me.txtMetal, "txtMetal")

@@ -235,6 +235,23 @@ Partial Public Class frmSystem
     End Sub
 
     '=============================================================================
+    '    函 数 名 :getDodSet 
+    '    功    能：读取每点金额、工资计算方式、统计日期和工种系数（FID 为工种的 ID）
+    ' =============================================================================
+    Private Sub getDodSet()
+        Dim dt As DataTable = DataS("select Value1,Value2 from SystemSet where Kind='DotMoney'")
+        If dt.Rows.Count > 0 Then
+            txtMoney.Text = dt.Rows(0).Item("Value1").ToString
+            If dt.Rows(0).Item("Value2").ToString = "1" Then rdbNoLevel.Checked = True Else rdbLevel.Checked = True
+        End If
+        cboDateKind.SelectedIndex = cboDateKind.Items.IndexOf(GetFirstRecord("select Value1 from SystemSet where Kind='MddetailCheck'"))
+        dgvFactor.Rows.Clear()
+        For Each dr As DataRow In DataS("select WorkName,Factor,ID from EmployWorkType order by ID").Rows
+            dgvFactor.Rows.Add(dr.ItemArray)
+        Next
+    End Sub
+
+    '=============================================================================
     '    函 数 名 :SaveDodSet 
     '    全 称：  Private Sub SaveDodSet()
     ' =============================================================================
@@ -287,14 +304,14 @@ Partial Public Class frmSystem
                 End If
                 ' Excluding the row's own ID lets an existing job type keep its name without
                 ' matching itself.
-                If Not IsDBNull(dgvFactor.Rows(k).Cells("FID").Value) Then ssql = " And ID <>" & dgvFactor.Rows(k).Cells("FID").Value
+                If Convert.ToString(dgvFactor.Rows(k).Cells("FID").Value) <> "" Then ssql = " And ID <>" & dgvFactor.Rows(k).Cells("FID").Value
                 ' Duplicates are checked only against rows already stored in EmployWorkType.
                 If GetFirstRecord("Select Count(ID) From EmployWorkType Where WorkName='" & Replace(Trim(dgvFactor.Rows(k).Cells("工种").Value), "'", "''") & "' " & ssql, 1, 0) > 0 Then MsgBox("已存在相同工种，请重新输入！") : dgvFactor.ClearSelection() : dgvFactor.Rows(k).Cells("工种").Selected = True : Exit Sub
                 ' OrElse keeps the <= 0 comparison from running on a non-numeric value.
                 If Not IsNumeric(dgvFactor.Rows(k).Cells("系数").Value) OrElse dgvFactor.Rows(k).Cells("系数").Value <= 0 Then MsgBox("请输入大于0的数字系数") : dgvFactor.ClearSelection() : dgvFactor.Rows(k).Cells("系数").Selected = True : Exit Sub
 
                 ssql = ""
-                If IsDBNull(dgvFactor.Rows(k).Cells("FID").Value) Then
+                If Convert.ToString(dgvFactor.Rows(k).Cells("FID").Value) = "" Then
                     ' The factor is concatenated unquoted, so it must already be numeric. The
                     ' check above enforces this.
                     ssql = " Insert into EmployWorkType(WorkName, Factor) values('" & Replace(CStr(dgvFactor.Rows(k).Cells("工种").Value), "'", "''") & "'," & dgvFactor.Rows(k).Cells("系数").Value & ")"
@@ -309,6 +326,7 @@ Partial Public Class frmSystem
         End If
 
         ' This message is reached only when every grid row passed and saved.
+        getDodSet()
         showMSG("保存成功！", 0)
 
     End Sub

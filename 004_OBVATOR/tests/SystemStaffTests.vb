@@ -38,6 +38,47 @@ Public Class SystemStaffTests
         g_frmSystem.Close()
     End Sub
 
+    ''' <summary>
+    ''' 工种系数 shows what it stored, so a second 保存 keeps it; 不按工种系数 and 材料存入原料仓库 can both be switched back.
+    ''' </summary>
+    <Fact>
+    Public Sub SystemSetting_SalaryPageAndWarehouseSwitch_ReadBackAndSwitchedBack()
+        Try
+            Using dlg As New Dialogs()
+                fx.Main.mnuSystem.PerformClick()
+                Dim frm As frmSystem = g_frmSystem
+                frm.lstPar.SelectedIndex = frm.lstPar.Items.IndexOf("工种系数")
+                frm.txtMoney.Text = "2"
+                frm.rdbNoLevel.Checked = True
+                frm.cboDateKind.SelectedIndex = 1
+                frm.dgvFactor.Rows.Add("设置测试工种", 1.5D)
+                frm.cmdSave.PerformClick()
+                frm.lstPar.SelectedIndex = frm.lstPar.Items.IndexOf("出库设置")
+                frm.chknoWarehouse.Checked = True
+                frm.cmdSave.PerformClick()
+                frm.Close()
+                fx.Main.mnuSystem.PerformClick()
+                frm = g_frmSystem
+                Assert.Equal({"2", "True", "按完成时间", "True"}, {frm.txtMoney.Text, CStr(frm.rdbNoLevel.Checked), frm.cboDateKind.Text, CStr(frm.chknoWarehouse.Checked)})
+                Assert.True(frm.rdbLevel.Enabled And frm.chknoWarehouse.Enabled)
+                frm.lstPar.SelectedIndex = frm.lstPar.Items.IndexOf("工种系数")
+                frm.rdbLevel.Checked = True
+                frm.dgvFactor.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("工种").Value) = "设置测试工种").Cells("系数").Value = 2D
+                frm.cmdSave.PerformClick()
+                frm.lstPar.SelectedIndex = frm.lstPar.Items.IndexOf("出库设置")
+                frm.chknoWarehouse.Checked = False
+                frm.cmdSave.PerformClick()
+                frm.Close()
+                Assert.Equal({"保存成功！", "保存成功！", "保存成功！", "保存成功！"}, dlg.Texts)
+            End Using
+            Assert.Equal({"2", "0"}, fx.Query("select Value1,Value2 from SystemSet where Kind='DotMoney'").Rows(0).ItemArray)
+            Assert.Equal("0", fx.Query("select Value4 from SystemSet where Kind='WareOutKind'").Rows(0)(0))
+            Assert.Equal(2D, CDec(fx.Query("select Factor from EmployWorkType where WorkName='设置测试工种'").Rows.Cast(Of DataRow)().Single()(0)))   'its own row, updated
+        Finally
+            fx.Query("delete from SystemSet where Kind in ('DotMoney','MddetailCheck')")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Employee_AddedWithRights_RightsLimitTheMainMenu()
         fx.Query("insert into NewDept (DName,IsExist,IsSalesMan) values ('员工测试部',0,0)")

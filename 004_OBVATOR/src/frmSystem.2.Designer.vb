@@ -560,6 +560,8 @@ Partial Class frmSystem
         Dim flppnlReDoReason As System.Windows.Forms.FlowLayoutPanel = NewFlow(Me.pnlReDoReason)
         Place(flppnlReDoReason, Me.Label16, "Label16", "默认产品价格")
         Place(flppnlReDoReason, Me.cboProPriceKind, "cboProPriceKind")
+        Place(flppnlReDoReason, Me.Label142, "Label142", "返工")
+        Place(flppnlReDoReason, Me.chkRedoAll, "chkRedoAll", "返工保存牙位")
         '
         'pnlProcedure
         '
@@ -630,6 +632,7 @@ Partial Class frmSystem
         tabpnlProduce.Controls.Add(Me.pnlProduce)
         Me.tabSet.TabPages.Add(tabpnlProduce)
         Dim flppnlProduce As System.Windows.Forms.FlowLayoutPanel = NewFlow(Me.pnlProduce)
+        Place(flppnlProduce, Me.chkTryShelf, "chkTryShelf", "发货时可选试戴带架")
         Place(flppnlProduce, Me.lstBoxColor, "lstBoxColor")
         Place(flppnlProduce, Me.Label53, "Label53", "盒子颜色")
         Place(flppnlProduce, Me.txtBoxColor, "txtBoxColor")
@@ -904,9 +907,6 @@ Partial Class frmSystem
         Place(flpgpbKindAndFactor, Me.dgvFactor, "dgvFactor")
         Place(flpgpbKindAndFactor, Me.Label60, "Label60", "统计日期")
         Place(flpgpbKindAndFactor, Me.cboDateKind, "cboDateKind")
-        Place(flpgpbKindAndFactor, Me.Label142, "Label142", "返工")
-        Place(flpgpbKindAndFactor, Me.chkRedoAll, "chkRedoAll", "返工保存牙位")
-        Place(flpgpbKindAndFactor, Me.chkTryShelf, "chkTryShelf", "发货时可选试戴带架")
         '工资计算和每点金额在系数组之外：不按工种系数会停用系数组
         Dim flpDodSet As System.Windows.Forms.FlowLayoutPanel = NewFlow(tabgpbKindAndFactor)
         flpDodSet.Dock = System.Windows.Forms.DockStyle.Top

@@ -91,9 +91,8 @@ namespace BLL
             foreach (IncomingQC item in iqc)
             {
                 bool toAdd = false;
-                // Looks up by the recorder's FirstInputID, but a record made for an unknown
-                // employee stores ID 0, so such entries are not found again and each unknown item
-                // gets its own one-count row.
+                // Looks up by the recorder's FirstInputID, which is also the ID stored on each
+                // row, including rows for unknown employees.
                 RecordPercent record = results.Find(r => r.RecorderID == item.FirstInputID);
                 if (record == null)
                 {
@@ -107,7 +106,7 @@ namespace BLL
                         espeakman.Dept = "（无数据）";
                     }
                     record = new RecordPercent();
-                    record.RecorderID = espeakman.ID;
+                    record.RecorderID = item.FirstInputID;
                     record.RecorderName = espeakman.OtherName;
                     record.Dept = espeakman.Dept;
                     record.Total = 0;

@@ -63,6 +63,20 @@ public class FrmMainTests
     }
 
     [Fact]
+    public void EntriesOfAnUnknownRecorderShareOneRow()
+    {
+        using (var db = new Db())
+        using (var main = new Form())
+        {
+            foreach (int upd in new[] { 0, 1 }) QC(db, 1, isUpdate: upd, firstInput: 99);
+
+            var grid = Ui.Get<DataGridView>(Open(main), "dgvData");
+            Assert.Equal(1, grid.Rows.Count);
+            Assert.Equal(new[] { "（无数据）", "2", "1", "50" }, Row(grid, 0, "colName", "colTotal", "colIncorrect", "colRate"));
+        }
+    }
+
+    [Fact]
     public void QCResultRatesPerInspector()
     {
         using (var db = new Db())

@@ -189,15 +189,15 @@ namespace ChatBoxProject
                 {
                     string hyperReplacer = "{" + ( hyperCounter++ ) + "}";
                     newLineStart = tempTextBox.IndexOf( hyperReplacer );
-                    if( newLineStart >= 0 )
+                    if( newLineStart >= 0 && hyperCounter <= m.HyperTextDatas.Count )
                     {
                         notFinished = true;
                         rtbTop.AppendText( tempTextBox.Substring( 0 , newLineStart ) );
                         tempTextBox = tempTextBox.Substring( newLineStart + hyperReplacer.Length );
 
                         // Placeholder "{n}" stands for HyperTextDatas[n]. The counter has already
-                        // advanced, so this entry belongs to the token just found. There must be
-                        // at least as many entries as tokens that are reached.
+                        // advanced, so this entry belongs to the token just found. A token with
+                        // no entry ends the loop and stays as plain text.
                         ChatBoxMessageData data = m.HyperTextDatas[ hyperCounter - 1 ];
                         byte[] myBitmap = data.Data;
 
@@ -370,7 +370,7 @@ namespace ChatBoxProject
             //获取超级文本
             int badgeCounter = 0;
             System.Text.StringBuilder simpleTextBuilder = new System.Text.StringBuilder();
-            // Walks the compose box one character at a time. An embedded object becomes "{n}" with
+            // Walks the compose box one character at a time. An embedded picture becomes "{n}" with
             // its image in HyperTextDatas[n]. Text is copied as is, and any other selection type
             // is dropped. For example, "hi", a picture, then "yo" gives "hi{0}yo" with one image
             // entry.
@@ -379,12 +379,13 @@ namespace ChatBoxProject
                 rtbBottom.Select( i , 1 );
                 if( rtbBottom.SelectionType == RichTextBoxSelectionTypes.Object )
                 {
-                    simpleTextBuilder.Append( "{" + ( badgeCounter++ ) + "}" );
-
                     Clipboard.Clear();
                     rtbBottom.Copy();
                     Image img = Clipboard.GetImage();
                     Clipboard.Clear();
+                    if( img == null ) continue;
+
+                    simpleTextBuilder.Append( "{" + ( badgeCounter++ ) + "}" );
 
                     MemoryStream ms = new MemoryStream();
                     // Every inserted picture is re-encoded as JPEG, whatever its source format.

@@ -50,6 +50,18 @@ public class ChatBoxTests
     }
 
     [Fact]
+    public void TypedBraceNumberIsShownAsPlainText()
+    {
+        using (var form = new Form())
+        {
+            ChatBox box = Show(form);
+            Ui.Get<RichTextBox>(box, "rtbBottom").Text = "按方案{0}制作";
+            Ui.Get<Button>(box, "btnSend").PerformClick();
+            Assert.Contains("按方案{0}制作", Ui.Get<RichTextBoxEx>(box, "rtbTop").Text);
+        }
+    }
+
+    [Fact]
     public void LinkedFileIsSavedFromItsLinkAndMessageClickGivesPlainText()
     {
         using (var form = new Form())

@@ -21,7 +21,7 @@ namespace ChatBoxProject
             // Example: "a\b\c.txt" becomes "a\b", so "a" is created, then "a\b".
             path = path.Substring(0, lastIndex);
 
-            int index = path.IndexOf(Path.DirectorySeparatorChar);
+            int index = path.IndexOf(Path.DirectorySeparatorChar, (Path.GetPathRoot(path) ?? string.Empty).Length);
             while (index >= 0)
             {
                 string folder = path.Substring(0, index);

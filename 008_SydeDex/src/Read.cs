@@ -102,25 +102,26 @@ namespace SydeDex
             XmlNode rootNode = xmlDoc.SelectSingleNode("item");
             //取得 [item]底下所有的儲存點 
             XmlNodeList xml_list = rootNode.ChildNodes;
+            AES aes = new AES();
             foreach (XmlNode xml in xml_list)
             {
                 XmlElement element = (XmlElement)xml;
                 switch (xml.Name)
                 {
-                    case "User":
+                    case "isRemember":
                         element.InnerText = XMLRead.isRemember;
                         break;
-                    case "server":
-                        element.InnerText = XMLRead.server;
+                    case "SName":
+                        element.InnerText = aes.Encrypt(XMLRead.server);
                         break;
-                    case "datasource":
-                        element.InnerText = XMLRead.database;
+                    case "DBName":
+                        element.InnerText = aes.Encrypt(XMLRead.database);
                         break;
-                    case "uid":
-                        xml.InnerText = XMLRead.Suid;
+                    case "DBUser":
+                        xml.InnerText = aes.Encrypt(XMLRead.Suid);
                         break;
-                    case "pwd":
-                        xml.InnerText = XMLRead.Spwd;
+                    case "DBPass":
+                        xml.InnerText = aes.Encrypt(XMLRead.Spwd);
                         break;
                     case "username":
                         xml.InnerText = XMLRead.username;

@@ -73,6 +73,7 @@ namespace DemoSever_1
             }
             catch (Exception e)
             {
+                Console.WriteLine("TCP监听已停止：" + e.ToString());
             }
             #endregion
         }

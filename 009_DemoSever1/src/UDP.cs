@@ -128,8 +128,16 @@ namespace DemoSever_1
                 string sourseStr = ReceiveStr;
                 char[] sep = new char[] { ':' };//分离的标识符
                 string[] results = sourseStr.Split(sep);
+                if (results.Length < 3)
+                {
+                    return;
+                }
                 string ClientIP = results[1];
-                int ClientPort = Convert.ToInt32(results[2]);//因为拆分的string类型的，所以就变成string的 
+                int ClientPort;
+                if (!int.TryParse(results[2], out ClientPort))//因为拆分的string类型的，所以就变成string的 
+                {
+                    return;
+                }
                 AboutClient.RemoteIP = ClientIP;//把发消息请求连接的客户端的IP放在静态类中
                 AboutClient.RemotePort = ClientPort;//把发消息请求连接的客户端的PORT放在静态类中
                 #endregion

@@ -153,9 +153,9 @@ namespace DAL
                         while (myReader.Read())
                         {
                             // Because the join starts from OrderJudge, Mechanic fields may be
-                            // DBNull, and ToString turns them into empty text. Enum.Parse throws
-                            // when JudgeType is DBNull, which gives an empty string.
-                            listInfo.Add(new OrderJudge() { OrderJudgeId = (int)myReader["ID"], OrderCode = myReader["FactureNo"].ToString(), HName = myReader["HName"].ToString(), DName = myReader["DName"].ToString(), JudgeTime = Convert.ToDateTime(myReader["JudgeTime"]), Type = (JudgeType)Enum.Parse(typeof(Model.JudgeType), myReader["JudgeType"].ToString()), Content = myReader["CustomJudgeContent"].ToString(), Detail = myReader["EvaluationContent"].ToString() });
+                            // DBNull, and ToString turns them into empty text. A DBNull JudgeType
+                            // is read as 未指定, like the column's default 0.
+                            listInfo.Add(new OrderJudge() { OrderJudgeId = (int)myReader["ID"], OrderCode = myReader["FactureNo"].ToString(), HName = myReader["HName"].ToString(), DName = myReader["DName"].ToString(), JudgeTime = Convert.ToDateTime(myReader["JudgeTime"]), Type = myReader["JudgeType"] is DBNull ? JudgeType.未指定 : (JudgeType)Enum.Parse(typeof(Model.JudgeType), myReader["JudgeType"].ToString()), Content = myReader["CustomJudgeContent"].ToString(), Detail = myReader["EvaluationContent"].ToString() });
                         }
                         return listInfo;
                     }

@@ -65,6 +65,23 @@ public class NewsAndJudgeTests
         }
     }
 
+    [Fact]
+    public void JudgementWithoutTypeShowsAsUnspecified()
+    {
+        using (var db = new Db())
+        using (var main = new Form())
+        {
+            db.Insert("insert into OrderJudge(OrderId,JudgeType,JudgeTime,CustomJudgeContent) values(@p0,@p1,@p2,@p3)", 1001, null, DateTime.Now, "一般");
+            FrmNetOrderJudgeView form = Show(main, FrmNetOrderJudgeView.GetStaticInstance());
+            try
+            {
+                var total = Ui.Get<DataGridView>(form, "dgvTotal");
+                Assert.Equal(new[] { "未指定", "一般" }, new[] { "clnJudge", "clnContent" }.Select(c => Convert.ToString(total.Rows[0].Cells[c].Value)));
+            }
+            finally { form.Close(); }
+        }
+    }
+
     static byte[] Png(int size)
     {
         using (var bmp = new Bitmap(size, size))

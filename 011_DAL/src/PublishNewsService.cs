@@ -91,7 +91,7 @@ namespace DAL
         {
             // The type is matched by name and created when absent. 0 serves as the "not found"
             // marker. The final SELECT @@IDENTITY returns the new news ID. PublicNewsDate is
-            // formatted with the current culture, each call gets a new Guid, and IsUpload starts
+            // passed as a parameter, each call gets a new Guid, and IsUpload starts
             // at 0.
             string sql = string.Format(
            "\r\ndeclare @typeId int \r\n" +
@@ -102,9 +102,9 @@ namespace DAL
            "  set @typeId=@@identity \r\n" +
            " end \r\n" +
            "insert into PublishNews(PublishDate,TypeId ,Title ,Content ,OperateId,Guid,IsUpload) \r\n" +
-           "values('{0}',@typeId,@title,@content,{1},'{2}',0) \r\n"+
+           "values(@publishDate,@typeId,@title,@content,{0},'{1}',0) \r\n"+
            "select @@IDENTITY", 
-           model.PublicNewsDate, model.OperateId, Guid.NewGuid());
+           model.OperateId, Guid.NewGuid());
 
             SQLHelper h1 = new SQLHelper();
             int newsId;
@@ -114,6 +114,7 @@ namespace DAL
                 using (SqlCommand cmd = new SqlCommand(sql, con))
                 {
                     AddTextParameters(cmd, model);
+                    cmd.Parameters.AddWithValue("@publishDate", model.PublicNewsDate);
                     newsId = Convert.ToInt32(cmd.ExecuteScalar());
                 }
             }

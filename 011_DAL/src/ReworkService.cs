@@ -42,13 +42,13 @@ namespace DAL
             // the one built above.
             if (ReasonClassID != -1 && ReasonName != string.Empty)
             {
-                sql = string.Format("select a.ID,b.ReasonClass,a.Reason,a.out,a.inter,a.Remark from ReasonReDo a left join ReasonClass b on b.ID=a.ClassID where a.ClassID={0} and a.Reason='{1}'", ReasonClassID, escapeSql(ReasonName));
+                sql = string.Format("select a.ID,b.ReasonClass,a.Reason,IsNull(a.out,0) out,IsNull(a.inter,0) inter,a.Remark from ReasonReDo a left join ReasonClass b on b.ID=a.ClassID where a.ClassID={0} and a.Reason='{1}'", ReasonClassID, escapeSql(ReasonName));
 
             }
             // A reasonID overrides every other filter, because the statement is replaced again.
             if (reasonID != -1)
             {
-                sql = string.Format("select a.ID,b.ReasonClass,a.Reason,a.out,a.inter,a.Remark from ReasonReDo a left join ReasonClass b on b.ID=a.ClassID where a.ID={0}", reasonID);
+                sql = string.Format("select a.ID,b.ReasonClass,a.Reason,IsNull(a.out,0) out,IsNull(a.inter,0) inter,a.Remark from ReasonReDo a left join ReasonClass b on b.ID=a.ClassID where a.ID={0}", reasonID);
             }
 
             // Any filter above has already added a "where" clause, so the soft-delete condition
@@ -72,8 +72,7 @@ namespace DAL
                         reason.ID = (int)reader["ID"];
                         reason.ReasonClass = reader["ReasonClass"].ToString();
                         reason.Reason = reader["Reason"].ToString();
-                        // The cast requires an integer value. The first statement maps NULL to 0,
-                        // but the rebuilt statements return the raw columns.
+                        // The cast requires an integer value. Every statement above maps NULL to 0.
                         reason.Inner = (int)reader["inter"];
                         reason.outer = (int)reader["out"];
                         reason.Remark = reader["Remark"].ToString();
@@ -432,8 +431,8 @@ namespace DAL
                         old.ReasonKind = reader["ReasonKind"].ToString();
                         old.ReasonDept = reader["ReasonDept"].ToString();
                         old.Reason = reader["Reason"].ToString();
-                        // The cast requires IsExit to be a non-null integer.
-                        old.IsExit = (int)reader["IsExit"];
+                        // A NULL IsExit is read as 0.
+                        old.IsExit = reader["IsExit"] == DBNull.Value ? 0 : (int)reader["IsExit"];
                         results.Add(old);
                     }
                 }
@@ -454,6 +453,8 @@ namespace DAL
         {
             // 导入旧原因并填充ReasonProcedure绑定表
             string sql = String.Format(@"declare @ClassID int 
+set xact_abort on
+begin tran
 set @ClassID =Isnull((select top 1 ID from ReasonClass Where ReasonClass='旧原因大类' ),0)
 if @ClassID <=0
 begin
@@ -471,7 +472,8 @@ group by ClassID,Reason )
 
 insert into ReasonProcedure(ReasonID,ProcedureID) 
 select rr.id, d.ID
-from InterOuterReason ior join dept d on ior.ReasonDept=d.Name join ReasonReDo rr on rr.Reason=ior.Reason");
+from InterOuterReason ior join dept d on ior.ReasonDept=d.Name join ReasonReDo rr on rr.Reason=ior.Reason
+commit tran");
             // The batch works in this order. It reuses the category named '旧原因大类', or creates it
             // if missing. It writes the import marker. It then merges old rows by reason text,
             // skipping rows with IsExit=1. Finally it binds each reason to the step whose name

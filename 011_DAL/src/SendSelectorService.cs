@@ -31,6 +31,10 @@ namespace DAL
                 string[] KindString = new string[3] {"医院", "地区", "业务员"};
                 data.Columns.Add("SendKindString");
                 data.Columns.Add("CustomName");
+                if (data.Rows.Count == 0)
+                {
+                    return data;
+                }
                 SQLHelper helper = new SQLHelper();
                 SqlDataReader read = helper.ExecuteReader(query.ToString());
                 try

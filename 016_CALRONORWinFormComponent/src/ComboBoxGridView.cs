@@ -257,10 +257,10 @@ namespace CALRONOR.WinForm.Component
             DrawDataGridView();
             if (m_selectFields != string.Empty)
             {
-                // SortCol is added to the caller's DataTable itself. Binding the same table twice
-                // with SelectFields set throws, because the column already exists.
+                // SortCol is added to the caller's DataTable itself. Binding the same table again
+                // reuses the column that already exists.
                 DataColumn dclSortCol = new DataColumn("SortCol", typeof(int));
-                dt.Columns.Add(dclSortCol);
+                if (!dt.Columns.Contains("SortCol")) dt.Columns.Add(dclSortCol);
                 DataGridView.Columns.Clear();
                 this.DataGridView.AutoGenerateColumns = false;
                 foreach (string Field in m_selectFields.Split(',')) 
@@ -283,10 +283,10 @@ namespace CALRONOR.WinForm.Component
         public string GetDataProperty(string sColumn)
         {
             string s = "";
-            if (this.DataView != null && DataGridView.Columns.Contains(sColumn)) 
+            if (this.DataView != null && DataGridView.Columns.Contains(sColumn) && m_SelectedIndex >= 0) 
             {
-                // m_SelectedIndex is -1 until a row has been picked, and indexing the view with it
-                // then throws. The index refers to the filtered and sorted view.
+                // m_SelectedIndex is -1 until a row has been picked, and nothing is read until
+                // then. The index refers to the filtered and sorted view.
                 s = this.DataView[m_SelectedIndex][sColumn].ToString();
             }
             return s;
@@ -478,10 +478,11 @@ namespace CALRONOR.WinForm.Component
                 else 
                 {
                     this.Text = TextBox.Text;
+                    if (DataView == null) return;
 	                DataView.RowFilter = GetRowFilterString(TextBox.Text);
                     // With more than 50 matching rows, the relevance sort is skipped to avoid
                     // writing SortCol on every row. Those results stay in their current order.
-                    if (DataView.Count > 50)
+                    if (DataView.Count > 50 || !DataGridView.Columns.Contains("SortCol"))
                     {
                         return;
                     }
@@ -524,7 +525,8 @@ namespace CALRONOR.WinForm.Component
                     index = 1;
                 }                
                 // Row 1 is chosen when there is more than one row, otherwise row 0. With no rows,
-                // indexing throws.
+                // nothing is selected.
+                if (DataGridView.Rows.Count == 0) return;
                 DataGridView.Rows[index].Selected = true;
                 DataGridView.CurrentCell = DataGridView.Rows[index].Cells[0];
                 DataGridView.BeginEdit(true);

@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.Reflection;
 using System.Windows.Forms;
 using CALRONOR.WinForm.Component;
 using Xunit;
@@ -38,6 +39,29 @@ public class ComboBoxGridViewTests
             Assert.Equal("B2", combo.ResultValue);
             Assert.Equal("beta", combo.Text);
             Assert.Equal("B2", picked.SelectedValue);
+        }
+    }
+
+    [Fact]
+    public void DownInTheSearchBoxWhenNothingMatchesSelectsNoRow()
+    {
+        var dt = new DataTable();
+        dt.Columns.Add("Code"); dt.Columns.Add("Name");
+        dt.Rows.Add("A1", "alpha");
+        using (var form = new Form())
+        {
+            var combo = new TypedCombo { SelectFields = "Code,Name", ResultTextField = "Name", ResultValueField = "Code" };
+            form.Controls.Add(combo);
+            form.Show();
+            combo.DataBind(dt);
+
+            combo.Type('z');
+            for (int i = 0; i < 200 && combo.DataView.Count != 0; i++) { Application.DoEvents(); System.Threading.Thread.Sleep(10); }
+            Assert.Equal(0, combo.DataView.Count);
+
+            var search = typeof(ComboBoxGridView).GetProperty("TextBox", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(combo);
+            typeof(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(search, new object[] { new KeyEventArgs(Keys.Down) });
+            Assert.Empty(combo.DataGridView.SelectedRows);
         }
     }
 }

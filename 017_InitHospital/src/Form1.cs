@@ -147,8 +147,8 @@ namespace InitHospital
                             // The new row takes the product price as both Price and Rprice. An
                             // empty Type becomes 0.
                             strTemp = "insert into PValue(HID,PName,Price,Type,Rprice,isCard,PID,POtherName,minNum,minPrice,minRnum,minRprice) values(" +
-                                dt.Rows[i]["Hid"] + ", '" + SqlText(dt.Rows[i]["PName"]) + "'," + dt.Rows[i]["Price"] + ",'" +
-                                (dt.Rows[i]["Type"].ToString() == "" ? 0 : dt.Rows[i]["Type"]) + "'," + dt.Rows[i]["Price"] + ",0," + dt.Rows[i]["ID"] + ",'" + SqlText(dt.Rows[i]["PName"]) + "'," + dt1.Rows[q]["ENum"] + "," + dt1.Rows[q]["Price"] + "," + dt1.Rows[q]["ENum"] + "," + dt1.Rows[q]["Price"] + ")";
+                                dt.Rows[i]["Hid"] + ", '" + SqlText(dt.Rows[i]["PName"]) + "'," + (dt.Rows[i]["Price"] == DBNull.Value ? "null" : dt.Rows[i]["Price"]) + ",'" +
+                                (dt.Rows[i]["Type"].ToString() == "" ? 0 : dt.Rows[i]["Type"]) + "'," + (dt.Rows[i]["Price"] == DBNull.Value ? "null" : dt.Rows[i]["Price"]) + ",0," + dt.Rows[i]["ID"] + ",'" + SqlText(dt.Rows[i]["PName"]) + "'," + dt1.Rows[q]["ENum"] + "," + dt1.Rows[q]["Price"] + "," + dt1.Rows[q]["ENum"] + "," + dt1.Rows[q]["Price"] + ")";
                         }
                         CLsql.getsqlcom(strTemp);
                     }

@@ -83,6 +83,25 @@ public class InitHospitalTests : System.IDisposable
     }
 
     [Fact]
+    public void AProductWithoutPriceGetsANewPriceRowWithItsTiers()
+    {
+        int h = db.Insert("insert into Hospital (Name) values ('丙')");
+        db.Insert("insert into Product (Name,IsInvalid) values ('嵌体',0)");
+        db.Insert("insert into HospitalPriceRange (Hid,PName,SNum,ENum,Price) values (@p0,'嵌体',1,10,80)", h);
+        Connect(db.Name);
+
+        var texts = Ui.Answer(() => Ui.Get<Button>(login, "btnCon").PerformClick(), form => form.BeginInvoke((MethodInvoker)delegate
+        {
+            Ui.Get<Button>(form, "btnInit").PerformClick();
+            form.Close();
+        }));
+
+        Assert.Equal(new[] { "初始化成功！" }, texts);
+        Assert.Equal(new object[] { System.DBNull.Value, 10, 80m, 1, 80m },
+                     db.Query("select Price,MinNum,minPrice,MaxNum,maxPrice from PValue where HID=@p0", h).Rows[0].ItemArray);
+    }
+
+    [Fact]
     public void AConnectionThatFailsIsRefusedAndNothingIsSaved()
     {
         string before = File.ReadAllText(regedit);

@@ -40,14 +40,14 @@ namespace IQCAnalyser
         public void showDialog(Form mdiparent = null, int width = 1024, int height = 768, FormWindowState state = FormWindowState.Normal, FormStartPosition startPosition = FormStartPosition.WindowsDefaultLocation)
         {
             refresh();
-            if (mdiparent != null)
-                form.MdiParent = mdiparent;
+            if (form.MdiParent != null)
+                form.MdiParent = null;
             form.Size = new Size(width, height);
             form.WindowState = state;
             form.StartPosition = startPosition;
             // Blocks until the dialog closes. A closed modal form is hidden rather than disposed,
             // so the same instance is reused.
-            form.ShowDialog();
+            form.ShowDialog(mdiparent);
         }
         public void setSize(int width, int height)
         {

@@ -186,13 +186,14 @@ namespace SydeDex
                             // directly. For example, Name "40*100" at 50% gives Size 50 x 20.
                             CurrentHeight = Convert.ToSingle(namewh[0]); CurrentWidth = Convert.ToSingle(namewh[1]);
                             c.Size = new Size(Convert.ToInt32(CurrentWidth * MagnificationRatio), Convert.ToInt32(CurrentHeight * MagnificationRatio));
+                            Controltotest[a] = c;
                         }
                         else
                         {
                             string[] namewh = c.AccessibleDescription.Split(Convert.ToChar('*'));
                             CurrentHeight = Convert.ToSingle(namewh[0]); CurrentWidth = Convert.ToSingle(namewh[1]);
                             double[] hw = WidthAndHeight(1);
-                            c.Size = new Size(Convert.ToInt32(hw[1]), Convert.ToInt32(hw[0]));
+                            c.Size = c is Label ? new Size(Convert.ToInt32(hw[0]), Convert.ToInt32(hw[1])) : new Size(Convert.ToInt32(hw[1]), Convert.ToInt32(hw[0]));
                             Controltotest[a] = c;
                         }
                         // Tag holds the position as "x*y" in the values shown in lab_X and lab_Y,

@@ -83,6 +83,15 @@ public class FrmPrintTests : IDisposable
     }
 
     [Fact]
+    public void ZoomingTheCanvasKeepsAnElementsWidthAndHeight()
+    {
+        Label element = Element();
+        Ui.Get<ComboBox>(form, "cmb_bl").SelectedItem = "150%";
+
+        Assert.Equal(new System.Drawing.Size(170, 28), element.Size);
+    }
+
+    [Fact]
     public void APaperNotWrittenAsNameHeightWidthIsNotSaved()
     {
         Move(Element());

@@ -23,8 +23,9 @@ namespace SydeDex
 
                 // Only btnLeft, msp and btnRight are kept. Everything else on the settings strip
                 // belongs to the previously loaded template.
-                foreach (Control c in pl_sz.Controls)//资源清理
+                for (int k = pl_sz.Controls.Count - 1; k >= 0; k--)//资源清理
                 {
+                    Control c = pl_sz.Controls[k];
                     if (c.Name != "btnLeft" && c.Name != "msp" && c.Name != "btnRight")
                     {
                         pl_sz.Controls.Remove(c);

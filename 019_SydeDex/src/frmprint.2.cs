@@ -742,15 +742,15 @@ namespace SydeDex
                     foreach (Control mycontrol in panel.Controls)
                     {
                         // IDs from 100000 up are custom labels whose shown text is edited. For
-                        // other controls the new name goes to AccessibleName, and the field text
-                        // stays as it is.
+                        // other selected labels the new name goes to AccessibleName, and the
+                        // field text stays as it is.
                         if (label_name_selected >= 100000 && mycontrol.Name == label_name_selected.ToString())
                         {
 
                             mycontrol.Text = txb_othername.Text.Trim();
                             break;
                         }
-                        else
+                        else if (mycontrol.Name == label_name_selected.ToString())
                         {
                             mycontrol.AccessibleName = txb_othername.Text.Trim();
                             break;

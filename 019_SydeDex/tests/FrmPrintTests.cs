@@ -92,6 +92,22 @@ public class FrmPrintTests : IDisposable
     }
 
     [Fact]
+    public void ACustomTextAfterTheFirstElementIsRenamedOnEnter()
+    {
+        Label element = Element();
+        Ui.Get<ToolStripMenuItem>(form, "自定义项目ToolStripMenuItem").PerformClick();
+        Label custom = Ui.Get<Panel>(form, "panel").Controls.OfType<Label>().Single(l => l.AccessibleName == "自定义");
+        Mouse(custom, "MouseDown", 5, 5);
+        Mouse(custom, "MouseUp", 5, 5);
+        TextBox name = Ui.Get<TextBox>(form, "txb_othername");
+        name.Text = "加急";
+        typeof(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(name, new object[] { new KeyPressEventArgs('\r') });
+
+        Assert.Equal("加急", custom.Text);
+        Assert.Equal("元素", element.AccessibleName);
+    }
+
+    [Fact]
     public void APaperNotWrittenAsNameHeightWidthIsNotSaved()
     {
         Move(Element());

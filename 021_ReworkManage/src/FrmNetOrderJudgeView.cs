@@ -169,7 +169,15 @@ namespace ReworkManage
             };
             // Invoke blocks this worker until the UI thread has bound the grids. The grouping
             // itself also runs there, when ToList enumerates the query.
-            this.Invoke(sd);
+            try
+            {
+                this.Invoke(sd);
+            }
+            catch (InvalidOperationException)
+            {
+                if (!this.IsDisposed && !this.Disposing)
+                    throw;
+            }
         }
 
         private void ShowEmployJudge(string startTime, string endTime)
@@ -199,7 +207,15 @@ namespace ReworkManage
                     tcInfo.TabPages.Add(tpEmploy);
                 dgvEmploy.DataSource = queryList.ToList();
             };
-            this.Invoke(sd);
+            try
+            {
+                this.Invoke(sd);
+            }
+            catch (InvalidOperationException)
+            {
+                if (!this.IsDisposed && !this.Disposing)
+                    throw;
+            }
         }
         private void ShowHospitalJudge(string startTime, string endTime)
         {
@@ -226,7 +242,15 @@ namespace ReworkManage
                     tcInfo.TabPages.Add(tpCustom);
                 dgvHospital.DataSource = queryList.ToList();
             };
-            this.Invoke(sd);
+            try
+            {
+                this.Invoke(sd);
+            }
+            catch (InvalidOperationException)
+            {
+                if (!this.IsDisposed && !this.Disposing)
+                    throw;
+            }
         }
     }
 }

@@ -82,6 +82,22 @@ public class NewsAndJudgeTests
         }
     }
 
+    [Fact]
+    public void ClosingWhileTheSearchRunsLeavesTheProgramRunning()
+    {
+        using (var db = new Db())
+        using (var main = new Form())
+        {
+            FrmNetOrderJudgeView form = Show(main, FrmNetOrderJudgeView.GetStaticInstance());
+            Ui.Get<Button>(form, "btnSearch").PerformClick();
+            form.Close();
+            // The three search workers finish against the closed form; an exception there would end the process.
+            DateTime until = DateTime.Now.AddSeconds(1.5);
+            Ui.Pump(() => DateTime.Now > until);
+            Assert.True(form.IsDisposed);
+        }
+    }
+
     static byte[] Png(int size)
     {
         using (var bmp = new Bitmap(size, size))

@@ -67,6 +67,7 @@ namespace ReworkManage
                 return;
             }
             createReasonClassTree();
+            tvAllprocedure.Nodes.Clear();
             TreeNode procedureTree = createProcedureTree(rm.getAllProcedure());
             if (procedureTree.Nodes.Count > 0)
             {
@@ -331,9 +332,9 @@ namespace ReworkManage
                     // Repeats the same row until its delete succeeds or the user picks Cancel.
                     do
                     {
-                        // A non-empty ErrorText marks a row never saved. It is only removed from
-                        // the grid, with no database call.
-                        if (selectrow.ErrorText != null && selectrow.ErrorText != string.Empty)
+                        // A row with no Tag and a non-empty ErrorText was never saved. It is only
+                        // removed from the grid, with no database call.
+                        if (selectrow.Tag == null && selectrow.ErrorText != null && selectrow.ErrorText != string.Empty)
                         {
                             dgvReason.Rows.Remove(selectrow);//删除未保存记录
                             sucCount++;
@@ -549,6 +550,10 @@ namespace ReworkManage
                         {
                             tv.ContextMenuStrip = cmsSelectedProcedure;
                         }
+                    }
+                    else
+                    {
+                        tv.ContextMenuStrip = null;
                     }
                     if (tv.Name == "tvReasonClass")
                     {

@@ -149,6 +149,57 @@ public class FrmReworkTests
     }
 
     [Fact]
+    public void SavedRowLeftWithAnEmptyCellIsDeletedFromTheDatabase()
+    {
+        using (var db = new Db())
+        using (var main = new Form())
+        {
+            Reason(db, "修型", "崩瓷", 0);
+            FrmRework form = Open(main);
+            try
+            {
+                var classes = Ui.Get<TreeView>(form, "tvReasonClass");
+                Click(form, "tvReasonClass_NodeMouseDoubleClick", classes, classes.Nodes[0].Nodes[0]);
+                var grid = Ui.Get<DataGridView>(form, "dgvReason");
+                grid.Rows[0].Cells["colReason"].Value = "";
+                Assert.Equal("该行有空单元格，无法保存，补全数据后自动保存", grid.Rows[0].ErrorText);
+
+                int button = grid.Columns.Cast<DataGridViewColumn>().First(c => c is DataGridViewButtonColumn).Index;
+                Ui.Call(form, "dgvReason_CellClick", grid, new DataGridViewCellEventArgs(button, 0));
+                Assert.Equal("共计删除1条记录", Status(form));
+                Assert.Equal(0, Convert.ToInt32(db.Scalar("select count(*) from ReasonReDo")));
+            }
+            finally { form.Close(); }
+        }
+    }
+
+    [Fact]
+    public void RightClickOnADepartmentOffersNoBind()
+    {
+        using (var db = new Db())
+        using (var main = new Form())
+        {
+            int pid = db.Insert("insert into Dept(Name,IsExist,DOrder,ISQC) values(@p0,0,1,0)", "车瓷");
+            int did = db.Insert("insert into NewDept(DName) values(@p0)", "瓷部");
+            db.Insert("insert into NewDeptProcedure(PID,NewDID) values(@p0,@p1)", pid, did);
+            FrmRework form = Open(main);
+            try
+            {
+                var all = Ui.Get<TreeView>(form, "tvAllprocedure");
+                Ui.Call(form, "tsmiAPExpandAll_Click", null, EventArgs.Empty);
+                foreach (TreeNode node in new[] { all.Nodes[0].Nodes[0], all.Nodes[0] })
+                {
+                    Rectangle b = node.Bounds;
+                    Ui.Call(form, "tvAllprocedure_MouseDown", all, new MouseEventArgs(MouseButtons.Right, 1, b.X + 2, b.Y + 2, 0));
+                }
+                Assert.Same(all.Nodes[0], all.SelectedNode);
+                Assert.Null(all.ContextMenuStrip);
+            }
+            finally { form.Close(); }
+        }
+    }
+
+    [Fact]
     public void OldReasonsAreImportedOnce()
     {
         using (var db = new Db())

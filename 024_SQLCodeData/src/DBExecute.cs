@@ -76,8 +76,14 @@ namespace SQLCode_Data
             connection.Open();
             // ExecuteNonQuery returns the count of rows affected. Statements that touch no rows do
             // not add to it.
-            k = command.ExecuteNonQuery();
-            connection.Close();
+            try
+            {
+                k = command.ExecuteNonQuery();
+            }
+            finally
+            {
+                connection.Close();
+            }
             return k;
 
         }

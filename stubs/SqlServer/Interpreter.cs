@@ -58,7 +58,7 @@ sealed partial class Session
     {
         if (st is IfStatement or WhileStatement or BeginEndBlockStatement or TryCatchStatement) { Run(st); return; }
         try { Run(st); LastError = 0; }
-        catch (Exception e) when (tryDepth == 0 && e is SqlError or SqliteException && StatementLevel(ToSqlError(e).Number))
+        catch (Exception e) when (tryDepth == 0 && !xactAbort && e is SqlError or SqliteException && StatementLevel(ToSqlError(e).Number))
         {
             Error(e);
         }
@@ -217,6 +217,7 @@ sealed partial class Session
                 if (pss.Options.HasFlag(SetOptions.NoCount)) noCount = pss.IsOn;
                 if (pss.Options.HasFlag(SetOptions.FmtOnly)) fmtOnly = pss.IsOn;
                 if (pss.Options.HasFlag(SetOptions.NoBrowsetable)) noBrowse = pss.IsOn;
+                if (pss.Options.HasFlag(SetOptions.XactAbort)) xactAbort = pss.IsOn;
                 break;
             case SetOnOffStatement: case SetCommandStatement: case SetTransactionIsolationLevelStatement: case SetRowCountStatement:
             case SetTextSizeStatement: case SetErrorLevelStatement: case CheckpointStatement: case DbccStatement: case ReconfigureStatement:

@@ -25,7 +25,7 @@ sealed partial class Session
     public int TranCount, LastError, FetchStatus = -1;
     public object Identity;
     public long RowCount;
-    bool noCount, fmtOnly, noBrowse;
+    bool noCount, fmtOnly, noBrowse, xactAbort;
     readonly Dictionary<string, TableInfo> catalog = new(StringComparer.OrdinalIgnoreCase);
     int catalogVersion = -1;
     long txId = 1;
@@ -160,7 +160,7 @@ sealed partial class Session
     void ResetSession()
     {
         if (TranCount > 0) { try { Exec("ROLLBACK"); } catch { } TranCount = 0; }
-        vars.Clear(); noCount = fmtOnly = noBrowse = false; Identity = null; RowCount = 0; LastError = 0;
+        vars.Clear(); noCount = fmtOnly = noBrowse = xactAbort = false; Identity = null; RowCount = 0; LastError = 0;
         Database = LoginDb;
         OpenDatabase(Database);
     }
@@ -206,6 +206,7 @@ sealed partial class Session
 
     void Error(Exception e)
     {
+        if (xactAbort && TranCount > 0) RollbackTran();   // XACT_ABORT ON: an error ends the batch and rolls back
         var err = ToSqlError(e);
         LastError = err.Number;
         Flush();

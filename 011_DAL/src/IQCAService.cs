@@ -17,9 +17,9 @@ namespace DAL
             List<IncomingQC> result = new List<IncomingQC>();
             try
             {
-              // Both date bounds are inclusive and are formatted into the SQL with the current
-              // culture's DateTime text. Any of id, mid or operatorID left at -1 adds no filter.
-              string sql = string.Format("select ID,MID,QCtime,QCResult,OperatorID,IsNull(IsUpdate,0) IsUpdate,IsNull(FirstInputID,0) FirstInputID from TB_IncomingQC where QCtime>='{0}' and QCtime<='{1}'", dtFrom, dtTo);
+              // Both date bounds are inclusive and are formatted into the SQL as ISO 8601 text,
+              // whatever the culture. Any of id, mid or operatorID left at -1 adds no filter.
+              string sql = string.Format("select ID,MID,QCtime,QCResult,OperatorID,IsNull(IsUpdate,0) IsUpdate,IsNull(FirstInputID,0) FirstInputID from TB_IncomingQC where QCtime>='{0:s}' and QCtime<='{1:s}'", dtFrom, dtTo);
               if(id!=-1)
                   sql=sql+" and id="+id;
               if(mid!=-1)
@@ -275,7 +275,7 @@ namespace DAL
             List<IQCPercent> result = new List<IQCPercent>();
             // This counts records per operator over the inclusive range. Operators with no records
             // in the range get no entry.
-            string sql = string.Format("select OperatorID,count(ID) Total from TB_IncomingQC where QCtime>='{0}' and QCtime<='{1}' group by OperatorID",dtFrom,dtTo);
+            string sql = string.Format("select OperatorID,count(ID) Total from TB_IncomingQC where QCtime>='{0:s}' and QCtime<='{1:s}' group by OperatorID",dtFrom,dtTo);
             SQLHelper h1 = new SQLHelper();
             using (SqlDataReader myReader = h1.ExecuteReader(sql))
             {
@@ -294,21 +294,21 @@ namespace DAL
         {
             SQLHelper h1 = new SQLHelper();
             // A record counts as passed when QCResult is 0, 1 or 2.
-            string sql = string.Format("select COUNT(id) 'PassedNum' from TB_IncomingQC where OperatorID={0} and (QCResult=0 or QCResult=1 or QCResult=2) and QCtime>='{1}' and QCtime<='{2}'", iqcp.QCID, dtFrom, dtTo);
+            string sql = string.Format("select COUNT(id) 'PassedNum' from TB_IncomingQC where OperatorID={0} and (QCResult=0 or QCResult=1 or QCResult=2) and QCtime>='{1:s}' and QCtime<='{2:s}'", iqcp.QCID, dtFrom, dtTo);
             iqcp.PassedNum = (int)h1.ExecuteScalar(sql);
 
             // Because of IN, a redo row counts once even if its order was checked several times in
             // the range.
-            sql = string.Format("select COUNT(id) 'InnerReturnNum' from InternalRedo where OrderID in (select MID from TB_IncomingQC where OperatorID={0} and QCtime>='{1}' and QCtime<='{2}')",iqcp.QCID,dtFrom, dtTo);
+            sql = string.Format("select COUNT(id) 'InnerReturnNum' from InternalRedo where OrderID in (select MID from TB_IncomingQC where OperatorID={0} and QCtime>='{1:s}' and QCtime<='{2:s}')",iqcp.QCID,dtFrom, dtTo);
             iqcp.InnerReturnNum = (int)h1.ExecuteScalar(sql);
 
             // The return count keeps only ask rows whose source Dept has isqc=0, so it never
             // exceeds the AskQueNum count below. The four queries run separately and are not one
             // consistent snapshot.
-            sql = string.Format("select COUNT(Dept.ID) from AskQues join Dept on Dept.ID=AskQues.ComeProcedureID where AskQues.MID in (select MID from TB_IncomingQC where OperatorID={0} and QCtime>='{1}' and QCtime<='{2}') and isqc=0",iqcp.QCID, dtFrom, dtTo);
+            sql = string.Format("select COUNT(Dept.ID) from AskQues join Dept on Dept.ID=AskQues.ComeProcedureID where AskQues.MID in (select MID from TB_IncomingQC where OperatorID={0} and QCtime>='{1:s}' and QCtime<='{2:s}') and isqc=0",iqcp.QCID, dtFrom, dtTo);
             iqcp.AskQueReturnNum = (int)h1.ExecuteScalar(sql);
 
-            sql = string.Format("select COUNT(Dept.ID) from AskQues join Dept on Dept.ID=AskQues.ComeProcedureID where AskQues.MID in (select MID from TB_IncomingQC where OperatorID={0} and QCtime>='{1}' and QCtime<='{2}')",iqcp.QCID, dtFrom,  dtTo);
+            sql = string.Format("select COUNT(Dept.ID) from AskQues join Dept on Dept.ID=AskQues.ComeProcedureID where AskQues.MID in (select MID from TB_IncomingQC where OperatorID={0} and QCtime>='{1:s}' and QCtime<='{2:s}')",iqcp.QCID, dtFrom,  dtTo);
             iqcp.AskQueNum = (int)h1.ExecuteScalar(sql);
         }
     }

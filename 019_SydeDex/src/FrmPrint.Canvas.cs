@@ -33,8 +33,8 @@ namespace SydeDex
             DPI_x = Convert.ToInt32(sArray[0]);
             DPI_y = Convert.ToInt32(sArray[1]);
             // Pixels per inch times 25.4 per the code's formula; 96 DPI gives 2438.4.
-            XZ_W = 25.4 * (double)DPI_x;
-            XZ_H = 25.4 * (double)DPI_y;
+            XZ_W = 25.4 * DPI_x;
+            XZ_H = 25.4 * DPI_y;
             InitializeComponent();
         }
         /// <summary>
@@ -845,17 +845,17 @@ namespace SydeDex
         /// <summary>
         /// Returns true when the query yields no rows.
         /// </summary>
-        private bool unNull(string sqlstr)
+        private bool isEmpty(string sqlstr)
         {
-            bool xb = false;
+            bool empty = false;
             SqlDataReader r;
             r = Database.gettable(sqlstr);
             if (r.Read() == false)
             {
-                xb = true;
+                empty = true;
             }
             clos(r);
-            return xb;
+            return empty;
         }
         #endregion
         #region  粗体

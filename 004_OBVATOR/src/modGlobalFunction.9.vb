@@ -231,8 +231,7 @@ Partial Module modGlobalFunction
             End If
             Dim ms As New IO.MemoryStream
             Dim oPos As New DentalLibrary.print.ToothPosition
-            Dim pB As Bitmap = oPos.getToothPositionBmp(QueryQQ, QueryQi, QueryQa)
-            Return pB
+            Return oPos.getToothPositionBmp(QueryQQ, QueryQi, QueryQa)
         Catch ex As Exception
             ' After the message the function returns Nothing.
             MsgBox(ex.Message)

@@ -909,8 +909,7 @@ namespace SydeDex
 
                 cmd.Connection = con;
                 String newxmname = (string)cmd.ExecuteScalar();
-                String oldxmname = "";
-                oldxmname = Database.GetFirst("select xmname from tb_xm where xmid='67'");//获得本地数据库中的数据
+                String oldxmname = Database.GetFirst("select xmname from tb_xm where xmid='67'");//获得本地数据库中的数据
                 //如果数据不一致则进行更新
                 if (newxmname != oldxmname)
                 {

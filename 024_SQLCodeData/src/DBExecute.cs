@@ -167,8 +167,7 @@ namespace SQLCode_Data
             ds = getConnection(serverID, username, password, sql, dbname,flag);
             System.Data.DataTable da = ds.Tables[0];
             // Rows[0] throws if the query returns no row.
-            String da1 = da.Rows[0][0].ToString();
-            return da1;
+            return da.Rows[0][0].ToString();
         }
         public String getServer(String serverID, String username, String password, int flag)
         {
@@ -177,8 +176,7 @@ namespace SQLCode_Data
             System.Data.DataSet ds = new System.Data.DataSet();
             ds = getConnection(serverID, username, password, sql, dbname, flag);
             System.Data.DataTable da = ds.Tables[0];
-            String da1 = da.Rows[0][0].ToString();
-            return da1;
+            return da.Rows[0][0].ToString();
         }
         /// <summary>
         /// 获取目录下文件

@@ -69,8 +69,7 @@ namespace QueryInterface.Adapter
             // Every column read in the mapping must exist in the reply; a missing column makes the
             // DataRow indexer throw rather than yield an empty value.
             dt = XmlAdapter.FromXml(outputXml);
-            List<Patient> plist = GrabPatientDataFromJB01Output(dt);
-            return plist;
+            return GrabPatientDataFromJB01Output(dt);
 
         }
 
@@ -110,8 +109,7 @@ namespace QueryInterface.Adapter
                 }
             }
             dt = XmlAdapter.FromXml(outputXml);
-            List<Patient> plist = GrabPatientDataFromJB01Output(dt);
-            return plist;
+            return GrabPatientDataFromJB01Output(dt);
         }
 
         /// <summary>

@@ -227,10 +227,10 @@ namespace SQLCode
                         tc_show.SelectedIndex = -1;
                         tc_show.TabPages.Remove(tp_message);
                         tc_show.TabPages.Remove(tp_show);
-                        dt = dbData.getConnection(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname,method);
+                        dt = dbData.ExecuteQuery(serverID, username, password, txt_WritrSQl.Text.Trim(), dbname,method);
 
                         // No result sets means the message tab reports the rows the statements
-                        // affected, counted while getConnection ran them.
+                        // affected, counted while ExecuteQuery ran them.
                         if (dt.Tables.Count < 1)
                         {
                             tc_show.TabPages.Add(tp_message);

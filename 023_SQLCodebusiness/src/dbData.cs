@@ -132,11 +132,9 @@ namespace SQLCode_business
 		/// <param name="dbname"></param>
 		/// <param name="flag"></param>
 		/// <returns></returns>
-		public DataSet getConnection(string serverID, string username, string password, string sql, string dbname, int flag)
+		public DataSet ExecuteQuery(string serverID, string username, string password, string sql, string dbname, int flag)
 		{
-			// Despite the name, this runs the given sql against dbname and returns the resulting
-			// DataSet.
-			return DBdata.getConnection(serverID, username, password, sql, dbname, flag);
+			return DBdata.ExecuteQuery(serverID, username, password, sql, dbname, flag);
 		}
 		/// <summary>
         /// 获得驱动器

@@ -18,7 +18,7 @@ namespace SQLCode_Data
         /// <param name="dbname">数据库名称</param>
         /// <param name="flag">用户验证方式 0用户名 1window身份验证</param>
         /// <returns></returns>
-        public System.Data.DataSet getConnection(String serverID, String username, String password, String sql, String dbname, int flag)
+        public System.Data.DataSet ExecuteQuery(String serverID, String username, String password, String sql, String dbname, int flag)
         {
             System.Data.DataSet ds = new System.Data.DataSet();
             String conn;
@@ -58,7 +58,7 @@ namespace SQLCode_Data
         {
             int k;
             String conn;
-            // This builds the same connection string as getConnection, so a change to one must be
+            // This builds the same connection string as ExecuteQuery, so a change to one must be
             // made in the other.
             if (flag == 0)
             {
@@ -127,7 +127,7 @@ namespace SQLCode_Data
         {
             System.Data.DataSet ds = new System.Data.DataSet();
             System.Collections.Generic.List<String> data = new System.Collections.Generic.List<String>();
-            ds = getConnection(serverID, username, password, sql, dbname, flag);
+            ds = ExecuteQuery(serverID, username, password, sql, dbname, flag);
             // Only the first result set is read. A batch that returns no result set makes
             // Tables[0] throw.
             System.Data.DataTable da = ds.Tables[0];
@@ -164,7 +164,7 @@ namespace SQLCode_Data
             String sql = "SELECT SERVERPROPERTY('productversion')";
             String dbname = "master";
             System.Data.DataSet ds = new System.Data.DataSet();
-            ds = getConnection(serverID, username, password, sql, dbname,flag);
+            ds = ExecuteQuery(serverID, username, password, sql, dbname,flag);
             System.Data.DataTable da = ds.Tables[0];
             // Rows[0] throws if the query returns no row.
             return da.Rows[0][0].ToString();
@@ -174,7 +174,7 @@ namespace SQLCode_Data
             String sql = "select @@servername";
             String dbname = "master";
             System.Data.DataSet ds = new System.Data.DataSet();
-            ds = getConnection(serverID, username, password, sql, dbname, flag);
+            ds = ExecuteQuery(serverID, username, password, sql, dbname, flag);
             System.Data.DataTable da = ds.Tables[0];
             return da.Rows[0][0].ToString();
         }
@@ -199,7 +199,7 @@ namespace SQLCode_Data
             sb.Append(" if(NOT @Name is null)  begin  declare @FullName nvarchar(300) if(@Path is null) select @FullName = @Name   else select @FullName = @Path     + '' + @Name create table #filetmp2 ( Exist bit NOT NULL, IsDir bit NOT NULL, DirExist bit NULL )  insert #filetmp2 EXECUTE master.dbo.xp_fileexist @FullName  insert #filetmpfin select @Name, 1-IsDir from #filetmp2 where Exist = 1 or IsDir = 1 drop table #filetmp2  end  SELECT  Name AS [Name],IsFile AS [IsFile] FROM #filetmpfin  ORDER BY[IsFile] ASC,[Name] ASC drop table #filetmpfin");
             String sql = sb.ToString();
             String dbname = "master";
-            data = getConnection(serverID, username, password, sql, dbname, flag);
+            data = ExecuteQuery(serverID, username, password, sql, dbname, flag);
             return data;
         }
         /// <summary>
@@ -251,7 +251,7 @@ namespace SQLCode_Data
             {
                 // xp_fileexist writes 1 to @result when the file exists and 0 when it does not.
                 String sql = "declare @result int  execute master.dbo.xp_fileexist '"+EscapeLiteral(path)+"',@result output select @result";
-                ds = getConnection(serverID, username,password, sql,"master", flag);
+                ds = ExecuteQuery(serverID, username,password, sql,"master", flag);
                 System.Data.DataTable dt = ds.Tables[0];
                 // ToInt16 throws on DBNull, and the catch below turns that into 0.
                 r = System.Convert.ToInt16(dt.Rows[0][0]);

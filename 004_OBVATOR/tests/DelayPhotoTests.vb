@@ -2,7 +2,7 @@ Imports System.Drawing.Imaging
 Imports System.IO
 
 ''' <summary>
-''' Issue 32 (5-7): 延期待问's question and answer trees, its 订单照片 button and its two grids; 订单照片 → 编辑's turns;
+''' 延期待问's question and answer trees, its 订单照片 button and its two grids; 订单照片 → 编辑's turns;
 ''' 领料审批's 参考单价, 入厂质检's default items, 内返's step grid; each form opened from the main window as the program
 ''' opens it, driven through its controls, then the database or the form read back.
 ''' </summary>

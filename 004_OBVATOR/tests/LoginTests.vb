@@ -1,4 +1,4 @@
-''' <summary>Issue 11: the start — a database made by frmCreatDB's path, frmReg's trial, login, the main window.</summary>
+''' <summary>The start — a database made by frmCreatDB's path, frmReg's trial, login, the main window.</summary>
 <Collection("OBVATOR")>
 Public Class LoginTests
     Private ReadOnly fx As ObvatorFixture

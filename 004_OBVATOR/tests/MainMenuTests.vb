@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Issue 11: every menu item and toolbar button of the main window opens its form.</summary>
+''' <summary>Every menu item and toolbar button of the main window opens its form.</summary>
 <Collection("OBVATOR")>
 Public Class MainMenuTests
     Private ReadOnly fx As ObvatorFixture

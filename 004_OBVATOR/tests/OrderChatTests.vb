@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports ChatBoxProject
 
 ''' <summary>
-''' Issue 12: 在线沟通 (frmOrderCommunication, opened by mnuTranOrders), the chat about an order with its doctor through
+''' 在线沟通 (frmOrderCommunication, opened by mnuTranOrders), the chat about an order with its doctor through
 ''' 003's ChatBox: an order taken over from a web order (Mechanic.FontColor = web order id) with an unread doctor message.
 ''' </summary>
 <Collection("OBVATOR")>

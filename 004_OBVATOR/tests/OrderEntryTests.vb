@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' Issue 12: order entry (frmInputInfo) and web orders taken over (frmTranOrders), driven as a user does from the
+''' Order entry (frmInputInfo) and web orders taken over (frmTranOrders), driven as a user does from the
 ''' main window: keys raised on the real controls, buttons clicked, message boxes answered, then the database read.
 ''' </summary>
 <Collection("OBVATOR")>

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 27 (part): 外加工合作单位, 奖惩定义, 入厂质检查询 and 工作量计算, each opened from the main window's menu, its
+''' 外加工合作单位, 奖惩定义, 入厂质检查询 and 工作量计算, each opened from the main window's menu, its
 ''' controls set and its buttons clicked, then read back where the program's other windows read the same rows.
 ''' </summary>
 <Collection("OBVATOR")>

@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports System.Xml
 
 ''' <summary>
-''' Issue 26: the 产品管理 windows 材料设置, 卡片制作, 发货提醒 and 网络订单, each opened from the main window as a user
+''' The 产品管理 windows 材料设置, 卡片制作, 发货提醒 and 网络订单, each opened from the main window as a user
 ''' does, with data the test makes, then read back where the rest of the program reads it.
 ''' </summary>
 <Collection("OBVATOR")>
@@ -171,7 +171,7 @@ Public Class ProductCardRemindTests
     End Sub
 
     ''' <summary>
-    ''' Issue 35: the card of an order finished in 质检发货 with 制卡 ticked (the customer, listed there by its code, has the
+    ''' The card of an order finished in 质检发货 with 制卡 ticked (the customer, listed there by its code, has the
     ''' product as a card product), as the session's first card print, in the card format a new database ships (格式0,
     ''' named in set.xml). The page, drawn on a bitmap as in PrintCard_…, must equal the order's number, hospital, doctor,
     ''' patient and product at 格式0's places.

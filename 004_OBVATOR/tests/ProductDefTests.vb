@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 26: 产品定义, 颜色定义, 外单产品 and 义齿材料 (with 货物定义 as its dialog), each opened from the main window's
+''' 产品定义, 颜色定义, 外单产品 and 义齿材料 (with 货物定义 as its dialog), each opened from the main window's
 ''' menu, rows added, changed and deleted through it, then read back where the program reads them: order entry's product,
 ''' colour and material lists and an order taken, TProName for the foreign product name.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 28: faults met in production, shipping and order statistics — a step made by 工序定义 done in 制作流程, the
+''' Faults met in production, shipping and order statistics — a step made by 工序定义 done in 制作流程, the
 ''' sent count of 订单统计, the first opening of 卡片指定, the captions of 质检发货's buttons; each form opened from the main
 ''' window's menu as the program opens it, then its controls or the database read back.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 27 (生产管理): 成品检验, 领料剩余, 领料申请, 质检产品设置 and 质检内容定义, each opened from its menu item, driven
+''' 成品检验, 领料剩余, 领料申请, 质检产品设置 and 质检内容定义, each opened from its menu item, driven
 ''' through its controls, then read back where the rest of the program reads what it wrote.
 ''' </summary>
 <Collection("OBVATOR")>

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 13: production and shipping — process steps (frmNewProcess), internal redo (frmNewInnerRedo), incoming QC
+''' Production and shipping — process steps (frmNewProcess), internal redo (frmNewInnerRedo), incoming QC
 ''' (frmIncomingQC), final QC and shipping (frmFinished), delays (frmDelayAsk), order statistics (frmSPro); each form
 ''' opened from the main window as the program opens it, driven through its controls, then read back from the database.
 ''' </summary>

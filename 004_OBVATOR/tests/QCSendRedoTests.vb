@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports System.Xml
 
 ''' <summary>
-''' Issue 32, items 1-4: 过程质检 / 出厂质检 (frmNewProcessQC), 消毒记录 (frmDisinfect), 装箱发货 (frmNewSendOrder) with
+''' 过程质检 / 出厂质检 (frmNewProcessQC), 消毒记录 (frmDisinfect), 装箱发货 (frmNewSendOrder) with
 ''' 装箱发货查询 (frmSendInfo), 外返分析 (frmRedoInput); each opened from its menu item, driven through its controls,
 ''' then read back through the form that lists the result or from the database.
 ''' </summary>

@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports Microsoft.Office.Interop
 
 ''' <summary>
-''' Issue 30: the settings behind the exports and printouts, made in their own windows as a user makes them: an Excel
+''' The settings behind the exports and printouts, made in their own windows as a user makes them: an Excel
 ''' template in 自定义导出设置 (FormExcel) used by 订单统计's 自定义导出; the steps 流程打印 prints, chosen in its setting;
 ''' 业务量监控's conditions, whole in a main window lower than it; a report template of 报表设置 (frmReportSet) printed by
 ''' frmReport.

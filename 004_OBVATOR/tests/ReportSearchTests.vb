@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports Microsoft.Office.Interop
 
 ''' <summary>
-''' Issue 14: queries, statistics, exports and the import — each form opened from the main window as the program opens
+''' Queries, statistics, exports and the import — each form opened from the main window as the program opens
 ''' it, its conditions set on its controls, its buttons clicked, the result read from its grid, a workbook or the
 ''' database. The orders are the test's own (a hospital name of its own), entered the way the database keeps them.
 ''' </summary>

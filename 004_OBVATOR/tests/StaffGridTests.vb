@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 29 (and issue 32 item 8): the grids' layouts (大事提醒, 使用记录, 凭证管理), 奖惩记录's dates, 员工信息录入's
+''' The grids' layouts (大事提醒, 使用记录, 凭证管理), 奖惩记录's dates, 员工信息录入's
 ''' departments, 系统设置's captions and where the child windows open — each opened from the main window as a user does.
 ''' </summary>
 <Collection("OBVATOR")>

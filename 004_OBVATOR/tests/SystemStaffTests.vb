@@ -1,7 +1,7 @@
 Imports System.Xml
 
 ''' <summary>
-''' Issue 15: system settings, staff and their rights, customers, material requests, payroll, backup — each opened from
+''' System settings, staff and their rights, customers, material requests, payroll, backup — each opened from
 ''' the main window's menu as a user does, its controls set, its buttons clicked, then the database read back.
 ''' </summary>
 <Collection("OBVATOR")>

@@ -169,15 +169,7 @@ namespace ReworkManage
             };
             // Invoke blocks this worker until the UI thread has bound the grids. The grouping
             // itself also runs there, when ToList enumerates the query.
-            try
-            {
-                this.Invoke(sd);
-            }
-            catch (InvalidOperationException)
-            {
-                if (!this.IsDisposed && !this.Disposing)
-                    throw;
-            }
+            InvokeUnlessClosed(sd);
         }
 
         private void ShowEmployJudge(string startTime, string endTime)
@@ -207,15 +199,7 @@ namespace ReworkManage
                     tcInfo.TabPages.Add(tpEmploy);
                 dgvEmploy.DataSource = queryList.ToList();
             };
-            try
-            {
-                this.Invoke(sd);
-            }
-            catch (InvalidOperationException)
-            {
-                if (!this.IsDisposed && !this.Disposing)
-                    throw;
-            }
+            InvokeUnlessClosed(sd);
         }
         private void ShowHospitalJudge(string startTime, string endTime)
         {
@@ -242,6 +226,12 @@ namespace ReworkManage
                     tcInfo.TabPages.Add(tpCustom);
                 dgvHospital.DataSource = queryList.ToList();
             };
+            InvokeUnlessClosed(sd);
+        }
+        // Runs sd on the UI thread. Once the user has closed the form, its results have nowhere to
+        // go and are dropped.
+        private void InvokeUnlessClosed(Action sd)
+        {
             try
             {
                 this.Invoke(sd);

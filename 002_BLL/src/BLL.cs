@@ -101,7 +101,6 @@ namespace BLL
                     if (espeakman == null)
                     {
                         espeakman = new Employ();
-                        espeakman.ID = 0;
                         espeakman.OtherName = "（无数据）";
                         espeakman.Dept = "（无数据）";
                     }

@@ -145,10 +145,11 @@ namespace InitHospital
                         else
                         {
                             // The new row takes the product price as both Price and Rprice. An
-                            // empty Type becomes 0.
+                            // empty Type becomes 0, and a product with no price gets null.
+                            object price = dt.Rows[i]["Price"] == DBNull.Value ? "null" : dt.Rows[i]["Price"];
                             strTemp = "insert into PValue(HID,PName,Price,Type,Rprice,isCard,PID,POtherName,minNum,minPrice,minRnum,minRprice) values(" +
-                                dt.Rows[i]["Hid"] + ", '" + SqlText(dt.Rows[i]["PName"]) + "'," + (dt.Rows[i]["Price"] == DBNull.Value ? "null" : dt.Rows[i]["Price"]) + ",'" +
-                                (dt.Rows[i]["Type"].ToString() == "" ? 0 : dt.Rows[i]["Type"]) + "'," + (dt.Rows[i]["Price"] == DBNull.Value ? "null" : dt.Rows[i]["Price"]) + ",0," + dt.Rows[i]["ID"] + ",'" + SqlText(dt.Rows[i]["PName"]) + "'," + dt1.Rows[q]["ENum"] + "," + dt1.Rows[q]["Price"] + "," + dt1.Rows[q]["ENum"] + "," + dt1.Rows[q]["Price"] + ")";
+                                dt.Rows[i]["Hid"] + ", '" + SqlText(dt.Rows[i]["PName"]) + "'," + price + ",'" +
+                                (dt.Rows[i]["Type"].ToString() == "" ? 0 : dt.Rows[i]["Type"]) + "'," + price + ",0," + dt.Rows[i]["ID"] + ",'" + SqlText(dt.Rows[i]["PName"]) + "'," + dt1.Rows[q]["ENum"] + "," + dt1.Rows[q]["Price"] + "," + dt1.Rows[q]["ENum"] + "," + dt1.Rows[q]["Price"] + ")";
                         }
                         CLsql.getsqlcom(strTemp);
                     }

@@ -21,6 +21,7 @@ namespace ADODB
     public enum LockTypeEnum { adLockUnspecified = -1, adLockReadOnly = 1, adLockPessimistic = 2, adLockOptimistic = 3, adLockBatchOptimistic = 4 }
     public enum CursorLocationEnum { adUseServer = 2, adUseClient = 3 }
     public enum ObjectStateEnum { adStateClosed = 0, adStateOpen = 1 }
+    public enum EditModeEnum { adEditNone = 0, adEditInProgress = 1, adEditAdd = 2 }
     public enum FieldAttributeEnum { adFldUnspecified = -1, adFldIsNullable = 0x20 }
     public enum DataTypeEnum
     {
@@ -137,6 +138,7 @@ namespace ADODB
         public Fields Fields { get; private set; }
         public Field this[object Index] { get { return Fields[Index]; } }
         public int RecordCount { get { return Opened().Rows.Count; } }
+        public int State { get { return Table == null ? 0 : 1; } }
 
         public void Open(object Source = null, object ActiveConnection = null, CursorTypeEnum CursorType = CursorTypeEnum.adOpenUnspecified,
             LockTypeEnum LockType = LockTypeEnum.adLockUnspecified, int Options = -1)
@@ -178,6 +180,35 @@ namespace ADODB
         {
             Opened();
             Table = null; conn = null; schema = null;
+        }
+
+        // Runs the open cursor's query again; the cursor stands at its first row.
+        public void Requery()
+        {
+            Opened();
+            if (conn == null) { pos = 0; return; }
+            var c = conn;
+            Table = null;
+            Load(c, source);
+        }
+
+        public EditModeEnum EditMode
+        {
+            get
+            {
+                if (Table == null || pos < 0 || pos >= Table.Rows.Count) return EditModeEnum.adEditNone;
+                var state = Table.Rows[pos].RowState;
+                return state == DataRowState.Added ? EditModeEnum.adEditAdd
+                    : state == DataRowState.Modified ? EditModeEnum.adEditInProgress : EditModeEnum.adEditNone;
+            }
+        }
+
+        // Drops the changes to the current row that are not saved yet; a new row is removed.
+        public void CancelUpdate()
+        {
+            var row = Row;
+            if (row.RowState == DataRowState.Added) { Table.Rows.Remove(row); pos = Math.Max(0, Table.Rows.Count - 1); }
+            else row.RejectChanges();
         }
 
         public void MoveFirst()

@@ -18,7 +18,7 @@ namespace BarcodeLib
     {
         UNSPECIFIED, UPCA, UPCE, UPC_SUPPLEMENTAL_2DIGIT, UPC_SUPPLEMENTAL_5DIGIT, EAN13, JAN13, EAN8, ITF14, Standard2of5,
         Industrial2of5, CODE39, CODE39Extended, Codabar, PostNet, BOOKLAND, CODE11, CODE128, CODE128A, CODE128B, CODE128C,
-        TELEPEN, FIM, MSI_2Mod10, LOGMARS, CODE93
+        TELEPEN, FIM, MSI_2Mod10, LOGMARS, CODE93, Interleaved2of5
     }
 
     public enum AlignmentPositions { CENTER, LEFT, RIGHT }
@@ -70,6 +70,7 @@ namespace BarcodeLib
                     format = BarcodeFormat.ITF;
                     if (data.Length == 13) data += Gs1Check(data);
                     break;
+                case TYPE.Interleaved2of5: format = BarcodeFormat.ITF; break;
                 case TYPE.CODE39: case TYPE.CODE39Extended: case TYPE.LOGMARS: format = BarcodeFormat.CODE_39; break;
                 case TYPE.CODE93: format = BarcodeFormat.CODE_93; break;
                 case TYPE.Codabar: format = BarcodeFormat.CODABAR; break;

@@ -74,19 +74,18 @@ Public Class frmProductSet
             ' Cell 4 is the hidden ID column, which the save methods read back as ProductID.
             dgwList.Rows(i).Cells(4).Value = _dt.Rows(i).Item(3)
         Next
-        strSql = "SELECT P.Name FROM StandardName S LEFT JOIN Product P ON P.ID = S.ProductID WHERE S.IsSupport = 1"
+        strSql = "SELECT P.ID FROM StandardName S LEFT JOIN Product P ON P.ID = S.ProductID WHERE S.IsSupport = 1"
         _dt = GetData(strSql)
         If _dt.Rows.Count > 0 Then
             Dim arrl As New ArrayList
             For i = 0 To _dt.Rows.Count - 1
                 arrl.Add(_dt.Rows(i).Item(0).ToString)
             Next
-            ' Ticks are matched by product name, so every product with that name is ticked, in any
-            ' category.
+            ' Ticks are matched by product ID, so only the supported product itself is ticked.
             For i = 0 To tvProduct.Nodes.Count - 1
                 Dim j As Integer = 0
                 For j = 0 To tvProduct.Nodes(i).Nodes.Count - 1
-                    If arrl.IndexOf(tvProduct.Nodes(i).Nodes(j).Text) > -1 Then
+                    If arrl.IndexOf(tvProduct.Nodes(i).Nodes(j).Tag.ToString) > -1 Then
                         tvProduct.Nodes(i).Nodes(j).Checked = True
                         tvProduct.Nodes(i).Expand()
                     End If

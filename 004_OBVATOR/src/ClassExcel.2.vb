@@ -82,7 +82,7 @@ Partial Public Class ClassExcel
                 Dim moidfirst As String = ""
                 ' Keeps only the newest CertificateMaterial row per case, material, product
                 ' and colour, so the joins below add at most one row per match.
-                moidfirst = "  and ID in ( Select Max(id) From CertificateMaterial Where MID =" & idlist(pos) & " Group by  mid,material,Product,Color  ) "
+                moidfirst = "  and ID in ( Select Max(id) From CertificateMaterial Where MID " & IIf(IsAllSql = 1, "In (" & idListStr(idlist) & ")", "=" & idlist(pos)) & " Group by  mid,material,Product,Color  ) "
                 ' HeJin takes metal materials, from the UpLoadHeJin settings or IsMetal = 1.
                 ' CiFen takes non-metal ones and must also match the tooth colour.
                 If LastSql.IndexOf("CiFen") > -1 Or LastSql.IndexOf("HeJin") > -1 Then
@@ -267,10 +267,10 @@ Partial Public Class ClassExcel
                             End If
                             SetColKind(colkind, worksheet, temprow, col + 1, 0, 0)
                             If dt.Columns(k).ColumnName = "序号" Then
-                                ' Numbered by position in idlist, not by result row.
-                                worksheet.Cells(temprow, col + 1) = pos + 1
+                                ' Numbered by position in idlist, or by result row when one query covers all ids.
+                                worksheet.Cells(temprow, col + 1) = IIf(IsAllSql = 1, j + 1, pos + 1)
                                 col = col + 1
-                            ElseIf dt.Columns(k).ColumnName.ToLower.IndexOf("date") > 0 Or dt.Columns(k).ColumnName.ToLower.IndexOf("time") > 0 Then
+                            ElseIf dt.Columns(k).ColumnName.ToLower.IndexOf("date") > -1 Or dt.Columns(k).ColumnName.ToLower.IndexOf("time") > -1 Then
                                 worksheet.Range(worksheet.Cells(temprow, col + 1), worksheet.Cells(temprow, col + 1)).NumberFormatLocal = "@"
                                 ' A null date is given a fixed placeholder value before
                                 ' formatting. The "@" format above keeps Excel from re-parsing
@@ -425,7 +425,7 @@ Partial Public Class ClassExcel
         For i = 0 To dt.Rows.Count - 1
             If str = "" Then
                 str = dt.Rows(i)(0)
-            ElseIf str.IndexOf(dt.Rows(i)(0)) < 0 Then
+            ElseIf Array.IndexOf(str.Split("/"c), dt.Rows(i)(0).ToString) < 0 Then
                 str = str & "/" & dt.Rows(i)(0)
             End If
         Next

@@ -123,7 +123,7 @@ Partial Public Class ClassExcel
                 IsNotShowMaterial = dtTemp.Rows(0)("IsNotShowMaterial")
                 IsHaveLine = dtTemp.Rows(0)("IsHaveLine")
                 Dim Fx As FileInfo = New FileInfo(Application.StartupPath & "\" & strFileName)
-                fs = Fx.OpenWrite()
+                fs = Fx.Create()
                 fs.Write(fbyte, 0, fbyte.Length)
                 fs.Close()
                 showMSG("文件创建成功,准备导出", 0)
@@ -319,11 +319,14 @@ Partial Public Class ClassExcel
                 End Select
                 Common.Visible = True
             Else
+                Common.Quit()
                 MsgBox("无此模板或模板失效！")
                 Exit Sub
             End If
 
         Catch ex As Exception
+            If workbook IsNot Nothing Then workbook.Close(False)
+            Common.Quit()
             workbook = Nothing
             Common = Nothing
             GC.Collect()

@@ -52,15 +52,17 @@ Partial Public Class ClassExcel
     ''' showing an error.
     ''' </summary>
     Private Function OpenXls(ByVal mbname As String) As Excel.Worksheet
+        Dim xlApp As Excel.ApplicationClass = Nothing
         Try
 
 
-            Dim xlApp As New Excel.ApplicationClass
+            xlApp = New Excel.ApplicationClass
             Dim xlBook As Excel.Workbook = xlApp.Workbooks.Add("" & Application.StartupPath & "\" & mbname & "")
             Dim worksheet As Excel.Worksheet = DirectCast(xlBook.Worksheets(1), Excel.Worksheet)
             xlApp.Visible = True '将表格显示出来
             Return worksheet
         Catch ex As Exception
+            If xlApp IsNot Nothing Then xlApp.Quit()
             MsgBox(ex.Message & "| OpenXls")
         End Try
     End Function
@@ -297,7 +299,7 @@ Partial Public Class ClassExcel
         Try
             Dim dt As New DataTable, dt2 As DataTable
             Dim tposKind As Integer, strc As String, Field As String = "", PID As String, X, Y As Integer, i, j, a As Integer, ForeignToothKind As Integer = 0
-            dt2 = DataS("select tposkind,ForeignToothKind from ExcelFormwork where id=" & MBId & "")
+            dt2 = DataS("select isnull(tposkind,0) tposkind,isnull(ForeignToothKind,0) ForeignToothKind from ExcelFormwork where id=" & MBId & "")
             If dt2.Rows.Count > 0 Then
                 tposKind = dt2.Rows(0)("tposkind")
                 ForeignToothKind = dt2.Rows(0)("ForeignToothKind")
@@ -366,6 +368,8 @@ Partial Public Class ClassExcel
                                 Field = Field & ", mechanic.ReDoKind"
                             Case 28
                                 strc = "牙齿总数"
+                            Case Else
+                                Continue For
                         End Select
                     Else
                         strc = dt.Rows(i).Item("xmdata").ToString
@@ -465,7 +469,7 @@ Partial Public Class ClassExcel
                 End If
             End If
 
-            str = DirectCast(worksheet, Excel._Worksheet).Range(DirectCast(worksheet, Excel._Worksheet).Cells(row, col), DirectCast(worksheet, Excel._Worksheet).Cells(row, col)).Text + result
+            str = result
 ' The GoTo branches arrive here with str already set, skipping the query and the date formatting.
 WriteCell:
             ' The value is appended to the cell's displayed text, so a label typed in the template

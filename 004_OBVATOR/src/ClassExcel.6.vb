@@ -435,25 +435,26 @@ Partial Public Class ClassExcel
             Dim infoList() As String
 
             infoList = field.Split(".")
+            ' A field is "table.column", or "SystemSet.kind.column" as in tb_xm.XMdata.
             If infoList.Length = 2 Then
-                Select Case infoList(1)
+                Select Case infoList(0)
                     '操作员
                     Case "Mechanic"
-                        sql = "select " & infoList(2) & " from mechanic where id=" & id & ""
+                        sql = "select " & infoList(1) & " from mechanic where id=" & id & ""
                         '明细表
                     Case "Mdetail"
-                        sql = "select " & infoList(2) & " from mdetail where id=" & id & ""
+                        sql = "select " & infoList(1) & " from mdetail where id=" & id & ""
                     Case "Hospital"
-                        sql = "select hospital." & infoList(2) & " from mechanic left join hospital on mechanic.hname=hospital.name where mechanic.id=" & id & ""
+                        sql = "select hospital." & infoList(1) & " from mechanic left join hospital on mechanic.hname=hospital.name where mechanic.id=" & id & ""
                         '订单信息表
                     Case "MAnnex"
-                        sql = "select " & infoList(2) & " from mannex where mid=" & id & ""
+                        sql = "select " & infoList(1) & " from mannex where mid=" & id & ""
                 End Select
             End If
             If infoList.Length = 3 Then
-                Select Case infoList(1)
+                Select Case infoList(0)
                     Case "SystemSet"
-                        sql = "select " & infoList(2) & " from systemset where kind=" & infoList(1) & ""
+                        sql = "select " & infoList(2) & " from systemset where kind='" & infoList(1) & "'"
                 End Select
             End If
 

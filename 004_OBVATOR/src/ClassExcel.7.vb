@@ -150,6 +150,7 @@ Partial Public Class ClassExcel
             Next
         Catch ex As Exception
             MsgBox(ex.Message & "| toothcount 合并产品时出错")
+            sqlstr = " "
         End Try
         Return sqlstr.Remove(sqlstr.Length - 1).Trim
     End Function

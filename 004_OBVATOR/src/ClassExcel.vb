@@ -101,9 +101,9 @@ Partial Public Class ClassExcel
                 ' prices for that case.
                 free = IsFree(idlist(index))
                 dt = DataS(sqln)
-                ' An empty result for any id leaves the whole method, so later ids, the bottom
-                ' block, column formatting and borders are not written.
-                If dt.Rows.Count = 0 Then Exit Sub
+                ' An empty result for an id skips that case, and the later ids, the bottom
+                ' block, column formatting and borders are still written.
+                If dt.Rows.Count = 0 Then Continue For
 
                 iSfn = 0
 
@@ -433,9 +433,9 @@ Partial Public Class ClassExcel
                                                 worksheet.Cells(s1, ToothCol) = "贵金损耗"
                                             End If
                                         End If
-                                        If SubCol > 0 And isPrice Then
+                                        If SubCol > 0 And isPrice And Not free Then
                                             worksheet.Range(worksheet.Cells(s1, SubCol), worksheet.Cells(s1, SubCol)).NumberFormatLocal = "0.00"
-                                            worksheet.Cells(s1, SubCol) = Math.Round(CDec(dm.Rows(k)("pr")) / (1.0 + lostFeePrice) * CDec(dm.Rows(k)("MCount")), 2)
+                                            worksheet.Cells(s1, SubCol) = Math.Round(CDec(dm.Rows(k)("pr")) / (1.0 + lostFeePrice) * lostFeePrice * CDec(dm.Rows(k)("MCount")), 2)
                                         End If
                                         s1 += 1
                                     End If
@@ -471,7 +471,7 @@ Partial Public Class ClassExcel
         Catch ex As Exception
             ' index is declared outside Try so the message can name the case being processed when
             ' the error happened.
-            MsgBox(ex.Message & "  " & CStr(idlist(index)) & " | NewFillRow")
+            MsgBox(ex.Message & "  " & If(index < idlist.Count, CStr(idlist(index)), "") & " | NewFillRow")
         End Try
 
     End Sub

@@ -65,7 +65,7 @@ Module modBusiness
             Dim strSQL As String
             ' The new remark goes in front of the old one. Single quotes are doubled so the text
             ' stays inside its SQL literal.
-            strSQL = "Update Mechanic set TryState=2,RealTryDate=" & gDatePar & getDateAndTime(7) & gDatePar & ",Remark='" & Replace(strRemark, "'", "''") & "'+ Remark ,finished =" & intState & " where ID=" & intID
+            strSQL = "Update Mechanic set TryState=2,RealTryDate=" & gDatePar & getDateAndTime(7) & gDatePar & ",Remark='" & Replace(strRemark, "'", "''") & "'+ IsNull(Remark,'') ,finished =" & intState & " where ID=" & intID
 
             ' A State of 1 means the shared connection is open; if it is not, it is reopened with
             ' a client cursor first.
@@ -107,16 +107,17 @@ Module modDataBase
         End If
 
         sqlConn.Open()
-        sqlCmd.CommandTimeout = 200
+        Try
+            sqlCmd.CommandTimeout = 200
 
-        ' The adapter keeps this command object, so text set after the adapter is built is still
-        ' used by Fill.
-        sqlCmd.CommandText = SqlString
-        Dt = New DataTable
-        sqlada.Fill(Dt)
-
-
-        sqlConn.Close()
+            ' The adapter keeps this command object, so text set after the adapter is built is still
+            ' used by Fill.
+            sqlCmd.CommandText = SqlString
+            Dt = New DataTable
+            sqlada.Fill(Dt)
+        Finally
+            sqlConn.Close()
+        End Try
 
         Return Dt
     End Function

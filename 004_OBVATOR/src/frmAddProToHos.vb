@@ -9,7 +9,7 @@ Public Class frmAddProToHos
         Try
             LoadProName()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 

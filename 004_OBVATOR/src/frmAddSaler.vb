@@ -48,10 +48,11 @@ Public Class frmAddSaler
     End Sub
     Private Sub dtvDetail_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles dtvDetail.RowPostPaint
         Try
-            Dim labelBrush As New SolidBrush(Me.dtvDetail.RowHeadersDefaultCellStyle.ForeColor)
-            ' This draws a 1-based row number in the row header.
-            e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), _
-            Me.dtvDetail.DefaultCellStyle.Font, labelBrush, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            Using labelBrush As New SolidBrush(Me.dtvDetail.RowHeadersDefaultCellStyle.ForeColor)
+                ' This draws a 1-based row number in the row header.
+                e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), _
+                Me.dtvDetail.DefaultCellStyle.Font, labelBrush, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            End Using
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & CStr(Err.Number) & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmHospitalDef", "dgvDoctor_RowsAdded", Err.Description)
@@ -116,7 +117,7 @@ Public Class frmAddSaler
         Do
             dt = GetDataResult("select top 1 Name  from Employ  Where Name ='" & QuoteSql(strValue) & "' ").Tables(0)
             If dt.Rows.Count > 0 Then
-                str = CInt(str) + 1
+                str = Format(CInt(str) + 1, "000")
                 strValue = TClassify & str
                 iCount = iCount + 1
                 If iCount > 100 Then
@@ -152,6 +153,10 @@ Public Class frmAddSaler
             Else
                 ' txtName holds the staff code (label 工号); it is generated only when left blank.
                 txtName.Text = AutoSymbol()
+                If Trim(txtName.Text) = "" Then
+                    txtName.Focus()
+                    Exit Sub
+                End If
             End If
             Dim strSql As String = ""
             Dim dt As New DataTable

@@ -53,9 +53,9 @@ Public Class frmArea
         Dim strS As String = ""
         index1 = cboProvince.SelectedIndex
         index2 = cboCity.SelectedIndex
-        ' Only the city index is checked, because the city list is only filled after a province
-        ' index of 0 or more.
-        If index2 < 0 Then
+        ' Both indexes are checked, because the city list can still hold items while no province
+        ' is selected.
+        If index1 < 0 OrElse index2 < 0 Then
             Return
         End If
         For i = 0 To ds.GetAreaByCountryName("China").Children(index1).Children(index2).Children.Count - 1

@@ -37,6 +37,7 @@ Public Class frmAreaDef
                 MsgBox("请输入地区名称。")
                 Return
             End If
+            txtAreaName.Text = Trim(txtAreaName.Text)
             ' Non-numeric days become 0 because the value goes into the SQL unquoted.
             If IsNumeric(txtWorkTime.Text) = False Then txtWorkTime.Text = 0
             ' A name already known, active or deleted, is updated instead of inserted, so saving a
@@ -64,7 +65,7 @@ Public Class frmAreaDef
             ' Single quotes are doubled for the SQL literal.
             sqlstr = "update AreaDef set IsDelete=1 where AreaName='" & Replace(txtAreaName.Text, "'", "''") & "'"
             UpdateDate(sqlstr)
-            listArea.Remove(txtAreaName.Text)
+            listArea(intRow) = Nothing
             listDelArea.Add(txtAreaName.Text)
             showMSG("删除成功！", 0)
         Catch ex As Exception
@@ -129,6 +130,7 @@ Public Class frmAreaDef
             ' A deleted name is listed again at the end and taken off listDelArea.
             DefRow = listArea.Count
             listArea.Add(txtAreaName.Text)
+            dgvList.Rows.Add()
             listDelArea.Remove(txtAreaName.Text)
         End If
         SetRowDate(DefRow)

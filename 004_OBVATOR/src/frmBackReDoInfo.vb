@@ -154,6 +154,7 @@ Public Class frmBackReDoInfo
             End If
             ' Data rows run from 1 to Rows-2. Each one marks the matching MDetail item as 返工, and
             ' selectFNO relies on that mark to reload the rework grid.
+            strSql = strSql & " update MDetail set Remark='' where Remark='返工' and MID=" & intMID
             For i = 1 To msgReDoDetail.Rows - 2
                 If Trim(msgReDoDetail.get_TextMatrix(i, 2)) = "上颌" Then
                     strSql = strSql & " update MDetail set Remark='返工' " & _
@@ -179,10 +180,11 @@ Public Class frmBackReDoInfo
             If a_Rds.RecordCount > 1 Then
                 strSql = "delete from RedoDetail where MID=" & intMID
                 cnnGlobal.Execute(strSql)
-            End If
-            ' The first save for this order adds the row, and only that case can trigger the
-            ' transfer record below.
-            If a_Rds.RecordCount = 0 Then
+                a_Rds.Requery()
+                a_Rds.AddNew()
+                ' The first save for this order adds the row, and only that case can trigger the
+                ' transfer record below.
+            ElseIf a_Rds.RecordCount = 0 Then
                 a_Rds.AddNew()
                 IsAddNew = True
             End If
@@ -281,6 +283,7 @@ Public Class frmBackReDoInfo
         Me.msgPeople.AddItem("")
         Me.lstReason.Items.Clear()
         Me.lvReason.Items.Clear()
+        Me.lstDept.Items.Clear()
         listTName.Clear()
         listPosName.Clear()
         txtRemark.Clear()
@@ -376,7 +379,7 @@ Public Class frmBackReDoInfo
         a_Rds.Close()
         ' An item shows as reworked only if it carries the 返工 mark and its position was also saved
         ' in ReDoPos.
-        strSql = "select * from MDetail m,ReDoPos r where m.MID=r.MID and Pos=TPosition and Remark='返工' and r.MID=" & intMID
+        strSql = "select * from MDetail m where Remark='返工' and MID=" & intMID & " and exists (select * from ReDoPos r where r.MID=m.MID and r.Pos=m.TPosition)"
         a_Rds.Open(strSql, cnnGlobal, 2, 3)
         If a_Rds.RecordCount > 0 Then
             a_Rds.MoveFirst()
@@ -572,6 +575,8 @@ Public Class frmBackReDoInfo
         If msgDetail.Row < 1 Or msgDetail.Row >= msgDetail.Rows - 1 Then Exit Function
         j = msgDetail.Row
         k = msgDetail.RowSel
+        If k < 1 Then k = 1
+        If k > msgDetail.Rows - 2 Then k = msgDetail.Rows - 2
         ' A selection dragged upwards has RowSel above Row, so the two are swapped to loop from
         ' top to bottom.
         If j > k Then
@@ -664,10 +669,10 @@ Public Class frmBackReDoInfo
                 strSql = a_coon.Fields(1).Value
                 ' Value2 is expected as "X,Y". For example, "10,20" gives X 10 and Y 20.
                 ' Non-numeric parts leave the value at 0.
-                If IsNumeric(strSql.Substring(0, strSql.IndexOf(","))) Then
+                If strSql.IndexOf(",") > -1 AndAlso IsNumeric(strSql.Substring(0, strSql.IndexOf(","))) Then
                     intCheckPrintX = strSql.Substring(0, strSql.IndexOf(","))
                 End If
-                If IsNumeric(strSql.Substring(strSql.IndexOf(",") + 1, strSql.Length - strSql.IndexOf(",") - 1)) Then
+                If strSql.IndexOf(",") > -1 AndAlso IsNumeric(strSql.Substring(strSql.IndexOf(",") + 1, strSql.Length - strSql.IndexOf(",") - 1)) Then
                     intCheckPrintY = strSql.Substring(strSql.IndexOf(",") + 1, strSql.Length - strSql.IndexOf(",") - 1)
                 End If
             End If
@@ -780,6 +785,7 @@ Public Class frmBackReDoInfo
                 frm.ShowDialog()
                 If frm.intResult = 0 Then
                     a_rds.Close()
+                    clsAll()
                     Exit Sub
                 End If
                 intMID = frm.intFID
@@ -962,16 +968,16 @@ fi:
         If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("PAge")) Then a_PrintOrderModel.PatientAge = a_Tmp_Dt.Rows(0).Item("PAge")
         a_PrintOrderModel.AcceptDate = txtGetDate.Text
         a_PrintOrderModel.Sendtime = txtSendDate.Text
-        a_PrintOrderModel.FinishDateTime = a_Tmp_Dt.Rows(0).Item("FinishDate")
-        a_PrintOrderModel.PlanDateTime = a_Tmp_Dt.Rows(0).Item("DeliverDate")
-        a_PrintOrderModel.Remark = a_Tmp_Dt.Rows(0).Item("Remark")
+        If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("FinishDate")) Then a_PrintOrderModel.FinishDateTime = a_Tmp_Dt.Rows(0).Item("FinishDate")
+        If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("DeliverDate")) Then a_PrintOrderModel.PlanDateTime = a_Tmp_Dt.Rows(0).Item("DeliverDate")
+        If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("Remark")) Then a_PrintOrderModel.Remark = a_Tmp_Dt.Rows(0).Item("Remark")
         If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("Sendtime")) Then
             a_PrintOrderModel.Sendtime = a_Tmp_Dt.Rows(0).Item("Sendtime")
         End If
-        a_PrintOrderModel.Sendman = a_Tmp_Dt.Rows(0).Item("SendMan")
-        a_PrintOrderModel.District = a_Tmp_Dt.Rows(0).Item("Area")
-        a_PrintOrderModel.CustomNum = a_Tmp_Dt.Rows(0).Item("CustomNum")
-        a_PrintOrderModel.AllCount = a_Tmp_Dt.Rows(0).Item("Sub")
+        If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("SendMan")) Then a_PrintOrderModel.Sendman = a_Tmp_Dt.Rows(0).Item("SendMan")
+        If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("Area")) Then a_PrintOrderModel.District = a_Tmp_Dt.Rows(0).Item("Area")
+        If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("CustomNum")) Then a_PrintOrderModel.CustomNum = a_Tmp_Dt.Rows(0).Item("CustomNum")
+        If Not IsDBNull(a_Tmp_Dt.Rows(0).Item("Sub")) Then a_PrintOrderModel.AllCount = a_Tmp_Dt.Rows(0).Item("Sub")
         For k = 0 To listPro.Count - 1
             Me.MPC = listPro.Item(k)
             a_Product = New SydeDex.Product()

@@ -4,11 +4,11 @@ Partial Public Class frmSPro
     Private listCardFID As New ArrayList
     Private strNewCardName As String = ""
 
-    '按订单ID（逗号分隔）查询
+    '按订单ID（逗号分隔，可带单引号，如 '1','2'）查询
     Public Sub SearchByID(ByVal strID As String)
         If strID.Trim = "" Then Exit Sub
         Dim strIn As String = ""
-        For Each strItem As String In strID.Split(","c)
+        For Each strItem As String In strID.Replace("'", "").Split(","c)
             If IsNumeric(strItem) Then strIn &= IIf(strIn = "", "", ",") & CInt(strItem)
         Next
         If strIn = "" Then Exit Sub

@@ -440,7 +440,9 @@ Public Class frmBackReason
                 If Not IsDBNull(rstemp.Fields(1).Value) Then
                     Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 2) = rstemp.Fields(1).Value
                 End If
-                Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 3) = rstemp.Fields(2).Value
+                If Not IsDBNull(rstemp.Fields(2).Value) Then
+                    Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 3) = rstemp.Fields(2).Value
+                End If
                 Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 4) = rstemp.Fields(3).Value
                 If chkShowDetail.Checked Then
                     ' listMID runs parallel to the grid: listMID(k) is the Mechanic.ID of grid row
@@ -962,15 +964,15 @@ Public Class frmBackReason
         rstemp.Open(armSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, -1)
         If rstemp.RecordCount > 0 Then
             listMID.Clear()
-            msgResult.Rows = rstemp.RecordCount + 2
+            msgResult.Rows = arr.Count + 2
             For intRow = 0 To rstemp.RecordCount - 1
                 ' Rows are matched back to the first query by the product name kept in arr, whose
                 ' index is the grid row minus one.
                 i = arr.IndexOf(rstemp.Fields(0).Value)
-                If i >= 0 Then
+                If i >= 0 And rstemp.Fields(1).Value > 0 Then
                     msgResult.TextMatrix(i + 1, 4) = rstemp.Fields(1).Value
                     msgResult.TextMatrix(i + 1, 5) = Format(msgResult.TextMatrix(i + 1, 3) / rstemp.Fields(1).Value * 100, "##0.00")
-                Else
+                ElseIf i >= 0 Then
                     msgResult.TextMatrix(i + 1, 4) = 0
                     msgResult.TextMatrix(i + 1, 5) = 0
                 End If
@@ -1010,6 +1012,7 @@ Public Class frmBackReason
         Try
             SaveExcel(Me.msgResult, "\SalesDayRpt.xls", -1, Nothing, 0)
         Catch ex As Exception
+            MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmBackReason", "cmdSave_Click", Err.Description)
         Finally
             GC.Collect()
@@ -1020,7 +1023,7 @@ Public Class frmBackReason
         Try
             ' Row 1 is the first data row, so an empty cell there means there are no results.
             If Me.msgResult.TextMatrix(1, 1) = "" Then
-                MsgBox("不能打印空结果！", MsgBoxStyle.AbortRetryIgnore, 1)
+                MsgBox("不能打印空结果！")
                 Exit Sub
             End If
             pdoc.DocumentName = "业务量清单打印"
@@ -1141,9 +1144,10 @@ Public Class frmBackReason
             strHName = Me.msgResult.TextMatrix(Me.msgResult.Row, 1)
             strReason = Me.msgResult.TextMatrix(Me.msgResult.Row, 2)
         End If
-        ' Collects every order with the clicked row's reason and hospital in the current window as
-        ' a quoted, comma-separated ID list for frmSPro.SearchByID.
+        ' Collects every order with the clicked row's reason (by client, its re-work product) and
+        ' hospital in the current window as a quoted, comma-separated ID list for frmSPro.SearchByID.
         strsql = "select distinct MReason.MID from Mechanic,MReason  where Mechanic.ID=MReason.MID and " & strDateKind & " and Finished>=4 and MReason.Reason ='" & Replace(strReason, "'", "''") & "' and HName ='" & Replace(strHName, "'", "''") & "'"
+        If Me.radClient.Checked Then strsql = "select distinct Mechanic.ID from Mechanic,MDetail  where Mechanic.ID=MDetail.MID and " & strDateKind & " and Finished>=4 and MDetail.Remark='返工' and MDetail.ToothKind ='" & Replace(strReason, "'", "''") & "' and HName ='" & Replace(strHName, "'", "''") & "'"
         rstemp.Open(strsql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, -1)
         If rstemp.RecordCount > 0 Then
             For intR = 0 To rstemp.RecordCount - 1
@@ -1265,7 +1269,7 @@ Public Class frmBackReason
             ' Another page follows while the rows left from this page's start exceed one page. The
             ' last page resets both counters so that a preview followed by a print starts again at
             ' row 1.
-            If Me.msgResult.Rows - intTempRow > intPageRowNum Then
+            If Me.msgResult.Rows - 1 - intTempRow > intPageRowNum Then
                 intPageNum += 1
                 e.HasMorePages = True
             Else
@@ -1299,6 +1303,7 @@ Public Class frmBackReason
             ' The menu is offered only in detail mode, where listMID holds the order ID of each
             ' row.
             If Me.msgResult.TextMatrix(intRow, 4) = "" Or Not chkShowDetail.Checked Or listMID.Count <= 0 Then Exit Sub
+            Me.msgResult.Row = intRow
             ctmMsg.Show(Me, New Point(e.x + Me.msgResult.Left, e.y + Me.msgResult.Top))
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
@@ -1308,7 +1313,7 @@ Public Class frmBackReason
 
     Private Sub mnuProc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProc.Click
         Try
-            If listMID.Count < Me.msgResult.Row - 1 Then Exit Sub
+            If listMID.Count < Me.msgResult.Row Then Exit Sub
             Dim frmreason As New frmNewControl
             ' listMID(Row-1) holds the Mechanic.ID of the clicked grid row.
             frmreason.getReCount(listMID(Me.msgResult.Row - 1))
@@ -1321,7 +1326,7 @@ Public Class frmBackReason
 
     Private Sub mnuInput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInput.Click
         Try
-            If listMID.Count < Me.msgResult.Row - 1 Then Exit Sub
+            If listMID.Count < Me.msgResult.Row Then Exit Sub
             Dim frmspro As New frmBackReDoInfo
             frmspro.intMID = listMID(Me.msgResult.Row - 1)
             frmspro.ShowDialog()

@@ -128,7 +128,7 @@ Public Class frmBigRemind
 
 			MsgBox("保存成功。")
 		Catch ex As Exception
-
+			MsgBox(ex.Message)
 		End Try
 	End Sub
 
@@ -141,22 +141,22 @@ Public Class frmBigRemind
 				txtRemindContent.Focus()
 				Exit Sub
 			End If
-			If dtpStart.Value < Now Then
+			If dtpStart.Value.Date < Today Then
 				MsgBox("请输入提醒日期。")
 				dtpStart.Focus()
 				Exit Sub
 			End If
 
-			msgStr.set_TextMatrix(msgStr.Rows - 1, 1, dtpStart.Value.ToShortDateString)
-			msgStr.set_TextMatrix(msgStr.Rows - 1, 2, txtRemindContent.Text)
-			msgStr.AddItem("")
-
 			strSql = "insert into BigRemind (RTime,Content,Operator,IsRemind) values ('" & _
 					dtpStart.Value.ToShortDateString & "','" & Replace(txtRemindContent.Text, "'", "''") & "','" & _
 					Replace(gUserName, "'", "''") & "', '0')"
 			If cnnGlobal.State = ObjectStateEnum.adStateOpen Then cnnGlobal.Execute(strSql)
-		Catch ex As Exception
 
+			msgStr.set_TextMatrix(msgStr.Rows - 1, 1, dtpStart.Value.ToShortDateString)
+			msgStr.set_TextMatrix(msgStr.Rows - 1, 2, txtRemindContent.Text)
+			msgStr.AddItem("")
+		Catch ex As Exception
+			MsgBox(ex.Message)
 		End Try
 	End Sub
 
@@ -216,7 +216,7 @@ Public Class frmBigRemind
 		' Employees who already have a reminder dated this year or later are skipped, so each gets
 		' at most one birthday reminder a year.
 		strSql = "select ID,OtherName,Birth from Employ where ID not in (" & _
-				"select EID from BigRemind where RTime>=" & gDatePar & Now.Year & "-01-01" & gDatePar & ")" & _
+				"select EID from BigRemind where EID is not null and RTime>=" & gDatePar & Now.Year & "-01-01" & gDatePar & ")" & _
 				" and Birth is not null and Worked ='在职'"
 		rstTemp.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 		If rstTemp.RecordCount > 0 Then
@@ -235,7 +235,7 @@ Public Class frmBigRemind
 					dtmDay = CDate(Now.Year & "-" & dtmDay.Month & "-" & dtmDay.Day)
 				End If
 				' Birthdays already past this year are not added.
-				If dtmDay >= Now Then
+				If dtmDay >= Today Then
 					strSql = "insert into BigRemind (RTime,Content,Operator,IsRemind,EID) values (" & _
 							gDatePar & dtmDay.ToShortDateString & gDatePar & ",'员工：" & Replace(rstTemp.Fields(1).Value & "", "'", "''") & _
 							"过生日','" & Replace(gUserName, "'", "''") & "', 0," & rstTemp.Fields(0).Value & ")"

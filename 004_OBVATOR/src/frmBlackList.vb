@@ -6,7 +6,7 @@ Public Class frmBlackList
 
     ''' <summary>
     ''' The list, the areas and the hospitals load in this order. An exception in any step is
-    ''' swallowed and the later steps are skipped.
+    ''' reported and the later steps are skipped.
     ''' </summary>
     Private Sub frmBlackList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -19,6 +19,8 @@ Public Class frmBlackList
             selectArea()
             selectHos()
         Catch ex As Exception
+            MsgBox("发生错误！错误号：" & CStr(Err.Number) & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
+            Call WriteErrLogFile("frmBlackList", "frmBlackList_Load", Err.Description)
         End Try
     End Sub
 
@@ -41,15 +43,16 @@ Public Class frmBlackList
                 MsgBox("请选择黑名单中的单位名称。")
                 Exit Sub
             End If
-            ' The second argument is 0 here and 1 in cmdAdd_Click. If the call throws, the empty
-            ' Catch leaves the item in the list.
+            ' The second argument is 0 here and 1 in cmdAdd_Click. If the call throws, the
+            ' Catch reports it and leaves the item in the list.
             Call AddBlacklist(lstBlackList.SelectedItem, 0, txtDReason.Text)
 
             ' This removes by the current selection, so the selection must not change between the
             ' check above and this line.
             lstBlackList.Items.RemoveAt(lstBlackList.SelectedIndex)
         Catch ex As Exception
-
+            MsgBox("发生错误！错误号：" & CStr(Err.Number) & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
+            Call WriteErrLogFile("frmBlackList", "mnuDel_Click", Err.Description)
         End Try
     End Sub
 
@@ -158,7 +161,8 @@ Public Class frmBlackList
             ' through the DISTINCT query.
             lstBlackList.Items.Add(cboName.Text)
         Catch ex As Exception
-
+            MsgBox("发生错误！错误号：" & CStr(Err.Number) & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
+            Call WriteErrLogFile("frmBlackList", "cmdAdd_Click", Err.Description)
         End Try
     End Sub
 
@@ -192,7 +196,8 @@ Public Class frmBlackList
             End If
             adrsX.Close()
         Catch ex As Exception
-
+            MsgBox("发生错误！错误号：" & CStr(Err.Number) & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
+            Call WriteErrLogFile("frmBlackList", "cboArea_SelectedIndexChanged", Err.Description)
         End Try
     End Sub
 

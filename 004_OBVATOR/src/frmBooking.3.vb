@@ -3,6 +3,7 @@ Imports System.Windows.Forms
 
 Partial Public Class frmBooking
     Inherits System.Windows.Forms.Form
+    Private intNextPrintRow As Int32 = 0 '下一页开始打印的行
     Private Function GetVlue2()
         Dim rs As New ADODB.Recordset
         Dim StrSql As String
@@ -40,7 +41,7 @@ Partial Public Class frmBooking
                 End If
             Next
             Me.tvSet.ExpandAll()
-            If SelectNodeText = "" Then
+            If SelectNodeText = "" OrElse Me.tvSet.Nodes(0).Nodes.Count = 0 Then
                 Me.tvSet.SelectedNode = Me.tvSet.Nodes(0)
             Else
                 Me.tvSet.SelectedNode = Me.tvSet.Nodes(0).Nodes(NodeCount)
@@ -119,15 +120,14 @@ Partial Public Class frmBooking
 
     End Sub
     Private Sub pdoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pdoc.PrintPage
+        Dim p1 As New Pen(Color.Black, 3)
+        Dim p2 As New Pen(Color.Black, 1)
+
+        Dim font10 As New Font("Arial", 9)
+        Dim font15 As New Font("Arial", 20)
+        Dim font12 As New Font("Arial", 10)
         Try
             Dim g As Graphics = e.Graphics
-
-            Dim p1 As New Pen(Color.Black, 3)
-            Dim p2 As New Pen(Color.Black, 1)
-
-            Dim font10 As New Font("Arial", 9)
-            Dim font15 As New Font("Arial", 20)
-            Dim font12 As New Font("Arial", 10)
 
             Dim leftMargin As Int32 = pdoc.DefaultPageSettings.Margins.Left
             Dim printHeight As Int32 = pdoc.DefaultPageSettings.PaperSize.Height - pdoc.DefaultPageSettings.Margins.Top - pdoc.DefaultPageSettings.Margins.Bottom
@@ -170,8 +170,13 @@ Partial Public Class frmBooking
             g.DrawLine(p2, leftMargin + printWidth, i * font12.Height + intTop + 2 * i * space, leftMargin + printWidth, (i + 1) * font12.Height + intTop + 2 * space + 2 * i * space)
             g.DrawLine(p2, leftMargin, (i + 1) * font12.Height + intTop + 2 * space + 2 * i * space, leftMargin + printWidth, (i + 1) * font12.Height + intTop + 2 * space + 2 * i * space)
             i = 1
-            For intPrintPage = 0 To intRows
+            For intPrintPage = intNextPrintRow To intRows
                 If dgvResult.Rows(intPrintPage).Selected = True Then
+                    If i > 1 AndAlso (i + 4) * font12.Height + intTop + 3 * space + 2 * (i + 2) * space > e.MarginBounds.Bottom Then
+                        intNextPrintRow = intPrintPage
+                        e.HasMorePages = True
+                        Exit Sub
+                    End If
                     g.DrawLine(p2, leftMargin, i * font12.Height + intTop + 2 * i * space, leftMargin, (i + 1) * font12.Height + intTop + 2 * space + 2 * i * space)
                     g.DrawString(Me.dgvResult.Rows(intPrintPage).Cells(3).Value, font12, Brushes.Black, leftMargin + 30, i * font12.Height + intTop + space + 2 * i * space)
                     g.DrawLine(p2, CInt(leftMargin + printWidth / 4), i * font12.Height + intTop + 2 * i * space, CInt(leftMargin + printWidth / 4), (i + 1) * font12.Height + intTop + 2 * space + 2 * i * space)
@@ -189,6 +194,7 @@ Partial Public Class frmBooking
                     i = i + 1
                 End If
             Next
+            intNextPrintRow = 0
             g.DrawLine(p2, leftMargin, i * font12.Height + intTop + 2 * i * space, leftMargin, (i + 1) * font12.Height + intTop + 2 * space + 2 * i * space)
             g.DrawLine(p2, CInt(leftMargin + printWidth * 3 / 4), i * font12.Height + intTop + 2 * i * space, CInt(leftMargin + printWidth * 3 / 4), (i + 1) * font12.Height + intTop + 2 * space + 2 * i * space)
             g.DrawString("（小写）￥：", font12, Brushes.Black, CInt(leftMargin + printWidth * 3 / 4), i * font12.Height + intTop + space + 2 * i * space)
@@ -204,10 +210,17 @@ Partial Public Class frmBooking
             g.DrawString("操作员：" & gUserName, font12, Brushes.Black, leftMargin + 30, (i + 1) * font12.Height + intTop + 3 * space + 2 * i * space)
             g.DrawString("日 期：" & Today.ToShortDateString(), font12, Brushes.Black, leftMargin + CInt(printWidth * 5 / 7) + 50, (i + 1) * font12.Height + intTop + 3 * space + 2 * i * space)
         Catch ex As Exception
+            intNextPrintRow = 0
             System.Windows.Forms.MessageBox.Show("系统执行时发生以下错误：" + vbLf + _
                  "错误源：" + ex.Source.ToString() + _
                 vbLf + "错误信息：" + ex.Message.ToString() + _
                 vbLf + vbLf + "请记录错误信息，并与管理员联系。", "系统提示")
+        Finally
+            p1.Dispose()
+            p2.Dispose()
+            font10.Dispose()
+            font15.Dispose()
+            font12.Dispose()
         End Try
     End Sub
 

@@ -24,6 +24,7 @@ Partial Public Class frmBooking
         Dim strPJModel As String
         Dim strPJUnit As String
         Dim PostilNumber As String
+        Dim TransOpened As Boolean = False
 
         ' The row is selected and the fields are cleared before SendOneRowTable, so the values
         ' read below cannot be left over from a previously selected row.
@@ -105,6 +106,7 @@ Partial Public Class frmBooking
                     ' The Detail inserts, the stock decrements and the status updates share one
                     ' transaction, so stock is never lowered without its issue line.
                     cnnGlobal.BeginTrans() '开始事务
+                    TransOpened = True
                     '开始执行分配 先不考虑按先进先出的时间的情况
                     Select Case iExp
                     Case 0
@@ -115,7 +117,7 @@ Partial Public Class frmBooking
                                 ' gives a base-unit price and multiplying by RateNum gives a price
                                 ' per issue unit. For example, a price of 50 with Formula 10 and
                                 ' RateNum 10 gives 50.
-                                SQL = "SELECT BD.Price/U.Formula  FROM BDetail BD LEFT JOIN Unit U ON U.PJID = BD.PJID WHERE BD.ID = " & arrList.Item(4 * i + 2) & " AND Isnull(BD.PostilNumber,'') = '" & SqlText(arrList.Item(4 * i)) & "' AND CurrentNum > 0 "
+                                SQL = "SELECT BD.Price/U.Formula  FROM BDetail BD LEFT JOIN Unit U ON U.ID = BD.UnitID WHERE BD.ID = " & arrList.Item(4 * i + 2) & " AND Isnull(BD.PostilNumber,'') = '" & SqlText(arrList.Item(4 * i)) & "' AND CurrentNum > 0 "
                                 FirstPrice = CDec(GetFirstRecord(SQL, 0, 0).ToString) * RateNum
 
                                 RealOut = arrList.Item(i * 4 + 1)
@@ -256,7 +258,7 @@ Partial Public Class frmBooking
                 ' BillNo is obtained before BeginTrans, so the delete runs after the rollback. It
                 ' matches both ID and BillNo so that only this call's sale header is removed. An
                 ' appended sale (kind = 1) is left alone.
-                cnnGlobal.RollbackTrans() '回滚事务
+                If TransOpened Then cnnGlobal.RollbackTrans() '回滚事务
                 If kind <> 1 Then
                     modDataBase.executeSQL("DELETE FROM SALE WHERE ID = " & From & " AND BILLNO = '" & SqlText(BillNo) & "'")
                 End If

@@ -195,11 +195,11 @@ Public Class frmCardHP
                 If e.RowIndex >= 0 And e.ColumnIndex >= 0 And e.RowIndex < dgvDetail.Rows.Count - 1 Then
                     Dim num As Integer = 0
                     ' The grid is ReadOnly, so cells are toggled here in code and not by editing.
-                    If dgvDetail.CurrentCell.Value = "√" Then
-                        dgvDetail.CurrentCell.Value = ""
+                    If dgvDetail.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "√" Then
+                        dgvDetail.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = ""
                         num = 0
                     Else
-                        dgvDetail.CurrentCell.Value = "√"
+                        dgvDetail.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "√"
                         num = 1
                     End If
                     ' Column Name holds the product ID and the row header Tag holds the hospital

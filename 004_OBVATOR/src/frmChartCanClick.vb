@@ -190,7 +190,7 @@ Public Class frmChartCanClick
                 ' inside the subquery. This query left-joins reasons while the reason query
                 ' inner-joins them, so a rework with no reason counts only in this pie.
                 SQL = " Select ToothKind,Count(Distinct IRPID) MCount from ( Select Hname,m.Id MID,Md.ID MDID,ToothKind,Finished,ReDoKind,TPosition,Hospital.Area,Hospital.Salesman    from Mechanic m join Mdetail md On m.id =md.mid Join Hospital on m.Hname=Hospital.Name  " _
-                    & "     Where 1=1 " & strPNormal.Replace("Mechanic", "m") & MStr & "   ) mm    join( select  OrderID,InternalRedoproduct.ID IRPID,OrderDetailID,TeethName,TeethPosition,DepartmentName,Reason,ReasonPerson " _
+                    & "     Where 1=1 " & strPNormal.Replace("Mechanic", "m").Replace("Mdetail", "md") & MStr & "   ) mm    join( select  OrderID,InternalRedoproduct.ID IRPID,OrderDetailID,TeethName,TeethPosition,DepartmentName,Reason,ReasonPerson " _
                     & "	          from Internalredo  join InternalRedoproduct" _
                     & "             on Internalredo.orderID=InternalRedoproduct.orderDetailID and Internalredo.id=InternalRedoproduct.internalredoID " _
                     & "	          left join InternalredoReason  on Internalredo.id=InternalredoReason.internalredoID Where 1=1 " & strPRedo & " ) qq   " _
@@ -199,7 +199,7 @@ Public Class frmChartCanClick
                 ' A rework with several reasons counts once per reason here, so this pie's total
                 ' can exceed the product pie's.
                 SQL = " Select Reason,Count(Distinct IRPID) MCount from ( Select Hname,m.Id MID,Md.ID MDID,ToothKind,Finished,ReDoKind,TPosition,Hospital.Area,Hospital.Salesman    from Mechanic m join Mdetail md On m.id =md.mid Join Hospital on m.Hname=Hospital.Name  " _
-                     & "     Where 1=1 " & strPNormal.Replace("Mechanic", "m") & MStr & "   ) mm    join( select  OrderID,InternalRedoproduct.ID IRPID,OrderDetailID,TeethName,TeethPosition,DepartmentName,Reason,ReasonPerson " _
+                     & "     Where 1=1 " & strPNormal.Replace("Mechanic", "m").Replace("Mdetail", "md") & MStr & "   ) mm    join( select  OrderID,InternalRedoproduct.ID IRPID,OrderDetailID,TeethName,TeethPosition,DepartmentName,Reason,ReasonPerson " _
                     & "	          from Internalredo  join InternalRedoproduct" _
                     & "             on Internalredo.orderID=InternalRedoproduct.orderDetailID and Internalredo.id=InternalRedoproduct.internalredoID " _
                     & "	           join InternalredoReason  on Internalredo.id=InternalredoReason.internalredoID Where 1=1 " & strPRedo & " ) qq   " _
@@ -254,7 +254,7 @@ Public Class frmChartCanClick
                 MStr = " And Hname ='" & SelectStr.Replace("'", "''") & "'"
                 SQL = " select ToothKind ,Count(Distinct MDID) MCount from ( Select Hname,m.Id MID,Md.ID MDID,ToothKind,Finished,ReDoKind,TPosition,Hospital.Area,Hospital.Salesman ,md.Remark    " _
                     & "	from Mechanic m join Mdetail md On m.id =md.mid Join Hospital on m.Hname=Hospital.Name " _
-                    & "       Where 1=1 " & strPNormal.Replace("Mechanic", "m") & MStr & "  ) mm  " _
+                    & "       Where 1=1 " & strPNormal.Replace("Mechanic", "m").Replace("Mdetail", "md") & MStr & "  ) mm  " _
                     & "	join ( select ReasonDept,InterOuterReason.Reason,Pos, ReDoPos.MID,Ename,Dept  from ReDoPos " _
                     & "	left join MReason on ReDoPos.MID =MReason.MID " _
                     & "	left join InterOuterReason on MReason.OReasonID=InterOuterReason.id and ReasonKind='外返' " _
@@ -267,7 +267,7 @@ Public Class frmChartCanClick
                 ' NULL and group into one slice with an empty name.
                 SQL = " select Reason ,Count(Distinct MDID) MCount from ( Select Hname,m.Id MID,Md.ID MDID,ToothKind,Finished,ReDoKind,TPosition,Hospital.Area,Hospital.Salesman ,md.Remark    " _
                     & "	from Mechanic m join Mdetail md On m.id =md.mid Join Hospital on m.Hname=Hospital.Name " _
-                    & "       Where 1=1 " & strPNormal.Replace("Mechanic", "m") & MStr & "  ) mm  " _
+                    & "       Where 1=1 " & strPNormal.Replace("Mechanic", "m").Replace("Mdetail", "md") & MStr & "  ) mm  " _
                     & "	join ( select ReasonDept,InterOuterReason.Reason,Pos, ReDoPos.MID,Ename,Dept  from ReDoPos " _
                     & "	join MReason on ReDoPos.MID =MReason.MID " _
                     & "	left join InterOuterReason on MReason.OReasonID=InterOuterReason.id and ReasonKind='外返' " _

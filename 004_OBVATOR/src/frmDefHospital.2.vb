@@ -367,6 +367,10 @@ Partial Public Class frmDefHospital
             ' Err carries the caught exception here. Steps already executed stay in the database.
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")
             WriteErrLogFile("frmDefHospital", "cmdSave_Click", Err.Description)
+            If rs IsNot Nothing AndAlso rs.State = ObjectStateEnum.adStateOpen Then
+                If rs.EditMode <> EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
         End Try
     End Sub
 

@@ -42,7 +42,7 @@ Partial Public Class frmDefHospital
             ' and the Catch then skips every later step of loading.
             If gUserPurview.Substring(28, 1) = "1" Then '留价
             Else
-                msgPrice.Visible = True
+                msgPrice.Visible = False
                 chkShowPrice.Enabled = False
                 chkShowPrice.Checked = False
                 ' Must follow the line that disables chkShowPrice, so Panel3 and Panel4 end up

@@ -158,6 +158,7 @@ Public Class frmDefNDept
                     rsNewDept.Update()
                 Else
                     If MsgBox("已经定义了相同的部门，是否进行修改？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                        rsNewDept.Close()
                         Exit Sub
                     End If
                 End If
@@ -352,6 +353,7 @@ Public Class frmDefNDept
         If MsgBox("是否确定要删除选中的部门'" & lstDept.SelectedItem & "'？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             Exit Sub
         End If
+        Dim blnTrans As Boolean = False
         Try
             Dim DeptType As Integer = 0
             Dim DID As Integer = 0
@@ -369,6 +371,7 @@ Public Class frmDefNDept
                 ' The reference reset, the assignment delete, the soft delete and the change log
                 ' commit or roll back together.
                 cnnGlobal.BeginTrans()
+                blnTrans = True
                 lstProduce.Items.Clear()
 
                 Dim strSql As String = ""
@@ -396,6 +399,7 @@ Public Class frmDefNDept
                 InsertDeptProcedureChange(DID)
 
                 cnnGlobal.CommitTrans()
+                blnTrans = False
             End If
             showMSG("删除成功！", 0)
             ResultToList(lstAllProduce, "select Distinct Name,DOrder from Dept  Where isExist <> 1 order by DOrder ")
@@ -407,7 +411,9 @@ Public Class frmDefNDept
             txtName.Text = ""
             lstProduce.Items.Clear()
         Catch myerror As Exception
-            cnnGlobal.RollbackTrans()
+            If blnTrans Then
+                cnnGlobal.RollbackTrans()
+            End If
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")
             WriteErrLogFile("frmDefDept", "mnuDel_Click", Err.Description)
         End Try

@@ -122,7 +122,7 @@ Public Class frmDeptCondition
         ' This counts open orders (finished 0 or 4) whose tooth kind belongs to a chosen
         ' department, but which have never been scanned at any chosen department. They are grouped
         ' by their latest scanned step. Orders with no scan at all show as '**', which
-        ' getProcedureDetail and toothkindCount read back as DProcedure Is Null.
+        ' getProcedureDetail and toothkindCount read back as orders with no mprocedure row.
         strSql = "select Isnull(DProcedure,'**') '工序',COUNT(distinct mid) 订单份数,COUNT(distinct mdid)  牙齿数量 " _
         & " from (" _
         & "          select m.id MID,md.id MDID, (select DProcedure from  mprocedure where id =(select max(ID) from mprocedure where MID =m.ID  ))  DProcedure " _
@@ -246,16 +246,16 @@ Public Class frmDeptCondition
             & "  join mdetail md on m.id=md.mid  " _
             & "  join dept d on d.ID in(select PID from NewDeptProcedure where  1=1 " & strDept.Replace("DName", "NDName") & " ) " _
             & "               and Isnull(IsExist,0)<>1 And ToothKind in (select PName from DProduct where DID=d.ID ) "
-            If strProcedure.Trim <> "" Then
+            If strProcedure.Trim <> "" And strProcedure.Trim <> "**" Then
                 strSql = strSql & "  join ( " & strMProcedure & " ) p on m.id=p.mid  "
             Else
                 strSql = strSql & "  join ( Select null Otime ) p on 1=1 "
             End If
 
-            strSql = strSql & " where 1=1 " & strWhere & getQueryLimitMID() & "  "
+            strSql = strSql & " where 1=1 " & strWhere & getQueryLimitMID().Replace("Mechanic.id", "m.id") & "  "
             If strProcedure.Trim <> "" Then
                 If strProcedure.Trim = "**" Then
-                    strSql = strSql & "  And DProcedure Is Null "
+                    strSql = strSql & " And m.id not in (select mid from mprocedure ) "
                 Else
                     strSql = strSql & "  And Isnull(DProcedure,'')='" & strProcedure.Replace("'", "''") & "' "
                 End If
@@ -325,16 +325,16 @@ Public Class frmDeptCondition
             & "  join mdetail md on m.id=md.mid  " _
             & "  join dept d on d.ID in(select PID from NewDeptProcedure where  1=1 " & strDept.Replace("DName", "NDName") & " ) " _
             & "               and Isnull(IsExist,0)<>1 And ToothKind in (select PName from DProduct where DID=d.ID ) "
-            If strProcedure.Trim <> "" Then
+            If strProcedure.Trim <> "" And strProcedure.Trim <> "**" Then
                 strSql = strSql & "  join ( " & strMProcedure & " ) p on m.id=p.mid  "
             Else
                 strSql = strSql & "  join ( Select null Otime ) p on 1=1 "
             End If
 
-            strSql = strSql & " where 1=1 " & strWhere & getQueryLimitMID() & "  "
+            strSql = strSql & " where 1=1 " & strWhere & getQueryLimitMID().Replace("Mechanic.id", "m.id") & "  "
             If strProcedure.Trim <> "" Then
                 If strProcedure.Trim = "**" Then
-                    strSql = strSql & "  And DProcedure Is Null "
+                    strSql = strSql & " And m.id not in (select mid from mprocedure ) "
                 Else
                     strSql = strSql & "  And Isnull(DProcedure,'')='" & strProcedure.Replace("'", "''") & "' "
                 End If
@@ -352,6 +352,7 @@ Public Class frmDeptCondition
                             & " And Isnull(DProcedure,'') ='" & strProcedure.Replace("'", "''") & "' ) aa on aa.mid=m.id " _
                             & " join dept d on d.name=aa.DProcedure and Isnull(IsExist,0)<>1 And ToothKind in (select PName from DProduct where DID=d.ID ) " _
                             & "  where  (finished = 0 Or finished = 4) " _
+                            & getQueryLimitMID().Replace("Mechanic.id", "m.id") _
                             & " group by" _
                             & "   md.toothkind "
         End If
@@ -491,6 +492,7 @@ Public Class frmDeptCondition
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             Call WriteErrLogFile("frmDeptCondition", "dgvDetail_DoubleClick", Err.Description)
+            dgvDetail.Enabled = True
             Exit Sub
         End Try
     End Sub

@@ -1,4 +1,6 @@
 Public Class frmDeptWorkDetail
+    Private blnDetailBusy As Boolean
+
     Private Sub frmDeptWorkDetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Places the form a quarter of the spare height from the top and centred across. For
@@ -151,97 +153,97 @@ Public Class frmDeptWorkDetail
         End If
         ' tmrAuto.Enabled and cboDept.Enabled act together as a busy flag. While both are off,
         ' events raised inside the DoEvents calls below hit their guards and return, so the
-        ' queries never run nested. Every exit after this point must turn both back on, or all
-        ' later refreshes return early.
+        ' queries never run nested. The Finally below turns both back on at every exit, an error
+        ' included, or all later refreshes would return early.
         tmrAuto.Enabled = False
         cboDept.Enabled = False
-        System.Windows.Forms.Application.DoEvents()
+        Try
+            System.Windows.Forms.Application.DoEvents()
 
-        ' dtpToday shows yyyy-MM-dd HH:mm, so appending ":00" and ":59" makes the range cover the
-        ' whole start and end minutes. For example, 08:30 to 17:45 becomes 08:30:00 through
-        ' 17:45:59.
-        dtpTodayText = dtpToday.Text & ":00"
-        dtpTodayTextE = dtpTodayE.Text & ":59"
+            ' dtpToday shows yyyy-MM-dd HH:mm, so appending ":00" and ":59" makes the range cover the
+            ' whole start and end minutes. For example, 08:30 to 17:45 becomes 08:30:00 through
+            ' 17:45:59.
+            dtpTodayText = dtpToday.Text & ":00"
+            dtpTodayTextE = dtpTodayE.Text & ":59"
 
-        ' Each count query returns count(Distinct MID) as orders and Count(ID) as teeth. It counts
-        ' only MDetail rows whose ToothKind is a DProduct of the selected dept. Example: an order
-        ' with 4 teeth, 3 of them of the dept's kinds, adds 1 order and 3 teeth. An order is
-        ' counted once however many of its MProcedure rows match.
-        intFactureCount = 0
-        intToothCount = 0
-        strSQL = ""
-        rs = New ADODB.Recordset
+            ' Each count query returns count(Distinct MID) as orders and Count(ID) as teeth. It counts
+            ' only MDetail rows whose ToothKind is a DProduct of the selected dept. Example: an order
+            ' with 4 teeth, 3 of them of the dept's kinds, adds 1 order and 3 teeth. An order is
+            ' counted once however many of its MProcedure rows match.
+            intFactureCount = 0
+            intToothCount = 0
+            strSQL = ""
+            rs = New ADODB.Recordset
 
-        'Today In
-        '总共有多少颗牙齿,计算所有都加过工，现在加工完的，在判断他曾经是该部门的，只要曾经过，就统计
-        strSQL = "select count(Distinct MID),Count(ID) from MDetail " & _
-                 " where MID in (select MID from MProcedure " & _
-                 " where STime>='" & dtpTodayText & "' and STime<='" & dtpTodayTextE & "' and DName='" & SqlText(cboDept.Text) & "') and ToothKind in " & _
-                 " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
-        rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        ' The label shows 0 when RecordCount is not positive or a value is NULL.
-        If rs.RecordCount > 0 Then
-            If Not IsDBNull(rs.Fields(0).Value) Then intFactureCount = rs.Fields(0).Value
-            If Not IsDBNull(rs.Fields(1).Value) Then intToothCount = rs.Fields(1).Value
-        End If
-        rs.Close()
-        lblTodayIn.Text = intFactureCount & "份货" & intToothCount & "颗牙"
-        System.Windows.Forms.Application.DoEvents()
+            'Today In
+            '总共有多少颗牙齿,计算所有都加过工，现在加工完的，在判断他曾经是该部门的，只要曾经过，就统计
+            strSQL = "select count(Distinct MID),Count(ID) from MDetail " & _
+                     " where MID in (select MID from MProcedure " & _
+                     " where STime>='" & dtpTodayText & "' and STime<='" & dtpTodayTextE & "' and DName='" & SqlText(cboDept.Text) & "') and ToothKind in " & _
+                     " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
+            rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            ' The label shows 0 when RecordCount is not positive or a value is NULL.
+            If rs.RecordCount > 0 Then
+                If Not IsDBNull(rs.Fields(0).Value) Then intFactureCount = rs.Fields(0).Value
+                If Not IsDBNull(rs.Fields(1).Value) Then intToothCount = rs.Fields(1).Value
+            End If
+            rs.Close()
+            lblTodayIn.Text = intFactureCount & "份货" & intToothCount & "颗牙"
+            System.Windows.Forms.Application.DoEvents()
 
-        intFactureCount = 0
-        intToothCount = 0
-        'Today out
-        '总共有多少颗牙齿,计算所有都加过工，现在加工完的，在判断他曾经是该部门的，只要曾经过，就统计
-        strSQL = "select count(Distinct MID),Count(ID) from MDetail " & _
-                 " where MID in (select MID from MProcedure " & _
-                 " where FTime>='" & dtpTodayText & "' and FTime<='" & dtpTodayTextE & "' and DName='" & SqlText(cboDept.Text) & "') and ToothKind in " & _
-                 " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
-        rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        If rs.RecordCount > 0 Then
-            If Not IsDBNull(rs.Fields(0).Value) Then intFactureCount = rs.Fields(0).Value
-            If Not IsDBNull(rs.Fields(1).Value) Then intToothCount = rs.Fields(1).Value
-        End If
-        rs.Close()
-        lblTodayOut.Text = intFactureCount & "份货" & intToothCount & "颗牙"
+            intFactureCount = 0
+            intToothCount = 0
+            'Today out
+            '总共有多少颗牙齿,计算所有都加过工，现在加工完的，在判断他曾经是该部门的，只要曾经过，就统计
+            strSQL = "select count(Distinct MID),Count(ID) from MDetail " & _
+                     " where MID in (select MID from MProcedure " & _
+                     " where FTime>='" & dtpTodayText & "' and FTime<='" & dtpTodayTextE & "' and DName='" & SqlText(cboDept.Text) & "') and ToothKind in " & _
+                     " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
+            rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            If rs.RecordCount > 0 Then
+                If Not IsDBNull(rs.Fields(0).Value) Then intFactureCount = rs.Fields(0).Value
+                If Not IsDBNull(rs.Fields(1).Value) Then intToothCount = rs.Fields(1).Value
+            End If
+            rs.Close()
+            lblTodayOut.Text = intFactureCount & "份货" & intToothCount & "颗牙"
 
-        System.Windows.Forms.Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
 
-        intFactureCount = 0
-        intToothCount = 0
+            intFactureCount = 0
+            intToothCount = 0
 
-        'Now
-        'now doing 只计算现在还在当前部门加工的量
-        strSQL = "select count(Distinct MID),Count(ID) from MDetail " & _
-                 " where MID in (select MID from MProcedure " & _
-                 " where IsFinished=0 and DName='" & SqlText(cboDept.Text) & "') and ToothKind in " & _
-                 " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
+            'Now
+            'now doing 只计算现在还在当前部门加工的量
+            strSQL = "select count(Distinct MID),Count(ID) from MDetail " & _
+                     " where MID in (select MID from MProcedure " & _
+                     " where IsFinished=0 and DName='" & SqlText(cboDept.Text) & "') and ToothKind in " & _
+                     " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
 
-        ' An empty choice or "全部" leaves the customer unfiltered. The same rule applies in
-        ' getDetail for kind 5.
-        If cboCustom.Text <> "" And cboCustom.Text <> "全部" Then
-            strSQL = strSQL & " and MID in (select ID from mechanic where HName='" & SqlText(cboCustom.Text) & "')"
-        End If
+            ' An empty choice or "全部" leaves the customer unfiltered. The same rule applies in
+            ' getDetail for kind 5.
+            If cboCustom.Text <> "" And cboCustom.Text <> "全部" Then
+                strSQL = strSQL & " and MID in (select ID from mechanic where HName='" & SqlText(cboCustom.Text) & "')"
+            End If
 
-        rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        If rs.RecordCount > 0 Then
-            If Not IsDBNull(rs.Fields(0).Value) Then intFactureCount = rs.Fields(0).Value
-            If Not IsDBNull(rs.Fields(1).Value) Then intToothCount = rs.Fields(1).Value
-        End If
-        rs.Close()
-        lblNow.Text = intFactureCount & "份货" & intToothCount & "颗牙"
+            rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            If rs.RecordCount > 0 Then
+                If Not IsDBNull(rs.Fields(0).Value) Then intFactureCount = rs.Fields(0).Value
+                If Not IsDBNull(rs.Fields(1).Value) Then intToothCount = rs.Fields(1).Value
+            End If
+            rs.Close()
+            lblNow.Text = intFactureCount & "份货" & intToothCount & "颗牙"
 
-        System.Windows.Forms.Application.DoEvents()
-        ' With neither radio checked, the in/out figures keep their last values; the busy flags
-        ' are still restored before leaving.
-        If (radIn.Checked = False And radOut.Checked = False) Then
+            System.Windows.Forms.Application.DoEvents()
+            ' With neither radio checked, the in/out figures keep their last values; the busy flags
+            ' are still restored before leaving.
+            If (radIn.Checked = False And radOut.Checked = False) Then
+                Exit Function
+            End If
+            TotalInOut()
+        Finally
             tmrAuto.Enabled = True
             cboDept.Enabled = True
-            Exit Function
-        End If
-        TotalInOut()
-
-        tmrAuto.Enabled = True
-        cboDept.Enabled = True
+        End Try
 
     End Function
 
@@ -336,132 +338,138 @@ Public Class frmDeptWorkDetail
 
         Dim strSQL As String
 
-        ' Marks the pressed button in red so the grids can be matched to the figure they detail.
-        setColor(intKind)
+        If blnDetailBusy Then Exit Function
+        blnDetailBusy = True
+        Try
+            ' Marks the pressed button in red so the grids can be matched to the figure they detail.
+            setColor(intKind)
 
-        ' Rows = 1 keeps only the header. The blank row added next becomes row 1, which the loop
-        ' fills, and each record appends another blank row, so the grid always ends on one empty
-        ' row. Example: 3 records give the header, rows 1-3 filled and row 4 blank.
-        msgMechanicDetail.Rows = 1
-        msgMechanicDetail.AddItem("")
-        msgProCount.Rows = 1
-        msgProCount.AddItem("")
-
-
-        dtpTodayText = dtpToday.Text & ":00"
-
-        dtpTodayTextE = dtpTodayE.Text & ":59"
-
-        dtpGetText = dtpInTime.Value.ToShortDateString & " 00:00:00"
-
-        dtpGetEText = dtpInTime.Value.ToShortDateString & " 23:59:59"
+            ' Rows = 1 keeps only the header. The blank row added next becomes row 1, which the loop
+            ' fills, and each record appends another blank row, so the grid always ends on one empty
+            ' row. Example: 3 records give the header, rows 1-3 filled and row 4 blank.
+            msgMechanicDetail.Rows = 1
+            msgMechanicDetail.AddItem("")
+            msgProCount.Rows = 1
+            msgProCount.AddItem("")
 
 
-        strSQL = ""
-        rs = New ADODB.Recordset
-        strSQL = "select distinct FactureNo,BoxNo,BoxColor,p.DName " & _
-                 " from Mechanic m,MProcedure p " & _
-                 " where m.ID=p.mid "
-        '当日入
-        If intKind = 1 Then
-            strSQL = strSQL & " and STime>='" & dtpTodayText & "' and STime<='" & dtpTodayTextE & "' and p.DName='" & SqlText(cboDept.Text) & "'"
-        ElseIf intKind = 2 Then
-            strSQL = strSQL & " and FTime>='" & dtpTodayText & "' and FTime<='" & dtpTodayTextE & "' and p.DName='" & SqlText(cboDept.Text) & "'"
-        ElseIf intKind = 3 Then
-            ' Lists orders the dept has not seen yet. The fourth column is the DName of the
-            ' order's MProcedure row with the largest ID. The trailing ID column is not shown, but
-            ' it keeps orders with identical shown values as separate rows.
-            strSQL = "select distinct FactureNo,BoxNo,BoxColor,(select DName from MProcedure where ID=(select max(ID) from MProcedure where mid=m.ID)),ID from Mechanic m" & _
-                     " where m.ID not in (select mid from mprocedure where DName='" & SqlText(cboDept.Text) & "' )"
+            dtpTodayText = dtpToday.Text & ":00"
 
-            strSQL = strSQL & " and m.ID in (select MID from MDetail where ToothKind in " & _
-                              " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "')))"
-            If radIn.Checked = True Then
-                strSQL = strSQL & " and AcceptDate>='" & dtpGetText & "' and AcceptDate<='" & dtpGetEText & "' and (Finished=0 or Finished=4)"
-            Else
-                strSQL = strSQL & " and DeliverDate<='" & dtpOutTime.Text & ":59' and (Finished=0 or Finished=4)"
+            dtpTodayTextE = dtpTodayE.Text & ":59"
+
+            dtpGetText = dtpInTime.Value.ToShortDateString & " 00:00:00"
+
+            dtpGetEText = dtpInTime.Value.ToShortDateString & " 23:59:59"
+
+
+            strSQL = ""
+            rs = New ADODB.Recordset
+            strSQL = "select distinct FactureNo,BoxNo,BoxColor,p.DName " & _
+                     " from Mechanic m,MProcedure p " & _
+                     " where m.ID=p.mid "
+            '当日入
+            If intKind = 1 Then
+                strSQL = strSQL & " and STime>='" & dtpTodayText & "' and STime<='" & dtpTodayTextE & "' and p.DName='" & SqlText(cboDept.Text) & "'"
+            ElseIf intKind = 2 Then
+                strSQL = strSQL & " and FTime>='" & dtpTodayText & "' and FTime<='" & dtpTodayTextE & "' and p.DName='" & SqlText(cboDept.Text) & "'"
+            ElseIf intKind = 3 Then
+                ' Lists orders the dept has not seen yet. The fourth column is the DName of the
+                ' order's MProcedure row with the largest ID. The trailing ID column is not shown, but
+                ' it keeps orders with identical shown values as separate rows.
+                strSQL = "select distinct FactureNo,BoxNo,BoxColor,(select DName from MProcedure where ID=(select max(ID) from MProcedure where mid=m.ID)),ID from Mechanic m" & _
+                         " where m.ID not in (select mid from mprocedure where DName='" & SqlText(cboDept.Text) & "' )"
+
+                strSQL = strSQL & " and m.ID in (select MID from MDetail where ToothKind in " & _
+                                  " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "')))"
+                If radIn.Checked = True Then
+                    strSQL = strSQL & " and AcceptDate>='" & dtpGetText & "' and AcceptDate<='" & dtpGetEText & "' and (Finished=0 or Finished=4)"
+                Else
+                    strSQL = strSQL & " and DeliverDate<='" & dtpOutTime.Text & ":59' and (Finished=0 or Finished=4)"
+                End If
+
+            ElseIf intKind = 4 Then
+                strSQL = strSQL & " and p.DName='" & SqlText(cboDept.Text) & "' and (finished=0 or finished=4)"
+                If radIn.Checked = True Then
+                    strSQL = strSQL & " and AcceptDate>='" & dtpGetText & "' and AcceptDate<='" & dtpGetEText & "' and IsFinished=0"
+                Else
+                    strSQL = strSQL & " and DeliverDate<='" & dtpOutTime.Text & ":59' and IsFinished=0"
+                End If
+            ElseIf intKind = 5 Then
+                strSQL = strSQL & " and p.DName='" & SqlText(cboDept.Text) & "' and IsFinished=0"
+                If cboCustom.Text <> "" And cboCustom.Text <> "全部" Then
+                    strSQL = strSQL & " and m.HName='" & SqlText(cboCustom.Text) & "'"
+                End If
             End If
 
-        ElseIf intKind = 4 Then
-            strSQL = strSQL & " and p.DName='" & SqlText(cboDept.Text) & "' and (finished=0 or finished=4)"
-            If radIn.Checked = True Then
-                strSQL = strSQL & " and AcceptDate>='" & dtpGetText & "' and AcceptDate<='" & dtpGetEText & "' and IsFinished=0"
-            Else
-                strSQL = strSQL & " and DeliverDate<='" & dtpOutTime.Text & ":59' and IsFinished=0"
+            rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            If rs.RecordCount > 0 Then
+                For intLoop = 0 To rs.RecordCount - 1
+                    If Not IsDBNull(rs.Fields(0).Value) Then msgMechanicDetail.set_TextMatrix(intLoop + 1, 1, rs.Fields(0).Value)
+                    If Not IsDBNull(rs.Fields(1).Value) Then msgMechanicDetail.set_TextMatrix(intLoop + 1, 2, rs.Fields(1).Value)
+                    If Not IsDBNull(rs.Fields(2).Value) Then msgMechanicDetail.set_TextMatrix(intLoop + 1, 3, rs.Fields(2).Value)
+                    If Not IsDBNull(rs.Fields(3).Value) Then msgMechanicDetail.set_TextMatrix(intLoop + 1, 4, rs.Fields(3).Value)
+                    msgMechanicDetail.AddItem("")
+                    rs.MoveNext()
+                    System.Windows.Forms.Application.DoEvents()
+                Next
             End If
-        ElseIf intKind = 5 Then
-            strSQL = strSQL & " and p.DName='" & SqlText(cboDept.Text) & "' and IsFinished=0"
-            If cboCustom.Text <> "" And cboCustom.Text <> "全部" Then
-                strSQL = strSQL & " and m.HName='" & SqlText(cboCustom.Text) & "'"
-            End If
-        End If
-
-        rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        If rs.RecordCount > 0 Then
-            For intLoop = 0 To rs.RecordCount - 1
-                If Not IsDBNull(rs.Fields(0).Value) Then msgMechanicDetail.set_TextMatrix(intLoop + 1, 1, rs.Fields(0).Value)
-                If Not IsDBNull(rs.Fields(1).Value) Then msgMechanicDetail.set_TextMatrix(intLoop + 1, 2, rs.Fields(1).Value)
-                If Not IsDBNull(rs.Fields(2).Value) Then msgMechanicDetail.set_TextMatrix(intLoop + 1, 3, rs.Fields(2).Value)
-                If Not IsDBNull(rs.Fields(3).Value) Then msgMechanicDetail.set_TextMatrix(intLoop + 1, 4, rs.Fields(3).Value)
-                msgMechanicDetail.AddItem("")
-                rs.MoveNext()
-                System.Windows.Forms.Application.DoEvents()
-            Next
-        End If
-        rs.Close()
+            rs.Close()
 
 
-        'Detail
-        strSQL = "select ToothKind,Count(ID)  from MDetail "
-        'Today in
-        If intKind = 1 Then
-            strSQL = strSQL & " where MID in (select mid from mprocedure where STime>='" & dtpTodayText & "' and STime<='" & dtpTodayTextE & "' and DName='" & SqlText(cboDept.Text) & "')" & _
-                    " and ToothKind in " & _
-                    " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
-            'Today out
-        ElseIf intKind = 2 Then
-            strSQL = strSQL & " where MID in (select mid from mprocedure where FTime>='" & dtpTodayText & "' and FTime<='" & dtpTodayTextE & "' and DName='" & SqlText(cboDept.Text) & "')" & _
-                    " and ToothKind in " & _
-                    " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
-            'notget
-        ElseIf intKind = 3 Then
-            strSQL = strSQL & " where MID not in (select MID from MProcedure " & _
-                     " where DName='" & SqlText(cboDept.Text) & "') and ToothKind in " & _
-                     " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
-            If radIn.Checked = True Then
-                strSQL = strSQL & " and MID in (select ID from mechanic where AcceptDate>='" & dtpGetText & "' and AcceptDate<='" & dtpGetEText & "' and (Finished=0 or Finished=4))"
-            Else
-                strSQL = strSQL & " and MID in (select ID from mechanic where DeliverDate<='" & dtpOutTime.Text & ":59' and (Finished=0 or Finished=4))"
-            End If
-            'doing
-        ElseIf intKind = 4 Then
-            strSQL = strSQL & " where MID in (select MID from MProcedure  where DName='" & SqlText(cboDept.Text) & "' and IsFinished=0)" & _
+            'Detail
+            strSQL = "select ToothKind,Count(ID)  from MDetail "
+            'Today in
+            If intKind = 1 Then
+                strSQL = strSQL & " where MID in (select mid from mprocedure where STime>='" & dtpTodayText & "' and STime<='" & dtpTodayTextE & "' and DName='" & SqlText(cboDept.Text) & "')" & _
+                        " and ToothKind in " & _
+                        " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
+                'Today out
+            ElseIf intKind = 2 Then
+                strSQL = strSQL & " where MID in (select mid from mprocedure where FTime>='" & dtpTodayText & "' and FTime<='" & dtpTodayTextE & "' and DName='" & SqlText(cboDept.Text) & "')" & _
+                        " and ToothKind in " & _
+                        " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
+                'notget
+            ElseIf intKind = 3 Then
+                strSQL = strSQL & " where MID not in (select MID from MProcedure " & _
+                         " where DName='" & SqlText(cboDept.Text) & "') and ToothKind in " & _
+                         " (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
+                If radIn.Checked = True Then
+                    strSQL = strSQL & " and MID in (select ID from mechanic where AcceptDate>='" & dtpGetText & "' and AcceptDate<='" & dtpGetEText & "' and (Finished=0 or Finished=4))"
+                Else
+                    strSQL = strSQL & " and MID in (select ID from mechanic where DeliverDate<='" & dtpOutTime.Text & ":59' and (Finished=0 or Finished=4))"
+                End If
+                'doing
+            ElseIf intKind = 4 Then
+                strSQL = strSQL & " where MID in (select MID from MProcedure  where DName='" & SqlText(cboDept.Text) & "' and IsFinished=0)" & _
+                            " and ToothKind in  (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
+                If radIn.Checked = True Then
+                    strSQL = strSQL & " and MID in (select ID from mechanic where AcceptDate>='" & dtpGetText & "' and AcceptDate<='" & dtpGetEText & "' and (Finished=0 or Finished=4))"
+                Else
+                    strSQL = strSQL & " and MID in (select ID from mechanic where DeliverDate<='" & dtpOutTime.Text & ":59' and (Finished=0 or Finished=4))"
+                End If
+                'now
+            ElseIf intKind = 5 Then
+                strSQL = strSQL & " where MID in (select mid from mprocedure where IsFinished=0 and DName='" & SqlText(cboDept.Text) & "')" & _
                         " and ToothKind in  (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
-            If radIn.Checked = True Then
-                strSQL = strSQL & " and MID in (select ID from mechanic where AcceptDate>='" & dtpGetText & "' and AcceptDate<='" & dtpGetEText & "' and (Finished=0 or Finished=4))"
-            Else
-                strSQL = strSQL & " and MID in (select ID from mechanic where DeliverDate<='" & dtpOutTime.Text & ":59' and (Finished=0 or Finished=4))"
+                If cboCustom.Text <> "" And cboCustom.Text <> "全部" Then
+                    strSQL = strSQL & " and MID in (select ID from mechanic where HName='" & SqlText(cboCustom.Text) & "')"
+                End If
             End If
-            'now
-        ElseIf intKind = 5 Then
-            strSQL = strSQL & " where MID in (select mid from mprocedure where IsFinished=0 and DName='" & SqlText(cboDept.Text) & "')" & _
-                    " and ToothKind in  (select PName from DProduct where DID=(select ID from Dept where Name='" & SqlText(cboDept.Text) & "'))"
-            If cboCustom.Text <> "" And cboCustom.Text <> "全部" Then
-                strSQL = strSQL & " and MID in (select ID from mechanic where HName='" & SqlText(cboCustom.Text) & "')"
+            strSQL = strSQL & " group by ToothKind"
+            rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+            If rs.RecordCount > 0 Then
+                For intLoop = 0 To rs.RecordCount - 1
+                    If Not IsDBNull(rs.Fields(0).Value) Then msgProCount.set_TextMatrix(intLoop + 1, 1, rs.Fields(0).Value)
+                    If Not IsDBNull(rs.Fields(1).Value) Then msgProCount.set_TextMatrix(intLoop + 1, 2, rs.Fields(1).Value)
+                    msgProCount.AddItem("")
+                    rs.MoveNext()
+                    System.Windows.Forms.Application.DoEvents()
+                Next
             End If
-        End If
-        strSQL = strSQL & " group by ToothKind"
-        rs.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        If rs.RecordCount > 0 Then
-            For intLoop = 0 To rs.RecordCount - 1
-                If Not IsDBNull(rs.Fields(0).Value) Then msgProCount.set_TextMatrix(intLoop + 1, 1, rs.Fields(0).Value)
-                If Not IsDBNull(rs.Fields(1).Value) Then msgProCount.set_TextMatrix(intLoop + 1, 2, rs.Fields(1).Value)
-                msgProCount.AddItem("")
-                rs.MoveNext()
-                System.Windows.Forms.Application.DoEvents()
-            Next
-        End If
-        rs.Close()
+            rs.Close()
+        Finally
+            blnDetailBusy = False
+        End Try
     End Function
 
     ''' <summary>

@@ -287,21 +287,31 @@ Public Class frmDisinfect
             Exit Function
         End If
 
-        ' A null column leaves FNOC with the value from the previously added order.
+        ' A null column leaves the matching FNOC field empty.
         If Not IsDBNull(rsTmp.Fields(2).Value) Then
             FNOC.strHName = rsTmp.Fields(2).Value
+        Else
+            FNOC.strHName = ""
         End If
         If Not IsDBNull(rsTmp.Fields(3).Value) Then
             FNOC.strDName = rsTmp.Fields(3).Value
+        Else
+            FNOC.strDName = ""
         End If
         If Not IsDBNull(rsTmp.Fields(4).Value) Then
             FNOC.strPName = rsTmp.Fields(4).Value
+        Else
+            FNOC.strPName = ""
         End If
         If Not IsDBNull(rsTmp.Fields(5).Value) Then
             FNOC.strBoxNum = rsTmp.Fields(5).Value
+        Else
+            FNOC.strBoxNum = ""
         End If
         If Not IsDBNull(rsTmp.Fields(6).Value) Then
             FNOC.Remark = rsTmp.Fields(6).Value
+        Else
+            FNOC.Remark = ""
         End If
 
         rsTmp.Close()
@@ -312,7 +322,7 @@ Public Class frmDisinfect
         System.Windows.Forms.Application.DoEvents()
 
         For k As Integer = 0 To lstFactureNO.Items.Count - 1
-            If Trim(Me.txtFactureNO.Text) = lstFactureNO.SelectedItem Then
+            If Trim(Me.txtFactureNO.Text) = lstFactureNO.Items(k) Then
                 FNOC = CType(listOk(k), FNOContent)
                 If FNOC.FNO = m_FNO Then
                     GoTo SHOW_
@@ -450,6 +460,8 @@ SHOW_:
             End While
             txtFactureNO.Focus()
         Else
+            txtDept.Clear()
+            txtAssessorName.Clear()
             MsgBox("该员工不存在或者所在部门不是消毒部门！", MsgBoxStyle.Information, "温馨提示")
             txtAssessorID.SelectAll()
         End If
@@ -498,16 +510,17 @@ SHOW_:
                 txtStartTime.Text = getDateAndTime(9, Now, 1)
                 txtEndTime.Text = txtStartTime.Text
             Else
-                ' Completion is decided by counting ticks at the 1000 ms interval, not by the
-                ' clock. With decWorkTime = 30 it ends after 1800 ticks. The remaining-time
-                ' display alone comes from the wall clock.
+                ' Completion comes when the tick count at the 1000 ms interval reaches the work
+                ' time or the clock reaches the end time, whichever is first. With decWorkTime = 30
+                ' the count alone ends after 1800 ticks. The remaining-time display comes from the
+                ' wall clock.
                 intSecNum = intSecNum + 1
 
                 tpRemind = CDate(txtEndTime.Text).Subtract(Now)
                 ' TimeSpan.ToString begins with hh:mm:ss, so the first 8 characters drop the
                 ' fraction of a second.
                 txtRemainTime.Text = tpRemind.ToString.Substring(0, 8)
-                If intSecNum >= decWorkTime * 60 Then
+                If intSecNum >= decWorkTime * 60 Or Now >= CDate(txtEndTime.Text) Then
                     txtRemainTime.Text = "00:00:00"
                     cmdStart.Enabled = True
                     intSecNum = 0

@@ -20,7 +20,10 @@ Public Class frmDisinfection
         Dim tabTemp As New DataTable
         Dim intI As Integer = 0
         Content = "Select Distinct HName From Disinfect d Left Join Mechanic m on m.ID=d.MID"
-        tabTemp = GetDataResult(Content).Tables(0)
+        If BContent.Trim <> "" Then
+            Content = Content & " Where d.EName=@p0"
+        End If
+        tabTemp = ParamTable(Content, BContent)
         cboHName.Items.Clear()
         For intI = 0 To tabTemp.Rows.Count - 1
             ' A null HName comes from a disinfect row with no matching Mechanic and is skipped.
@@ -135,9 +138,9 @@ Public Class frmDisinfection
 
     Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         Try
-            ' Fewer than two rows counts as nothing to print. After load, the grid holds only the
-            ' single blank row from DgwS.
-            If dgwSet.Rows.Count < 2 Then
+            ' An empty grid, or the grid before any search, counts as nothing to print. After load,
+            ' the grid holds only the single blank row from DgwS, which has no ID column.
+            If dgwSet.Rows.Count < 1 OrElse Not dgwSet.Columns.Contains("ID") Then
                 MsgBox("没有打印的内容")
                 Exit Sub
             End If
@@ -152,31 +155,35 @@ Public Class frmDisinfection
 
             If radDates.Checked = True Then
                 upTime = getDateAndTime(18, CDate(Trim(dtpStart.Text)), 1) & ":00"
-                downTime = getDateAndTime(18, dtpEnd.Value, 1) & ":59"
+                downTime = dtpEnd.Value.ToShortDateString & " 23:59:59"
             Else
                 upTime = dtpDate.Value.ToShortDateString & " 00:00:00"
                 downTime = dtpDate.Value.ToShortDateString & " 23:59:59"
             End If
             Content = " Select FactureNo '订单编号',Dept '工序',EName '消毒员',STime '开始时间',ETime '结束时间' From Disinfect D "
             Content = Content & " Left Join Mechanic M ON M.ID=D.MID Where STime Between '" & upTime & "' And '" & downTime & "' "
-            If cboPerson.Text <> "" Then
+            If cboPerson.Text.Trim <> "" Then
                 Content = Content & " And EName='" & cboPerson.Text.Replace("'", "''") & "' "
             End If
 
-            If cboHName.Text <> "" Then
+            If cboHName.Text.Trim <> "" Then
                 Content = Content & " And HName='" & cboHName.Text.Replace("'", "''") & "' "
             End If
-            If txtFNo.Text <> "" Then
+            If txtFNo.Text.Trim <> "" Then
                 Content = Content & " And FactureNo='" & txtFNo.Text.Replace("'", "''") & "' "
             End If
             Content = Content & getQueryLimitMID.Replace("Mechanic.id", "M.id")
             tabTemp = GetDataResult(Content).Tables(0)
             ' The report engine is given an ADODB Recordset, so the same SQL is opened again on
             ' cnnGlobal.
-            TempRs.Open(Content, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-            aptEngine.AddDataSet("dtDetail", TempRs)
-            aptEngine.SetReportFile(Application.StartupPath & "\report\Disinfection.apt")
-            aptEngine.Preview()
+            Try
+                TempRs.Open(Content, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+                aptEngine.AddDataSet("dtDetail", TempRs)
+                aptEngine.SetReportFile(Application.StartupPath & "\report\Disinfection.apt")
+                aptEngine.Preview()
+            Finally
+                If TempRs.State = ADODB.ObjectStateEnum.adStateOpen Then TempRs.Close()
+            End Try
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -1,6 +1,6 @@
 ''' <summary>
-''' 消毒记录 (frmDisinfect): the orders taken for one disinfection, opened from its menu item and driven through its
-''' controls.
+''' 消毒记录 (frmDisinfect): the orders taken for one disinfection, and 消毒记录查询 (frmDisinfection): its print of the
+''' searched records; each opened from its menu item and driven through its controls.
 ''' </summary>
 <Collection("OBVATOR")>
 Public Class DisinfectTests
@@ -74,5 +74,30 @@ Public Class DisinfectTests
         Finally
             fx.Query("delete from SystemSet where Kind='DisinfectDept' and PID=@p0", sid)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Disinfection_PrintsTheOneSearchedRecord_DoneInTheEndDaysEvening()
+        Dim day As Date = Today.AddDays(-30)
+        Dim mid As Integer = NewOrder("XP1", "消毒打印医院")
+        fx.Query("insert into Disinfect (MID,Dept,EName,STime,ETime) values (@p0,'模型消毒',@p1,@p2,dateadd(mi,30,@p2))", mid, "消毒员" & sfx, day.AddHours(20))
+        fx.Main.mnuDisinfection.PerformClick()
+        Dim f As frmDisinfection = g_frmDisinfection
+        f.radDates.Checked = True
+        f.dtpStart.Value = day.AddDays(-1).AddHours(12)
+        f.dtpEnd.Value = day.AddHours(12)                   'the pickers show the date only; the time of day stays
+        f.cboHName.Text = "消毒打印医院" & sfx
+        f.btnSelect.PerformClick()
+        Assert.Equal({"XP1" & sfx}, f.dgwSet.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("订单编号").Value)).ToArray())
+        Using dlg As New Dialogs()
+            f.btnPrint.PerformClick()
+            Assert.Empty(dlg.Texts)
+        End Using
+        Dim preview As Form = Application.OpenForms.Cast(Of Form)().Last(Function(w) w.GetType().Name = "PreviewForm")
+        Dim doc As Object = preview.GetType().GetProperty("Document").GetValue(preview)
+        Dim text As String = CStr(doc.GetType().GetProperty("Text").GetValue(doc))
+        preview.Close()
+        f.Close()
+        Assert.Contains("XP1" & sfx, text)
     End Sub
 End Class

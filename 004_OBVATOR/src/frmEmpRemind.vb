@@ -44,33 +44,34 @@ Public Class frmEmpRemind
         ' The three limits are written into the query text, so ReadXML must have run first.
         strSql = "select ID,Name,Sex,Birth,Phone,IDCard,Dept,OtherName,CEndTime,HealthCardTime,StartTime from Employ where (CEndTime<=" & gDatePar & CEndTime & gDatePar & " or HealthCardTime<=" & gDatePar & HCardTime & gDatePar & " or (CEndTime is null and StartTime<=" & gDatePar & datRemind & gDatePar & ")) and Worked='在职'"
         rsTemp.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        ' The grid starts with one blank row. Each AddItem appends another, so row i + 1 is filled
-        ' and the last row always stays empty.
+        ' The grid starts with one blank row. Each AddItem appends another, so the row before the
+        ' new one is filled and the last row always stays empty.
         If rsTemp.RecordCount > 0 Then
             rsTemp.MoveFirst()
             For i As Integer = 0 To rsTemp.RecordCount - 1
                 selectID.Add(rsTemp.Fields(0).Value)
+                Dim intRow As Integer = msgResult.Rows - 1
                 msgResult.AddItem("")
                 If Not IsDBNull(rsTemp.Fields(1).Value) Then
-                    msgResult.TextMatrix(i + 1, 1) = rsTemp.Fields(1).Value
+                    msgResult.TextMatrix(intRow, 1) = rsTemp.Fields(1).Value
                 End If
                 If Not IsDBNull(rsTemp.Fields(2).Value) Then
-                    msgResult.TextMatrix(i + 1, 2) = rsTemp.Fields(2).Value
+                    msgResult.TextMatrix(intRow, 2) = rsTemp.Fields(2).Value
                 End If
                 If Not IsDBNull(rsTemp.Fields(3).Value) Then
-                    msgResult.TextMatrix(i + 1, 3) = CountAge(rsTemp.Fields(3).Value, 1)
+                    msgResult.TextMatrix(intRow, 3) = CountAge(rsTemp.Fields(3).Value, 1)
                 End If
                 If Not IsDBNull(rsTemp.Fields(4).Value) Then
-                    msgResult.TextMatrix(i + 1, 4) = rsTemp.Fields(4).Value
+                    msgResult.TextMatrix(intRow, 4) = rsTemp.Fields(4).Value
                 End If
                 If Not IsDBNull(rsTemp.Fields(5).Value) Then
-                    msgResult.TextMatrix(i + 1, 5) = rsTemp.Fields(5).Value
+                    msgResult.TextMatrix(intRow, 5) = rsTemp.Fields(5).Value
                 End If
                 If Not IsDBNull(rsTemp.Fields(6).Value) Then
-                    msgResult.TextMatrix(i + 1, 6) = rsTemp.Fields(6).Value
+                    msgResult.TextMatrix(intRow, 6) = rsTemp.Fields(6).Value
                 End If
                 If Not IsDBNull(rsTemp.Fields(7).Value) Then
-                    msgResult.TextMatrix(i + 1, 7) = rsTemp.Fields(7).Value
+                    msgResult.TextMatrix(intRow, 7) = rsTemp.Fields(7).Value
                 End If
                 If Not IsDBNull(rsTemp.Fields(8).Value) Then
                     ' A date on or before Now is reported as expired. A later date up to the limit
@@ -78,18 +79,18 @@ Public Class frmEmpRemind
                     ' append to it.
                     If rsTemp.Fields(8).Value <= CEndTime Then
                         If rsTemp.Fields(8).Value <= Now() Then
-                            msgResult.TextMatrix(i + 1, 8) = "合同已经到期。"
+                            msgResult.TextMatrix(intRow, 8) = "合同已经到期。"
                         Else
-                            msgResult.TextMatrix(i + 1, 8) = "合同即将到期。"
+                            msgResult.TextMatrix(intRow, 8) = "合同即将到期。"
                         End If
                     End If
                 End If
                 If Not IsDBNull(rsTemp.Fields(9).Value) Then
                     If rsTemp.Fields(9).Value <= HCardTime Then
                         If rsTemp.Fields(9).Value <= Now() Then
-                            msgResult.TextMatrix(i + 1, 8) += "健康证已经到期。"
+                            msgResult.TextMatrix(intRow, 8) += "健康证已经到期。"
                         Else
-                            msgResult.TextMatrix(i + 1, 8) += "健康证即将到期。"
+                            msgResult.TextMatrix(intRow, 8) += "健康证即将到期。"
                         End If
                     End If
                 End If
@@ -98,15 +99,16 @@ Public Class frmEmpRemind
                 If Not IsDBNull(rsTemp.Fields(10).Value) And IsDBNull(rsTemp.Fields("CEndTime").Value) Then
                     If rsTemp.Fields(10).Value <= datRemind Then
                         If rsTemp.Fields(10).Value <= Now() Then
-                            msgResult.TextMatrix(i + 1, 8) += "试用期已经到期。"
+                            msgResult.TextMatrix(intRow, 8) += "试用期已经到期。"
                         Else
-                            msgResult.TextMatrix(i + 1, 8) += "试用期即将到期。"
+                            msgResult.TextMatrix(intRow, 8) += "试用期即将到期。"
                         End If
                     End If
                 End If
                 ' Rows that gained no remark are dropped.
-                If msgResult.TextMatrix(i + 1, 8).Trim = "" Then
-                    msgResult.RemoveItem(i + 1)
+                If msgResult.TextMatrix(intRow, 8).Trim = "" Then
+                    msgResult.RemoveItem(intRow)
+                    selectID.RemoveAt(selectID.Count - 1)
                 End If
                 rsTemp.MoveNext()
             Next
@@ -185,7 +187,7 @@ Public Class frmEmpRemind
     Private Function rwEmploy()
         Dim rsTemp As New ADODB.Recordset
         Dim strSql As String
-        strSql = "select ID,Name,Sex,Birth,Phone,IDCard,Dept,OtherName,CEndTime,HealthCardTime from Employ where Employ.ID=" & selectID(msgResult.Row - 1)
+        strSql = "select ID,Name,Sex,Birth,Phone,IDCard,Dept,OtherName,CEndTime,HealthCardTime,StartTime from Employ where Employ.ID=" & selectID(msgResult.Row - 1)
         rsTemp.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rsTemp.RecordCount > 0 Then
             rsTemp.MoveFirst()
@@ -213,13 +215,30 @@ Public Class frmEmpRemind
             ' Cleared first so the remarks are rebuilt rather than appended to the old text.
             msgResult.TextMatrix(msgResult.Row, 8) = ""
             If Not IsDBNull(rsTemp.Fields(8).Value) Then
-                If rsTemp.Fields(8).Value <= datRemind Then
-                    msgResult.TextMatrix(msgResult.Row, 8) = "合同即将到期。"
+                If rsTemp.Fields(8).Value <= CEndTime Then
+                    If rsTemp.Fields(8).Value <= Now() Then
+                        msgResult.TextMatrix(msgResult.Row, 8) = "合同已经到期。"
+                    Else
+                        msgResult.TextMatrix(msgResult.Row, 8) = "合同即将到期。"
+                    End If
                 End If
             End If
             If Not IsDBNull(rsTemp.Fields(9).Value) Then
-                If rsTemp.Fields(9).Value <= datRemind Then
-                    msgResult.TextMatrix(msgResult.Row, 8) += "健康证即将到期。"
+                If rsTemp.Fields(9).Value <= HCardTime Then
+                    If rsTemp.Fields(9).Value <= Now() Then
+                        msgResult.TextMatrix(msgResult.Row, 8) += "健康证已经到期。"
+                    Else
+                        msgResult.TextMatrix(msgResult.Row, 8) += "健康证即将到期。"
+                    End If
+                End If
+            End If
+            If Not IsDBNull(rsTemp.Fields(10).Value) And IsDBNull(rsTemp.Fields(8).Value) Then
+                If rsTemp.Fields(10).Value <= datRemind Then
+                    If rsTemp.Fields(10).Value <= Now() Then
+                        msgResult.TextMatrix(msgResult.Row, 8) += "试用期已经到期。"
+                    Else
+                        msgResult.TextMatrix(msgResult.Row, 8) += "试用期即将到期。"
+                    End If
                 End If
             End If
         Else

@@ -157,7 +157,7 @@ Partial Class frmEmploy
         'cboELevel
         '
         Me.cboELevel.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.cboELevel.Items.AddRange(New Object() {"汉族 ", "回族", "壮族 ", "藏族 ", "瑶族 ", "彝族 ", "阿昌族 ", "白族 ", "布依族 ", "傣族 ", "侗族 ", "土家族 ", "独龙族 ", "仡佬族 ", "哈尼族 ", "基诺族 ", "景颇族 ", "拉祜族 ", "黎族 ", "傈僳族 ", "珞巴族 ", "毛南族 ", "门巴族 ", "苗族 ", "仫佬族 ", "纳西族 ", "怒族 ", "普米族 ", "羌族 ", "畲族 ", "水族 ", "维吾尔族 ", "哈萨克族 ", "塔塔尔族 ", "满族 ", "蒙古族 ", "土族 ", "东乡族 ", "撒拉族 ", "保安族 ", "鄂伦春族 ", "鄂温克族 ", "达斡尔族 ", "赫哲族 ", "乌兹别克族 ", "柯尔克孜族 ", "锡伯族 ", "裕固族 ", "朝鲜族 ", "布朗族 ", "德昂族 ", "佤族 ", "塔吉克族 ", "俄罗斯族 ", "高山族", "京族"})
+        Me.cboELevel.Items.AddRange(New Object() {"小学", "初中", "高中", "中专", "大专", "本科", "硕士", "博士"})
         Me.cboELevel.Location = New System.Drawing.Point(478, 46)
         Me.cboELevel.Name = "cboELevel"
         Me.cboELevel.Size = New System.Drawing.Size(116, 20)

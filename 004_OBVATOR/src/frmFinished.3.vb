@@ -280,6 +280,12 @@ Partial Public Class frmFinished
                 Next
             End If
             rsGetDetail.Close()
+        gs.Dispose()
+        ' BackImage stays undisposed: the grid's cells keep showing it.
+        blackPen.Dispose()
+        whitePen.Dispose()
+        myf.Dispose()
+        myf8.Dispose()
         getDetail = intCount
     End Function
 

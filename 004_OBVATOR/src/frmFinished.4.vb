@@ -31,8 +31,8 @@ Partial Public Class frmFinished
         Dim StrDown As String
         Dim Rec As New Recordset
         strList = New ArrayList
-        ' strList and strFKind are set once, before the row loop, so kinds gathered for one
-        ' matched row stay in them for later matched rows.
+        ' strList and strFKind are cleared again for each matched row, so kinds gathered for one
+        ' matched row do not carry into later matched rows.
         strFKind = "" '前一个分类
         'strSUp=-35，上部在图片上的起始X坐标
         strSUp = -35
@@ -53,6 +53,8 @@ Partial Public Class frmFinished
             If Trim(Me.msgResult.TextMatrix(i, 1)) = Me.txtFNo.Text Then
                 strs = ""
                 m = 0
+                strList.Clear()
+                strFKind = ""
                 ' Details are read in TPosition order, so strs lists positions in that order.
                 StrDown = "Select * from MDetail where MID=" & listID(i - 1) & " order by TPosition"
                 ' 2 and 3 are the ADODB values adOpenDynamic and adLockOptimistic. The one
@@ -136,6 +138,11 @@ Partial Public Class frmFinished
                 Rec.Close()
             End If
         Next
+        g.Dispose()
+        penL.Dispose()
+        penW.Dispose()
+        fnt1.Dispose()
+        fnt2.Dispose()
     End Function
 #End Region
 #Region "定制表格的选择功能"
@@ -252,7 +259,7 @@ Partial Public Class frmFinished
                         End If
                     End If
                 End If
-                If Me.chkPrintPrice.Checked Then
+                If Me.chkPrintPrice.Checked And gUserPurview.Substring(28, 1) = "1" Then
                     strPrice = Rec.Fields(3).Value & "元×"
                 Else
                     strPrice = ""
@@ -317,7 +324,7 @@ Partial Public Class frmFinished
         If Rec.RecordCount > 0 Then '原料
             For i = 0 To Rec.RecordCount - 1
                 If IsDBNull(Rec.Fields(0).Value) = False And IsDBNull(Rec.Fields(1).Value) = False Then
-                    If chkPrintPrice.Checked Then
+                    If chkPrintPrice.Checked And gUserPurview.Substring(28, 1) = "1" Then
                         strPrice = modDataBase.GetFirstRecord("select Price from PJ where Name='" & Replace(CStr(Rec.Fields(0).Value), "'", "''") & "'", 0, 0) & "元×"
                     Else
                         strPrice = ""

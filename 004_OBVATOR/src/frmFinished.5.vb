@@ -240,13 +240,13 @@ Partial Public Class frmFinished
     End Sub
 
     Private Sub pdocMDCard_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pdocMDCard.PrintPage
+        Dim p As New Pen(Color.Black, 0.1)
+        Dim pTitle As New Pen(Color.Black, 1)
+        Dim f As New System.Drawing.Font("黑体", 20, FontStyle.Bold)
+        Dim f2 As New System.Drawing.Font("黑体", 9, FontStyle.Bold)
+        Dim fSmall As New System.Drawing.Font("黑体", 7, FontStyle.Bold)
         Try
             Dim g As System.Drawing.Graphics = e.Graphics
-            Dim p As New Pen(Color.Black, 0.1)
-            Dim pTitle As New Pen(Color.Black, 1)
-            Dim f As New System.Drawing.Font("黑体", 20, FontStyle.Bold)
-            Dim f2 As New System.Drawing.Font("黑体", 9, FontStyle.Bold)
-            Dim fSmall As New System.Drawing.Font("黑体", 7, FontStyle.Bold)
             ' Card settings are stored in millimetres and the page draws in hundredths of an inch,
             ' so 3.94 converts them; an interval of 50 mm gives 197 units, and a top of 10 mm
             ' gives 39.4, stored as 39.
@@ -363,6 +363,12 @@ Partial Public Class frmFinished
             Next
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            p.Dispose()
+            pTitle.Dispose()
+            f.Dispose()
+            f2.Dispose()
+            fSmall.Dispose()
         End Try
     End Sub
 

@@ -69,6 +69,7 @@ Partial Public Class frmFinished
                     If executeSQL(sql) = False Then
                         MsgBox("操作数据库时失败：" + sql)
                         ' Rows inserted before the failure stay in the table.
+                        rs.Close()
                         Exit Function
                     Else
                         SaveOperatMDDetailLog(intMID, GetFirstRecord("select factureno from mechanic where id =" & intMID & "", 1, 0), "", 0, 0, 1, txtEName.Text, "质检发货界面", "-")
@@ -201,7 +202,7 @@ Partial Public Class frmFinished
             End If
             ' The sql variable is reused here to hold the order's Finished value for the checks
             ' below.
-            sql = rs.Fields(1).Value
+            If IsDBNull(rs.Fields(1).Value) Then sql = "0" Else sql = rs.Fields(1).Value
         End If
         rs.Close()
         If IsAddToBlacklist(strHospitalName) > 1 Then

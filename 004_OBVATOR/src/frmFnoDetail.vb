@@ -17,8 +17,8 @@ Public Class frmFnoDetail
             ' Substring throws when the permission string is shorter than 106 characters; the
             ' Catch reports it.
             If gUserPurview.Substring(105, 1) = "1" Then        '将客户名称名码改为客户原称  2009-12-26
-                ' The bound stops one row early, so the grid's last row keeps its name.
-                For i = 0 To Me.dgvDetail.Rows.Count - 1 - 1
+                ' The bound covers every row, so the grid's last row is replaced too.
+                For i = 0 To Me.dgvDetail.Rows.Count - 1
                     ' Single quotes are doubled so a client name containing an apostrophe stays
                     ' inside the SQL string literal. The third column must hold the client name.
                     strRt = (GetFirstRecord(" Select Isnull(NameCode,'') from Hospital where Name='" & Replace(Convert.ToString(Me.dgvDetail.Rows(i).Cells(2).Value), "'", "''") & "'", 0, 0))

@@ -39,6 +39,7 @@ Public Class frmGetOutData
             cnnGlobal.BeginTrans()
             If SaveToDB() = True Then
                 cnnGlobal.RollbackTrans()
+                Me.cmdSave.Enabled = True
                 Exit Sub
             End If
             showMSG("保存成功！", 0)
@@ -153,6 +154,7 @@ Public Class frmGetOutData
         myXls.Application.DisplayAlerts = False
         myXls.Visible = False
         ErrLst.Clear()
+        Try
         myBooks = myXls.Workbooks.Open(strFileName)
         mySheet = myBooks.Sheets(1)
 
@@ -219,8 +221,10 @@ Public Class frmGetOutData
             msgResult.AddItem("")
             i = i + 1
         Loop While (i <= 501)
+        Finally
         myXls.Workbooks.Close()
         myXls.Quit()
+        End Try
         myXls = Nothing
         myBooks = Nothing
         mySheet = Nothing

@@ -32,7 +32,7 @@ Public Class frmHNameCharge
         Try
             Dim strSql As String
 
-            If Me.txtNewName.Text = "" Then
+            If Trim(Me.txtNewName.Text) = "" Then
                 MsgBox("请输入单位名称。")
                 Exit Sub
             End If
@@ -45,9 +45,9 @@ Public Class frmHNameCharge
             End If
             strNewHName = Trim(txtNewName.Text)
             strNewArea = Trim(txtNewArea.Text)
-            ' Any Hospital row with this name blocks the rename, whatever its area. Reuse of the
+            ' Any other Hospital row with this name blocks the rename, whatever its area. Reuse of the
             ' name in Mechanic only asks first.
-            If GetFirstRecord("select count(ID) from Hospital where Name='" & SqlText(strNewHName) & "'  ", 1, 0) > 0 Then
+            If GetFirstRecord("select count(ID) from Hospital where Name='" & SqlText(strNewHName) & "' and not (Name='" & SqlText(strOldHName) & "' and Area='" & SqlText(strOldArea) & "') ", 1, 0) > 0 Then
                 MsgBox("本次变更的新名称在医院信息中被使用过，这样会出现2个相同的单位，请使用其他名称。")
                 Exit Sub
             End If

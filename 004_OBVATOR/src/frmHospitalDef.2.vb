@@ -55,8 +55,9 @@ Partial Public Class frmHospitalDef
             ' If the highest stored code is no longer than the prefix, AutoSymbol stays "".
             If strNameCode.Length > fd Then
                 strNameCode = strNameCode.Substring(fd)
+                If Not IsNumeric(strNameCode) Then strNameCode = "000"
                 If strNameCode.Length >= 3 Then
-                    ' CInt throws if the suffix is not all digits. For example, SX009 gives 10,
+                    ' A suffix that is not numeric counts as 000. For example, SX009 gives 10,
                     ' padded to SX010.
                     strNameCode = CInt(strNameCode) + 1
                     fdLen = 3 - strNameCode.Length
@@ -388,7 +389,7 @@ Partial Public Class frmHospitalDef
 
         Next
         '''''''''''''''''''一次执行所有的命令--------更新
-        If strSql.Trim <> "" Then j = UpdateDate(strSql)
+        If strSql.Trim <> "" Then j = UpdateDate(strSql) Else j = 0
 
         saveDoctor = j
     End Function

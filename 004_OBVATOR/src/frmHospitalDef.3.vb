@@ -110,13 +110,15 @@ Partial Public Class frmHospitalDef
         End If
 
 
+        strSQL = ""
         remark2 = txtName.Text
         ' IsHospitalP = 1 means this clinic already has a PValue row for the product. Such rows
         ' are deleted or updated. Other rows are inserted only when their Operate tooltip reads
         ' "add".
         If dgvPrice.Rows(intRsRow).Cells("IsHospitalP").Value = 1 Then
           If dgvPrice.Rows(intRsRow).Cells("Operate").ToolTipText.ToString = "Delete" Then
-            strSQL = " Delete from Pvalue Where HID=" & HID & " and PID=" & ProductID
+            strSQL = " Delete from Pvalue Where HID=" & HID & " and PID=" & ProductID & _
+                     " and Isnull(IsMaterial,0) =" & dgvPrice.Rows(intRsRow).Cells("IsMaterial").Value
             '删除产品通用方法：SaveOperatLog
             SaveOperatLog("Hospital", "删除", remark2 & " 删除产品：" & ProductName, HID)
           Else
@@ -344,7 +346,7 @@ Partial Public Class frmHospitalDef
       ' A node with a grandparent is a county, and its ancestors supply the province and city.
       ' Otherwise the node text is matched against Area alone, and every clinic under that area is
       ' moved.
-      If trvHosList.SelectedNode.Parent.Parent IsNot Nothing Then
+      If trvHosList.SelectedNode.Parent IsNot Nothing AndAlso trvHosList.SelectedNode.Parent.Parent IsNot Nothing Then
         strSQL = "Update Hospital Set Area='" & exAear.Province.Replace("'", "''") & "' " & _
                  ",City='" & exAear.City.Replace("'", "''") & "'," & _
                  "County='" & exAear.XianOrQu.Replace("'", "''") & "' " & _

@@ -44,9 +44,10 @@ Public Class frmHospitalSelect
     ''' <param name="tempNode">结点</param>
     ''' <remarks></remarks>
     Private Sub tvSelectNodeAddOrDelete(ByVal bool As Boolean, ByVal tempNode As TreeNode)
-        ' Find matches the Name key, and added nodes use the hospital text as their Name, so
-        ' hospitals with the same text share one entry in the selected list.
-        Dim Result() As TreeNode = tvSelectNode.Nodes.Find(tempNode.Text, True)
+        ' Find matches the Name key, and added nodes use the hospital text and Tag as their Name,
+        ' so hospitals with the same text but different Tags get separate entries in the selected list.
+        Dim Key As String = tempNode.Text & "|" & Convert.ToString(tempNode.Tag)
+        Dim Result() As TreeNode = tvSelectNode.Nodes.Find(Key, True)
         If bool = False Then
             If Result.Length > 0 Then
                 tvSelectNode.Nodes.Remove(Result.GetValue(0))
@@ -55,7 +56,7 @@ Public Class frmHospitalSelect
             If Result.Length <= 0 Then
                 Dim NewNode As New TreeNode
                 NewNode.Text = tempNode.Text
-                NewNode.Name = tempNode.Text
+                NewNode.Name = Key
                 NewNode.Tag = tempNode.Tag
                 tvSelectNode.Nodes.Add(NewNode)
             End If
@@ -131,13 +132,16 @@ Public Class frmHospitalSelect
     Private Sub tvSelectNode_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSelectNode.DoubleClick
         Try
             If tvSelectNode.SelectedNode Is Nothing Then Exit Sub
-            ' Unchecking the matched node raises AfterCheck, which removes the hospital from the
-            ' selected list. If nothing matches, the node stays selected.
+            ' Unchecking the matched node (same text and Tag) raises AfterCheck, which removes the
+            ' hospital from the selected list. If nothing matches, the node stays selected.
             Dim DoubleClickNode() As TreeNode = trvHosList.Nodes.Find(tvSelectNode.SelectedNode.Text, True)
-            If DoubleClickNode.Length > 0 Then
-                trvHosList.SelectedNode = DoubleClickNode.GetValue(0)
-                trvHosList.SelectedNode.Checked = False
-            End If
+            For Each Node As TreeNode In DoubleClickNode
+                If Convert.ToString(Node.Tag) = Convert.ToString(tvSelectNode.SelectedNode.Tag) Then
+                    trvHosList.SelectedNode = Node
+                    trvHosList.SelectedNode.Checked = False
+                    Exit For
+                End If
+            Next
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -134,9 +134,9 @@ Partial Public Class frmInputInfo
         If cboHName.Text.Trim() = "" Or cboDoctor.Text.Trim() = "" Then
             txtDocRemark.Text = ""
         Else
-            ' Remark and ActivityHabits are joined by LF then CR. Only a doctor under a clinic
+            ' Remark and ActivityHabits are joined by CR then LF. Only a doctor under a clinic
             ' whose IsExist is 0 or null is matched.
-            txtDocRemark.Text = modDataBase.GetFirstRecord("Select Isnull(Remark,'')+CHAR(10)+CHAR(13)+isnull(ActivityHabits,'')  from Doctor  Where HID in(Select ID from Hospital where Name ='" & Replace(cboHName.Text, "'", "''") & "' and Isnull(IsExist,0)=0) and Name ='" & Replace(cboDoctor.Text, "'", "''") & "' ", 0, 0)
+            txtDocRemark.Text = modDataBase.GetFirstRecord("Select Isnull(Remark,'')+CHAR(13)+CHAR(10)+isnull(ActivityHabits,'')  from Doctor  Where HID in(Select ID from Hospital where Name ='" & Replace(cboHName.Text, "'", "''") & "' and Isnull(IsExist,0)=0) and Name ='" & Replace(cboDoctor.Text, "'", "''") & "' ", 0, 0)
         End If
     End Sub
 

@@ -159,7 +159,7 @@ Partial Public Class frmInputInfo
                         cnnGlobal.CommitTrans()
                     End If
                 Catch ex As Exception
-                    rs.Close()
+                    If (rs.State And ADODB.ObjectStateEnum.adStateOpen) = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
                     cnnGlobal.RollbackTrans()
                     txtID.Text = ""
                     MsgBox(ex.Message)

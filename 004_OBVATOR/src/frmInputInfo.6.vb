@@ -162,7 +162,7 @@ Partial Public Class frmInputInfo
                 If Dtstemp.Rows.Count > 0 Then
                     For i As Integer = 0 To Dtstemp.Rows.Count - 1
                         '只有医院  医生  病人   这些都相同  才认为是已发货的订单  这是给系统内部分贴盒子用的
-                        If Dtstemp.Rows(0).Item("HName") = cboHName.Text And Dtstemp.Rows(0).Item("DName") = cboDoctor.Text And Dtstemp.Rows(0).Item("PName") = txtPName.Text Then
+                        If Dtstemp.Rows(i).Item("HName") = cboHName.Text And Dtstemp.Rows(i).Item("DName") = cboDoctor.Text And Dtstemp.Rows(i).Item("PName") = txtPName.Text Then
                             GoTo NotUseSameBoxNO
                         End If
                         MsgBox("在未发货的盒子里面，当前盒号被重复使用：盒号可以循环使用，但是盒子编号必须唯一。")
@@ -338,6 +338,7 @@ NotUseSameBoxNO:
         ElseIf rs.RecordCount <= 0 Then
             intMID = 0
             If gUserPurview.Substring(121, 1) = "0" Then
+                rs.Close()
                 MsgBox("无新建权限！")
                 Exit Function
             End If
@@ -890,12 +891,11 @@ Rep:
                             strRPrice = MContent.decRPrice
                         End If
                     End If
-                    ' The quote uses the same split rule, based on decRPrice.
-                    If MContent.decRPrice * 100 Mod MContent.listPos.Count = 0 Then
-                        strRPrice = MContent.decRPrice / MContent.listPos.Count
+                    ' The quote uses the same split rule, based on the quote price set above.
+                    If strRPrice * 100 Mod MContent.listPos.Count = 0 Then
+                        strRPrice = strRPrice / MContent.listPos.Count
                         blnX = False
                     Else
-                        strRPrice = MContent.decRPrice
                         blnX = True
                     End If
                     ' strPrice sums the whole quoted amount per product. For example, 3 positions

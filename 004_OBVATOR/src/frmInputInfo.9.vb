@@ -131,22 +131,22 @@ Partial Public Class frmInputInfo
                     End If
                 End If
             End If
-            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("PID")) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("PID")) Then
+            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("PID").Value) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("PID").Value) Then
                 procedureID = Me.dgwReasonDetail.Rows(i).Cells("PID").Value
             End If
-            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("DID")) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("DID")) Then
+            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("DID").Value) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("DID").Value) Then
                 deptID = Me.dgwReasonDetail.Rows(i).Cells("DID").Value
             End If
-            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("EID")) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("EID")) Then
+            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("EID").Value) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("EID").Value) Then
                 eid = Me.dgwReasonDetail.Rows(i).Cells("EID").Value
             End If
-            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("部门")) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("部门")) Then
+            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("部门").Value) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("部门").Value) Then
                 deptName = Me.dgwReasonDetail.Rows(i).Cells("部门").Value
             End If
-            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("工序")) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("工序")) Then
+            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("工序").Value) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("工序").Value) Then
                 procedureName = Me.dgwReasonDetail.Rows(i).Cells("工序").Value
             End If
-            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("责任人")) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("责任人")) Then
+            If Not IsNothing(Me.dgwReasonDetail.Rows(i).Cells("责任人").Value) And Not IsDBNull(Me.dgwReasonDetail.Rows(i).Cells("责任人").Value) Then
                 employName = Me.dgwReasonDetail.Rows(i).Cells("责任人").Value
             End If
             ' A row is stored only if at least one ID is positive; names alone are not enough.

@@ -76,7 +76,7 @@ Public Class frmIssueSalary
         sql = "SELECT Es.ID, Dept,Othername,Convert(varchar(10),es.StartTime,120)+ ' 到 '+Convert(varchar(10),es.EndTime,120),Convert(varchar(10),e.StartTime,120), " & _
             " BaseSalary, ExMoney, RPMoney, AdjustMent, AllSumMoney, ComputerPerson, ComputerTime " & _
             " FROM  EmploySalary es left join employ e on es.eid=e.id " & _
-            " Where Type = 1 "
+            " Where Type = 1 " & AddEmployTree
         dt = DataS(sql)
         If dt.Rows.Count > 0 Then
             For i = 0 To dt.Rows.Count - 1

@@ -177,6 +177,9 @@ Public Class frmKinds
             End If
             If strSQL <> "" Then
                 executeSQL(strSQL)
+                If kindIDs = 0 Then
+                    dgvDetail.Rows(e.RowIndex).Cells("SendKindID").Value = GetFirstRecord("select ID from SecondKind where KindName='" & Trim(dgvDetail.CurrentCell.Value).Replace("'", "''") & "'", 1, 0)
+                End If
             End If
 
         Catch ex As Exception

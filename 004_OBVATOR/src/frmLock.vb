@@ -1,6 +1,7 @@
 Public Class frmLock
     Inherits System.Windows.Forms.Form
 
+    Private blnEnterDown As Boolean = False    'Enter went down in txtPassWord
 
 #Region "Window Style"
     Const MF_BYPOSITION = &H400&
@@ -9,7 +10,7 @@ Public Class frmLock
 
     Private Declare Function DeleteMenu Lib "user32" (ByVal hMenu As Integer, ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
     Private Declare Function GetMenuItemCount Lib "user32" (ByVal hMenu As Integer) As Integer
-    Private Declare Function GetSystemMenu Lib "User32" (ByVal hwnd As Integer, ByVal bRevert As Long) As Integer
+    Private Declare Function GetSystemMenu Lib "User32" (ByVal hwnd As Integer, ByVal bRevert As Integer) As Integer
     Private Declare Function DrawMenuBar Lib "User32" (ByVal hwnd As Integer) As Integer
     Private Declare Function RemoveMenu Lib "User32" (ByVal hMenu As Integer, ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
 #End Region
@@ -74,13 +75,20 @@ ErrHandle:
         WriteErrLogFile("frmLock", "frmLock_Load", Err.Description)
     End Sub
 
+    Private Sub txtPassWord_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPassWord.KeyDown
+        blnEnterDown = (e.KeyCode = Keys.Enter)
+    End Sub
+
     Private Sub txtPassWord_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPassWord.KeyUp
         On Error GoTo ErrHandle
 
-        ' Only Enter triggers the password check. Keep this check in step with cmdOk_Click.
-        If Not (e.KeyCode = Keys.Enter) Then
+        ' Only Enter pressed and released in this box triggers the password check; the key up left
+        ' over from closing the message box with Enter is ignored. Keep this check in step with
+        ' cmdOk_Click.
+        If Not (e.KeyCode = Keys.Enter And blnEnterDown) Then
             Exit Sub
         End If
+        blnEnterDown = False
 
         If txtPassWord.Text = gUserPass Then
             Me.Close()

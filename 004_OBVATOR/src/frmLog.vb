@@ -17,8 +17,8 @@ Public Class frmLog
 #End Region
 
     Private Sub frmLog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim rsTemp As Recordset = Nothing
         Try
-            Dim rsTemp As Recordset
             Dim Sql As String
             Dim i As Integer
             rsTemp = New Recordset
@@ -30,9 +30,9 @@ Public Class frmLog
                     msgResult.AddItem("")
                     ' Row i + 1 matches the row AddItem just added only if the grid starts with
                     ' just its header row. Column 0 is left empty.
-                    msgResult.set_TextMatrix(i + 1, 1, rsTemp.Fields.Item(0).Value)
-                    msgResult.set_TextMatrix(i + 1, 2, rsTemp.Fields.Item(1).Value)
-                    msgResult.set_TextMatrix(i + 1, 3, rsTemp.Fields.Item(2).Value)
+                    msgResult.set_TextMatrix(i + 1, 1, rsTemp.Fields.Item(0).Value & "")
+                    msgResult.set_TextMatrix(i + 1, 2, rsTemp.Fields.Item(1).Value & "")
+                    msgResult.set_TextMatrix(i + 1, 3, rsTemp.Fields.Item(2).Value & "")
                     rsTemp.MoveNext()
                     ' Keeps the form responsive while up to 200 rows load.
                     Application.DoEvents()
@@ -43,6 +43,7 @@ Public Class frmLog
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmLog", "frmLog_Load", Err.Description)
+            If Not rsTemp Is Nothing AndAlso rsTemp.State <> ObjectStateEnum.adStateClosed Then rsTemp.Close()
         End Try
     End Sub
 
@@ -51,8 +52,8 @@ Public Class frmLog
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim rsTemp, rs As Recordset
         Try
-            Dim rsTemp, rs As Recordset
             Dim Sql As String
             Dim i As Integer
             rsTemp = New Recordset
@@ -97,6 +98,11 @@ Public Class frmLog
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmLog", "frmLog_Load", Err.Description)
             cnnGlobal.RollbackTrans()
+            If Not rs Is Nothing AndAlso rs.State <> ObjectStateEnum.adStateClosed Then
+                If rs.EditMode <> EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
+            If Not rsTemp Is Nothing AndAlso rsTemp.State <> ObjectStateEnum.adStateClosed Then rsTemp.Close()
         End Try
     End Sub
 

@@ -16,7 +16,7 @@ Public Class frmMCountDetail
 
 #End Region
     Private Sub frmMCountDetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim rstMx As ADODB.Recordset
+        Dim rstMx As ADODB.Recordset = Nothing
         Dim intRow As Integer
         Dim intCol As Integer
         Try
@@ -49,6 +49,7 @@ Public Class frmMCountDetail
             End If
             rstMx.Close()
         Catch ex As Exception
+            If Not rstMx Is Nothing AndAlso rstMx.State <> ADODB.ObjectStateEnum.adStateClosed Then rstMx.Close()
             MsgBox(ex.Message)
         End Try
     End Sub

@@ -28,12 +28,13 @@ Public Class frmMDetail
         strSQL = strSQL & " order by m.DName,b.MName"
 
         rsTmp.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        Try
         If rsTmp.RecordCount > 0 Then
             ' Grid row i is filled, then AddItem adds the next blank row, so the grid must start
             ' with a header and one empty row.
             For i = 1 To rsTmp.RecordCount
                 For j = 0 To 6
-                    Me.msgMdetail.TextMatrix(i, 0) = rsTmp.Fields(7).Value
+                    If Not IsDBNull(rsTmp.Fields(7).Value) Then Me.msgMdetail.TextMatrix(i, 0) = rsTmp.Fields(7).Value
                     ' Column 5 shows MSub per unit, e.g. MSub 30 over MCount 3 gives 10. A zero
                     ' count leaves it blank.
                     If j = 4 Then
@@ -46,7 +47,9 @@ Public Class frmMDetail
                 rsTmp.MoveNext()
             Next
         End If
-        rsTmp.Close()
+        Finally
+            rsTmp.Close()
+        End Try
 
 
 

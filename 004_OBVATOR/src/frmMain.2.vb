@@ -670,9 +670,9 @@ Partial Public Class frmMain
         If bln = False Then mnuEnd.Visible = False
         ' Flag 59 controls only this toolbar button and counts toward no menu group.
         If strP.Substring(59, 1) = 0 Then tlbInnerReDo.Visible = False
-        ' The whole toolbar is hidden only when flags 0, 4, 18, 44, 57 and 59 are all "0". Flags
-        ' 78, 79 and 80 also hide toolbar buttons, but they are not part of this test.
-        If strP.Substring(0, 1) = 0 And strP.Substring(4, 1) = 0 And strP.Substring(18, 1) = 0 And strP.Substring(44, 1) = 0 And strP.Substring(57, 1) = 0 And strP.Substring(59, 1) = "0" Then tlbMain.Visible = False
+        ' The whole toolbar is hidden only when flags 0, 4, 18, 44, 57, 59, 78, 79 and 80 are all
+        ' "0", i.e. when every toolbar button is hidden.
+        If strP.Substring(0, 1) = 0 And strP.Substring(4, 1) = 0 And strP.Substring(18, 1) = 0 And strP.Substring(44, 1) = 0 And strP.Substring(57, 1) = 0 And strP.Substring(59, 1) = "0" And strP.Substring(78, 1) = 0 And strP.Substring(79, 1) = 0 And strP.Substring(80, 1) = 0 Then tlbMain.Visible = False
     End Function
 #End Region
 

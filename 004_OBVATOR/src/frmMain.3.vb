@@ -280,6 +280,10 @@ Partial Public Class frmMain
         If blnSalary = True Then g_frmSalary.Close()
         If blnSPro = True Then g_frmSPro.Close()
         If blnParameter = True Then g_frmParameter.Close()
+        If blnIssueSalary = True Then g_frmIssueSalary.Close()
+        If blnSystem = True Then g_frmSystem.Close()
+        If blnFinance = True Then g_frmFinance.Close()
+        If blnOperation = True Then g_frmOperation.Close()
     End Function
 
 

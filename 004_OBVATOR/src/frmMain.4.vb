@@ -310,6 +310,7 @@ Partial Public Class frmMain
                         NetW.NetworkConnection.Disconnect(strDrive)
                     End If
                 End If
+                frmPrint.Dispose()
         End Select
     End Sub
 
@@ -341,6 +342,8 @@ Partial Public Class frmMain
         If frmCostCheck.HisInterfaceAvaliable Then
             frmCostCheck.MdiParent = Me
             frmCostCheck.Show()
+        Else
+            frmCostCheck.Dispose()
         End If
     End Sub
 
@@ -416,6 +419,7 @@ Partial Public Class frmMain
     Private Sub MenuItem4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         Dim frmHos As New frmHospitalDef
         frmHos.ShowDialog()
+        frmHos.Dispose()
     End Sub
     '产品材料成本管理信息系统
     Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click

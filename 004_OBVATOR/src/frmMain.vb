@@ -67,9 +67,10 @@ SetToolBar:
                 System.Windows.Forms.Application.DoEvents()
             Else
                 MsgBox("你的权限有错误，请与管理员联系！")
-                ' There is no Exit Sub after Close, so the title, product kinds, tmrInit and
-                ' hotkey steps below still run.
+                ' Exit Sub after Close stops the title, product kinds, tmrInit and
+                ' hotkey steps below from running.
                 Me.Close()
+                Exit Sub
             End If
             System.Windows.Forms.Application.DoEvents()
             Call SetlstNotProcedure()
@@ -95,7 +96,8 @@ SetToolBar:
             If blnBooking = True Or blnPJBooking = True Or blnPJDef = True Or blnPJIn = True Or blnPJOut = True Or blnPJSet = True Or _
             blnEmploy = True Or blnPower = True Or blnRemind = True Or _
             blnSearch = True Or blnColorSet = True Or blnDefpro = True Or blnProSet = True Or blnDefHospital = True Or blnDefDept = True Or blnSalary = True Or _
-            blnSPro = True Or blnParameter = True Then
+            blnSPro = True Or blnParameter = True Or _
+            blnOutWorkCompany = True Or blnOutWorkBack = True Or blnOutWorkSend = True Then
 
                 If MsgBox("系统中某些工作没有关闭，您是否要退出系统？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                     ' Cancelling keeps the main window and its child screens open.
@@ -126,17 +128,19 @@ SetToolBar:
 
             ' Characters 44 and 51 of the rights string must both be "1" and intSignOut must be 1
             ' to log the user off Windows. A rights string shorter than 52 characters makes
-            ' Substring throw. The empty Catch then skips the logoff and the hotkey
-            ' unregistration.
+            ' Substring throw. The Catch then reports the error and the logoff is skipped.
             If gUserPurview.Substring(51, 1) = "1" And gUserPurview.Substring(44, 1) = "1" And intSignOut = 1 Then
                 Dim objwin As New WindowsController
 
                 objwin.ExitWindows(WindowsController.RestartOptions.LOGOff, False)
             End If
 
+        Catch ex As Exception
+            MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
+            WriteErrLogFile("frmMain", "frmMain_Closed", Err.Description)
+        Finally
             ' This uses the same id 100 that was registered in Load.
             HotKey.UnregisterHotKey(Me.Handle, 100)
-        Catch ex As Exception
         End Try
     End Sub
 

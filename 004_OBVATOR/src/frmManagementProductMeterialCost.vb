@@ -53,7 +53,8 @@ Public Class frmManagementProductMeterialCost
             tvProduct.Nodes.Item(0).Expand()
 
         Catch ex As Exception
-            MsgBox(intI & "," & intJ & "," & intK)
+            MsgBox(intI & "," & intJ & "," & intK & "；" & ex.Message)
+            WriteErrLogFile("frmManagementProductMeterialCost", "getProductTree", ex.Message)
         End Try
 
     End Sub
@@ -237,17 +238,17 @@ Public Class frmManagementProductMeterialCost
             ElseIf rdbKind.Checked Or rdbFirstKind.Checked Then
                 If rdbKind.Checked Then
                     iKind = lstKind.IndexOf(dgvTotal.Rows(intI).Cells("小类").Value)
-                    strKind = dgvTotal.Rows(intI).Cells("小类").Value
+                    strKind = Convert.ToString(dgvTotal.Rows(intI).Cells("小类").Value)
                 Else
                     iKind = lstKind.IndexOf(dgvTotal.Rows(intI).Cells("大类").Value)
-                    strKind = dgvTotal.Rows(intI).Cells("大类").Value
+                    strKind = Convert.ToString(dgvTotal.Rows(intI).Cells("大类").Value)
                 End If
 
                 intKInd = 0
                 iMaterialSub = 0
                 dCost = 0
                 For i As Integer = iKind To lstKind.Count - 1
-                    If lstKind(i) <> strKind Then
+                    If Convert.ToString(lstKind(i)) <> strKind Then
                         Exit For
                     End If
                     intKInd = intKInd + 1
@@ -331,7 +332,7 @@ Public Class frmManagementProductMeterialCost
         dbSub = 0
         dOutOneNum = 0
         dRealSub = 0
-        dbList = DataS("select SDate,Num,Price,RealPrice from Sale s join detail d on s.id=d.sid " & " where Name ='" & EscapeSql(MaterialStr) & "' and SDate>'" & strStart & "'" & " and SDate<'" & strEnd & "' " & " order by s.id desc ")
+        dbList = DataS("select SDate,Num,Price,RealPrice from Sale s join detail d on s.id=d.sid " & " where Name ='" & EscapeSql(MaterialStr) & "' and SDate>'" & strStart & "'" & " and SDate<'" & strEnd & "' " & " order by s.id ")
         Dim i As Integer
         Dim j As Integer
 
@@ -377,7 +378,7 @@ Public Class frmManagementProductMeterialCost
         Dim datSalsTime As DateTime
         Dim currenNum As Integer = 0
 
-        dbList = DataS("select top 1 InPutDate, AMount from MaterialLeft " & " where Name='" & EscapeSql(MaterialStr) & "' and datediff(day,'" & strStart & "',InPutDate)<=7 and InPutDate<='" & strStart & "' " & " order by id desc")
+        dbList = DataS("select top 1 InPutDate, AMount from MaterialLeft " & " where Name='" & EscapeSql(MaterialStr) & "' and datediff(day,InPutDate,'" & strStart & "')<=7 and InPutDate<='" & strStart & "' " & " order by id desc")
         If dbList.Rows.Count > 0 Then
             datInvtTime = dbList.Rows(0)(0)
             intVenNum = dbList.Rows(0)(1)
@@ -410,7 +411,7 @@ Public Class frmManagementProductMeterialCost
         Dim datSalsTime As DateTime
         Dim currenNum As Integer = 0
 
-        dbList = DataS("select top 1 InPutDate, AMount from MaterialLeft " & " where Name='" & EscapeSql(MaterialStr) & "' and datediff(day,InPutDate,'" & strEnd & "')<=7 and InPutDate>'" & strEnd & "' " & " order by id ")
+        dbList = DataS("select top 1 InPutDate, AMount from MaterialLeft " & " where Name='" & EscapeSql(MaterialStr) & "' and datediff(day,'" & strEnd & "',InPutDate)<=7 and InPutDate>'" & strEnd & "' " & " order by id ")
         If dbList.Rows.Count > 0 Then
             datInvtTime = dbList.Rows(0)(0)
             intVenNum = dbList.Rows(0)(1)
@@ -666,8 +667,9 @@ Public Class frmManagementProductMeterialCost
 
     Private Sub dgvTotal_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles dgvTotal.RowPostPaint
         Try
-            Dim sbr As New SolidBrush(dgvTotal.RowHeadersDefaultCellStyle.ForeColor)
-            e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), dgvTotal.DefaultCellStyle.Font, sbr, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            Using sbr As New SolidBrush(dgvTotal.RowHeadersDefaultCellStyle.ForeColor)
+                e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), dgvTotal.DefaultCellStyle.Font, sbr, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            End Using
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & CStr(Err.Number) & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmHospitalDef", "dgvTotal_RowPostPaint", Err.Description)
@@ -684,8 +686,9 @@ Public Class frmManagementProductMeterialCost
 
     Private Sub dgvDetail_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles dgvDetail.RowPostPaint
         Try
-            Dim sbr As New SolidBrush(dgvDetail.RowHeadersDefaultCellStyle.ForeColor)
-            e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), dgvDetail.DefaultCellStyle.Font, sbr, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            Using sbr As New SolidBrush(dgvDetail.RowHeadersDefaultCellStyle.ForeColor)
+                e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), dgvDetail.DefaultCellStyle.Font, sbr, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            End Using
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & CStr(Err.Number) & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmHospitalDef", "dgvDetail_RowPostPaint", Err.Description)
@@ -694,8 +697,9 @@ Public Class frmManagementProductMeterialCost
 
     Private Sub dgvFac_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles dgvFac.RowPostPaint
         Try
-            Dim sbr As New SolidBrush(dgvFac.RowHeadersDefaultCellStyle.ForeColor)
-            e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), dgvFac.DefaultCellStyle.Font, sbr, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            Using sbr As New SolidBrush(dgvFac.RowHeadersDefaultCellStyle.ForeColor)
+                e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), dgvFac.DefaultCellStyle.Font, sbr, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            End Using
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & CStr(Err.Number) & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmHospitalDef", "dgvFac_RowPostPaint", Err.Description)

@@ -92,7 +92,9 @@ Public Class frmModifyPrice
             End If
             If Not (IsNumeric(dgwDetail.CurrentCell.Value)) Then
                 MsgBox("请输入正确的单价！")
-                dgwDetail.CurrentCell.Value = 0
+                dgwDetail.CurrentCell.Value = dgwDetail.CurrentRow.Cells("OldPrice").Value
+                dgwDetail.CurrentRow.Cells("小计").Value = dgwDetail.CurrentCell.Value * dgwDetail.CurrentRow.Cells("数量").Value
+                getsumPrice()
                 Exit Sub
             End If
             dgwDetail.CurrentRow.Cells("小计").Value = dgwDetail.CurrentCell.Value * dgwDetail.CurrentRow.Cells("数量").Value
@@ -114,7 +116,7 @@ Public Class frmModifyPrice
                 If dgwDetail.Rows(i).Cells("单价").Value <> dgwDetail.Rows(i).Cells("OldPrice").Value Then
                     If dgwDetail.Rows(i).Cells("BID").Value = 0 Then
                         remark = remark + "  产品：" & dgwDetail.Rows(i).Cells("义齿类型").Value & "的单价由" & dgwDetail.Rows(i).Cells("OldPrice").Value & "改为" & dgwDetail.Rows(i).Cells("单价").Value
-                        strsql = strsql + " Update Mdetail Set Price=" & dgwDetail.Rows(i).Cells("单价").Value & " where ToothKind='" & Replace(dgwDetail.Rows(i).Cells("义齿类型").Value.ToString(), "'", "''") & "' and MID =" & MID
+                        strsql = strsql + " Update Mdetail Set Price=" & dgwDetail.Rows(i).Cells("单价").Value & " where ToothKind='" & Replace(dgwDetail.Rows(i).Cells("义齿类型").Value.ToString(), "'", "''") & "' and Price=" & dgwDetail.Rows(i).Cells("OldPrice").Value & " and MID =" & MID
                     Else
                         remark = remark + "  贵金：" & dgwDetail.Rows(i).Cells("义齿类型").Value & "的单价由" & dgwDetail.Rows(i).Cells("OldPrice").Value & "改为" & dgwDetail.Rows(i).Cells("单价").Value
                         remark = remark + " 金额由" & dgwDetail.Rows(i).Cells("OldPrice").Value * dgwDetail.Rows(i).Cells("数量").Value & "改为" & dgwDetail.Rows(i).Cells("小计").Value

@@ -33,13 +33,16 @@ Public Class frmNameChange
                 Dim iPJID As Integer = GetFirstRecord(" select ID from PJ where Name ='" & strOld & "' and Isnull(IsMaterial,0)=1 ", 1, 0)
                 str_1 = ""
                 ' A nonzero iPJID means the old name is also a material part, so the duplicate
-                ' check looks in PJ instead of Product.
+                ' check looks in PJ as well as Product.
                 If iPJID = 0 Then
                     str_1 = "select ID from Product where Name='" & strNew & "'"
                 Else
                     str_1 = "select ID from PJ where Name='" & strNew & "'"
                 End If
                 intSame = GetFirstRecord(str_1, 1, 0)
+                If intSame = 0 And iPJID <> 0 Then
+                    intSame = Val(ParFirst("select ID from Product where Name=@p0", txtProName.Text))
+                End If
                 ' A positive intSame means the new name already exists, so the old product's own
                 ' records are deleted instead of renamed.
                 If intSame > 0 Then

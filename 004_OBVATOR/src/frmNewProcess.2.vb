@@ -116,7 +116,7 @@ Partial Public Class frmNewProcess
 
                 For orders As Integer = 0 To orderProcedureDetailList.Count - 1
                     ' Each order's statements run as one command on their own connection. That
-                    ' connection is closed after a successful execute.
+                    ' connection is closed once its execute is done.
                     Conn_New = New SqlClient.SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
                     Conn_New.Open()
                     sqlstr = ""
@@ -175,7 +175,7 @@ GotoAddMInfo:
                         End If
 
                         If orderProcedureDetail.getAccepterName.ToString.Trim = "" Then
-                            sqlstr = " Update Mprocedure Set Accepter=@EName Where ID =" & orderProcedureDetail.getProcedureID.ToString
+                            sqlstr = " Update " & NowTable & "Mprocedure Set Accepter=@EName Where ID =" & orderProcedureDetail.getProcedureID.ToString
                         Else
                             sqlstr = ""
                         End If
@@ -376,15 +376,17 @@ GotoAddMInfo:
                         srCmd.Parameters.AddWithValue("@Dept", Trim(txtDept.Text))
                         ' A negative result stops every remaining order and batch and returns
                         ' False. The progress bar reset at the end is skipped on this path.
-                        If srCmd.ExecuteNonQuery() < 0 Then
-                            MessageBox.Show("写入工序失败！")
-                            isSave = False
-                            Exit Function
-                        Else
+                        Try
+                            If srCmd.ExecuteNonQuery() < 0 Then
+                                MessageBox.Show("写入工序失败！")
+                                isSave = False
+                                Exit Function
+                            End If
+                        Finally
                             If Conn_New.State = ConnectionState.Open Then
                                 Conn_New.Close()
                             End If
-                        End If
+                        End Try
                         ' Redo flags are updated per order, only after that order's batch has
                         ' executed.
                         ChangeInternalRedoState(ProcedureName, orderProcedureDetail.getOrderID)

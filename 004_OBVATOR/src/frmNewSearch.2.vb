@@ -193,7 +193,10 @@ Partial Public Class frmNewSearch
             If text.Length > 11 Then
                 text = text.Substring(0, 10)
             End If
-            pageNo = Integer.Parse(text)
+            If Not Integer.TryParse(text, pageNo) Then
+                jumpPageNoTxt.Text = pc.getPageNo.ToString
+                Exit Sub
+            End If
             pc.setPageNum(pageNo, recordsCount, eachRecords)
             If pc.getLastPage >= pageNo And pageNo > 0 Then
                 paging(pageNo, pc.getFirstPage, pc.getLastPage)

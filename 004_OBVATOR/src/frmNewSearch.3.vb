@@ -367,6 +367,8 @@ Partial Public Class frmNewSearch
                 Me.Cursor = Cursors.Default
                 exportApp = Nothing
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
+                MessageBox.Show(ex.ToString())
             Finally
                 GC.Collect()
             End Try

@@ -32,11 +32,11 @@ Public Class frmNewSearchSet
             Dim idx As Integer
             Dim itm As Object
             ' Selected items are handled top-down so each moves one slot up in turn; one
-            ' already at index 0 stays put.
+            ' already at index 0, or directly below a selected item that stayed, stays put.
             For i = 0 To myLV.SelectedItems.Count - 1
                 itm = myLV.SelectedItems(i)
                 idx = myLV.Items.IndexOf(itm)
-                If idx > 0 Then
+                If idx > 0 AndAlso Not myLV.Items(idx - 1).Selected Then
                     myLV.Items.RemoveAt(idx)
                     idx -= 1
                     myLV.Items.Insert(idx, itm)

@@ -80,7 +80,7 @@ Partial Public Class frmOperationControl
         If rdbDay.Checked Then
             If dtpStar.Value.Year = dtpEnd.Value.Year Then
                 ' Within one year, columns cover the start month from its start day to its last
-                ' day, then the end month from day 1 to the end day.
+                ' day, then every whole month between, then the end month from day 1 to the end day.
                 If dtpStar.Value.Month < dtpEnd.Value.Month Then
                     ' The last day of the start month is found by going to the 1st, adding one
                     ' month and stepping back one day. For February of a leap year this gives 29.
@@ -110,6 +110,31 @@ Partial Public Class frmOperationControl
                             DC.ColumnName = strB & "-" & strA & " 金额"
                             DT.Columns.Add(DC)
                         End If
+                    Next
+                    For j = dtpStar.Value.Month + 1 To dtpEnd.Value.Month - 1
+                        Dim New_Date As Date = CDate(CStr(dtpStar.Value.Year) & "-" & CStr(j) & "-01")
+                        For i = 1 To New_Date.AddMonths(1).AddDays(-1).Day
+                            If i > 9 Then
+                                strA = CStr(i)
+                            Else
+                                strA = "0" & CStr(i)
+                            End If
+                            If j > 9 Then
+                                strB = CStr(j)
+                            Else
+                                strB = "0" & CStr(j)
+                            End If
+                            If chkNum.Checked Then
+                                DC = New DataColumn()
+                                DC.ColumnName = strB & "-" & strA & " 数量"
+                                DT.Columns.Add(DC)
+                            End If
+                            If chkMoney.Checked And gUserPurview.Substring(28, 1) = "1" Then
+                                DC = New DataColumn()
+                                DC.ColumnName = strB & "-" & strA & " 金额"
+                                DT.Columns.Add(DC)
+                            End If
+                        Next
                     Next
                     For i = 1 To dtpEnd.Value.Day
                         If i > 9 Then
@@ -318,8 +343,9 @@ Partial Public Class frmOperationControl
             Next
         End If
         If rdbMonth.Checked Then
-            ' Across years this adds the start year from the start month to December, then the end
-            ' year from January to the end month. Names are "yyyy-MM", e.g. "2023-11 金额".
+            ' Across years this adds the start year from the start month to December, then every
+            ' month of each year between, then the end year from January to the end month. Names
+            ' are "yyyy-MM", e.g. "2023-11 金额".
             If dtpStar.Value.Year < dtpEnd.Value.Year Then
                 For i = dtpStar.Value.Month To 12
                     If i > 9 Then
@@ -337,6 +363,25 @@ Partial Public Class frmOperationControl
                         DC.ColumnName = CStr(dtpStar.Value.Year) & "-" & strA & " 金额"
                         DT.Columns.Add(DC)
                     End If
+                Next
+                For j = dtpStar.Value.Year + 1 To dtpEnd.Value.Year - 1
+                    For i = 1 To 12
+                        If i > 9 Then
+                            strA = CStr(i)
+                        Else
+                            strA = "0" & CStr(i)
+                        End If
+                        If chkNum.Checked Then
+                            DC = New DataColumn()
+                            DC.ColumnName = CStr(j) & "-" & strA & " 数量"
+                            DT.Columns.Add(DC)
+                        End If
+                        If chkMoney.Checked And gUserPurview.Substring(28, 1) = "1" Then
+                            DC = New DataColumn()
+                            DC.ColumnName = CStr(j) & "-" & strA & " 金额"
+                            DT.Columns.Add(DC)
+                        End If
+                    Next
                 Next
                 For i = 1 To dtpEnd.Value.Month
                     If i > 9 Then
@@ -407,7 +452,7 @@ Partial Public Class frmOperationControl
         Else
             Exit Sub
         End If
-        t += dgwDetail.Columns.Count - 1
+        t = dgwDetail.Columns.Count - 1
         ' Sorting is switched off so the rows keep the order they were built in, including the
         ' appended last row.
         For i = 0 To t
@@ -463,7 +508,7 @@ Partial Public Class frmOperationControl
             For i = 0 To tvSB.Nodes.Count - 1
                 If Str = "" Then
                     Str = GetTreeLeafNode(tvSB.Nodes(i))
-                Else
+                ElseIf GetTreeLeafNode(tvSB.Nodes(i)) <> "" Then
                     Str = Str & "," & GetTreeLeafNode(tvSB.Nodes(i))
                 End If
             Next

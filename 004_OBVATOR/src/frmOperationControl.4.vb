@@ -56,7 +56,7 @@ Partial Public Class frmOperationControl
             If cboStartDate.SelectedIndex = 0 Then
                 strStartWhere = "'" & dtpAll.Text & "-01 00:00:00'"
             Else
-                strStartWhere = "'" & dtpAll.Text & "-" & cboStartDate.SelectedIndex * 7 & " 00:00:00'"
+                strStartWhere = "'" & dtpAll.Text & "-" & cboStartDate.SelectedIndex * 7 + 1 & " 00:00:00'"
             End If
             ' Besides the first week, the last list item runs to the first day of the next month,
             ' so the month's remaining days are covered. December rolls to January of the next

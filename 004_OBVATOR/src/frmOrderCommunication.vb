@@ -112,6 +112,7 @@ Public Class frmOrderCommunication
         Dim sql As String = ""
         Dim Conn As New SqlClient.SqlConnection(strConStr.Replace("Provider=sqloledb;", ""))
         Conn.Open()
+        Try
 
 
         Qsql = "select  count(m.id) '订单合作量',min(AcceptDate) '首次合作时间',h.Area,h.Salesman " & _
@@ -144,9 +145,11 @@ Public Class frmOrderCommunication
         ImgLength = ImgLength + TablefontS.Height * 5
         drawRecMain = New Rectangle(0, 0, 266, ImgLength)
 
-        Conn.Close()
-        Conn.Dispose()
         cmd.Dispose()
+        Finally
+            Conn.Close()
+            Conn.Dispose()
+        End Try
 
         g.Dispose() '放掉空间
         pn1.Dispose()
@@ -158,7 +161,9 @@ Public Class frmOrderCommunication
         drawBrush.Dispose()
         drawFormat.Dispose()
 
-        Return bmp.Clone(drawRecMain, bmp.PixelFormat)
+        Dim img As Image = bmp.Clone(drawRecMain, bmp.PixelFormat)
+        bmp.Dispose()
+        Return img
     End Function
 
     Private Sub Communication(ByVal MID As Integer)
@@ -260,18 +265,19 @@ Public Class frmOrderCommunication
             ' The picture ID is both the item text and the ImageKey; lvPic_SelectedIndexChanged
             ' converts it back with CInt to open that picture.
             strImageKey = Result.Rows(i)(0)
-            ' Column 3 is FNO. When it is null, the bytes are in MPic. When it does not contain
-            ' "Picture" (InStr is 0), it is a path on the remote server. When it starts with
+            ' Column 3 is FNO. When it is null, the bytes are in MPic. When it does not start with
+            ' "Picture" (InStr is not 1), it is a path on the remote server. When it starts with
             ' "Picture" (InStr is 1), it is relative to the application folder.
             If IsDBNull(Result.Rows(i)(3)) Then
                 Dim b() As Byte = CType(Result.Rows(i)("MPic"), Byte())
                 Dim ms As New System.IO.MemoryStream()
                 ms.Write(b, 0, b.Length)
+                ms.Position = 0
 
                 Tmppic = System.Drawing.Image.FromStream(ms)
                 ms.Close()
                 ms.Dispose()
-            ElseIf InStr(Result.Rows(i)(3), "Picture") = 0 Then
+            ElseIf InStr(Result.Rows(i)(3), "Picture") <> 1 Then
                 ' The remote branch needs a successful ConnectServer (status 0); a failure stops
                 ' the loop, and pictures already added stay in the list.
                 If status <> 0 Then
@@ -444,21 +450,23 @@ Public Class frmOrderCommunication
     ''' </summary>
     Private Sub LoadRealTimeMessage(ByVal orderId As Integer)
         Me.gbChat.Enabled = False
+        Me.canSendMessage = False
+        Me.cbMain.DataSource = New List(Of ChatBoxMessage)
         Dim orderInfoDt As DataTable
         Dim sql As String = String.Format("select IsNull(FontColor,0) 'NewOrderId',IsNull(HName,'') 'HospitalName' from Mechanic where ID='{0}'", orderId)
         orderInfoDt = DataS(sql)
         If orderInfoDt.Rows.Count > 0 Then
             Dim newOrderId = orderInfoDt.Rows(0)(0)
             Dim hospitalName As String = CStr(orderInfoDt.Rows(0)(1))
-            ' FontColor null or 0 means no linked new order; the chat box is then left as it was
-            ' and not activated for this order.
+            ' FontColor null or 0 means no linked new order; the chat box then stays empty
+            ' and is not activated for this order.
             If newOrderId > 0 Then
                 Dim messages As New List(Of ChatBoxMessage)
                 ' Technician messages (flag '0') and doctor messages (flag '1') are merged and
                 ' sorted by SendTime; the flag decides which attachment table is read for each
                 ' row.
                 sql = String.Format("select * from (select WorkName 'SenderName',AnserTime 'SendTime',AnserContent 'Content',ID,'0' 'IsDoctorMessage' from skilledworkermessage " & _
-                                     "where NewOrderID='{0}' union select IsNull(Doctor,IsNull(Hospital,'')) 'SenderName',SendTime 'SendTime',IsNull(SendContent,'{0}') 'Content',ID,'1' 'IsDoctorMessage' from DoctorMessage where NewOrderID='{0}') as MT " & _
+                                     "where NewOrderID='{0}' union select IsNull(Doctor,IsNull(Hospital,'')) 'SenderName',SendTime 'SendTime',IsNull(SendContent,'') 'Content',ID,'1' 'IsDoctorMessage' from DoctorMessage where NewOrderID='{0}') as MT " & _
                                      "order by MT.SendTime", newOrderId)
                 orderInfoDt = DataS(sql)
                 For Each orderInfoDr As DataRow In orderInfoDt.Rows
@@ -536,6 +544,7 @@ Public Class frmOrderCommunication
                 frmBj.Status = status
             End If
             frmBj.ShowDialog()
+            frmBj.Dispose()
             GC.Collect()
         Catch ex As Exception
             MsgBox(ex.Message)

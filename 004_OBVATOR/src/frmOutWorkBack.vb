@@ -114,9 +114,9 @@ Public Class frmOutWorkBack
 
     '外加工订单删除
     Private Sub delMechanic(ByVal intOutWorkSendID As Integer)
-        ' The argument is an MID. Details go first, before their OutWorkSend row. The "=" subquery
-        ' expects exactly one OutWorkSend row for this MID.
-        executeSQL("Delete from OutWorkSendDetail where OutWorkSendID=(select ID from OutWorkSend where MID=" & intOutWorkSendID & ")")
+        ' The argument is an MID. Details go first, before their OutWorkSend row. The "in" subquery
+        ' covers every OutWorkSend row for this MID.
+        executeSQL("Delete from OutWorkSendDetail where OutWorkSendID in (select ID from OutWorkSend where MID=" & intOutWorkSendID & ")")
         ' Both deletes run as one batch: the "外加工送出" procedure records, then the dispatch itself.
         executeSQL(" Delete MProcedure where MID =" & intOutWorkSendID & " and DProcedure ='外加工送出' " & _
                     "delete from OutWorkSend where MID=" & intOutWorkSendID)
@@ -159,7 +159,7 @@ Public Class frmOutWorkBack
         '当行数超过65535时，拆分输出
         If dgv.Rows.Count > 65535 Then
             If dgv.Rows.Count Mod 65535 <> 0 Then
-                sheetCount = Convert.ToInt32(dgv.Rows.Count / 65535) + 1
+                sheetCount = dgv.Rows.Count \ 65535 + 1
             Else
                 sheetCount = Convert.ToInt32(dgv.Rows.Count / 65535)
             End If
@@ -170,9 +170,11 @@ Public Class frmOutWorkBack
                 Dim columnsCount As Object = dgv.Columns.Count
                 sheet = book.Worksheets.Add("订单明细" + (k + 1).ToString)
                 '处理 表头
+                Dim h As Integer = 0
                 For i As Integer = 0 To columnsCount - 1
                     If dgv.Columns(i).Visible Then
-                        sheet.Cells(0, i).PutValue(dgv.Columns(i).HeaderText)
+                        sheet.Cells(0, h).PutValue(dgv.Columns(i).HeaderText)
+                        h += 1
                     End If
                 Next
                 '处理内容
@@ -190,12 +192,12 @@ Public Class frmOutWorkBack
                                         bmp2.Save(ms, Drawing.Imaging.ImageFormat.Bmp)
                                         sheet.Pictures.Add(i + 1, r, ms)
                                         sheet.Cells.SetColumnWidth(r, 25)
-                                        sheet.Cells.SetRowHeight(r, 30)
+                                        sheet.Cells.SetRowHeight(i + 1, 30)
                                     End If
                                 Else
                                     sheet.Cells(i + 1, r).PutValue(dgv.Rows(65535 * k + i).Cells(j).Value.ToString)
                                     sheet.Cells.SetColumnWidth(r, 15)
-                                    sheet.Cells.SetRowHeight(r, 30)
+                                    sheet.Cells.SetRowHeight(i + 1, 30)
                                 End If
                                 r += 1
                             End If
@@ -214,12 +216,12 @@ Public Class frmOutWorkBack
                                         bmp2.Save(ms, Drawing.Imaging.ImageFormat.Bmp)
                                         sheet.Pictures.Add(i + 1, r, ms)
                                         sheet.Cells.SetColumnWidth(r, 25)
-                                        sheet.Cells.SetRowHeight(r, 30)
+                                        sheet.Cells.SetRowHeight(i + 1, 30)
                                     End If
                                 Else
                                     sheet.Cells(i + 1, r).PutValue(dgv.Rows(65535 * k + i).Cells(j).Value.ToString)
                                     sheet.Cells.SetColumnWidth(r, 15)
-                                    sheet.Cells.SetRowHeight(r, 30)
+                                    sheet.Cells.SetRowHeight(i + 1, 30)
                                 End If
                                 r += 1
                             End If
@@ -260,12 +262,12 @@ Public Class frmOutWorkBack
                             ' Row 0 holds the headers, so data row i goes to sheet row i + 1.
                             sheet.Pictures.Add(i + 1, count, ms)
                             sheet.Cells.SetColumnWidth(count, 25)
-                            sheet.Cells.SetRowHeight(count, 30)
+                            sheet.Cells.SetRowHeight(i + 1, 30)
                         End If
                     Else
                         sheet.Cells(i + 1, count).PutValue(dgv.Rows(i).Cells(j).Value.ToString)
                         sheet.Cells.SetColumnWidth(count, 15)
-                        sheet.Cells.SetRowHeight(count, 30)
+                        sheet.Cells.SetRowHeight(i + 1, 30)
                     End If
                     count += 1
                 End If

@@ -73,7 +73,7 @@ Public Class frmOutWorkProSplit
                         dgvDefHalfPro.Rows(e.RowIndex).Selected = True
                     End If
                     If (dgvDefHalfPro.SelectedRows.Count = 1) Then
-                        dgvDefHalfPro.CurrentCell = dgvDefHalfPro.Rows(e.RowIndex).Cells(e.ColumnIndex)
+                        dgvDefHalfPro.CurrentCell = dgvDefHalfPro.Rows(e.RowIndex).Cells(Math.Max(e.ColumnIndex, 0))
                     End If
                 End If
                 dgvDefHalfPro.Show()
@@ -162,6 +162,11 @@ Public Class frmOutWorkProSplit
             '更新sql
             '等于1 半成品名称 =2 单价 ，=3 备注
             If dgvDefHalfPro.CurrentCell.ColumnIndex = dgvDefHalfPro.Columns("半成品名称").Index Then
+                iCount = Val(ParFirst("select ID from OutWorkHalfPro where IsDelete=0 and ID<>@p0 and HalfPro=@p1", IHalfProID, dgvDefHalfPro.CurrentRow.Cells(1).Value & ""))
+                If iCount > 0 Then
+                    MsgBox("该半成品名已存在，请重新输入")
+                    Exit Sub
+                End If
                 executeSQL("update OutWorkHalfPro set HalfPro='" & Replace(dgvDefHalfPro.CurrentRow.Cells(1).Value & "", "'", "''") & "' where ID=" & IHalfProID & "")
             ElseIf dgvDefHalfPro.CurrentCell.ColumnIndex = dgvDefHalfPro.Columns("单价").Index Then
                 ' An empty price cell leaves the stored price unchanged.

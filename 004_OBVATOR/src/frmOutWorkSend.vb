@@ -141,8 +141,8 @@ errHandler:
             str2 = " and exists ( select owc.ID from OutWorkCompanyPro owc join Product p on owc.proid=p.ID where owc.CompanyID =" & lstCompany.Items(lstCompany.SelectedIndex)(1) & " And ToothKind =p.Name)  "
             str1 = "select Product.ID,Product.Name,a.Num from Product,(select ToothKind,Count(ToothKind) Num from MDetail where MID=" & dgvMechanicList.Rows(i).Cells("MID").Value & str2 & " group by ToothKind) a where a.ToothKind=Product.Name"
             rst = DataS(str1)
+            blnFind = 0
             For j = 0 To rst.Rows.Count - 1
-                blnFind = 0
                 For Each tn In trvHalfPro.Nodes
                     If rst.Rows(j)(1) = tn.Text Then
                         If tn.Checked Then
@@ -190,6 +190,8 @@ errHandler:
                             ' ProPosUp and one starting "6" sets ProPosDown; a second character
                             ' "0" gives 0, anything else gives 9. Example: "50,61" gives e=0 and
                             ' f=9.
+                            e = 0
+                            f = 0
                             For intJ As Integer = 0 To strPos.Length - 1
                                 If strPos.Substring(intJ, 1) = "5" Then
                                     If strPos.Substring(intJ + 1, 1) = "0" Then
@@ -223,6 +225,8 @@ errHandler:
                                     strPos = MPos(dgvMechanicList.Rows(i).Cells("MID").Value, strToothKind)
                                     ' Same three-character scan as for whole products, filling e
                                     ' and f for the semi-finished detail row.
+                                    e = 0
+                                    f = 0
                                     For intJ As Integer = 0 To strPos.Length - 1
                                         If strPos.Substring(intJ, 1) = "5" Then
                                             If strPos.Substring(intJ + 1, 1) = "0" Then
@@ -310,11 +314,15 @@ errHandler:
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         On Error GoTo errHandler
         Call saveMechanic()
-        ' Refreshes the product summary for the first company in the list, whichever one was used
-        ' for the save.
-        Call getProList(lstCompany.Items(0)(1))
-        ' saveMechanic clears the tree on success, so j must go back to 0 to match.
-        j = 0
+        ' Refreshes the product summary for the selected company, or the first one if none is
+        ' selected.
+        If lstCompany.SelectedIndex >= 0 Then
+            Call getProList(lstCompany.Items(lstCompany.SelectedIndex)(1))
+        Else
+            Call getProList(lstCompany.Items(0)(1))
+        End If
+        ' saveMechanic clears the tree on success, so j is set to match the tree's node count.
+        j = trvHalfPro.Nodes.Count
         Exit Sub
 errHandler:
         MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" + Err.Description())

@@ -209,6 +209,7 @@ Public Class frmPJDef
                         "if @CountBDetail>0 begin update BDetail set Name='" & Replace(txtName.Text, "'", "''") & "',Type='" & Replace(txtType.Text, "'", "''") & "',Unit='" & Replace(txtUnit.Text, "'", "''") & "' where Name='" & Replace(CStr(txtName.Tag), "'", "''") & "' and Type='" & Replace(CStr(txtType.Tag), "'", "''") & "' end " & _
                         "if @CountDetail>0 begin Update Detail set Name='" & Replace(txtName.Text, "'", "''") & "',Type='" & Replace(txtType.Text, "'", "''") & "',Unit='" & Replace(txtUnit.Text, "'", "''") & "' where Name='" & Replace(CStr(txtName.Tag), "'", "''") & "' and Type='" & Replace(CStr(txtType.Tag), "'", "''") & "' end"
                         If executeSQL(strSQL) = False Then
+                            rstTemp.Close()
                             cnnGlobal.RollbackTrans()
                             MsgBox("修改失败！")
                             Exit Sub
@@ -229,7 +230,7 @@ Public Class frmPJDef
                 Me.Close()
             Else
                 '添加
-                strSQL = "select * from PJ where Name='" & Replace(txtName.Text, "'", "''") & "'and Type='" & Replace(txtType.Text, "'", "''") & "'"
+                strSQL = "select * from PJ where Name='" & Replace(Trim(txtName.Text), "'", "''") & "'and Type='" & Replace(Trim(txtType.Text), "'", "''") & "'"
                 ' The recordset stays open after the duplicate check and is reused for AddNew.
                 ' That is why the query selects every PJ column.
                 rstTemp.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)

@@ -247,9 +247,8 @@ Partial Public Class frmParameter
         End If
 
         Dim filelist As New ArrayList
-        ' strFValue is shared with SBookingIn and SInput, which both overwrite it. This saves
-        ' whatever value it last held.
-        filelist.Add("Remind*Pro*" & strFValue)
+        ' Remind/Pro is written back with the value already stored in the settings file.
+        filelist.Add("Remind*Pro*" & setxml.ReadXmlNodeValue("Remind", "Pro").ToString)
         filelist.Add("Remind*Emp*" & strFValue1)
         ' Entries take the form "Section*Key*Value". The success message shows only when
         ' SaveAllXml returns True.

@@ -22,7 +22,7 @@ Partial Public Class frmParameter
         For i = 0 To myLV.SelectedItems.Count - 1
             lvw = myLV.SelectedItems.Item(i)
             idx = myLV.Items.IndexOf(lvw)
-            If idx > 0 Then
+            If idx > 0 AndAlso Not myLV.Items.Item(idx - 1).Selected Then
                 If Kind = 1 Then
                     If idx - 1 = 1 Then
                         Exit Sub
@@ -57,7 +57,7 @@ Partial Public Class frmParameter
                     Exit Sub
                 End If
             End If
-            If idx < myLV.Items.Count - 1 Then
+            If idx < myLV.Items.Count - 1 AndAlso Not myLV.Items.Item(idx + 1).Selected Then
                 myLV.Items.RemoveAt(idx)
                 idx = idx + 1
                 myLV.Items.Insert(idx, lvw)
@@ -148,8 +148,8 @@ Partial Public Class frmParameter
         Dim i As Integer
         Dim sItem As String
         If lstEnterSeq.SelectedIndex < 0 Then Exit Sub     '没有选择任何项
-        ' Position is tested by value, so with duplicate entries the first match decides.
-        If lstEnterSeq.Items.IndexOf(lstEnterSeq.SelectedItem) = 0 Then Exit Sub    '已是第一位
+        ' Position is tested by index, so duplicate entries do not affect it.
+        If lstEnterSeq.SelectedIndex = 0 Then Exit Sub    '已是第一位
         i = lstEnterSeq.SelectedIndex
         sItem = lstEnterSeq.SelectedItem
         lstEnterSeq.Items.RemoveAt(i)
@@ -166,7 +166,7 @@ Partial Public Class frmParameter
         i = lstEnterSeq.SelectedIndex
         sItem = lstEnterSeq.SelectedItem
         If i = lstEnterSeq.Items.Count - 1 Then Exit Sub    '已是最末项
-        lstEnterSeq.Items.Remove(sItem)
+        lstEnterSeq.Items.RemoveAt(i)
         ' Removal shrinks the list by one, and i+1 is still within range. With 5 items and i=2, 4
         ' remain and the item goes back in at 3.
         lstEnterSeq.Items.Insert(i + 1, sItem)

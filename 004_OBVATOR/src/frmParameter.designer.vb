@@ -854,7 +854,7 @@ Partial Class frmParameter
         '
         'btnDownSearch
         '
-        Me.btnDownSearch.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnDownSearch.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnDownSearch.Location = New System.Drawing.Point(106, 381)
         Me.btnDownSearch.Name = "btnDownSearch"
         Me.btnDownSearch.Size = New System.Drawing.Size(23, 20)

@@ -153,16 +153,23 @@ Public Class frmPicEdit
                 Case 5 '另存图片
                     Me.Cursor = Cursors.Default
                     sfdPic.Filter = "bmp文件(*.bmp)|*.bmp"
-                    sfdPic.ShowDialog()
+                    Dim dlgResult As DialogResult = sfdPic.ShowDialog()
                     ' An empty name means no file was chosen. The saved bitmap is the
                     ' original-size curImage, not the zoomed view.
-                    If sfdPic.FileName = "" Then
+                    If dlgResult <> DialogResult.OK OrElse sfdPic.FileName = "" Then
                     Else
                         Dim objbit As New Bitmap(curImage)
-                        Dim newbit As Bitmap = Bitmap.FromHbitmap(objbit.GetHbitmap())
-                        Dim fs As New System.IO.FileStream(sfdPic.FileName, IO.FileMode.Create)
-                        newbit.Save(fs, System.Drawing.Imaging.ImageFormat.Bmp)
-                        fs.Close()
+                        Dim newbit As Bitmap = Nothing
+                        Dim fs As System.IO.FileStream = Nothing
+                        Try
+                            newbit = Bitmap.FromHbitmap(objbit.GetHbitmap())
+                            fs = New System.IO.FileStream(sfdPic.FileName, IO.FileMode.Create)
+                            newbit.Save(fs, System.Drawing.Imaging.ImageFormat.Bmp)
+                        Finally
+                            If fs IsNot Nothing Then fs.Close()
+                            If newbit IsNot Nothing Then newbit.Dispose()
+                            objbit.Dispose()
+                        End Try
                     End If
                 Case 6 '关闭
                     Me.Close()
@@ -386,15 +393,19 @@ Public Class frmPicEdit
 
         Dim fileinfo As New System.IO.FileInfo("abc.bmp")
         Dim myopenFile As System.IO.FileStream = fileinfo.Open(System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
-        If fileinfo.Length > 0 Then
+        Dim kk As Image = Nothing
+        Try
+            If fileinfo.Length > 0 Then
 
-            Dim buffer(fileinfo.Length - 1) As Byte
-            myopenFile.Read(buffer, 0, fileinfo.Length)
-        End If
+                Dim buffer(fileinfo.Length - 1) As Byte
+                myopenFile.Read(buffer, 0, fileinfo.Length)
+            End If
 
-        Dim kk As Image = Bitmap.FromStream(myopenFile)
-
-        myopenFile.Close()
+            myopenFile.Position = 0
+            kk = Bitmap.FromStream(myopenFile)
+        Finally
+            myopenFile.Close()
+        End Try
         bit = kk
         Dim i As Integer, j As Integer
         Dim x
@@ -425,7 +436,7 @@ Public Class frmPicEdit
         '画图片
         e.Graphics.DrawImage(curImage, intPicX, intPicY, intPicWidth, intPicHeight)
         '画工具
-        If tlbLight.Pushed = True Then
+        If tlbLight.Pushed = True AndAlso lightedImage IsNot Nothing Then
             If IsIn(intPreX, intPreY) = True Then
                 Dim r As New Rectangle(intPreX, intPreY, 80, 80)
                 ' The 80x80 screen box is mapped back to source pixels by the current scale. For a

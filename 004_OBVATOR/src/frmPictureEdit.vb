@@ -184,10 +184,10 @@ Public Class frmPictureEdit
         Try
             curCapHei = SystemInformation.CaptionHeight
 
-            ' The new height is scaled from the old width before the width is overwritten, so the
+            ' The new height is scaled from the original size, so the
             ' aspect ratio is kept. For example, 800x600 with 400 entered gives a height of
             ' 400*600/800 = 300. Text that is not a number throws and lands in the Catch.
-            intPicHeight = ComboBox1.Text * intPicHeight / intPicWidth
+            intPicHeight = ComboBox1.Text * intOranHeight / intOranWidth
             intPicWidth = ComboBox1.Text
 
             '设置坐标值
@@ -209,9 +209,7 @@ Public Class frmPictureEdit
                            "图像类型(*.gif)|*.gif|" & _
                            "图像类型(*.tif)|*.tif|" & _
                            "图像类型(*.wmf)|*.wmf"
-        saveImage.ShowDialog()
-
-        If saveImage.FileName <> "" Then
+        If Not IsNothing(curImage) AndAlso saveImage.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso saveImage.FileName <> "" Then
             ' Saves the full-resolution image with any rotation, not the zoomed size. The format
             ' comes from the image itself, not from the filter chosen.
             curImage.Save(saveImage.FileName)
@@ -549,9 +547,9 @@ Public Class frmPictureEdit
         If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             '显示打印对话框，设置完  属性后开始打印
             PrintDocument1.Print()
-        End If
 
-        MessageBox.Show("正在打印!")
+            MessageBox.Show("正在打印!")
+        End If
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage

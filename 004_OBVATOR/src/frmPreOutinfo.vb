@@ -52,6 +52,7 @@ Public Class frmPreOutinfo
 
     Private Sub dgv_Result_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Result.CellDoubleClick
         Dim n As Integer
+        Dim rst As New ADODB.Recordset
         Try
             ' Leaves when the grid holds only the placeholder row, or when the double-click lands
             ' on that placeholder.
@@ -59,7 +60,6 @@ Public Class frmPreOutinfo
             prepareOutID = dgv_Result.CurrentRow.Cells(0).Value
             Dim strNeedBookingID As String = ""
 
-            Dim rst As New ADODB.Recordset
             Dim sql As String = "select NeedBookingID from PreOutDetail" & _
                                 " where PreOutInfoID=" & prepareOutID & ""
             rst.Open(sql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
@@ -126,9 +126,8 @@ Public Class frmPreOutinfo
                 For n = 0 To rst.RecordCount - 1
                     For i = 0 To g_frmBooking.dgvResult.Rows.Count - 1
                         ' The booking grid was cleared above, so this only matches an id repeated
-                        ' in this result set, and it leaves the whole method rather than skipping
-                        ' the record.
-                        If g_frmBooking.dgvResult.Rows(i).Cells(18).Value = rst(12).Value Then Exit Sub
+                        ' in this result set, and such a record is skipped.
+                        If g_frmBooking.dgvResult.Rows(i).Cells(18).Value = rst(12).Value Then GoTo SkipRecord
                     Next i
 
                     g_frmBooking.dgvResult.Rows.Add(1)
@@ -154,7 +153,7 @@ Public Class frmPreOutinfo
                     ElseIf rst(10).Value = 3 Then '有库存 可以出库
                         g_frmBooking.dgvResult.Rows(m).Cells(12).Style.BackColor = Color.BurlyWood
                     End If
-                    g_frmBooking.dgvResult.Rows(m).Cells(14).Value = Trim(rst(11).Value) '单位备注
+                    If IsDBNull(rst(11).Value) = False Then g_frmBooking.dgvResult.Rows(m).Cells(14).Value = Trim(rst(11).Value) '单位备注
                     g_frmBooking.dgvResult.Rows(m).Cells(13).Value = Trim(rst(16).Value)
                     g_frmBooking.dgvResult.Rows(m).Cells(16).Value = rst(17).Value
                     g_frmBooking.dgvResult.Rows(m).Cells(17).Value = rst(18).Value
@@ -170,6 +169,7 @@ Public Class frmPreOutinfo
 
                     g_frmBooking.dgvResult.Rows(m).Cells(15).Value = rst(12).Value 'XH
                     g_frmBooking.listBID.Add(rst(12).Value)
+SkipRecord:
                     rst.MoveNext()
                     ' Keeps the window responsive while filling, but lets other UI events run
                     ' between records.
@@ -181,6 +181,7 @@ Public Class frmPreOutinfo
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmPreOutinfo", "dgv_Result_CellDoubleClick", Err.Description)
+            If rst.State <> ObjectStateEnum.adStateClosed Then rst.Close()
         End Try
     End Sub
 

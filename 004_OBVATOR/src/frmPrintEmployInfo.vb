@@ -99,8 +99,8 @@ Public Class frmPrintEmployInfo
 
     Private Sub GetEmploy()
         ' The ORDER BY Dept is what lets the loop below group rows. It opens a new department node
-        ' only when Dept changes, so unsorted rows would repeat departments. Every row whose Dept
-        ' is empty gets its own node, because StrDept = "" is always true for it.
+        ' only when Dept changes, so unsorted rows would repeat departments. The first row always
+        ' opens a node, so rows whose Dept is empty share one node.
         Dim SQLstring As String = "SELECT isnull(Dept,'') Dept,isnull(OtherName,'') OtherName,Name FROM Employ where worked='在职' ORDER BY Dept,OtherName"
         Dim dt As New DataTable
         dt = GetDataResult(SQLstring).Tables(0)
@@ -110,7 +110,7 @@ Public Class frmPrintEmployInfo
         If dt.Rows.Count > 0 Then
             tvList.Nodes.Add("全部")
             For i = 0 To dt.Rows.Count - 1
-                If StrDept = "" Or StrDept <> dt.Rows(i).Item("Dept") Then
+                If m = -1 Or StrDept <> dt.Rows(i).Item("Dept") Then
                     Dim node As TreeNode = New TreeNode()
                     node.Text = dt.Rows(i).Item("Dept")
                     tvList.Nodes(0).Nodes.Add(node)
@@ -195,8 +195,8 @@ Public Class frmPrintEmployInfo
             Dim strDAE As Employ
             Dim intSinW As Integer = 0      '高度差30仅针对于部门和姓名显示
             ' Rows that fit in 277 mm: n rows need n*H + (n-1)*V, so n <= (277+V)/(H+V). The
-            ' result rounds to the nearest integer: H=20, V=10 gives 287/30 = 9.57, so 10 rows.
-            intRow = ((277 + nudV.Value) / (nudHeight.Value + nudV.Value))  '297mm为A4纸张高度,287mm为A4纸张宽度，自建A4纸张宽度为190mm
+            ' result is truncated: H=20, V=10 gives 287/30 = 9.57, so 9 rows.
+            intRow = Math.Floor((277 + nudV.Value) / (nudHeight.Value + nudV.Value))  '297mm为A4纸张高度,287mm为A4纸张宽度，自建A4纸张宽度为190mm
             If (chkDept.Checked = False And chkName.Checked = False) Then
                 intSinW = 0
             Else
@@ -210,12 +210,14 @@ Public Class frmPrintEmployInfo
                         strDAE = arrEmploy(i * nudCell.Value + ii)
                         ' Card X is 10 + col*(W + hgap)*3.937. With W=40 and hgap=10, column 2
                         ' starts at 10 + 314.96 + 78.74, which gives 404.
-                        graph.DrawImage(Encoding(int_BarCode_Height, int_BarCode_Width, strDAE.Code, intSinW), CInt(int_Start_X + ii * int_Print_Width + (ii * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height * i + nudV.Value * i * int_Unit))
-                        lbDept.Text = strDAE.Dept + "  " + strDAE.EmployName
-                        ' lbDept gets the same text first, so its auto-sized pixel width can be
-                        ' turned into hundredths of an inch (*100/DPI) to centre the text. The
-                        ' text sits 30 units above the card's bottom edge.
-                        graph.DrawString(strDAE.Dept + "  " + strDAE.EmployName, New Font("宋体", 10.5), Brushes.Black, CInt(int_Start_X + (int_Print_Width - lbDept.Width * 100 / DPI_Y) / 2 + ii * int_Print_Width + (ii * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height - 30 + int_Print_Height * i + nudV.Value * i * int_Unit))
+                        Using imgBar As Image = Encoding(int_BarCode_Height, int_BarCode_Width, strDAE.Code, intSinW), fntCard As New Font("宋体", 10.5)
+                            graph.DrawImage(imgBar, CInt(int_Start_X + ii * int_Print_Width + (ii * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height * i + nudV.Value * i * int_Unit))
+                            lbDept.Text = strDAE.Dept + "  " + strDAE.EmployName
+                            ' lbDept gets the same text first, so its auto-sized pixel width can be
+                            ' turned into hundredths of an inch (*100/DPI) to centre the text. The
+                            ' text sits 30 units above the card's bottom edge.
+                            graph.DrawString(strDAE.Dept + "  " + strDAE.EmployName, fntCard, Brushes.Black, CInt(int_Start_X + (int_Print_Width - lbDept.Width * 100 / DPI_Y) / 2 + ii * int_Print_Width + (ii * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height - 30 + int_Print_Height * i + nudV.Value * i * int_Unit))
+                        End Using
                     Next
                 Next
                 ' Removes the cards just printed, so the next PrintPage call starts at the next
@@ -244,18 +246,22 @@ Public Class frmPrintEmployInfo
                 For C = 0 To H - 1   '纵向打印，计算打印的页数
                     For ii As Integer = 0 To nudCell.Value - 1
                         strDAE = arrEmploy(C * nudCell.Value + ii)
-                        graph.DrawImage(Encoding(int_BarCode_Height, int_BarCode_Width, strDAE.Code, intSinW), CInt(int_Start_X + ii * int_Print_Width + (ii * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height * C + nudV.Value * C * int_Unit))
-                        lbDept.Text = strDAE.Dept + "  " + strDAE.EmployName
-                        graph.DrawString(strDAE.Dept + "  " + strDAE.EmployName, New Font("宋体", 10.5), Brushes.Black, CInt(int_Start_X + (int_Print_Width - lbDept.Width * 100 / DPI_Y) / 2 + ii * int_Print_Width + (ii * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height - 30 + int_Print_Height * C + nudV.Value * C * int_Unit))
+                        Using imgBar As Image = Encoding(int_BarCode_Height, int_BarCode_Width, strDAE.Code, intSinW), fntCard As New Font("宋体", 10.5)
+                            graph.DrawImage(imgBar, CInt(int_Start_X + ii * int_Print_Width + (ii * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height * C + nudV.Value * C * int_Unit))
+                            lbDept.Text = strDAE.Dept + "  " + strDAE.EmployName
+                            graph.DrawString(strDAE.Dept + "  " + strDAE.EmployName, fntCard, Brushes.Black, CInt(int_Start_X + (int_Print_Width - lbDept.Width * 100 / DPI_Y) / 2 + ii * int_Print_Width + (ii * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height - 30 + int_Print_Height * C + nudV.Value * C * int_Unit))
+                        End Using
                     Next
                 Next
                 For i As Integer = 0 To Y - 1
                     ' After the loop above, C equals H (or stays 0 when H is 0), so the leftover
                     ' cards fill the row just below the full rows.
                     strDAE = arrEmploy(C * nudCell.Value + i)
-                    graph.DrawImage(Encoding(int_BarCode_Height, int_BarCode_Width, strDAE.Code, intSinW), CInt(int_Start_X + i * int_Print_Width + (i * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height * C + nudV.Value * C * int_Unit))
-                    lbDept.Text = strDAE.Dept + "  " + strDAE.EmployName
-                    graph.DrawString(strDAE.Dept + "  " + strDAE.EmployName, New Font("宋体", 10.5), Brushes.Black, CInt(int_Start_X + (int_Print_Width - lbDept.Width * 100 / DPI_Y) / 2 + i * int_Print_Width + (i * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height - 30 + int_Print_Height * C + nudV.Value * C * int_Unit))
+                    Using imgBar As Image = Encoding(int_BarCode_Height, int_BarCode_Width, strDAE.Code, intSinW), fntCard As New Font("宋体", 10.5)
+                        graph.DrawImage(imgBar, CInt(int_Start_X + i * int_Print_Width + (i * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height * C + nudV.Value * C * int_Unit))
+                        lbDept.Text = strDAE.Dept + "  " + strDAE.EmployName
+                        graph.DrawString(strDAE.Dept + "  " + strDAE.EmployName, fntCard, Brushes.Black, CInt(int_Start_X + (int_Print_Width - lbDept.Width * 100 / DPI_Y) / 2 + i * int_Print_Width + (i * nudH.Value) * int_Unit), CInt(int_Start_Y + int_Print_Height - 30 + int_Print_Height * C + nudV.Value * C * int_Unit))
+                    End Using
                 Next
                 e.HasMorePages = False
                 SaveCheckEmploy()
@@ -280,9 +286,11 @@ Public Class frmPrintEmployInfo
                 Else
                     intSinW = 35
                 End If
-                graph.DrawImage(Encoding(int_BarCode_Height, int_BarCode_Width, strDAE.Code, intSinW), int_Start_X, int_Start_Y)
-                lbDept.Text = strDAE.Dept + "  " + strDAE.EmployName
-                graph.DrawString(strDAE.Dept + "  " + strDAE.EmployName, New Font("宋体", 10.5), Brushes.Black, int_Start_X + (int_Print_Width - lbDept.Width * 100 / DPI_Y) / 2, int_Start_Y + int_Print_Height - 30)
+                Using imgBar As Image = Encoding(int_BarCode_Height, int_BarCode_Width, strDAE.Code, intSinW), fntCard As New Font("宋体", 10.5)
+                    graph.DrawImage(imgBar, int_Start_X, int_Start_Y)
+                    lbDept.Text = strDAE.Dept + "  " + strDAE.EmployName
+                    graph.DrawString(strDAE.Dept + "  " + strDAE.EmployName, fntCard, Brushes.Black, int_Start_X + (int_Print_Width - lbDept.Width * 100 / DPI_Y) / 2, int_Start_Y + int_Print_Height - 30)
+                End Using
                 arrEmploy.RemoveAt(0)
                 If arrEmploy.Count = 0 Then
                     e.HasMorePages = False
@@ -354,7 +362,7 @@ Public Class frmPrintEmployInfo
                 Case "ITF-14"
                     barType = TYPE.ITF14
                 Case "Interleaved 2 of 5"
-                    barType = TYPE.Industrial2of5
+                    barType = TYPE.Interleaved2of5
                 Case "Standard 2 of 5"
                     barType = TYPE.Standard2of5
                 Case "Codabar"

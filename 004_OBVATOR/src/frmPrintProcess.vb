@@ -17,6 +17,9 @@ Public Class frmPrintProcess
 
     Private Sub frmPrintProcess_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            If gUserPurview.Substring(84, 1) <> 1 Then
+                btnExport.Enabled = False
+            End If
             cboDateKind.SelectedIndex = 0
             LoadProductList()
             If tvProduct.Nodes.Count > 0 Then
@@ -24,9 +27,6 @@ Public Class frmPrintProcess
             End If
             radOneDay.Checked = True
             clsDgv()
-            If gUserPurview.Substring(84, 1) <> 1 Then
-                btnExport.Enabled = False
-            End If
             dtpStart.Value = Date.Now.AddDays(-Date.Now.Day + 1)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
@@ -84,7 +84,7 @@ Public Class frmPrintProcess
         dt = DataS(strSql)
 
         For i = 0 To dt.Rows.Count - 1
-            If strkind = "" Or strkind <> dt.Rows(i)("Kind") Then
+            If iIndex = -1 Or strkind <> dt.Rows(i)("Kind") Then
                 newNode = New TreeNode()
                 newNode.Text = CStr(dt.Rows(i)("Kind"))
                 tvProduct.Nodes.Add(newNode)
@@ -176,6 +176,7 @@ Public Class frmPrintProcess
         If strSqlSub.Length > 0 Then
             strSqlSub = strSqlSub.Substring(1, strSqlSub.Length - 1)
         Else
+            clsDgv()
             Exit Sub
         End If
 

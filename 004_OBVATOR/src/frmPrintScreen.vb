@@ -74,6 +74,7 @@ Public Class frmPrintScreen
                     ' Value4 holds user and password joined by '-'; only the text between the
                     ' first and second '-' becomes the password, and a value without '-' throws
                     ' into the Catch below.
+                    status = -1
                     Dim usrArr() As String = dt.Rows(0).Item(2).ToString.Split("-"c)
                     userName = usrArr(0)
                     userPass = usrArr(1)
@@ -147,6 +148,7 @@ Public Class frmPrintScreen
             Dim bmpCapture As New Bitmap(currRect.Width, currRect.Height, Imaging.PixelFormat.Format32bppArgb)
             Dim drawGraphic As Graphics = Graphics.FromImage(bmpCapture)
             drawGraphic.DrawImage(ScreenImage, 0, 0, currRect, GraphicsUnit.Pixel)
+            drawGraphic.Dispose()
             captureImage = bmpCapture
             SaveImage()
             Me.Close()
@@ -169,7 +171,7 @@ Public Class frmPrintScreen
     ''' </summary>
     Private Sub txtFactureNo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFactureNo.TextChanged
         Try
-            Me.txtCustomNum.Text = ""
+            If Me.txtFactureNo.Text <> "" Then Me.txtCustomNum.Text = ""
             Me.lbOrderInfo.Text = ""
             state = OrderState.未验证
         Catch ex As Exception
@@ -180,7 +182,7 @@ Public Class frmPrintScreen
 
     Private Sub txtCustomNum_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCustomNum.TextChanged
         Try
-            Me.txtFactureNo.Text = ""
+            If Me.txtCustomNum.Text <> "" Then Me.txtFactureNo.Text = ""
             Me.lbOrderInfo.Text = ""
             state = OrderState.未验证
         Catch ex As Exception
@@ -197,6 +199,7 @@ Public Class frmPrintScreen
         Dim bmpScreen As New Bitmap(screenWidth, screenHeight)
         Dim graph As Graphics = Graphics.FromImage(bmpScreen)
         graph.CopyFromScreen(New Point(0, 0), New Point(0, 0), New Size(screenWidth, screenHeight))
+        graph.Dispose()
         Return bmpScreen
     End Function
     ''' <summary>
@@ -407,9 +410,12 @@ Public Class frmPrintScreen
             drawGraphic.DrawLine(p, currRect.Left, currRect.Top, currRect.Left, currRect.Bottom)
             drawGraphic.DrawLine(p, currRect.Left, currRect.Bottom, currRect.Right, currRect.Bottom)
             drawGraphic.DrawLine(p, currRect.Right, currRect.Top, currRect.Right, currRect.Bottom)
+            p.Dispose()
+            Dim b As New SolidBrush(SystemColors.GradientActiveCaption)
             For i As Integer = 1 To 8
-                drawGraphic.FillRectangle(New SolidBrush(SystemColors.GradientActiveCaption), Me.GetHandleRect(i))
+                drawGraphic.FillRectangle(b, Me.GetHandleRect(i))
             Next
+            b.Dispose()
             ' Placing the panel on every paint keeps it following a moved selection.
             If Me.pnlOrder.Visible Then
                 SetInfoPanel()
@@ -539,9 +545,11 @@ Public Class frmPrintScreen
                 If fm.intResult = 0 Then
                     state = OrderState.未验证
                     dt.Dispose()
+                    fm.Dispose()
                     Return False
                 End If
                 nowMID = fm.intFID
+                fm.Dispose()
             Else
                 nowMID = dt.Rows(0).Item(0)
             End If
@@ -573,6 +581,7 @@ Public Class frmPrintScreen
             Dim ms As New MemoryStream
             Dim bmp As New Bitmap(captureImage)
             bmp.Save(ms, ImageFormat.Jpeg) '将图片流写入MemoryStream对象
+            bmp.Dispose()
             Dim buf(ms.Length - 1) As Byte '把MemoryStream对象转换为Byte数组,定义一个缓冲区
             ms.Position = 0 '设置MemoryStream对象的指针为流的开头
             ms.Read(buf, 0, Convert.ToInt32(ms.Length)) '将流读入到字节数组对象中
@@ -596,7 +605,7 @@ Public Class frmPrintScreen
         If isAutoAdd > 0 Then
             Dim remark As String = GetFirstRecord("select Remark from Mechanic where ID=" & nowMID & "", 0, 0)
             If remark.IndexOf("有照片") < 0 Then
-                executeSQL("update mechanic set remark=remark+'有照片' where ID=" & nowMID & "")
+                executeSQL("update mechanic set remark=isnull(remark,'')+'有照片' where ID=" & nowMID & "")
             End If
         End If
     End Sub

@@ -472,6 +472,7 @@ Public Class frmProMiddle
         Dim cm As SqlCommand
         Dim myDataReader As SqlDataReader
         Dim strNameCode As String = ""
+        Try
         cn.Open()
         cm = New SqlCommand(strSQL, cn)
         myDataReader = cm.ExecuteReader()
@@ -583,9 +584,11 @@ Public Class frmProMiddle
 
         rectPage = New Rectangle(0, 0, 270, intRowCount)
 
-        cn.Close()
-        cn.Dispose()
-        cm.Dispose()
+        Finally
+            cn.Close()
+            cn.Dispose()
+            If cm IsNot Nothing Then cm.Dispose()
+        End Try
 
         g.Dispose()
 
@@ -598,7 +601,10 @@ Public Class frmProMiddle
         brush.Dispose()
         StrFormat.Dispose()
 
-        Return MPic.Clone(rectPage, MPic.PixelFormat)
+        Dim imgResult As Image = MPic.Clone(rectPage, MPic.PixelFormat)
+        MPic.Dispose()
+        If Me.picMInfo.Image IsNot Nothing Then Me.picMInfo.Image.Dispose()
+        Return imgResult
     End Function
 
     ''' <summary>

@@ -341,7 +341,7 @@ Public Class frmProcessAndDot
                                 ValueStr = ",-1,-1,-1," & dgwProductAndDot.Rows(i).Cells("基牙点数").Value & _
                                            " ," & dgwProductAndDot.Rows(i).Cells("缺失牙点数").Value
                             End If
-                            SqlStr = " Insert Into processproductdot (PID,ProductID,Dot,FDot,BDot,BasicDot,LostDot) values(" & mdtTemp.Rows(j)("PID").ToString & "," & mdtTemp.Rows(j)("ProductID").ToString & ValueStr & " ) "
+                            SqlStr = " Insert Into processproductdot (PID,ProductID,Dot,FDot,BDot,BasicDot,LostDot,Standard) values(" & mdtTemp.Rows(j)("PID").ToString & "," & mdtTemp.Rows(j)("ProductID").ToString & ValueStr & "," & lstStandard.IndexOf(dgwProductAndDot.Rows(i).Cells("点数标准").Value) & " ) "
                         End If
                     End If
                     If SqlStr <> "" Then

@@ -58,11 +58,23 @@ Public Class frmPsotilSelect
             If dgvList.CurrentCell.Value > dgvList.CurrentRow.Cells(2).Value Then
                 dgvList.CurrentCell.Value = dgvList.CurrentRow.Cells(2).Value
             End If
+            For i = 0 To dgvList.Rows.Count - 1
+                dTest = dTest + dgvList.Rows(i).Cells(1).Value
+            Next
+
+            ' For example, with a total of 10 and rows of 4 and 7, the sum is 11, so the edited
+            ' cell is reset to 0 and txtNum shows the sum without it.
+            If dTest > CDec(txtTotalNum.Text) Then
+                dTest = dTest - dgvList.CurrentCell.Value
+                dgvList.CurrentCell.Value = 0
+                showMSG("输入的数量超出物料总的出库数量！", 0)
+            End If
+            txtNum.Text = dTest
+
             ' The list is rebuilt from every row on each edit, with four entries per row whose
             ' quantity is above 0.
             LstPostil.Clear()
             For i = 0 To dgvList.Rows.Count - 1
-                dTest = dTest + dgvList.Rows(i).Cells(1).Value
                 If dgvList.Rows(i).Cells(1).Value > 0 Then
                     LstPostil.Add(dgvList.Rows(i).Cells(0).Value) '批号
                     LstPostil.Add(dgvList.Rows(i).Cells(1).Value) '已选择数量
@@ -70,16 +82,6 @@ Public Class frmPsotilSelect
                     LstPostil.Add(dgvList.Rows(i).Cells(6).Value) '该批号实际库存
                 End If
             Next
-
-            ' For example, with a total of 10 and rows of 4 and 7, the sum is 11, so the edited
-            ' cell is reset to 0 and txtNum keeps its old value.
-            If dTest > CDec(txtTotalNum.Text) Then
-                dgvList.CurrentCell.Value = 0
-                showMSG("输入的数量超出物料总的出库数量！", 0)
-            Else
-                txtNum.Text = dTest
-
-            End If
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -231,6 +231,8 @@ Public Class frmReProS
             ' not counted.
             If Me.msgResult.Rows >= 3 Then
                 Me.lblCount.Text = "共" & Me.msgResult.Rows - 2 & "条内返记录，涉及到" & intRedoToothkind & "颗牙齿。"
+            Else
+                Me.lblCount.Text = ""
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -505,15 +507,17 @@ Public Class frmReProS
                 tname = rsT.Fields(1).Value
                 tpos = rsT.Fields(2).Value
                 ' The key is the redo ID followed directly by the tooth name, so ID 15 and name
-                ' "A" give "15A", the same form SearchMain built. IndexOf returns the first match,
-                ' so when several grid rows share a key only the first collects positions.
-                If Me.listMRIDTName.IndexOf(tid & tname) >= 0 Then
-                    If lstTP(Me.listMRIDTName.IndexOf(tid & tname)) = "" Then
-                        lstTP(Me.listMRIDTName.IndexOf(tid & tname)) = tpos
+                ' "A" give "15A", the same form SearchMain built. Every grid row with that key
+                ' collects the positions.
+                Dim intT As Integer = Me.listMRIDTName.IndexOf(tid & tname)
+                Do While intT >= 0
+                    If lstTP(intT) = "" Then
+                        lstTP(intT) = tpos
                     Else
-                        lstTP(Me.listMRIDTName.IndexOf(tid & tname)) = lstTP(Me.listMRIDTName.IndexOf(tid & tname)) & "," & tpos
+                        lstTP(intT) = lstTP(intT) & "," & tpos
                     End If
-                End If
+                    intT = Me.listMRIDTName.IndexOf(tid & tname, intT + 1)
+                Loop
                 rsT.MoveNext()
             Next
         End If
@@ -547,6 +551,12 @@ Public Class frmReProS
             ' counts 1 in column 7 and in intRedoToothkind.
             intRedoToothkind += tpos.Split(","c).Length
         Next
+        gphPos.Dispose()
+        bmpPos.Dispose()
+        pnLine.Dispose()
+        pnPos.Dispose()
+        fntPos.Dispose()
+        fntTiny.Dispose()
     End Function
     ''' <summary>
     ''' Appends each distinct reason to column 11 of the row with the matching redo ID, joining
@@ -562,14 +572,17 @@ Public Class frmReProS
         rsRR.Open(strSearchRR, cnnGlobal, 2, 3)
         If rsRR.RecordCount > 0 Then
             For i = 0 To rsRR.RecordCount - 1
-                ' listMRID is indexed by grid row minus one, hence the + 1. IndexOf only finds the
-                ' first row with that ID.
+                ' listMRID is indexed by grid row minus one, hence the + 1. Every row with that ID
+                ' gets the reason.
                 intRow = Me.listMRID.IndexOf(rsRR.Fields(0).Value) + 1
-                If Me.msgResult.TextMatrix(intRow, 11) = "" Then
-                    Me.msgResult.TextMatrix(intRow, 11) = rsRR.Fields(1).Value
-                Else
-                    Me.msgResult.TextMatrix(intRow, 11) = Me.msgResult.TextMatrix(intRow, 11) & "," & rsRR.Fields(1).Value
-                End If
+                Do While intRow > 0
+                    If Me.msgResult.TextMatrix(intRow, 11) = "" Then
+                        Me.msgResult.TextMatrix(intRow, 11) = rsRR.Fields(1).Value
+                    Else
+                        Me.msgResult.TextMatrix(intRow, 11) = Me.msgResult.TextMatrix(intRow, 11) & "," & rsRR.Fields(1).Value
+                    End If
+                    intRow = Me.listMRID.IndexOf(rsRR.Fields(0).Value, intRow) + 1
+                Loop
                 rsRR.MoveNext()
             Next
         End If
@@ -595,7 +608,6 @@ Public Class frmReProS
             ' Row height is 1.5 times the font height, and a page holds the printable height
             ' divided by that.
             Dim sngHeight As Integer = fntTitle1.Height * 3 / 2
-            Dim intPageRows As Integer = sngHPHeight / sngHeight
             Dim sngVSpace As Integer = fntTitle1.Height / 4
             Dim intRow As Integer = intCurrentRowNum
             If pdoc.DefaultPageSettings.Landscape = True Then
@@ -603,6 +615,7 @@ Public Class frmReProS
                 sngHPHeight = sngHPwidth
                 sngHPwidth = intP
             End If
+            Dim intPageRows As Integer = sngHPHeight / sngHeight
             For intI As Integer = 0 To Me.msgResult.Cols - 2
                 ' ColWidth is in twips and is divided by 15, so 1500 twips become 100 units.
                 ' Columns of 15 twips or less count as hidden and are skipped in every loop.
@@ -650,9 +663,9 @@ Public Class frmReProS
             NewGraphic.DrawString(strPage, fntTitle1, Brushes.Black, sngLeft + (sngHPwidth - strPage.Length * 30) / 2, sngTop + fntTitle1.Height + sngHPHeight + 8)
 
             ' This is decided from the page's first row. With 52 rows, a start at 1 and 40 rows
-            ' per page, 51 > 40, so another page follows from row 41. After the last page the
+            ' per page, 50 > 40, so another page follows from row 41. After the last page the
             ' counters return to page 1 and row 1 for the next print or preview.
-            If Me.msgResult.Rows - intRow > intPageRows Then
+            If Me.msgResult.Rows - 1 - intRow > intPageRows Then
                 intPageNum = intPageNum + 1
                 e.HasMorePages = True
             Else
@@ -706,9 +719,9 @@ Public Class frmReProS
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
         Try
 
-            ' An empty row 1, column 1 means there is no search result to print.
-            If Me.msgResult.TextMatrix(1, 1) = "" Then
-                MsgBox("不能打印空结果！", MsgBoxStyle.AbortRetryIgnore, 1)
+            ' Fewer than three rows means there is no search result to print.
+            If Me.msgResult.Rows < 3 Then
+                MsgBox("不能打印空结果！", MsgBoxStyle.OkOnly, 1)
                 Exit Sub
             End If
             Me.pdoc.DocumentName = "内部返工清单打印"

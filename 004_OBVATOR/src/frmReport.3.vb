@@ -17,6 +17,7 @@ Partial Public Class frmReport
             Dim lstend As New ArrayList
             Dim sqlString As String
             Dim SUMStatement As String = ""
+            Dim fontTable As Font = Nothing
             ' Rows are read in ItemY order, so controls are added top to bottom. The nullable
             ' layout columns are coalesced so the numeric and text comparisons below get 0 or "".
             sqlString = "select " _
@@ -44,8 +45,8 @@ Partial Public Class frmReport
                 ' Existing report footers are removed before new ones are inserted, but only when
                 ' the panel has layout rows.
                 If Report.ReportFooterCount > 0 Then
-                    For i = 0 To Report.ReportFooterCount - 1
-                        Report.DeleteReportFooter(i + 1)
+                    For i = Report.ReportFooterCount To 1 Step -1
+                        Report.DeleteReportFooter(i)
                     Next
                 End If
                 ' lstend collects the distinct IsEnd values, which decide which report footers are
@@ -117,7 +118,6 @@ Partial Public Class frmReport
                 Exit Sub
             End If
             For i = 0 To tb.Rows.Count - 1
-                Dim fontTable As Font
                 Dim ControlName As String
                 ' Rows with IsEnd 2 go to the group footer only when Kind is not 0. For any other
                 ' value objband keeps the band chosen for the previous row, or stays Nothing on
@@ -133,6 +133,7 @@ Partial Public Class frmReport
                 ' each name unique.
                 ControlName = "Footer" & i
                 ' The font is used only for its pixel height, which sizes the text boxes.
+                If fontTable IsNot Nothing Then fontTable.Dispose()
                 fontTable = New Font(tb.Rows(i)("ItemFont").ToString, CSng(tb.Rows(i)("ItemSize")))
                 ' Fields in PublicVariables become fixed text now. All other fields become report
                 ' expressions resolved at print time.
@@ -232,6 +233,7 @@ Partial Public Class frmReport
                                 ' LoadFromFile having finished reading it.
                                 If Not System.IO.Directory.Exists(Path) Then System.IO.Directory.CreateDirectory(Path)
                                 SavePic1(bit, Path & "\bit.jpeg")
+                                srm.Dispose()
                                 arc.LoadFromFile(Path & "\bit.jpeg")
                                 System.IO.File.Delete(Path & "\bit.jpeg")
                                 ' The position is set only when a logo is stored. Without one, an
@@ -676,6 +678,7 @@ Partial Public Class frmReport
 
                 End If
             Next
+            If fontTable IsNot Nothing Then fontTable.Dispose()
         Catch ex As Exception
         End Try
 

@@ -100,7 +100,10 @@ Partial Public Class frmReport
             ' binmaterial rows.
             strWHERE = " Where 1= 1" & strWHERE.Replace("PValue.PName=Mdetail.ToothKind", "PValue.PName=BInMaterial.MName ") & PublicWhere
         Else
-            strWHERE = " Where 1= 1" & PublicWhere
+            TableLst.Add(TableName)
+            If TableLst.IndexOf("binmaterial") < 0 Then TableLst.Add("binmaterial")
+            If GetTwoTableRelation(TableLst, strWHERE) = 0 Then GoTo nohandler
+            strWHERE = " Where 1= 1" & strWHERE & PublicWhere
         End If
 
         For i = 0 To DisplayColLst.Count - 1

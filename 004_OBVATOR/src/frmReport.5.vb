@@ -389,6 +389,9 @@ Partial Public Class frmReport
                     ' below. Example: "factureno desc,hname" becomes "hname,factureno desc,mid".
                     strOrderBy = strOrderBy.Trim()
                     Dim str As String() = strOrderBy.Replace("ORDER BY ", "").Split(",")
+                    For i = 0 To str.Length - 1
+                        str(i) = str(i).Trim()
+                    Next
                     Dim ifact As Integer = 0
                     Dim iSend As Integer = 0
                     Dim iorder As Integer
@@ -579,11 +582,11 @@ Partial Public Class frmReport
                                 Else
                                     strFieldState = "SumRMoney"
                                 End If
-                                Report.ColumnByName(strFieldState).TitleCell.Font.Name = tbField.Rows(0).Item("columFont")
-                                Report.ColumnByName(strFieldState).TitleCell.Font.Point = tbField.Rows(0).Item("columSize")
+                                Report.ColumnByName(strFieldState).TitleCell.Font.Name = tbField.Rows(i).Item("columFont")
+                                Report.ColumnByName(strFieldState).TitleCell.Font.Point = tbField.Rows(i).Item("columSize")
                             Else                                                          '个数汇总
-                                Report.ColumnByName("CountNum").TitleCell.Font.Name = tbField.Rows(0).Item("columFont")
-                                Report.ColumnByName("CountNum").TitleCell.Font.Point = tbField.Rows(0).Item("columSize")
+                                Report.ColumnByName("CountNum").TitleCell.Font.Name = tbField.Rows(i).Item("columFont")
+                                Report.ColumnByName("CountNum").TitleCell.Font.Point = tbField.Rows(i).Item("columSize")
                                 strFieldState = "CountNum"
                             End If
                         Else

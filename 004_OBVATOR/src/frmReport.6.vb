@@ -31,7 +31,7 @@ Partial Public Class frmReport
         Dim txt As String
         Dim UserStr1 As String
         Dim UserStr As String = ""
-        Dim f As Font
+        Dim f As Font = Nothing
 
         txt = "select isnull(ItemX,0) ItemX, isnull(ItemY,0) ItemY, isnull(ItemFont,'') ItemFont, isnull(ItemSize,0) ItemSize, isnull(ItemBold,0) ItemBold, isnull(ItemName,'') ItemName, isnull(ItemField,'') ItemField, isnull(ItemWidth,0) ItemWidth, isnull(ItemHeight,0) ItemHeight, isnull(ItemProOrBack,0) ItemProOrBack  ,isnull(IsEnd,'') IsEnd  ,  Isnull(StartTableY,0) StartTableY ,Isnull(IsCenter,0) IsCenter, IsTime, IsSp, IsDetail from printItems left join printpanel on printItems.PanelID =printpanel.id  where PanelID =" & PanelID & " and itemKind =0 order by itemy "
 
@@ -54,6 +54,7 @@ Partial Public Class frmReport
             Else
                 UserStr = "Header" & Count
             End If
+            If f IsNot Nothing Then f.Dispose()
             f = New Font(D.Rows(Count)("ItemFont").ToString, D.Rows(Count)("ItemSize"))
             If Array.IndexOf(PublicVariables, D.Rows(Count)("ItemField").ToString) >= 0 Then
                 If D.Rows(Count)("ItemField").ToString <> "" And D.Rows(Count)("ItemField").ToString <> "CompanyPicture" And D.Rows(Count)("ItemField").ToString <> "PageNo" Then
@@ -154,6 +155,7 @@ Partial Public Class frmReport
                             End If
 
                             SavePic1(img, Path & "\bit.jpeg")
+                            bits.Dispose()
 
                             pb.LoadFromFile(Path & "\bit.jpeg")
 
@@ -262,6 +264,7 @@ Partial Public Class frmReport
 
                     End If
                     If GetTwoTableRelation(TableNameLst, where) = 0 Then
+                        f.Dispose()
                         Exit Sub
                     End If
                     where = " Where 1= 1" & where & PublicWhere
@@ -300,7 +303,7 @@ Partial Public Class frmReport
                     End If
                     ProductTb = DataS(TableString)
 
-                    If ProductTb.Rows.Count <= 0 Then Exit Sub
+                    If ProductTb.Rows.Count <= 0 Then Continue For
                     UserStr1 = ""
 
                     If IsFormStyle = 1 Then m = 1
@@ -360,7 +363,7 @@ Partial Public Class frmReport
                         End If
 
                         ProSum.ForPrint(pro, Report, 1)
-                        Exit Sub
+                        Continue For
                     End If
 
                     IGroup.Controls.Add(grproLib.GRControlType.grctMemoBox).Name = UserStr
@@ -454,6 +457,7 @@ Partial Public Class frmReport
                 End If
             End If
         Next
+        If f IsNot Nothing Then f.Dispose()
 
     End Sub
 

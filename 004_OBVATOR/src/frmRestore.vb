@@ -138,8 +138,7 @@ ErrCatch:
                     "Initial Catalog=master;" & _
                     "User Id=" & gDBUserName & ";" & _
                     "Password=" & gDBPassword & ";"
-        Me.ProgressBar1.Value = 5
-        Me.ProgressBar1.Maximum = 100
+        Me.Invoke(New MethodInvoker(AddressOf SetStartProgress))
         System.Windows.Forms.Application.DoEvents()
 
 
@@ -173,12 +172,12 @@ ErrCatch:
                 Next
                 Dim T As Integer
                 Dim strDbName As String
-                ' Ends every session whose database name matches CgRecord, compared without case,
+                ' Ends every session whose database name matches gDBName, compared without case,
                 ' so the restore can get exclusive access.
                 For j = 1 To lprcProcess.Rows
                     T = lprcProcess.GetColumnLong(j, Col)
                     strDbName = lprcProcess.GetColumnString(j, Col2)
-                    If strDbName.ToUpper = "CgRecord".ToUpper Then
+                    If strDbName.ToUpper = gDBName.ToUpper Then
                         oSQLServer.KillProcess(T)
                     End If
 
@@ -199,29 +198,27 @@ ErrCatch:
                 ' On giving up, cnnGlobal is reopened with strConStr so the application still has
                 ' a working connection after this form closes.
                 If intTime > 300 Then
-                    Me.Cursor = Cursors.Default
-                    Me.ProgressBar1.Value = 100
+                    Me.Invoke(New MethodInvoker(AddressOf SetEndProgress))
                     System.Windows.Forms.Application.DoEvents()
-                    cnnGlobal.Close()
+                    If cnnGlobal.State <> ADODB.ObjectStateEnum.adStateClosed Then cnnGlobal.Close()
                     cnnGlobal.CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     cnnGlobal.Open(strConStr)
                     blnFinish = True
                     MsgBox(ex.Message)
-                    Me.Close()
+                    Me.Invoke(New MethodInvoker(AddressOf Me.Close))
                     Exit Sub
                 End If
                 ' Only the busy-database message leads to another try; any other error ends the
                 ' restore.
                 If ex.Message <> "因为数据库正在使用，所以未能获得对数据库的排它访问权。" Then
-                    Me.Cursor = Cursors.Default
-                    Me.ProgressBar1.Value = 100
+                    Me.Invoke(New MethodInvoker(AddressOf SetEndProgress))
                     System.Windows.Forms.Application.DoEvents()
-                    cnnGlobal.Close()
+                    If cnnGlobal.State <> ADODB.ObjectStateEnum.adStateClosed Then cnnGlobal.Close()
                     cnnGlobal.CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     cnnGlobal.Open(strConStr)
                     blnFinish = True
                     MsgBox(ex.Message)
-                    Me.Close()
+                    Me.Invoke(New MethodInvoker(AddressOf Me.Close))
                     Exit Sub
                 End If
                 Continue While
@@ -232,15 +229,25 @@ ErrCatch:
 
         End While
 
-        Me.Label1.Visible = False
-        Me.Label2.Visible = False
-        Me.Cursor = Cursors.Default
-        Me.ProgressBar1.Value = 100
+        Me.Invoke(New MethodInvoker(AddressOf HideTimeLabels))
+        Me.Invoke(New MethodInvoker(AddressOf SetEndProgress))
         System.Windows.Forms.Application.DoEvents()
         ' blnReStar is set only on success. Closing the form then also closes the main form.
         blnReStar = True
         blnFinish = True
 
+    End Sub
+    Private Sub SetStartProgress()
+        Me.ProgressBar1.Value = 5
+        Me.ProgressBar1.Maximum = 100
+    End Sub
+    Private Sub SetEndProgress()
+        Me.Cursor = Cursors.Default
+        Me.ProgressBar1.Value = 100
+    End Sub
+    Private Sub HideTimeLabels()
+        Me.Label1.Visible = False
+        Me.Label2.Visible = False
     End Sub
     Public Function RestoreAccess() As Boolean
         Dim inFileName As String = "HJWareHouse"
@@ -254,9 +261,9 @@ ErrCatch:
         If rSourcePath.Substring(rSourcePath.Length - 1, 1) <> "\" Then
             rSourcePath += "\"
         End If
-        ' Copies from the BACKUP folder under gAppPath, not from the folder shown in lblDisplay.
+        ' Copies from the folder shown in lblDisplay, where the listed files were found.
         ' It overwrites HJWareHouse in the application folder.
-        stroutFileName = rSourcePath & "BACKUP\" & CStr(Me.lstBackup.Items(Me.lstBackup.SelectedIndex))
+        stroutFileName = strPath & CStr(Me.lstBackup.Items(Me.lstBackup.SelectedIndex))
         System.IO.File.Copy(stroutFileName, rSourcePath & inFileName, True)
         Me.ProgressBar1.Value = 100
         MessageBox.Show("数据库还原成功！请重新启动本系统。", "信息提示：", MessageBoxButtons.OK, MessageBoxIcon.Information)

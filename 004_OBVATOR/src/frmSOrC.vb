@@ -50,7 +50,11 @@ Public Class frmSOrC
 
         ' Setting the index raises SelectedValueChanged again, but a server name never matches the
         ' search entry, so this does not loop.
-        cb.SelectedIndex = 0
+        If cb.Items.Count > 0 Then
+            cb.SelectedIndex = 0
+        Else
+            cb.Items.Add("自动检索")
+        End If
     End Sub
 
     Private Sub radSever_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radSever.CheckedChanged

@@ -246,8 +246,12 @@ Public Class frmSalary
                 " and EWDate Between '" & datStart & "' and '" & datEnd & "' and IsSettlement=0 "
             ' The insert and the update are sent together, one employee at a time.
             blnSuccess = executeSQL(SQLt)
-            ' On failure, rows already confirmed stay written, and the grid keeps all its rows.
+            ' On failure, rows already confirmed stay written and are removed from the grid, so they
+            ' cannot be confirmed again.
             If Not blnSuccess Then
+                For j As Integer = Index To i - 1
+                    dgvDetail.Rows.RemoveAt(Index)
+                Next
                 Exit Sub
             End If
         Next
@@ -323,9 +327,11 @@ Public Class frmSalary
         Try
             If IsNothing(dgvDetail.CurrentCell) Then Exit Sub
             If Not dgvDetail.CurrentCellAddress.X = dgvDetail.Columns.Item("调整额").Index Then Exit Sub
-            ' A blank adjustment is accepted without recomputing the total.
+            ' A blank or non-numeric adjustment counts as 0 in the total, as it is stored on confirm.
             If Not IsNumeric(dgvDetail.CurrentCell.Value) Then
-                If Trim(dgvDetail.CurrentCell.Value) = "" Then Exit Sub
+                dgvDetail.CurrentRow.Cells("合计").Value = (dgvDetail.CurrentRow.Cells("基本工资").Value + _
+                    dgvDetail.CurrentRow.Cells("产量奖金").Value + dgvDetail.CurrentRow.Cells("奖罚").Value)
+                If IsDBNull(dgvDetail.CurrentCell.Value) OrElse Trim(dgvDetail.CurrentCell.Value) = "" Then Exit Sub
                 MsgBox("请输入数字调整额！")
                 Exit Sub
             End If

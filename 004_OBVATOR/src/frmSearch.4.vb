@@ -142,7 +142,7 @@ Partial Public Class frmSearch
         Dim intCount As Integer
         Dim sSum As Decimal
         Dim cSum As Decimal
-        strTime = "p.MDate"
+        strTime = "Pricelist.MDate"
         SQLStr = "select DName,MName,sum(MCount),sum(pricelist.Money)  from BInMaterial join Mechanic on  BInMaterial.MID=mechanic.ID  left join Pricelist on Pricelist.MID=Mechanic.ID " & _
         " and paykind=1 "
 
@@ -275,7 +275,7 @@ Partial Public Class frmSearch
                             ' Price is MSub divided by MCount, for example 100 / 2.5 = 40. When
                             ' the count is not above 0 the price cell stays blank instead of
                             ' dividing by zero.
-                            If rsTemp.Fields(3).Value > 0 Then
+                            If IsDBNull(rsTemp.Fields(3).Value) = False AndAlso IsDBNull(rsTemp.Fields(4).Value) = False AndAlso rsTemp.Fields(3).Value > 0 Then
                                 msgResult.set_TextMatrix(intCount, intField + 1, rsTemp.Fields(4).Value / rsTemp.Fields(3).Value)
                             End If
                         Else
@@ -318,6 +318,7 @@ Partial Public Class frmSearch
             msgResult.set_TextMatrix(msgResult.Rows - 1, 7, ddSum)
             msgResult.AddItem("")
         Catch ex As Exception
+            If rsTemp IsNot Nothing AndAlso rsTemp.State = ObjectStateEnum.adStateOpen Then rsTemp.Close()
 
             MsgBox(ex.ToString)
             ' Any error in this report also tries to add the nullable inputDate column that the
@@ -547,7 +548,7 @@ done:
 
         msgResult.Clear()
         msgResult.Rows = 2
-        msgResult.Cols = intTotal + listMQuelity.Count
+        msgResult.Cols = intTotal + listMQuelity.Count + 1
 
         If intKind = 0 Then
 

@@ -129,7 +129,11 @@ Partial Public Class frmSearch
                 For k = 0 To A.RecordCount - 1
                     If Not IsDBNull(A.Fields(1).Value) Then
                         If listPar.IndexOf(A.Fields(0).Value) >= 0 Then
-                            msgResult.set_TextMatrix(listPar.IndexOf(A.Fields(0).Value) + 1, 9, A.Fields(1).Value)
+                            For i = 1 To msgResult.Rows - 1
+                                If msgResult.get_TextMatrix(i, 2) = Convert.ToString(A.Fields(0).Value) Then
+                                    msgResult.set_TextMatrix(i, 9, A.Fields(1).Value)
+                                End If
+                            Next
                         End If
                     End If
                     A.MoveNext()
@@ -214,12 +218,6 @@ Partial Public Class frmSearch
                     ' A new salesman closes the open row, which is always the last grid row, and
                     ' then starts a fresh one.
                     If sSendman <> A.Fields(0).Value Then
-                        If Not IsDBNull(A.Fields(0).Value) Then
-                            msgResult.set_TextMatrix(msgResult.Rows - 1, 1, A.Fields(0).Value)
-                        End If
-                        If Not IsDBNull(A.Fields(1).Value) Then
-                            msgResult.set_TextMatrix(msgResult.Rows - 1, 2, A.Fields(1).Value)
-                        End If
 
                         '完成一行赋值
                         For j = 0 To listCount.Count - 1
@@ -242,6 +240,12 @@ Partial Public Class frmSearch
                             listCount.Add(0)
                         Next
                     End If
+                    If Not IsDBNull(A.Fields(0).Value) Then
+                        msgResult.set_TextMatrix(msgResult.Rows - 1, 1, A.Fields(0).Value)
+                    End If
+                    If Not IsDBNull(A.Fields(1).Value) Then
+                        msgResult.set_TextMatrix(msgResult.Rows - 1, 2, A.Fields(1).Value)
+                    End If
                     If Not IsDBNull(A.Fields(2).Value) Then
                         ' strsql is reused to hold the category once the query text is no longer
                         ' needed.
@@ -255,6 +259,13 @@ Partial Public Class frmSearch
 
                     A.MoveNext()
                 Next
+
+                For j = 0 To listCount.Count - 1
+                    If listCount(j) > 0 Then
+                        msgResult.set_TextMatrix(msgResult.Rows - 1, 3 + j, listCount(j))
+                    End If
+                Next
+                msgResult.set_TextMatrix(msgResult.Rows - 1, msgResult.Cols - 1, iCount)
 
             End If
             A.Close()

@@ -146,7 +146,7 @@ Partial Public Class frmSearch
         Try
             ' Two rows or fewer is treated as no results to print.
             If msgResult.Rows <= 2 Then
-                MsgBox("不能打印空结果！", MsgBoxStyle.AbortRetryIgnore, 1)
+                MsgBox("不能打印空结果！", MsgBoxStyle.Exclamation, 1)
                 Exit Sub
             End If
             pdoc.DocumentName = cboSearchClass.Text + "清单打印"
@@ -205,6 +205,7 @@ Partial Public Class frmSearch
                 intTemp = intHeight
                 intHeight = intWidth
                 intWidth = intTemp
+                intRows = intHeight / intLineHeight
             End If
             '计算总宽
             For i = 0 To msgResult.Cols - 2 '最后一列“上传”不打印
@@ -261,9 +262,12 @@ Partial Public Class frmSearch
             SaveTo = "第" & intPageNum & "页"
             ' The page number sits just below the printable body.
             g.DrawString(SaveTo, MyFontContent, Brushes.Black, intLPos + (intWidth - SaveTo.Length * 30) / 2, intTPos + MyFontContent.Height + intHeight + 8)
+            linePen.Dispose()
+            MyFontTitle.Dispose()
+            MyFontContent.Dispose()
             ' For example, with 100 grid rows, 42 rows per page and this page starting at row 1,
             ' 99 remain, so another page follows.
-            If msgResult.Rows - intTempRow > intRows Then '如果剩余行数大于每页行数
+            If msgResult.Rows - intTempRow > intRows And (cboSearchClass.SelectedIndex >= 0 And cboSearchClass.SelectedIndex <= 3 Or msgResult.Rows - 1 - intTempRow > intRows) Then '如果剩余行数大于每页行数
                 intPageNum += 1
                 e.HasMorePages = True
             Else

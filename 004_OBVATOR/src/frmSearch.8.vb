@@ -21,8 +21,7 @@ Partial Public Class frmSearch
                         Exit Select
                     End If
                     If MsgBox("您是否要删除该条记录？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Select
-                    strSQLQuery = "delete from NeedBooking where ID=" & selectID(msgResult.Row - 1) & ""
-                    executeSQL(strSQLQuery)
+                    executeSQL("delete from NeedBooking where ID=" & selectID(msgResult.Row - 1) & "")
                     delOne()
                 Case "员工查询"
                     If countKind("select ID from Users where PID=" & selectID(msgResult.Row - 1) & "") > 0 Then
@@ -38,8 +37,7 @@ Partial Public Class frmSearch
                                 MsgBox("当前员工已经存在工作量，不允许删除，系统已自动把该员工设为离职！")
                             Else
                                 If MsgBox("您是否要删除该条记录？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Select
-                                strSQLQuery = "delete from Employ where ID=" & selectID(msgResult.Row - 1) & ""
-                                executeSQL(strSQLQuery)
+                                executeSQL("delete from Employ where ID=" & selectID(msgResult.Row - 1) & "")
                                 delOne()
                             End If
                         End If
@@ -247,6 +245,7 @@ Partial Public Class frmSearch
             intRow = msgResult.MouseRow
             ' The menu opens only over data rows, not the header.
             If intRow < 1 Or intRow > msgResult.Rows - 1 Then Exit Sub
+            msgResult.Row = intRow
             ' Grid mouse coordinates are shifted by the grid's position so the menu opens over the
             ' clicked point on the form.
             ctmResult.Show(Me, New Point(e.x + msgResult.Left, e.y + msgResult.Top))

@@ -201,9 +201,9 @@ Partial Public Class frmSearchPro
                 Else
                     datETime1 = getDateAndTime(9, Now, 1)
                 End If
-                ' datFTime2 and datETime2 are declared once before the loop. If the order has no
-                ' InputDate or no Mechanic row is found, datFTime2 keeps the value from the
-                ' previous record.
+                ' datFTime2 and datETime2 are reset to now for each record. If the order has no
+                ' InputDate or no Mechanic row is found, datFTime2 stays at now.
+                datFTime2 = getDateAndTime(9, Now, 1) : datETime2 = getDateAndTime(9, Now, 1)
                 getMainInfo(rstTemp.Fields(1).Value, datFTime2, datETime2)
 
                 ' The result is the countKind value for unfinished MPRecord rows of this step.
@@ -222,7 +222,7 @@ Partial Public Class frmSearchPro
                 If span.Minutes > 0 Then
                     strSql = strSql & span.Minutes & "分"
                 End If
-                msgResult.TextMatrix((msgResult.Rows - 1), 10) = strSql
+                msgResult.TextMatrix((msgResult.Rows - 1), 9) = strSql
 
                 span = datETime1.Subtract(datFTime1)
 

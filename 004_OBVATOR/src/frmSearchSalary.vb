@@ -48,23 +48,22 @@ Public Class frmSearchSalary
         datStart = dtpStart.Value.ToShortDateString & " 00:00:00"
         datEnd = dtpEnd.Value.ToShortDateString & " 23:59:59"
         If tvEmploy.Nodes.Count > 0 Then
-            If tvEmploy.Nodes(0).Checked Then
-                Return str
-            End If
-            ' Only third-level nodes (root, then department, then employee) are read, and their
-            ' Tags are joined into the EID list; for example, tags 3 and 7 give " and EID in(3,7)
-            ' ".
-            For i1 = 0 To tvEmploy.Nodes(0).Nodes.Count - 1
-                For i2 = 0 To tvEmploy.Nodes(0).Nodes(i1).Nodes.Count - 1
-                    If tvEmploy.Nodes(0).Nodes(i1).Nodes(i2).Checked Then
-                        If str = "" Then
-                            str = tvEmploy.Nodes(0).Nodes(i1).Nodes(i2).Tag
-                        Else
-                            str = str & "," & tvEmploy.Nodes(0).Nodes(i1).Nodes(i2).Tag
+            If Not tvEmploy.Nodes(0).Checked Then
+                ' Only third-level nodes (root, then department, then employee) are read, and their
+                ' Tags are joined into the EID list; for example, tags 3 and 7 give " and EID in(3,7)
+                ' ".
+                For i1 = 0 To tvEmploy.Nodes(0).Nodes.Count - 1
+                    For i2 = 0 To tvEmploy.Nodes(0).Nodes(i1).Nodes.Count - 1
+                        If tvEmploy.Nodes(0).Nodes(i1).Nodes(i2).Checked Then
+                            If str = "" Then
+                                str = tvEmploy.Nodes(0).Nodes(i1).Nodes(i2).Tag
+                            Else
+                                str = str & "," & tvEmploy.Nodes(0).Nodes(i1).Nodes(i2).Tag
+                            End If
                         End If
-                    End If
+                    Next
                 Next
-            Next
+            End If
         End If
 
         If str <> "" Then

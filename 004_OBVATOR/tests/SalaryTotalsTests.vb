@@ -1,5 +1,6 @@
 ''' <summary>
-''' 工资计算 (frmSalary), opened from the main window's menu: the total the grid shows and stores.
+''' 工资计算 (frmSalary) and 工资查询 (frmSearchSalary), opened from the main window's menu: the total the grid shows
+''' and stores, and the salary rows a search lists.
 ''' </summary>
 <Collection("OBVATOR")>
 Public Class SalaryTotalsTests
@@ -51,5 +52,25 @@ Public Class SalaryTotalsTests
         Finally
             fx.Query("delete from SystemSet where Kind='DotMoney'")
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub SearchSalary_AllEmployeesChecked_ListsOnlyTheChosenDays()
+        Dim emp As String = "查工资" & sfx, day As Date = #3/10/2019#
+        Dim eid As Integer = fx.Id("insert into Employ (Name,OtherName,Dept,Worked) values (@p0,@p1,'查工资部','在职')", "Q" & sfx, emp)
+        For Each d As Object() In {New Object() {day.AddHours(9), 1000}, New Object() {day.AddDays(-20), 2000}}
+            fx.Query("insert into EmploySalary (EID,AllSumMoney,ComputerPerson,ComputerTime,Type) values (@p0,@p1,'计算人',@p2,1)", eid, d(1), d(0))
+        Next
+        fx.Main.mnuFinance.PerformClick()
+        Dim frm As frmSearchSalary = g_frmFinance
+        frm.cboDateKind.SelectedIndex = 0
+        frm.dtpStart.Value = day
+        frm.dtpEnd.Value = day
+        frm.tvEmploy.Nodes(0).Checked = True
+        frm.btnSearch.PerformClick()
+        Dim sums As Decimal() = frm.dgvDetail.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso r.Cells(1).Value & "" = emp).
+            Select(Function(r) CDec(r.Cells("合计").Value)).ToArray()
+        frm.Close()
+        Assert.Equal({1000D}, sums)
     End Sub
 End Class

@@ -737,8 +737,13 @@ Public Class frmSendInfo
             If dgvDetail.Rows.Count <= 1 Then
                 ' The lstEdit entry is dropped before its row is removed, so SaveAll does not
                 ' write back a deleted shipment.
-                If Not lstEdit.IndexOf(dgvTotal.CurrentRow.Index) < 0 Then lstEdit.Remove(dgvTotal.CurrentRow.Index)
-                dgvTotal.Rows.RemoveAt(dgvTotal.CurrentRow.Index)
+                Dim intRemoved As Integer = dgvTotal.CurrentRow.Index
+                If Not lstEdit.IndexOf(intRemoved) < 0 Then lstEdit.Remove(intRemoved)
+                ' Rows below the removed one move up by one, so their stored indexes follow.
+                For i = 0 To lstEdit.Count - 1
+                    If CInt(lstEdit(i)) > intRemoved Then lstEdit(i) = CInt(lstEdit(i)) - 1
+                Next
+                dgvTotal.Rows.RemoveAt(intRemoved)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -460,6 +460,8 @@ Public Class frmSpecial
 
             dbt = DataS(sqlstr)
             If dbt.Rows.Count <= 0 Then
+                wkb.Close(False)
+                app.Quit()
                 Exit Sub
             End If
             Try

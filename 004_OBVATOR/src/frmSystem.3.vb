@@ -64,10 +64,12 @@ Partial Public Class frmSystem
                 executeSQL(sqlStr06) And executeSQL(sqlstr08) Then
             Else
                 MsgBox("保存失败！")
+                Exit Function
             End If
 
         Else
             MsgBox("保存失败！")
+            Exit Function
         End If
 
         ' Without a logo, Value3 of the CapName row is set to Null and the method stops here. The

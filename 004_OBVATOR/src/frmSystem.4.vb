@@ -330,7 +330,7 @@ Partial Public Class frmSystem
         If rs.RecordCount > 0 Then
             ' Value1 is used directly as the selected index of cboSendFinishTime, and only the
             ' first row is read. With no row, the selection is cleared.
-            Me.cboSendFinishTime.SelectedIndex = rs.Fields(0).Value
+            If Not IsDBNull(rs.Fields(0).Value) Then Me.cboSendFinishTime.SelectedIndex = rs.Fields(0).Value
         Else
             cboSendFinishTime.SelectedIndex = -1
         End If
@@ -398,13 +398,13 @@ Partial Public Class frmSystem
             ' when Value1 is 1.
             If IsNumeric(rs.Fields(0).Value) Then Me.cboPicSave.SelectedIndex = rs.Fields(0).Value
             If rs.Fields(0).Value = 1 Then
-                txtURL.Text = rs.Fields("Value2").Value
+                If Not IsDBNull(rs.Fields("Value2").Value) Then txtURL.Text = rs.Fields("Value2").Value
                 Dim index As Integer = -1
                 ' Value4 holds the user name and the password joined at the first hyphen, so
                 ' "ab-c-d" yields user "ab" and password "c-d". A user name therefore cannot
                 ' contain a hyphen. With no hyphen, both boxes keep their current text.
                 index = rs.Fields("Value4").Value.ToString.IndexOf("-")
-                If rs.Fields("Value4").Value <> "" And index >= 0 Then
+                If rs.Fields("Value4").Value.ToString <> "" And index >= 0 Then
                     txtUserName.Text = rs.Fields("Value4").Value.ToString.Substring(0, index)
                     txtUserPass.Text = rs.Fields("Value4").Value.ToString.Substring(index + 1)
                 End If

@@ -361,8 +361,8 @@ Partial Public Class frmSystem
                         GoTo SaveRedoAllPos
                     End If
                 Next
+                k3 = k3 + 1
             End If
-            k3 = k3 + 1
         End If
 
 SaveRedoAllPos:

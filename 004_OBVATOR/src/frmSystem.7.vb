@@ -332,7 +332,7 @@ Partial Public Class frmSystem
         strSql = "select Value1 from SystemSet where Kind='OpenTemp'"
         rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
-            If Not IsDBNull(rs.Fields(0)) Then
+            If Not IsDBNull(rs.Fields(0).Value) Then
                 chkOpenProduceTemp.Checked = rs.Fields(0).Value
             Else
                 chkOpenProduceTemp.Checked = False
@@ -345,7 +345,7 @@ Partial Public Class frmSystem
         strSql = "select Value1 from SystemSet where Kind='IntervalTime'"
         rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
-            If Not IsDBNull(rs.Fields(0)) Then
+            If Not IsDBNull(rs.Fields(0).Value) Then
                 txtIntervalTime.Text = rs.Fields(0).Value
             End If
         End If

@@ -238,11 +238,11 @@ Partial Public Class frmSystem
                 cnnGlobal.Execute(strSqlT)
             End If
 
-            ' The list is updated only after the insert succeeds; a failing insert is swallowed
+            ' The list is updated only after the insert succeeds; a failing insert is reported
             ' and leaves the list unchanged.
             Me.lstAnnex.Items.Add(txtAnnex.Text)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -267,7 +267,7 @@ Partial Public Class frmSystem
 
             Me.lstMQuality.Items.Add(txtMQuality.Text)
         Catch ex As Exception
-            ' Unlike the annex list, a failure here is reported to the user.
+            ' As with the annex list, a failure here is reported to the user.
             MsgBox(ex.Message)
         End Try
 
@@ -456,7 +456,7 @@ Partial Public Class frmSystem
                 cnnGlobal.Execute(strSqlT)
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -523,7 +523,7 @@ Partial Public Class frmSystem
             intInputKind = 2
             ' FilterIndex is 1-based, so 2 preselects the Jpeg entry.
             ofdPic.FilterIndex = 2
-            ofdPic.Filter = "Bitmap文件(*.bmp)|*.bmp|Jpeg文件(*.jpg)|*.jpg|Tif文件(*.tif)|*.tif|所有合适文件(*.bmp/*.jpg/*.tif)|*.bmp/*.jpg/*.tif"
+            ofdPic.Filter = "Bitmap文件(*.bmp)|*.bmp|Jpeg文件(*.jpg)|*.jpg|Tif文件(*.tif)|*.tif|所有合适文件(*.bmp/*.jpg/*.tif)|*.bmp;*.jpg;*.tif"
             ofdPic.ShowDialog()
             ' FileOk has already run inside ShowDialog; clearing the name afterwards makes the
             ' next opening start empty.
@@ -543,17 +543,20 @@ Partial Public Class frmSystem
                 ' The file is read into memory and closed, so the image does not keep the file
                 ' open.
                 fs = fi.Open(IO.FileMode.Open, System.IO.FileAccess.Read, IO.FileShare.Read)
-                ' For an empty file the array stays unset, FromStream throws, and the error is
-                ' logged below.
-                If fi.Length > 0 Then
-                    ReDim by(fi.Length - 1)
-                    fs.Read(by, 0, fi.Length)
-                End If
                 Dim img As Image
-                ' The MemoryStream is not closed because the Image reads from its stream for as
-                ' long as it exists.
-                img = System.Drawing.Image.FromStream(New System.IO.MemoryStream(by))
-                fs.Close()
+                Try
+                    ' For an empty file the array stays unset, FromStream throws, and the error is
+                    ' logged below.
+                    If fi.Length > 0 Then
+                        ReDim by(fi.Length - 1)
+                        fs.Read(by, 0, fi.Length)
+                    End If
+                    ' The MemoryStream is not closed because the Image reads from its stream for as
+                    ' long as it exists.
+                    img = System.Drawing.Image.FromStream(New System.IO.MemoryStream(by))
+                Finally
+                    fs.Close()
+                End Try
                 If IsNothing(img) Then Exit Sub
 
                 If intInputKind = 2 Then

@@ -197,8 +197,9 @@ Partial Public Class frmSystem
         Try
             ' A right-click removes the entry without asking for confirmation.
             If (lstNobleMDept.SelectedItem = "" Or e.Button <> MouseButtons.Right) Then Exit Sub
-            executeSQL("delete from SystemSet where Kind='NobleMaterialDept' and Value1='" & Replace(CStr(lstNobleMDept.SelectedItem), "'", "''") & "'")
-            lstNobleMDept.Items.Remove(lstNobleMDept.SelectedItem)
+            If executeSQL("delete from SystemSet where Kind='NobleMaterialDept' and Value1='" & Replace(CStr(lstNobleMDept.SelectedItem), "'", "''") & "'") Then
+                lstNobleMDept.Items.Remove(lstNobleMDept.SelectedItem)
+            End If
         Catch ex As Exception
             MsgBox(ex.Message)
 
@@ -357,6 +358,8 @@ Partial Public Class frmSystem
 
     Private Sub lstWareHouseClass_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstWareHouseClass.MouseUp
         Try
+            If e.Button <> MouseButtons.Right Or lstWareHouseClass.SelectedItem Is Nothing Then Exit Sub
+            If MsgBox("您确定要删除【" & lstWareHouseClass.SelectedItem & "】吗？", MsgBoxStyle.YesNo, "温馨提示") = MsgBoxResult.No Then Exit Sub
             executeSQL("delete from SystemSet where Kind='WareHouseClass' and Value1='" & Replace(CStr(lstWareHouseClass.SelectedItem), "'", "''") & "'")
             lstWareHouseClass.Items.Remove(lstWareHouseClass.SelectedItem)
         Catch ex As Exception
@@ -378,7 +381,7 @@ Partial Public Class frmSystem
 
             executeSQL("insert into SystemSet (Kind,Value1) Values ('AQuestion','" & Replace(txtAQuestion.Text, "'", "''") & "')")
             lstAsk.Items.Add(txtAQuestion.Text)
-            txtADQuestion.Text = ""
+            txtAQuestion.Text = ""
         Catch ex As Exception
             MsgBox(ex.Message)
 

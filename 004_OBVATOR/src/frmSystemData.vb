@@ -35,7 +35,7 @@ Public Class frmSystemData
 
     Private Sub dgvContent_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvContent.CellClick
         Try
-            If dgvContent.CurrentCell.ColumnIndex = dgvContent.Columns("Delete").Index Then
+            If e.RowIndex >= 0 AndAlso e.ColumnIndex = dgvContent.Columns("Delete").Index Then
                 ' A row with no content, such as the blank new row, is left alone.
                 If IsNothing(dgvContent.CurrentRow.Cells("Content").Value) Then Exit Sub
 
@@ -80,11 +80,12 @@ Public Class frmSystemData
 
     Private Sub dgvContent_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles dgvContent.RowPostPaint
         Try
-            Dim sb As New SolidBrush(dgvContent.RowHeadersDefaultCellStyle.ForeColor)
+            Using sb As New SolidBrush(dgvContent.RowHeadersDefaultCellStyle.ForeColor)
 
-            ' Writes a 1-based number in the row header, 20 pixels right and 4 down from the row's
-            ' corner. For example, RowIndex 0 shows "1".
-            e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), dgvContent.DefaultCellStyle.Font, sb, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+                ' Writes a 1-based number in the row header, 20 pixels right and 4 down from the row's
+                ' corner. For example, RowIndex 0 shows "1".
+                e.Graphics.DrawString((e.RowIndex + 1).ToString(System.Globalization.CultureInfo.CurrentUICulture), dgvContent.DefaultCellStyle.Font, sb, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            End Using
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmSystemData", "dgvContent_RowPostPaint", Err.Description)

@@ -35,4 +35,37 @@ Public Class SettingListDeleteTests
             fx.Query("delete from SystemSet where Kind='WareHouseClass' and Value1=@p0", cls)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' With the current cell on a row's 删除 button, a click on a column header (which raises the grid's cell click with
+    ''' row -1) deletes nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub DataDictionary_HeaderClickWhileOnDeleteColumn_DeletesNothing()
+        Dim id As Integer = fx.Id("insert into DataDictionary (DataKind,DataRemark) values ('客户类型',@p0)", "字典测试" & sfx)
+        fx.Main.mnuDefHospital.PerformClick()
+        Dim frmH As frmHospitalDef = g_frmDefHospital
+        Dim rowsShown As Integer = -1
+        Try
+            Using dlg As New Dialogs()
+                OnModal(Of frmSystemData)(Sub(d)
+                                              d.lstDataKind.SelectedItem = "客户类型"
+                                              Dim dgv As DataGridView = CType(d.GetType().GetProperty("dgvContent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d), DataGridView)
+                                              Dim row As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("ID").Value & "" = CStr(id))
+                                              dgv.CurrentCell = row.Cells("Delete")
+                                              'the cell click a header raises (Mono's grid raises none for a header, so its handler is called)
+                                              d.GetType().GetMethod("dgvContent_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                                  Invoke(d, New Object() {dgv, New DataGridViewCellEventArgs(dgv.Columns("Content").Index, -1)})
+                                              rowsShown = dgv.Rows.Cast(Of DataGridViewRow)().Count(Function(r) r.Cells("ID").Value & "" = CStr(id))
+                                              d.Close()
+                                          End Sub, Sub() frmH.btnDefine.PerformClick())
+                Assert.Empty(dlg.Texts)
+            End Using
+            Assert.Equal(1, rowsShown)
+            Assert.Equal(1, fx.Query("select ID from DataDictionary where ID=@p0", id).Rows.Count)
+        Finally
+            frmH.Close()
+            fx.Query("delete from DataDictionary where ID=@p0", id)
+        End Try
+    End Sub
 End Class

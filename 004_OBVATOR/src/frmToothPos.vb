@@ -31,8 +31,8 @@ Public Class frmToothPos
 
     Private Sub frmToothPos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' With an empty list the allowed sets stay empty, so every character typed is rejected.
+        ClsAll()
         If Toothpos <> "" Then
-            ClsAll()
             ' This must run before the boxes are filled, because each assignment raises
             ' TextChanged, which checks the text against these sets.
             ChrToPos(Toothpos, strPos1, strPos2, strPos3, strPos4, strUp, strDown, strU1, strU2, strU3, strU4, 0)
@@ -123,7 +123,7 @@ Public Class frmToothPos
 
     Private Sub txtA_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtA.TextChanged
         Dim nI As Integer = 0
-        If Trim(txtA.Text) <> "" Then
+        If txtA.Text <> "" Then
             For nI = 0 To txtA.Text.Length - 1
                 ' A character passes if it appears in the allowed set or matches the marker in
                 ' either case.
@@ -146,7 +146,7 @@ Public Class frmToothPos
 
     Private Sub txtB_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtB.TextChanged
         Dim nI As Integer = 0
-        If Trim(txtB.Text) <> "" Then
+        If txtB.Text <> "" Then
             For nI = 0 To txtB.Text.Length - 1
                 If strPos2.IndexOf(txtB.Text.Substring(nI, 1)) < 0 And Not String.Equals(strU1, txtB.Text.Substring(nI, 1), StringComparison.CurrentCultureIgnoreCase) Then
                     MsgBox("只能输入该订单产品有的牙位")
@@ -164,7 +164,7 @@ Public Class frmToothPos
 
     Private Sub txtC_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtC.TextChanged
         Dim nI As Integer = 0
-        If Trim(txtC.Text) <> "" Then
+        If txtC.Text <> "" Then
             For nI = 0 To txtC.Text.Length - 1
                 If strPos4.IndexOf(txtC.Text.Substring(nI, 1)) < 0 And Not String.Equals(strU4, txtC.Text.Substring(nI, 1), StringComparison.CurrentCultureIgnoreCase) Then
                     MsgBox("只能输入该订单产品有的牙位")
@@ -182,7 +182,7 @@ Public Class frmToothPos
 
     Private Sub txtD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtD.TextChanged
         Dim nI As Integer = 0
-        If Trim(txtD.Text) <> "" Then
+        If txtD.Text <> "" Then
             For nI = 0 To txtD.Text.Length - 1
                 If strPos3.IndexOf(txtD.Text.Substring(nI, 1)) < 0 And Not String.Equals(strU3, txtD.Text.Substring(nI, 1), StringComparison.CurrentCultureIgnoreCase) Then
                     MsgBox("只能输入该订单产品有的牙位")

@@ -12,7 +12,7 @@ Public Class frmToothPosAll
     Public strU3 As String = ""
     Public strU4 As String = ""
     Public Flage As Integer = 0 '0打开修改牙位窗体,1关闭修改牙位窗体
-    Dim strAllPos As String = "1,2,3,4,5,6,7,8,u,U" '默认的牙位字符串
+    Dim strAllPos As String = "12345678uU" '默认的牙位字符串
 
     '清空全局变量
     Private Sub ClsAll()
@@ -142,7 +142,7 @@ Public Class frmToothPosAll
 
     Private Sub txtA_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtA.TextChanged
         Dim intLoop As Integer = 0
-        If Trim(txtA.Text) <> "" Then '如果不是空
+        If txtA.Text <> "" Then '如果不是空
             For intLoop = 0 To txtA.Text.Length - 1 Step 1 '循环文本字符串每一个字符
                 ' Characters are looked up one at a time, so a character passes if it occurs
                 ' anywhere in strAllPos.
@@ -160,7 +160,7 @@ Public Class frmToothPosAll
 
     Private Sub txtB_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtB.TextChanged
         Dim intLoop As Integer = 0
-        If Trim(txtB.Text) <> "" Then '如果不是空
+        If txtB.Text <> "" Then '如果不是空
             For intLoop = 0 To txtB.Text.Length - 1 Step 1 '循环文本字符串每一个字符
                 If strAllPos.IndexOf(txtB.Text.Substring(intLoop, 1)) < 0 Then
                     MsgBox("请输入正确的牙位")
@@ -174,7 +174,7 @@ Public Class frmToothPosAll
 
     Private Sub txtC_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtC.TextChanged
         Dim intLoop As Integer = 0
-        If Trim(txtC.Text) <> "" Then '如果不是空
+        If txtC.Text <> "" Then '如果不是空
             For intLoop = 0 To txtC.Text.Length - 1 Step 1 '循环文本字符串每一个字符
                 If strAllPos.IndexOf(txtC.Text.Substring(intLoop, 1)) < 0 Then
                     MsgBox("请输入正确的牙位")
@@ -188,7 +188,7 @@ Public Class frmToothPosAll
 
     Private Sub txtD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtD.TextChanged
         Dim intLoop As Integer = 0
-        If Trim(txtD.Text) <> "" Then '如果不是空
+        If txtD.Text <> "" Then '如果不是空
             For intLoop = 0 To txtD.Text.Length - 1 Step 1 '循环文本字符串每一个字符
                 If strAllPos.IndexOf(txtD.Text.Substring(intLoop, 1)) < 0 Then
                     MsgBox("请输入正确的牙位")

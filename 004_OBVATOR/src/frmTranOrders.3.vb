@@ -236,14 +236,14 @@ Partial Public Class frmTranOrders
                 ' A single detail record gives one grid row per "/"-separated position, and each
                 ' row is priced at the full unit price, so "11/12/21" at 100 makes three rows and
                 ' adds 300 to the total.
-                dblPrice = ChangePos(rsMDetail.Fields("TPosition").Value, arrPName, rsMDetail.Fields("ToothKind").Value)
+                dblPrice = ChangePos(rsMDetail.Fields("TPosition").Value.ToString(), arrPName, rsMDetail.Fields("ToothKind").Value.ToString())
                 For j As Integer = 0 To arrPName.Count - 1
                     msgPrice.TextMatrix(intCount + 1, 0) = intCount + 1
                     ' listMDID gets the same record ID once per row, so its index i-1 always
                     ' matches grid row i. This only holds because it is cleared at the top of this
                     ' method.
                     listMDID.Add(rsMDetail.Fields("ID").Value)
-                    Call getProName(rsMDetail.Fields("ToothKind").Value, msgPrice, intCount + 1)
+                    Call getProName(rsMDetail.Fields("ToothKind").Value.ToString(), msgPrice, intCount + 1)
                     ' Positions "50" and "60" stand for the whole upper and lower jaw. They show
                     ' as jaw names and tick chkUp or chkDown instead of a tooth box.
                     If arrPName(j) = "50" Then

@@ -203,7 +203,7 @@ Partial Module modGlobalFunction
         If GetFirstRecord("select Value1 from SystemSet where Kind ='TryMSet'", 0, 0) <> "1" Then Exit Sub
         '统回的要求
         '1,盒子还回时自动添加购【公司颌架】
-        If strB.IndexOf("公司颌架") < 0 Then executeSQL("update Mechanic set Remark=Remark+'公司颌架' where ID=" & intID)
+        If strB.IndexOf("公司颌架") < 0 Then executeSQL("update Mechanic set Remark=IsNull(Remark,'')+'公司颌架' where ID=" & intID)
         '2,要求试戴完后返回前，不能再发送试戴
         Dim intNum As Integer = 0
         intNum = countKind("select ID from MTryShelf where MID=" & intID & " and BackTime is null")

@@ -137,7 +137,7 @@ Partial Public Class ClassExcel
                                                 worksheet.Cells(row + start, ToothCol) = "贵金损耗"
                                             End If
                                         End If
-                                        If SubCol > 0 And isPrice Then
+                                        If SubCol > 0 And isPrice And isFreeOrder = False Then
                                             ' This is the loss-fee share of the material line:
                                             ' base price * y * count. With pr = 110, y = 0.1 and
                                             ' MCount = 2, it is 100 * 0.1 * 2 = 20.

@@ -118,10 +118,11 @@ Partial Public Class frmSystemSet
 
     Private Sub dtvInKind_RowPostPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles dgvInKind.RowPostPaint
         Try
-            Dim b As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(dgvInKind.RowHeadersDefaultCellStyle.ForeColor)
-            ' Draws a 1-based row number in the row header, so row index 0 shows "1", offset 20 by
-            ' 4 pixels from the row's corner.
-            e.Graphics.DrawString((e.RowIndex + 1).ToString(CultureInfo.CurrentUICulture), dgvInKind.DefaultCellStyle.Font, b, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            Using b As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(dgvInKind.RowHeadersDefaultCellStyle.ForeColor)
+                ' Draws a 1-based row number in the row header, so row index 0 shows "1", offset 20 by
+                ' 4 pixels from the row's corner.
+                e.Graphics.DrawString((e.RowIndex + 1).ToString(CultureInfo.CurrentUICulture), dgvInKind.DefaultCellStyle.Font, b, e.RowBounds.Location.X + 20, e.RowBounds.Location.Y + 4)
+            End Using
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmSystemSet", "dtvInKind_RowsAdded", Err.Description)

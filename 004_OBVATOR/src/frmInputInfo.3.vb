@@ -243,14 +243,13 @@ Partial Public Class frmInputInfo
             If Not IsDBNull(rs.Fields(1).Value) Then
                 Dim str As String
                 str = rs.Fields(1).Value
-                ' Value2 holds "X,Y", so "120,45" gives X 120 and Y 45. It must contain a comma,
-                ' because IndexOf returns -1 otherwise and Substring throws. Each part is taken
-                ' only if it is numeric.
-                If IsNumeric(str.Substring(0, str.IndexOf(","))) Then
+                ' Value2 holds "X,Y", so "120,45" gives X 120 and Y 45. Each part is taken only
+                ' if it is numeric; without a comma both stay as they were.
+                If str.IndexOf(",") > -1 AndAlso IsNumeric(str.Substring(0, str.IndexOf(","))) Then
 
                     intCheckPrintX = str.Substring(0, str.IndexOf(","))
                 End If
-                If IsNumeric(str.Substring(str.IndexOf(",") + 1, str.Length - str.IndexOf(",") - 1)) Then
+                If str.IndexOf(",") > -1 AndAlso IsNumeric(str.Substring(str.IndexOf(",") + 1, str.Length - str.IndexOf(",") - 1)) Then
                     intCheckPrintY = str.Substring(str.IndexOf(",") + 1, str.Length - str.IndexOf(",") - 1)
                 End If
             End If

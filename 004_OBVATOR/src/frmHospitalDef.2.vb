@@ -85,9 +85,9 @@ Partial Public Class frmHospitalDef
 10:     '以 jp + 3位数字为单位自动增加，去除跳号现象
         tabHospitalNmTest = GetDataResult("select top 1 NameCode  from Hospital  Where NameCode ='" & QuoteSql(AutoSymbol) & "' ").Tables(0)
         If tabHospitalNmTest.Rows.Count > 0 Then
-            ' On a clash the number is incremented without zero padding. For example, if SX010 is
-            ' taken, the next try is SX11.
-            strNameCode = CInt(strNameCode) + 1
+            ' On a clash the next number is tried, kept at three digits. For example, if SX010 is
+            ' taken, the next try is SX011.
+            strNameCode = Format(CInt(strNameCode) + 1, "000")
             AutoSymbol = strProvinceJP & strNameCode
             fd = fd + 1
             ' The search gives up at the 101st clash and returns "", which leaves the code box

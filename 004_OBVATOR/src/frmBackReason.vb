@@ -739,7 +739,7 @@ Public Class frmBackReason
         Dim arrColor As New ArrayList
         Dim arrPos As New ArrayList
         Dim strsql As String
-        strsql = "select ToothKind,Color,Pos from MDetail,ReDoPos  where MDetail.MID=ReDoPos.MID and Remark='返工' and Pos=TPosition and ReDoPos.MID=" & intMID
+        strsql = "select ToothKind,Color,TPosition from MDetail where Remark='返工' and MID=" & intMID & " and exists (select * from ReDoPos where ReDoPos.MID=MDetail.MID and Pos=TPosition)"
         Dim rstemp1 As New ADODB.Recordset
 
         rstemp1.Open(strsql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, -1)

@@ -438,7 +438,7 @@ Partial Public Class frmFinished
                 "(select top 1 ToothKind from MDetail where MID=m.ID) Kind from Mechanic m where ID=@p0", listPrintMID(intCurrentRowNum))
             If dt.Rows.Count > 0 Then
                 Dim dr As DataRow = dt.Rows(0)
-                Dim strValue() As String = {dr("FactureNo") & "", dr("HName") & "", dr("DName") & "", dr("PName") & "", dr("Kind") & "", dr("Num") & "", IIf(chkPrintPrice.Checked, Format(dr("Sub"), "##0.0"), "")}
+                Dim strValue() As String = {dr("FactureNo") & "", dr("HName") & "", dr("DName") & "", dr("PName") & "", dr("Kind") & "", dr("Num") & "", IIf(chkPrintPrice.Checked And gUserPurview.Substring(28, 1) = "1", Format(dr("Sub"), "##0.0"), "")}
                 For i As Integer = 0 To strValue.Length - 1
                     g.DrawString(strValue(i), f, Brushes.Black, intLeft + intColX(i), intTop)
                 Next

@@ -55,11 +55,11 @@ Public Class frmNewSearchSet
             Dim idx As Integer
             Dim itm As Object
             ' Bottom-up, mirroring MoveUp, so each item moves one slot down in turn; an item
-            ' already last stays put.
+            ' already last, or directly above a selected item that stayed, stays put.
             For i = myLV.SelectedItems.Count - 1 To 0 Step -1
                 itm = myLV.SelectedItems(i)
                 idx = myLV.Items.IndexOf(itm)
-                If idx < myLV.Items.Count - 1 Then
+                If idx < myLV.Items.Count - 1 AndAlso Not myLV.Items(idx + 1).Selected Then
                     myLV.Items.RemoveAt(idx)
                     idx += 1
                     myLV.Items.Insert(idx, itm)

@@ -305,7 +305,7 @@ Public Class frmPictureEdit
             curImage = Image.FromStream(mStream)
         Else
             '照片存在本地文件夹中,首先判断是绝对路径还是相对路径
-            If InStr(Adp.Rows(0).Item(3), "Picture") = 0 Then
+            If InStr(Adp.Rows(0).Item(3), "Picture") <> 1 Then
                 MPicture = New System.IO.FileStream(Adp.Rows(0).Item(3), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                 '绝对路径
                 BufferLen = MPicture.Length
@@ -433,7 +433,7 @@ Public Class frmPictureEdit
                 ListView1.Items(count).Name = dt.Rows(i).Item(0)
                 mStream.Close()
                 mStream.Dispose()
-            ElseIf InStr(dt.Rows(i).Item(3), "Picture", vbBinaryCompare) = 0 And dt.Rows(i).Item(3) <> "" Then
+            ElseIf InStr(dt.Rows(i).Item(3), "Picture", vbBinaryCompare) <> 1 And dt.Rows(i).Item(3) <> "" Then
                 '绝对路径
                 If Status <> 0 Then
                     MsgBox("远程服务器连接失败")

@@ -150,7 +150,7 @@ Public Class frmSpecial
         For i = 0 To tvProduct.Nodes.Count - 1
             If strSelect = "" Then
                 strSelect = GetTreeLeafNode(tvProduct.Nodes(i))
-            Else
+            ElseIf GetTreeLeafNode(tvProduct.Nodes(i)) <> "" Then
                 strSelect = strSelect & "," & GetTreeLeafNode(tvProduct.Nodes(i))
             End If
         Next

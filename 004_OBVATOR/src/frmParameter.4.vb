@@ -534,7 +534,7 @@ Partial Public Class frmParameter
         End If
 
 
-        If lstEnterSeq.Items.IndexOf(lstEnterSeq.SelectedItem) = 0 Then Return
+        If lstEnterSeq.SelectedIndex = 0 Then Return
 
         intTemp = lstEnterSeq.SelectedIndex
         strTemp = lstEnterSeq.SelectedItem
@@ -563,9 +563,7 @@ Partial Public Class frmParameter
             Return
         End If
 
-        ' Removal by value relies on each caption being in the list once, which
-        ' ctmEnterSeq_ShowText keeps.
-        lstEnterSeq.Items.Remove(strTemp)
+        lstEnterSeq.Items.RemoveAt(intTemp)
 
         lstEnterSeq.Items.Insert(intTemp + 1, strTemp)
 

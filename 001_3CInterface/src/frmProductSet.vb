@@ -24,9 +24,8 @@ Public Class frmProductSet
             Dim i As Integer = 0
             Dim sngForword As String = "", sngIndex As Integer = -1
             For i = 0 To _dt.Rows.Count - 1
-                ' Rows with an empty Kind never match the previous category, so each of them opens
-                ' its own root node.
-                If sngForword = "" Or sngForword <> _dt.Rows(i).Item(0).ToString Then
+                ' The first row always opens a root node, so rows with an empty Kind share one.
+                If sngIndex = -1 Or sngForword <> _dt.Rows(i).Item(0).ToString Then
                     ' Both trees get the same roots in the same order, so sngIndex addresses the
                     ' same category in each. Each tree needs its own TreeNode objects because a
                     ' node can belong to only one tree.

@@ -4,8 +4,9 @@
 '   Cols resize the grid, TextMatrix(r, c) reads and writes a cell, AddItem adds a row from vbTab-separated text (at the
 '   end or at an index), RemoveItem removes a row (not the last non-fixed one), Clear empties every cell.
 ' - Row/Col are the current cell (setting either makes it the whole selection); RowSel is the other end of the rows
-'   selected by dragging. CellForeColor, CellBackColor and CellPicture apply to the current cell. MouseRow/MouseCol are
-'   the cell under the mouse (-1 past the last row or column).
+'   selected by dragging. CellForeColor, CellBackColor and CellPicture apply to the current cell; CellPicture keeps a
+'   copy of the image, as the control's own picture object does. MouseRow/MouseCol are the cell under the mouse (-1
+'   past the last row or column).
 ' - ColWidth and RowHeight are in twips (15 to a pixel; a width of 0 hides the column). ColAlignment takes the flexAlign
 '   values: 0-8 = left/center/right (value \ 3) by top/center/bottom (value Mod 3); 9, the default, puts numbers right
 '   and text left.
@@ -458,7 +459,7 @@ Public Class AxMSFlexGridBase
             Return CellAt(_row, _col).Picture
         End Get
         Set(ByVal value As Image)
-            CellAt(_row, _col).Picture = value
+            CellAt(_row, _col).Picture = If(value Is Nothing, Nothing, New Bitmap(value))
             Invalidate()
         End Set
     End Property

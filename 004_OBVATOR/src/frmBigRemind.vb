@@ -400,6 +400,7 @@ NextRecord:
 			ElseIf msgAllRemind.get_TextMatrix(intOI, 1) = "" Then
 				Exit Sub
 			End If
+			msgAllRemind.Row = intOI
 
 			' Control offsets are added so the menu opens at the mouse position in form
 			' coordinates.

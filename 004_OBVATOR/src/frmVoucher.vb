@@ -661,6 +661,7 @@ Public Class frmVoucher
             ' The header row and rows without an order number get no menu; button 2 is the right
             ' mouse button.
             If msgDetail.MouseRow <= 0 Then Exit Sub
+            If e.button = 2 Then msgDetail.Row = msgDetail.MouseRow
             If msgDetail.TextMatrix(msgDetail.Row, 2) = "" Then Exit Sub
             If e.button = 2 Then
                 ctmMSG.Show(Me, New Point(e.x + msgDetail.Left, e.y + msgDetail.Top))

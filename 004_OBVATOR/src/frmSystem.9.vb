@@ -360,8 +360,9 @@ Partial Public Class frmSystem
         Try
             If e.Button <> MouseButtons.Right Or lstWareHouseClass.SelectedItem Is Nothing Then Exit Sub
             If MsgBox("您确定要删除【" & lstWareHouseClass.SelectedItem & "】吗？", MsgBoxStyle.YesNo, "温馨提示") = MsgBoxResult.No Then Exit Sub
-            executeSQL("delete from SystemSet where Kind='WareHouseClass' and Value1='" & Replace(CStr(lstWareHouseClass.SelectedItem), "'", "''") & "'")
-            lstWareHouseClass.Items.Remove(lstWareHouseClass.SelectedItem)
+            If executeSQL("delete from SystemSet where Kind='WareHouseClass' and Value1='" & Replace(CStr(lstWareHouseClass.SelectedItem), "'", "''") & "'") Then
+                lstWareHouseClass.Items.Remove(lstWareHouseClass.SelectedItem)
+            End If
         Catch ex As Exception
             MsgBox(ex.Message)
 

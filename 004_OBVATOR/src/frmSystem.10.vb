@@ -127,14 +127,15 @@ Partial Public Class frmSystem
 
     ''' <summary>
     ''' Right-click deletes every RequireOption row with this text; the list item is removed only
-    ''' after executeSQL returns, so an exception leaves the item showing.
+    ''' when executeSQL reports success, so a failed delete leaves the item showing.
     ''' </summary>
     Private Sub lvRequireOptions_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvRequireOptions.MouseUp
         Try
             If Not e.Button = MouseButtons.Right Or lvRequireOptions.SelectedItems.Count <= 0 Then Exit Sub
             If lvRequireOptions.SelectedItems(0).Text = "" Then Exit Sub
-            executeSQL("delete from SystemSet where kind='RequireOption' and Value1='" & Replace(lvRequireOptions.SelectedItems(0).Text, "'", "''") & "'")
-            lvRequireOptions.Items.Remove(lvRequireOptions.SelectedItems(0))
+            If executeSQL("delete from SystemSet where kind='RequireOption' and Value1='" & Replace(lvRequireOptions.SelectedItems(0).Text, "'", "''") & "'") Then
+                lvRequireOptions.Items.Remove(lvRequireOptions.SelectedItems(0))
+            End If
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmSystem", "lvRequireOptions_MouseUp", Err.Description)
@@ -280,14 +281,15 @@ Partial Public Class frmSystem
 
     ''' <summary>
     ''' Right-click deletes every HospitalRequireOption row with this text; the list item is removed
-    ''' only after executeSQL returns.
+    ''' only when executeSQL reports success.
     ''' </summary>
     Private Sub lvHopitalRequireOption_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvHopitalRequireOption.MouseUp
         Try
             If Not e.Button = MouseButtons.Right Or lvHopitalRequireOption.SelectedItems.Count <= 0 Then Exit Sub
             If lvHopitalRequireOption.SelectedItems(0).Text = "" Then Exit Sub
-            executeSQL("delete from SystemSet where kind='HospitalRequireOption' and Value1='" & Replace(lvHopitalRequireOption.SelectedItems(0).Text, "'", "''") & "'")
-            lvHopitalRequireOption.Items.Remove(lvHopitalRequireOption.SelectedItems(0))
+            If executeSQL("delete from SystemSet where kind='HospitalRequireOption' and Value1='" & Replace(lvHopitalRequireOption.SelectedItems(0).Text, "'", "''") & "'") Then
+                lvHopitalRequireOption.Items.Remove(lvHopitalRequireOption.SelectedItems(0))
+            End If
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmSystem", "lvHopitalRequireOption_MouseUp", Err.Description)

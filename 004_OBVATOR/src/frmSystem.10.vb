@@ -147,7 +147,7 @@ Partial Public Class frmSystem
             ' FilterIndex is 1-based, so 2 preselects the second pair of the filter string, the
             ' Jpeg entry.
             ofdPic.FilterIndex = 2
-            ofdPic.Filter = "Bitmap文件(*.bmp)|*.bmp|Jpeg文件(*.jpg)|*.jpg|Tif文件(*.tif)|*.tif|所有合适文件(*.bmp/*.jpg/*.tif)|*.bmp/*.jpg/*.tif"
+            ofdPic.Filter = "Bitmap文件(*.bmp)|*.bmp|Jpeg文件(*.jpg)|*.jpg|Tif文件(*.tif)|*.tif|所有合适文件(*.bmp/*.jpg/*.tif)|*.bmp;*.jpg;*.tif"
             ofdPic.ShowDialog()
             ' Clearing FileName keeps the next dialog from opening with the previous pick.
             ofdPic.FileName = ""
@@ -161,7 +161,7 @@ Partial Public Class frmSystem
         Try
             intInputKind = 1
             ofdPic.FilterIndex = 2
-            ofdPic.Filter = "Bitmap文件(*.bmp)|*.bmp|Jpeg文件(*.jpg)|*.jpg|Tif文件(*.tif)|*.tif|所有合适文件(*.bmp/*.jpg/*.tif)|*.bmp/*.jpg/*.tif"
+            ofdPic.Filter = "Bitmap文件(*.bmp)|*.bmp|Jpeg文件(*.jpg)|*.jpg|Tif文件(*.tif)|*.tif|所有合适文件(*.bmp/*.jpg/*.tif)|*.bmp;*.jpg;*.tif"
             ofdPic.ShowDialog()
             ofdPic.FileName = ""
         Catch ex As Exception

@@ -397,7 +397,7 @@ Partial Public Class frmSystem
 
             Me.lstProKind.Items.Add(txtProKind.Text)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -432,7 +432,7 @@ Partial Public Class frmSystem
 
             Me.lstBoxColor.Items.Add(txtBoxColor.Text)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 

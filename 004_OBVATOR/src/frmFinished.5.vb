@@ -96,7 +96,7 @@ Partial Public Class frmFinished
         Dim strSQL As String = "select distinct Value1 from SystemSet where kind='SendFinishTime'"
         rdTemp.Open(strSQL, cnnGlobal, 2, 3)
         If rdTemp.RecordCount > 0 Then
-            SendFinishTime = rdTemp.Fields(0).Value
+            If Not IsDBNull(rdTemp.Fields(0).Value) Then SendFinishTime = rdTemp.Fields(0).Value
         End If
         rdTemp.Close()
 

@@ -73,38 +73,7 @@ Public Class frmEmpRemind
                 If Not IsDBNull(rsTemp.Fields(7).Value) Then
                     msgResult.TextMatrix(intRow, 7) = rsTemp.Fields(7).Value
                 End If
-                If Not IsDBNull(rsTemp.Fields(8).Value) Then
-                    ' A date on or before Now is reported as expired. A later date up to the limit
-                    ' is reported as expiring. This check assigns the remark, and the checks below
-                    ' append to it.
-                    If rsTemp.Fields(8).Value <= CEndTime Then
-                        If rsTemp.Fields(8).Value <= Now() Then
-                            msgResult.TextMatrix(intRow, 8) = "合同已经到期。"
-                        Else
-                            msgResult.TextMatrix(intRow, 8) = "合同即将到期。"
-                        End If
-                    End If
-                End If
-                If Not IsDBNull(rsTemp.Fields(9).Value) Then
-                    If rsTemp.Fields(9).Value <= HCardTime Then
-                        If rsTemp.Fields(9).Value <= Now() Then
-                            msgResult.TextMatrix(intRow, 8) += "健康证已经到期。"
-                        Else
-                            msgResult.TextMatrix(intRow, 8) += "健康证即将到期。"
-                        End If
-                    End If
-                End If
-                ' Probation is only checked when there is no contract end date, matching the third
-                ' clause of the query.
-                If Not IsDBNull(rsTemp.Fields(10).Value) And IsDBNull(rsTemp.Fields("CEndTime").Value) Then
-                    If rsTemp.Fields(10).Value <= datRemind Then
-                        If rsTemp.Fields(10).Value <= Now() Then
-                            msgResult.TextMatrix(intRow, 8) += "试用期已经到期。"
-                        Else
-                            msgResult.TextMatrix(intRow, 8) += "试用期即将到期。"
-                        End If
-                    End If
-                End If
+                msgResult.TextMatrix(intRow, 8) = RemindText(rsTemp)
                 ' Rows that gained no remark are dropped.
                 If msgResult.TextMatrix(intRow, 8).Trim = "" Then
                     msgResult.RemoveItem(intRow)
@@ -181,6 +150,46 @@ Public Class frmEmpRemind
         ftmEmp.ShowDialog()
     End Function
     ''' <summary>
+    ''' The remark of the employee at rs's current row (fields 8 CEndTime, 9 HealthCardTime, 10
+    ''' StartTime), or "" when nothing is due.
+    ''' </summary>
+    Private Function RemindText(ByVal rs As ADODB.Recordset) As String
+        Dim str As String = ""
+        If Not IsDBNull(rs.Fields(8).Value) Then
+            ' A date on or before Now is reported as expired. A later date up to the limit
+            ' is reported as expiring. This check assigns the remark, and the checks below
+            ' append to it.
+            If rs.Fields(8).Value <= CEndTime Then
+                If rs.Fields(8).Value <= Now() Then
+                    str = "合同已经到期。"
+                Else
+                    str = "合同即将到期。"
+                End If
+            End If
+        End If
+        If Not IsDBNull(rs.Fields(9).Value) Then
+            If rs.Fields(9).Value <= HCardTime Then
+                If rs.Fields(9).Value <= Now() Then
+                    str += "健康证已经到期。"
+                Else
+                    str += "健康证即将到期。"
+                End If
+            End If
+        End If
+        ' Probation is only checked when there is no contract end date, matching the third
+        ' clause of the query.
+        If Not IsDBNull(rs.Fields(10).Value) And IsDBNull(rs.Fields("CEndTime").Value) Then
+            If rs.Fields(10).Value <= datRemind Then
+                If rs.Fields(10).Value <= Now() Then
+                    str += "试用期已经到期。"
+                Else
+                    str += "试用期即将到期。"
+                End If
+            End If
+        End If
+        Return str
+    End Function
+    ''' <summary>
     ''' Reloads the employee shown in the current row after editing. If the record is gone, its ID
     ''' and its row are removed together.
     ''' </summary>
@@ -212,35 +221,8 @@ Public Class frmEmpRemind
             If Not IsDBNull(rsTemp.Fields(7).Value) Then
                 msgResult.TextMatrix(msgResult.Row, 7) = rsTemp.Fields(7).Value
             End If
-            ' Cleared first so the remarks are rebuilt rather than appended to the old text.
-            msgResult.TextMatrix(msgResult.Row, 8) = ""
-            If Not IsDBNull(rsTemp.Fields(8).Value) Then
-                If rsTemp.Fields(8).Value <= CEndTime Then
-                    If rsTemp.Fields(8).Value <= Now() Then
-                        msgResult.TextMatrix(msgResult.Row, 8) = "合同已经到期。"
-                    Else
-                        msgResult.TextMatrix(msgResult.Row, 8) = "合同即将到期。"
-                    End If
-                End If
-            End If
-            If Not IsDBNull(rsTemp.Fields(9).Value) Then
-                If rsTemp.Fields(9).Value <= HCardTime Then
-                    If rsTemp.Fields(9).Value <= Now() Then
-                        msgResult.TextMatrix(msgResult.Row, 8) += "健康证已经到期。"
-                    Else
-                        msgResult.TextMatrix(msgResult.Row, 8) += "健康证即将到期。"
-                    End If
-                End If
-            End If
-            If Not IsDBNull(rsTemp.Fields(10).Value) And IsDBNull(rsTemp.Fields(8).Value) Then
-                If rsTemp.Fields(10).Value <= datRemind Then
-                    If rsTemp.Fields(10).Value <= Now() Then
-                        msgResult.TextMatrix(msgResult.Row, 8) += "试用期已经到期。"
-                    Else
-                        msgResult.TextMatrix(msgResult.Row, 8) += "试用期即将到期。"
-                    End If
-                End If
-            End If
+            ' The remarks are rebuilt rather than appended to the old text.
+            msgResult.TextMatrix(msgResult.Row, 8) = RemindText(rsTemp)
         Else
             selectID.RemoveAt(msgResult.Row - 1)
             msgResult.RemoveItem(msgResult.Row)

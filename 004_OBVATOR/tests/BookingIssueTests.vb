@@ -11,15 +11,6 @@ Public Class BookingIssueTests
         Me.fx = fx
     End Sub
 
-    ''' <summary>A left click on a grid row, as the mouse raises it.</summary>
-    Private Shared Sub ClickRow(ByVal dgv As DataGridView, ByVal intRow As Integer)
-        dgv.CurrentCell = dgv.Rows(intRow).Cells(0)
-        Dim e As New DataGridViewCellMouseEventArgs(0, intRow, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        For Each strEvent As String In {"OnCellMouseClick", "OnCellMouseUp"}
-            GetType(DataGridView).GetMethod(strEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, New Object() {e})
-        Next
-    End Sub
-
     <Fact>
     Public Sub Issue_OfAnItemWithTwoUnits_IsPricedByTheBatchsUnit()
         Dim ware As String = "双单位瓷块" & sfx, dept As String = "双单位部" & sfx

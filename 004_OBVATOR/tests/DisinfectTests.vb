@@ -11,13 +11,6 @@ Public Class DisinfectTests
         Me.fx = fx
     End Sub
 
-    ''' <summary>Types text into the box and presses Enter (KeyDown and KeyUp, as the keyboard raises them).</summary>
-    Private Shared Sub Enter(ByVal txt As Control, ByVal text As String)
-        txt.Text = text
-        Raise(txt, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        Raise(txt, "OnKeyUp", New KeyEventArgs(Keys.Enter))
-    End Sub
-
     ''' <summary>An order of one crown on tooth 11 for the hospital, accepted today; returns its ID.</summary>
     Private Function NewOrder(ByVal fno As String, ByVal hname As String) As Integer
         Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel,Sub,BoxNo) " &

@@ -19,13 +19,6 @@ Public Class QCSendRedoTests
     End Sub
 
 #Region "helpers"
-    ''' <summary>Types text into the box and presses Enter (KeyDown and KeyUp, as the keyboard raises them).</summary>
-    Private Shared Sub Enter(ByVal txt As Control, ByVal text As String)
-        txt.Text = text
-        Raise(txt, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        Raise(txt, "OnKeyUp", New KeyEventArgs(Keys.Enter))
-    End Sub
-
     ''' <summary>An order of one product on teeth 11 and 12, accepted today; returns its ID.</summary>
     Private Function NewOrder(ByVal fno As String, ByVal product As String, Optional ByVal finished As Integer = 0) As Integer
         Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel,Sub,BoxNo) " &

@@ -1,6 +1,7 @@
 Imports System.Reflection
 
-''' <summary>What the 004 tests share to drive a window as the user does: a control's event raised, a modal window acted on.</summary>
+''' <summary>What the 004 tests share to drive a window as the user does: a control's event raised, a modal window acted on,
+''' text entered, a grid row clicked.</summary>
 Public Module UiHelpers
     ''' <summary>Raises an event of a control the way the user's action does (OnKeyUp, OnDoubleClick, OnCellClick…).</summary>
     Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
@@ -20,5 +21,21 @@ Public Module UiHelpers
             tmr.Start()
             body()
         End Using
+    End Sub
+
+    ''' <summary>Types text into the box and presses Enter (KeyDown and KeyUp, as the keyboard raises them).</summary>
+    Public Sub Enter(ByVal txt As Control, ByVal text As String)
+        txt.Text = text
+        Raise(txt, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Raise(txt, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    ''' <summary>A left click on a grid row, as the mouse raises it.</summary>
+    Public Sub ClickRow(ByVal dgv As DataGridView, ByVal intRow As Integer)
+        dgv.CurrentCell = dgv.Rows(intRow).Cells(0)
+        Dim e As New DataGridViewCellMouseEventArgs(0, intRow, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        For Each strEvent As String In {"OnCellMouseClick", "OnCellMouseUp"}
+            GetType(DataGridView).GetMethod(strEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, New Object() {e})
+        Next
     End Sub
 End Module

@@ -281,7 +281,7 @@ Partial Public Class frmFinished
             End If
             rsGetDetail.Close()
         gs.Dispose()
-        ' BackImage stays undisposed: the grid's cells keep showing it.
+        BackImage.Dispose()
         blackPen.Dispose()
         whitePen.Dispose()
         myf.Dispose()

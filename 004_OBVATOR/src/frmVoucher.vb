@@ -369,9 +369,9 @@ Public Class frmVoucher
     End Function
 
     ''' <summary>
-    ''' True only when listID is not empty and countKind reports at most one existing voucher
-    ''' holding any of the shown orders. Orders already held by two or more vouchers cannot be saved
-    ''' together.
+    ''' True only when listID is not empty and countKind reports no existing voucher, other than
+    ''' the one numbered in txtVNum, holding any of the shown orders. Orders already held by another
+    ''' voucher cannot be saved under this number.
     ''' </summary>
     Private Function IsRightVNo() As Boolean
         Dim nIndex As Integer
@@ -384,8 +384,8 @@ Public Class frmVoucher
         For nIndex = 0 To listID.Count - 1
             strMIDs = strMIDs & "," & listID(nIndex)
         Next
-        strMIDs = "select distinct VID from VoucherDetail where MID in (" & strMIDs & ")"
-        If countKind(strMIDs) <= 1 Then
+        strMIDs = "select distinct VID from VoucherDetail where MID in (" & strMIDs & ") and VID not in (select ID from Voucher where VNumber='" & SqlText(txtVNum.Text) & "')"
+        If countKind(strMIDs) <= 0 Then
             blnAss = True
         End If
         Return blnAss
@@ -622,6 +622,16 @@ Public Class frmVoucher
             End If
             g.DrawString("审核人:", printFont, Brushes.Black, New RectangleF(intNowY + intColumnWidth / 8, intPageTop + intRowHeight * 10 + 3, intColumnWidth / 4, printFontCK.Height))
             g.DrawString("制单人:", printFont, Brushes.Black, New RectangleF(intNowY + intColumnWidth * 3 / 4, intPageTop + intRowHeight * 10 + 3, intColumnWidth * 3 / 8, printFontCK.Height))
+            printPen.Dispose()
+            printPenBig.Dispose()
+            printPenBold.Dispose()
+            printFontCK.Dispose()
+            printFont.Dispose()
+            printFontLS.Dispose()
+            printFontHead.Dispose()
+            printFontCaption.Dispose()
+            printFontContent.Dispose()
+            printFontContentS.Dispose()
 
         Catch ex As Exception
             Dim strErr() As String = New String() {"系统执行时发生以下错误：" & vbLf & "错误源：", ex.Source.ToString, vbLf & "错误信息：", ex.Message.ToString, vbLf & vbLf & "请记录错误信息，并与管理员联系。"}
@@ -642,11 +652,16 @@ Public Class frmVoucher
             ' As many rows are removed as the order has distinct tooth kinds, starting at the
             ' clicked row.
             nAllCount = GetFirstRecord("select count(Distinct ToothKind) from MDetail where MID=" & listID(msgDetail.Row() - 1), 1, 0)
-            listID.RemoveAt(msgDetail.Row() - 1)
             For nIndex = 1 To nAllCount
+                listID.RemoveAt(intRRows - 1)
                 msgDetail.RemoveItem(intRRows)
             Next
             setListNum()
+            Dim strMoneyIDs As String = 0
+            For nIndex = 0 To listID.Count - 1
+                strMoneyIDs = strMoneyIDs & "," & listID(nIndex)
+            Next
+            txtMoney.Text = GetFirstRecord("select Sum(Sub) from Mechanic where ID in (" & strMoneyIDs & ")", 1, 0)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

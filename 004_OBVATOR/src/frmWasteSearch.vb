@@ -265,9 +265,8 @@ Public Class frmWasteSearch
     Private Sub GetDate()
         ' Month and day are not zero-padded. The start is midnight of the start day.
         StartDate = dtpStartDate.Value.Year & "-" & dtpStartDate.Value.Month & "-" & dtpStartDate.Value.Day & " " & "00:00"
-        ' The end is 23:59 of the end day, so a record timed later in that last minute is not in
-        ' range.
-        EndDate = DtpEndDate.Value.Year & "-" & DtpEndDate.Value.Month & "-" & DtpEndDate.Value.Day & " " & "23:59"
+        ' The end is 23:59:59 of the end day, so the whole last minute is in range.
+        EndDate = DtpEndDate.Value.Year & "-" & DtpEndDate.Value.Month & "-" & DtpEndDate.Value.Day & " " & "23:59:59"
     End Sub
 
     '»ñÈ¡Ô­²ÄÁÏÏà¹ØÊý¾Ý
@@ -553,6 +552,7 @@ Public Class frmWasteSearch
                     rs.MoveNext()
                 Next
             End If
+            rs.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -601,6 +601,7 @@ Public Class frmWasteSearch
                     rs.MoveNext()
                 Next
             End If
+            rs.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -703,12 +704,13 @@ Public Class frmWasteSearch
                     strSearch(1) = StartDate
                     strSearch(2) = "' and UpLoadTime<='"
                     strSearch(3) = EndDate
-                    strSearch(4) = "'"
+                    strSearch(4) = "' and ID<>" & UID
                     ' Only one staff upload is allowed within the chosen period. If one exists,
                     ' the new main row is rolled back as well.
                     If GetFirstRecord(String.Concat(strSearch), 1, 0) > 0 Then
                         MsgBox("此段时间内已经保存过企业人员信息，保存失败！", MsgBoxStyle.Information, "温馨提示")
                         cnnGlobal.RollbackTrans()
+                        UID = 0
                         Exit Sub
                     End If
 
@@ -738,6 +740,7 @@ Public Class frmWasteSearch
                 showMSG("保存成功。", 0)
             End If
         Catch ex As Exception
+            UID = 0
             cnnGlobal.RollbackTrans()
             MsgBox(ex.ToString)
             Call WriteErrLogFile("frmCheckQCGather", "cmdSave_Click", Err.Description)
@@ -827,8 +830,10 @@ Public Class frmWasteSearch
                     ' The saved date goes back into row 1 only, matching the save, which wrote the
                     ' row 1 date for every record.
                     For j = 2 To msgResult.Cols - 2
-                        If rs.Fields("DutyName").Value = msgResult.TextMatrix(0, j) Then
-                            For i = 1 To rs.RecordCount - 1
+                        If Not rs.EOF AndAlso rs.Fields("DutyName").Value = msgResult.TextMatrix(0, j) Then
+                            i = 0
+                            Do While Not rs.EOF AndAlso rs.Fields("DutyName").Value = msgResult.TextMatrix(0, j)
+                                i = i + 1
                                 If i >= msgResult.Rows - 1 Then
                                     msgResult.AddItem("")
                                 End If
@@ -840,7 +845,7 @@ Public Class frmWasteSearch
                                     msgResult.TextMatrix(i, msgResult.Cols - 1) = rs.Fields("Remark").Value
                                 End If
                                 rs.MoveNext()
-                            Next
+                            Loop
                         End If
                     Next
                 End If

@@ -139,6 +139,8 @@ namespace ADODB
         public Field this[object Index] { get { return Fields[Index]; } }
         public int RecordCount { get { return Opened().Rows.Count; } }
         public int State { get { return Table == null ? 0 : 1; } }
+        // True past the last row (and on an empty cursor).
+        public bool EOF { get { return pos >= Opened().Rows.Count; } }
 
         public void Open(object Source = null, object ActiveConnection = null, CursorTypeEnum CursorType = CursorTypeEnum.adOpenUnspecified,
             LockTypeEnum LockType = LockTypeEnum.adLockUnspecified, int Options = -1)

@@ -121,9 +121,9 @@ Public Class frmWasteSteel
                 msgInfo.set_TextMatrix(UpdateRow, 2, cboReason.Text)
                 msgInfo.set_TextMatrix(UpdateRow, 3, txtAmount.Text)
                 msgInfo.set_TextMatrix(UpdateRow, 4, cboDealMethod.Text)
+                msgInfo.set_TextMatrix(UpdateRow, 5, GetFirstRecord("select sum(Amount) from WasteSteelDetail where Name='" & Replace(cboName.Text, "'", "''") & "'", 1, 0))
                 msgInfo.set_TextMatrix(UpdateRow, 6, txtRemark.Text)
-                ' Column 5 is not recalculated here, so it keeps the total from when the row was
-                ' first added.
+                ' Column 5 is recalculated here for the name now in the row.
                 UpdateRow = 0
             End If
 
@@ -157,9 +157,9 @@ Public Class frmWasteSteel
 
         End If
 
+        Dim RS As Recordset = New Recordset
         Try
             cnnGlobal.BeginTrans()
-            Dim RS As Recordset = New Recordset
             Dim strSQL As String = ""
             strSQL = "select * from WasteSteel where id =" & WID
             RS.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
@@ -211,6 +211,10 @@ Public Class frmWasteSteel
                 cls()
             End If
         Catch ex As Exception
+            If RS.State = ObjectStateEnum.adStateOpen Then
+                If RS.EditMode <> EditModeEnum.adEditNone Then RS.CancelUpdate()
+                RS.Close()
+            End If
             cnnGlobal.RollbackTrans()
             MsgBox(ex.ToString)
         End Try

@@ -62,7 +62,7 @@ Partial Module modGlobalFunction
         ' BillKind is a String compared with 0. "0" writes to Buy with prefix TK for returns or RK
         ' otherwise. Any other value writes to Sale with prefix TK for returns or CK otherwise.
         If BillKind = 0 Then
-
+            Try
             If IsReturn Then
 
                 '开始事务
@@ -91,6 +91,7 @@ Partial Module modGlobalFunction
                         ' intCount, so the step grows. If 6 is taken, the next value tried is 6 +
                         ' 2 = 8.
                         intIndex = intIndex + intCount
+                        strDayToMonth = Microsoft.VisualBasic.Left(strDayToMonth, 8)
                         ' This pads the index to three digits. An index of 1000 or more matches no
                         ' case, and nothing is appended.
                         Select Case intIndex.ToString.Length - 1
@@ -168,6 +169,7 @@ Partial Module modGlobalFunction
                     '循环,查找第一个可用的位置
                     Do
                         intIndex = intIndex + intCount
+                        strDayToMonth = Microsoft.VisualBasic.Left(strDayToMonth, 8)
                         Select Case intIndex.ToString.Length - 1
                             '1-3位数时,补齐到三位数
                             Case 0
@@ -212,9 +214,14 @@ Partial Module modGlobalFunction
                 rs.Close()
                 cnnGlobal.CommitTrans()
             End If
+            Catch ex As Exception
+                cnnGlobal.RollbackTrans()
+                Throw
+            End Try
 
         Else
 
+            Try
             If IsReturn Then
 
                 '开始事务
@@ -238,6 +245,7 @@ Partial Module modGlobalFunction
                     '循环,查找第一个可用的位置
                     Do
                         intIndex = intIndex + intCount
+                        strDayToMonth = Microsoft.VisualBasic.Left(strDayToMonth, 8)
                         Select Case intIndex.ToString.Length - 1
                             '1-3位数时,补齐到三位数
                             Case 0
@@ -302,6 +310,7 @@ Partial Module modGlobalFunction
                     '循环,查找第一个可用的位置
                     Do
                         intIndex = intIndex + intCount
+                        strDayToMonth = Microsoft.VisualBasic.Left(strDayToMonth, 8)
                         Select Case intIndex.ToString.Length - 1
                             '1-3位数时,补齐到三位数
                             Case 0
@@ -346,6 +355,10 @@ Partial Module modGlobalFunction
                 rs.Close()
                 cnnGlobal.CommitTrans()
             End If
+            Catch ex As Exception
+                cnnGlobal.RollbackTrans()
+                Throw
+            End Try
 
         End If
         ' The bill number is returned here, and its row ID is passed out through ID.
@@ -496,7 +509,7 @@ Mark01:
                     ' process start and end times both land at NTime + BlnTime minutes.
                     MPID = RecordProcess(Mid(i), LeaderDept, LeaderOtherName, LeaderOtherName, DT1.Rows(0).Item(1), DifferenceTime, NTime, BlnTime)
                     '插入部门质检细项
-                    QCItems(Mid(i), DT1.Rows(0).Item(1), Kind, LeaderOtherName, MPID, NTime + DifferenceTime + BlnTime)
+                    If MPID > 0 Then QCItems(Mid(i), DT1.Rows(0).Item(1), Kind, LeaderOtherName, MPID, NTime + DifferenceTime + BlnTime)
 
                     '自动完工
                     If Value And IsAutoFinish.Substring(1, 1) = "1" Then
@@ -630,8 +643,8 @@ Mark:
 
             RecordProcess = MPID
         Catch ex As Exception
-            ' After an error the message is shown and the function returns 0. QCItems then stores
-            ' that 0 as MPID.
+            ' After an error the message is shown and the function returns 0. DeptQC then writes
+            ' no check record for that order.
             MsgBox(ex.Message)
         End Try
 

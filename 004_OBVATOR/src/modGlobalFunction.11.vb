@@ -54,6 +54,7 @@ Partial Module modGlobalFunction
                         frmsel.ShowDialog()
                         If frmsel.intResult = 0 Then
                             dt.Dispose()
+                            frmsel.Dispose()
                             Exit Function
                         Else
                             orderID = frmsel.intFID
@@ -357,7 +358,7 @@ jkL:
         strTemp = "Select Isnull((select Name from Dept Where IsExist<>1 and SystemSet.PID=Dept.ID),'') Name,Value1 , Isnull((select top 1 (select  DName from NewDept where NewDept.ID =NewDID ) from NewDeptProcedure np  where np.PID =SystemSet.PID),'') DName from SystemSet where Kind='DisinfectDept' "
         Dim deptList As New DataTable
         deptList = DataS(strTemp)
-        If deptList.Rows.Count - 1 <> 0 Then
+        If deptList.Rows.Count > 0 Then
             For n = 0 To deptList.Rows.Count - 1
                 ' Value1 "1" marks the inbound department (Kind 0) and "2" the outbound one (Kind
                 ' 1). If several rows match, the last one wins.

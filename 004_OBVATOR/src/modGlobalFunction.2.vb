@@ -122,8 +122,8 @@ Partial Module modGlobalFunction
         Dim i As Integer = 0
         Dim strSql As String
         ' Only Kind=1 bridge starts that have no MDetail row of their own are added. strPro
-        ' narrows this to one project. strPos is changed in place, and each entry is added after a
-        ' comma.
+        ' narrows this to one project. strPos is changed in place, and entries are separated by
+        ' commas.
         strSql = "select Distinct Start from BridgeAndLost where Kind=1 and MID=" & MID & " and Start not in (select TPosition from MDetail where MID=" & MID & ")"
         Dim rs As New ADODB.Recordset
         If strPro <> "" Then
@@ -133,8 +133,12 @@ Partial Module modGlobalFunction
         If rs.RecordCount > 0 Then
             For i = 0 To rs.RecordCount - 1
                 If Not IsDBNull(rs.Fields(0).Value) Then
-                    If strPos.IndexOf(rs.Fields(0).Value) <= 0 Then
-                        strPos = strPos + "," & rs.Fields(0).Value
+                    If strPos.IndexOf(rs.Fields(0).Value) < 0 Then
+                        If strPos = "" Then
+                            strPos = CStr(rs.Fields(0).Value)
+                        Else
+                            strPos = strPos + "," & rs.Fields(0).Value
+                        End If
                     End If
                 End If
                 rs.MoveNext()
@@ -353,7 +357,7 @@ Partial Module modGlobalFunction
                 listItem(12) = CStr(rs.Fields(10).Value)
             End If
             ' An empty FinishDate falls back to DeliverDate.
-            If listItem(2) = "" Then
+            If listItem(2) = "" AndAlso Not IsDBNull(rs.Fields(11).Value) Then
                 listItem(2) = CStr(rs.Fields(11).Value)
             End If
             If Not IsDBNull(rs.Fields(12).Value) Then

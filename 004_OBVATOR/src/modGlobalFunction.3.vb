@@ -33,7 +33,7 @@ Partial Module modGlobalFunction
                 listItem(12) = CStr(rd.Fields(10).Value)
             End If
             ' When FinishDate is empty, slot 2 falls back to DeliverDate.
-            If listItem(2) = "" Then
+            If listItem(2) = "" And Not IsDBNull(rd.Fields(11).Value) Then
                 listItem(2) = CStr(rd.Fields(11).Value)
             End If
             If Not IsDBNull(rd.Fields(12).Value) Then '保存交检信息的发出人时间
@@ -87,6 +87,7 @@ Partial Module modGlobalFunction
                     listTKind.Add(rd.Fields(0).Value)
                     If Not IsDBNull(rd.Fields(1).Value) Then
                         dbalPrice = dbalPrice + rd.Fields(1).Value
+                        listPrice.Add(rd.Fields(1).Value)
                     Else
                         listPrice.Add(0)
                     End If

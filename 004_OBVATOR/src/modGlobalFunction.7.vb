@@ -413,7 +413,7 @@ Public Function ReadCardDef(Optional ByVal strCardName As String = "", Optional 
                 PKC.decCustomNumSize = rstCard.Fields(4).Value
                 PKC.IsCustomNumExist = rstCard.Fields(5).Value
                 PKC.IsCustomNumPrint = 1
-                PKC.strCapADContent = rstCard.Fields(6).Value
+                PKC.strCustomNumContent = rstCard.Fields(6).Value
                 If (Not IsDBNull(rstCard.Fields(7).Value)) Then PKC.strCustomNumFont = rstCard.Fields(7).Value Else PKC.strCustomNumFont = "宋体"
                 If (Not IsDBNull(rstCard.Fields(8).Value)) Then PKC.blnCustomNumBold = rstCard.Fields(8).Value Else PKC.blnCustomNumBold = False
             ElseIf rstCard.Fields(1).Value = "ProRegNum" Then

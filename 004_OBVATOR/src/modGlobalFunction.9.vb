@@ -60,6 +60,7 @@ Partial Module modGlobalFunction
         Dim NewWorks As Excel.Workbook
         Dim NewRange As Excel.Range
         Dim MyWorksheet As Excel.Worksheet
+        Try
 
         NewWorks = NewExcel.Workbooks.Add
         MyWorksheet = NewWorks.Worksheets(1)
@@ -90,7 +91,7 @@ Partial Module modGlobalFunction
                             ' placed.
                             Clipboard.SetDataObject(Dgw.Rows(k).Cells(CreatedSort(i)).Value, True)
                             NewRange = MyWorksheet.Range(NewExcel.Cells(k + 1 + 1, i + 1), NewExcel.Cells(k + 1 + 1, i + 1))
-                            MyWorksheet.Paste(NewRange, Dgw.Rows(k).Cells(CreatedSort(i)).Value)
+                            MyWorksheet.Paste(NewRange)
                             ' Relies on Excel naming pasted pictures "Picture 1", "Picture 2"… in
                             ' paste order on this new sheet, so CreatedExcel must count every
                             ' paste here exactly once.
@@ -117,6 +118,11 @@ Partial Module modGlobalFunction
             Next
             Application.DoEvents()
         Next
+        Catch
+            NewExcel.DisplayAlerts = False
+            NewExcel.Quit()
+            Throw
+        End Try
         NewExcel.WindowState = Excel.XlWindowState.xlMaximized
         NewExcel.Visible = True
         ' Only the references are dropped; Excel stays open and visible for the user.

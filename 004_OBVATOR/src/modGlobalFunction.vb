@@ -377,9 +377,9 @@ Partial Module modGlobalFunction
     Private Declare Function GetDiskFreeSpaceEx Lib "kernel32" Alias _
                 "GetDiskFreeSpaceExA" ( _
                         ByVal lpDirectoryName As String, _
-                        ByRef lpFreeBytesAvailableToCaller As Integer, _
-                        ByRef lpTotalNumberOfBytes As Integer, _
-                        ByRef lpTotalNumberOfFreeBytes As Integer) As Integer
+                        ByRef lpFreeBytesAvailableToCaller As Long, _
+                        ByRef lpTotalNumberOfBytes As Long, _
+                        ByRef lpTotalNumberOfFreeBytes As Long) As Integer
 
 #End Region
 End Module

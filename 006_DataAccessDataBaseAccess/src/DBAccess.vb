@@ -18,6 +18,7 @@ Public Class DBAccess
     ''' <returns>是否打开成功，布尔型数据</returns>
     Public Function OpenDB(ByVal StrConn As String)
         Try
+            If Con.State <> ConnectionState.Closed Then Con.Close()
             Con.ConnectionString = StrConn
             If Con.State = ConnectionState.Closed Then
                 Con.Open()
@@ -57,8 +58,11 @@ Public Class DBAccess
         Com.CommandType = CommandType.Text
         Dim DA As New SqlDataAdapter
         DA.SelectCommand = Com
-        DA.Fill(DS)
-        CloseDB()
+        Try
+            DA.Fill(DS)
+        Finally
+            CloseDB()
+        End Try
         ' SqlStr must produce a result set; only the first table is returned.
         Return DS.Tables(0)
     End Function
@@ -74,13 +78,18 @@ Public Class DBAccess
         Com.CommandType = CommandType.Text
         ' A statement that reports no row count, such as DDL, returns -1 and so yields False; zero
         ' rows affected still yields True.
-        If Com.ExecuteNonQuery >= 0 Then
+        Try
+            If Com.ExecuteNonQuery >= 0 Then
+                CloseDB()
+                Return True
+            Else
+                CloseDB()
+                Return False
+            End If
+        Catch
             CloseDB()
-            Return True
-        Else
-            CloseDB()
-            Return False
-        End If
+            Throw
+        End Try
     End Function
 
 End Class

@@ -32,11 +32,12 @@ Module PublicConn
         Dim doapt As SqlDataAdapter
         Dim docmd As SqlCommand
         ' Always reads from database A, whichever string openDB last tested.
-        Conn.ConnectionString = strConStrA
         If Conn.State = ConnectionState.Closed Then
+            Conn.ConnectionString = strConStrA
             Conn.Open()
         Else
             Conn.Close()
+            Conn.ConnectionString = strConStrA
             Conn.Open()
         End If
         docmd = New SqlCommand(SqlString, Conn)
@@ -44,8 +45,11 @@ Module PublicConn
         docmd.CommandTimeout = 240
         docmd.CommandType = CommandType.Text
         doapt = New SqlDataAdapter(docmd)
-        doapt.Fill(value)
-        Conn.Close()
+        Try
+            doapt.Fill(value)
+        Finally
+            Conn.Close()
+        End Try
         GetDataResult = value
     End Function
 

@@ -195,7 +195,12 @@ Public Class frmTongBu
             Dim SomeList As New ArrayList
             Dim SrcStr As String = Replace(PublicConn.strConStrB, "'", "''")
             Dim SrcDB As String = Replace(PublicConn.gDBNameB, "]", "]]")
-            BsSql = " Select o.Name as 表名 ,c.name as 字段名,t.name as 字段类型,c.length as 字段长度,c.colstat as 主键,c.xprec decimal长度,c.xscale decimal精度,s.text as 默认值,c.colstat as 是否增长,c.isnullable as 是否为空 from  "
+            BsSql = " Select o.Name as 表名 ,c.name as 字段名,t.name as 字段类型,c.length as 字段长度,"
+            BsSql += " case when exists(select 1 from opendatasource('SQLOLEDB','" & SrcStr & "')." & "[" & SrcDB & "].dbo.SysObjects pk "
+            BsSql += " Join opendatasource('SQLOLEDB','" & SrcStr & "')." & "[" & SrcDB & "].dbo.SysIndexes i On i.id=pk.parent_obj and i.name=pk.name "
+            BsSql += " Join opendatasource('SQLOLEDB','" & SrcStr & "')." & "[" & SrcDB & "].dbo.SysIndexKeys k On k.id=i.id and k.indid=i.indid "
+            BsSql += " where pk.xtype='PK' and pk.parent_obj=c.id and k.colid=c.colid) then 1 else 0 end as 主键,"
+            BsSql += "c.xprec decimal长度,c.xscale decimal精度,s.text as 默认值,c.colstat as 是否增长,c.isnullable as 是否为空 from  "
             BsSql += " opendatasource('SQLOLEDB','" & SrcStr & "')." & "[" & SrcDB & "].dbo.SysColumns as c  "
             BsSql += " Join opendatasource('SQLOLEDB','" & SrcStr & "')." & "[" & SrcDB & "].dbo.SysTypes as t On c.xusertype=t.xusertype "
             BsSql += " Left Join opendatasource('SQLOLEDB','" & SrcStr & "')." & "[" & SrcDB & "].dbo.syscomments s On s.id=c.CDefault "
@@ -224,8 +229,12 @@ Public Class frmTongBu
 
             ProgressBar1.Value = 0 : ProgressBar1.Maximum = LostList.Count + SomeList.Count + tbHas.Rows.Count
             Open08sql()
-            Lost(LostList, tbStandard) : SomeCompare(SomeList, tbStandard) : Functionc(tbHas) : OpenService()
-            Close08sql()
+            Try
+                Lost(LostList, tbStandard) : SomeCompare(SomeList, tbStandard) : Functionc(tbHas) : OpenService()
+            Finally
+                PublicConn.Conn.Close()
+                Close08sql()
+            End Try
             ProgressBar1.Value = 0
             MsgBox("数据库 " & txtlocaname1.Text & " 更新成功！")
             PublicConn.Conn.Close()
@@ -326,15 +335,16 @@ Public Class frmTongBu
                     Else
                         PrimaryS = " " & NullEmpty & "  "
                     End If
-                    If UCase(dt.Rows(ist2)(2)) <> UCase("int") And UCase(dt.Rows(ist2)(2)) <> UCase("Datetime") And UCase(dt.Rows(ist2)(2)) <> UCase("tinyint") And UCase(dt.Rows(ist2)(2)) <> UCase("text") And UCase(dt.Rows(ist2)(2)) <> UCase("smalldatetime") And UCase(dt.Rows(ist2)(2)) <> UCase("image") And UCase(dt.Rows(ist2)(2)) <> UCase("bit") And UCase(dt.Rows(ist2)(2)) <> UCase("ntext") And UCase(dt.Rows(ist2)(2)) <> UCase("bigint") And UCase(dt.Rows(ist2)(2)) <> UCase("decimal") And UCase(dt.Rows(ist2)(2)) <> UCase("real") Then
+                    If UCase(dt.Rows(ist2)(2)) <> UCase("int") And UCase(dt.Rows(ist2)(2)) <> UCase("Datetime") And UCase(dt.Rows(ist2)(2)) <> UCase("tinyint") And UCase(dt.Rows(ist2)(2)) <> UCase("text") And UCase(dt.Rows(ist2)(2)) <> UCase("smalldatetime") And UCase(dt.Rows(ist2)(2)) <> UCase("image") And UCase(dt.Rows(ist2)(2)) <> UCase("bit") And UCase(dt.Rows(ist2)(2)) <> UCase("ntext") And UCase(dt.Rows(ist2)(2)) <> UCase("bigint") And UCase(dt.Rows(ist2)(2)) <> UCase("decimal") And UCase(dt.Rows(ist2)(2)) <> UCase("real") And UCase(dt.Rows(ist2)(2)) <> UCase("smallint") And UCase(dt.Rows(ist2)(2)) <> UCase("money") And UCase(dt.Rows(ist2)(2)) <> UCase("uniqueidentifier") And UCase(dt.Rows(ist2)(2)) <> UCase("numeric") Then
                         FldType = dt.Rows(ist2)(3)
+                        If FldType <> "-1" And (UCase(dt.Rows(ist2)(2)) = UCase("nvarchar") Or UCase(dt.Rows(ist2)(2)) = UCase("nchar")) Then FldType = CStr(CInt(FldType) \ 2)
                         If FldType = "-1" Then FldType = "MAX"
                         LostField += "," & dt.Rows(ist2)(1) & " " & dt.Rows(ist2)(2) & " ( " & FldType & " ) " & PrimaryS
                     Else
                         If UCase(dt.Rows(ist2)(2)) = UCase("int") Or UCase(dt.Rows(ist2)(2)) = UCase("datetime") Or UCase(dt.Rows(ist2)(2)) = UCase("real") Then
                             LostField += "," & dt.Rows(ist2)(1) & " " & dt.Rows(ist2)(2) & " " & PrimaryS
                         Else
-                            If UCase(dt.Rows(ist2)(2)) = UCase("decimal") Then
+                            If UCase(dt.Rows(ist2)(2)) = UCase("decimal") Or UCase(dt.Rows(ist2)(2)) = UCase("numeric") Then
                                 LostField += "," & dt.Rows(ist2)(1) & " " & dt.Rows(ist2)(2) & " ( " & dt.Rows(ist2)(5) & "," & dt.Rows(ist2)(6) & " ) " & PrimaryS
                             Else
                                 LostField += "," & dt.Rows(ist2)(1) & " " & dt.Rows(ist2)(2) & " " & PrimaryS
@@ -342,13 +352,13 @@ Public Class frmTongBu
                         End If
                     End If
                     If dt.Rows(ist2)(4) = 1 Then
-                        CreateS += " alter table [dbo].[" & LostList(iSt) & "]  WITH NOCHECK ADD   PRIMARY KEY  CLUSTERED ( [" & dt.Rows(ist2)(1) & "] )  ON [PRIMARY] "
+                        CreateS += ",[" & dt.Rows(ist2)(1) & "]"
                     End If
                 End If
             Next
             If IsNull Then
                 FldLostTxt = " Create table [dbo]." & "[" & LostList(iSt) & "]" & " ( " & LostField.Substring(1) & " ) "
-                FldLostTxt &= CreateS
+                If CreateS <> "" Then FldLostTxt &= " alter table [dbo].[" & LostList(iSt) & "]  WITH NOCHECK ADD   PRIMARY KEY  CLUSTERED ( " & CreateS.Substring(1) & " )  ON [PRIMARY] "
                 PublicConn.Conn.Open()
                 comm = New SqlCommand(FldLostTxt, PublicConn.Conn)
                 comm.ExecuteNonQuery()
@@ -394,15 +404,16 @@ Public Class frmTongBu
                             NullEmpty = " Not Null " & NotStr & " "
                         End If
                         If dt.Rows(ist3)(8) = 1 Then PrimaryS = " IDENTITY (1, 1) " & NullEmpty & "  " Else PrimaryS = " " & NullEmpty & "  "
-                        If UCase(dt.Rows(ist3)(2)) <> UCase("int") And UCase(dt.Rows(ist3)(2)) <> UCase("Datetime") And UCase(dt.Rows(ist3)(2)) <> UCase("tinyint") And UCase(dt.Rows(ist3)(2)) <> UCase("text") And UCase(dt.Rows(ist3)(2)) <> UCase("smalldatetime") And UCase(dt.Rows(ist3)(2)) <> UCase("image") And UCase(dt.Rows(ist3)(2)) <> UCase("bit") And UCase(dt.Rows(ist3)(2)) <> UCase("ntext") And UCase(dt.Rows(ist3)(2)) <> UCase("bigint") And UCase(dt.Rows(ist3)(2)) <> UCase("decimal") And UCase(dt.Rows(ist3)(2)) <> UCase("real") Then
+                        If UCase(dt.Rows(ist3)(2)) <> UCase("int") And UCase(dt.Rows(ist3)(2)) <> UCase("Datetime") And UCase(dt.Rows(ist3)(2)) <> UCase("tinyint") And UCase(dt.Rows(ist3)(2)) <> UCase("text") And UCase(dt.Rows(ist3)(2)) <> UCase("smalldatetime") And UCase(dt.Rows(ist3)(2)) <> UCase("image") And UCase(dt.Rows(ist3)(2)) <> UCase("bit") And UCase(dt.Rows(ist3)(2)) <> UCase("ntext") And UCase(dt.Rows(ist3)(2)) <> UCase("bigint") And UCase(dt.Rows(ist3)(2)) <> UCase("decimal") And UCase(dt.Rows(ist3)(2)) <> UCase("real") And UCase(dt.Rows(ist3)(2)) <> UCase("smallint") And UCase(dt.Rows(ist3)(2)) <> UCase("money") And UCase(dt.Rows(ist3)(2)) <> UCase("uniqueidentifier") And UCase(dt.Rows(ist3)(2)) <> UCase("numeric") Then
                             FldType = dt.Rows(ist3)(3)
+                            If FldType <> "-1" And (UCase(dt.Rows(ist3)(2)) = UCase("nvarchar") Or UCase(dt.Rows(ist3)(2)) = UCase("nchar")) Then FldType = CStr(CInt(FldType) \ 2)
                             If FldType = "-1" Then FldType = "MAX"
                             Different &= "," & dt.Rows(ist3)(1) & " " & dt.Rows(ist3)(2) & " ( " & FldType & " ) " & PrimaryS
                         Else
                             If UCase(dt.Rows(ist3)(2)) = UCase("int") Or UCase(dt.Rows(ist3)(2)) = UCase("datetime") Or UCase(dt.Rows(ist3)(2)) = UCase("real") Then
                                 Different &= "," & dt.Rows(ist3)(1) & " " & dt.Rows(ist3)(2) & " " & PrimaryS
                             Else
-                                If UCase(dt.Rows(ist3)(2)) = UCase("decimal") Then
+                                If UCase(dt.Rows(ist3)(2)) = UCase("decimal") Or UCase(dt.Rows(ist3)(2)) = UCase("numeric") Then
                                     Different &= "," & dt.Rows(ist3)(1) & " " & dt.Rows(ist3)(2) & " ( " & dt.Rows(ist3)(5) & "," & dt.Rows(ist3)(6) & " ) " & PrimaryS
                                 Else
                                     Different &= "," & dt.Rows(ist3)(1) & " " & dt.Rows(ist3)(2) & " " & PrimaryS
@@ -467,10 +478,12 @@ Public Class frmTongBu
             For j = 0 To dt.Rows.Count - 1
                 StrSql = StrSql & " " & dt.Rows(j)(0) & " "
             Next
-            PublicConn.Conn.Open()
-            comm = New SqlCommand(StrSql, PublicConn.Conn)
-            comm.ExecuteNonQuery()
-            PublicConn.Conn.Close()
+            If Trim(StrSql) <> "" Then
+                PublicConn.Conn.Open()
+                comm = New SqlCommand(StrSql, PublicConn.Conn)
+                comm.ExecuteNonQuery()
+                PublicConn.Conn.Close()
+            End If
             My.Application.DoEvents()
             ProgressBar1.Value += 1
         Next
@@ -497,7 +510,7 @@ Public Class frmTongBu
         Dim Version As String = "select @@version "
         Dim dt As DataTable = PublicConn.GetDataResult(Version)
         Dim Iversion As String = dt.Rows(0)(0)
-        Iversion = Iversion.Substring(22, 4)
+        Iversion = Iversion.Substring(21, 4)
         If Iversion = "2008" Then
             Version = " EXEC sys.sp_configure 'allow updates',0 RECONFIGURE  WITH override "
             Version &= " exec sp_configure 'show advanced options',1  reconfigure   "
@@ -513,7 +526,7 @@ Public Class frmTongBu
         Dim Version As String = "select @@version "
         Dim dt As DataTable = PublicConn.GetDataResult(Version)
         Dim Iversion As String = dt.Rows(0)(0)
-        Iversion = Iversion.Substring(22, 4)
+        Iversion = Iversion.Substring(21, 4)
         If Iversion = "2008" Then
             Version = " exec sp_configure 'Ad Hoc Distributed Queries',0  reconfigure "
             Version &= " exec sp_configure 'show advanced options',0  reconfigure   "

@@ -1,12 +1,13 @@
 // Stand-in for Microsoft SQL Server: the system tables the programs read (sysobjects, syscolumns, systypes, sysdatabases,
-// sysprocesses, syscomments, INFORMATION_SCHEMA), as SQLite subqueries over sqlite_master and the server's own state.
+// sysprocesses, syscomments, sysindexes, sysindexkeys, INFORMATION_SCHEMA), as SQLite subqueries over sqlite_master and
+// the server's own state.
 namespace SqlServer;
 
 static class SystemViews
 {
     static readonly HashSet<string> Names = new(StringComparer.OrdinalIgnoreCase)
     {
-        "sysobjects", "syscolumns", "systypes", "sysdatabases", "sysprocesses", "syscomments", "sysindexes", "sysdevices",
+        "sysobjects", "syscolumns", "systypes", "sysdatabases", "sysprocesses", "syscomments", "sysindexes", "sysindexkeys", "sysdevices",
         "tables", "columns", "objects", "databases", "types", "views", "procedures"
     };
 
@@ -41,6 +42,9 @@ static class SystemViews
         string userObjects = $"SELECT name, type, sql FROM {p}sqlite_master WHERE type IN ('table','view') AND substr(name, 1, 2) <> '__' AND name NOT LIKE 'sqlite%'";
         string modules = $"SELECT name, type, text AS sql FROM {p}[__modules] WHERE type <> 'V'";
         string columns = $"SELECT m.name AS tname, m.sql AS tsql, m.type AS ttype, c.* FROM ({userObjects}) m, pragma_table_info(m.name, '{schema}') c";
+        // table m has a primary key: declared with the table, or added later as the unique index "<table>.PK_..."
+        string hasPk = $"(EXISTS (SELECT 1 FROM pragma_table_info(m.name, '{schema}') WHERE pk > 0) " +
+                       $"OR EXISTS (SELECT 1 FROM {p}sqlite_master WHERE type = 'index' AND tbl_name = m.name AND name LIKE m.name || '.PK%'))";
         switch (key)
         {
             case "sysobjects": case "sys.objects": case "sys.tables": case "sys.views": case "sys.procedures":
@@ -53,8 +57,7 @@ static class SystemViews
                            $"FROM ({modules}) UNION ALL " +
                            // a primary key is an object of its own (xtype PK) whose parent is its table
                            $"SELECT 'PK_' || name, tsql_objid('PK_' || name), tsql_objid('PK_' || name), 'PK', 'PK', 1, 1, tsql_objid(name), '2000-01-01 00:00:00.000', '2000-01-01 00:00:00.000', 0, 0, 0 " +
-                           $"FROM ({userObjects}) m WHERE type = 'table' AND (EXISTS (SELECT 1 FROM pragma_table_info(m.name, '{schema}') WHERE pk > 0) " +
-                           $"OR EXISTS (SELECT 1 FROM {p}sqlite_master WHERE type = 'index' AND tbl_name = m.name AND name LIKE m.name || '.PK%'))){where})";
+                           $"FROM ({userObjects}) m WHERE type = 'table' AND {hasPk}){where})";
                 }
             case "syscolumns": case "sys.columns":
                 return "(SELECT name COLLATE NOCASE AS name, tsql_objid(tname) AS id, tsql_objid(tname) AS object_id, tsql_xtype(type) AS xtype, tsql_xtype(type) AS type, " +
@@ -104,7 +107,13 @@ static class SystemViews
             case "sysdevices":   // kept in master, seen from every database
                 return "(SELECT * FROM " + (s.SchemaOf("master") is string ms ? Translator.Bracket(ms) + "." : "") + "sysdevices)";
             case "sysindexes":
-                return $"(SELECT tsql_objid(name) AS id, name, 1 AS indid, 0 AS rowcnt, 0 AS rows FROM ({userObjects}) WHERE type = 'table')";
+                // a table with a primary key is its clustered index (indid 1, named as the key), else a heap (indid 0)
+                return $"(SELECT tsql_objid(name) AS id, CASE WHEN {hasPk} THEN 'PK_' || name ELSE name END AS name, CASE WHEN {hasPk} THEN 1 ELSE 0 END AS indid, " +
+                       $"0 AS rowcnt, 0 AS rows FROM ({userObjects}) m WHERE type = 'table')";
+            case "sysindexkeys":   // the columns of each primary key, in key order
+                return $"(SELECT tsql_objid(m.name) AS id, 1 AS indid, c.cid + 1 AS colid, c.pk AS keyno FROM ({userObjects}) m, pragma_table_info(m.name, '{schema}') c " +
+                       $"WHERE m.type = 'table' AND c.pk > 0 UNION ALL SELECT tsql_objid(x.tbl_name), 1, k.cid + 1, k.seqno + 1 " +
+                       $"FROM {p}sqlite_master x, pragma_index_info(x.name, '{schema}') k WHERE x.type = 'index' AND x.name LIKE x.tbl_name || '.PK%')";
             case "is.tables":
                 return $"(SELECT {Q(dbName)} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, CASE type WHEN 'table' THEN 'BASE TABLE' ELSE 'VIEW' END AS TABLE_TYPE FROM ({userObjects}))";
             case "is.views":

@@ -20,7 +20,7 @@ Public Class VersionControl
                 NewVersion = doc.ChildNodes(1).ChildNodes(0).ChildNodes(0).InnerText.Trim
                 Desc = doc.ChildNodes(1).ChildNodes(0).ChildNodes(1).InnerText.Trim
             End If
-            If doc.ChildNodes(1).ChildNodes(2).InnerText.Trim.Length = 0 Then
+            If doc.ChildNodes(1).ChildNodes.Count < 3 OrElse doc.ChildNodes(1).ChildNodes(2).InnerText.Trim.Length = 0 Then
                 Process = ""
             Else
                 Process = doc.ChildNodes(1).ChildNodes(2).InnerText.Trim

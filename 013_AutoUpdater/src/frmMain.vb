@@ -104,6 +104,7 @@ Public Class frmMain
             HidenSelection()
 
             Dim i = 0
+            Dim hasFailed As Boolean = False
             Dim wc As New Net.WebClient
 
             ProgressBar1.Maximum = arrNeedUpdate.Count
@@ -123,13 +124,14 @@ Public Class frmMain
                     Application.DoEvents()
                     ProgressBar1.Value = i + 1
                 Catch ex As Exception
+                    hasFailed = True
                     If Not chkIgnoreException.Checked Then MsgBox(ex.Message, MsgBoxStyle.Information, "提示")
                 End Try
             Next
 
             wc.Dispose()
             Application.DoEvents()
-            xmlC.AddUpdateLog(Application.StartupPath & "/" & LocalXml, LastVersion, "")
+            If Not hasFailed Then xmlC.AddUpdateLog(Application.StartupPath & "/" & LocalXml, LastVersion, "")
             Application.DoEvents()
             MsgBox("更新完成！", MsgBoxStyle.Information, "提示")
         Catch ex As Exception
@@ -155,10 +157,12 @@ Public Class frmMain
 
     Private Sub rdoToothfac_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rdoToothfac.CheckedChanged
         strFtp = Configuration.ConfigurationManager.AppSettings("ToothFac")
+        btnUpdate.Enabled = False
     End Sub
 
     Private Sub rdoDentist_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rdoDentist.CheckedChanged
         strFtp = Configuration.ConfigurationManager.AppSettings("Dentist")
+        btnUpdate.Enabled = False
     End Sub
 
 End Class

@@ -23,7 +23,7 @@ Public Class UpdaterTests
         File.Delete(Path.Combine(Application.StartupPath, "newfile.txt"))
     End Sub
 
-    Private Sub WriteSource(ByVal version As String, ByVal desc As String, ByVal ParamArray files() As String)
+    Friend Sub WriteSource(ByVal version As String, ByVal desc As String, ByVal ParamArray files() As String)
         Dim list As String = ""
         For Each f As String In files
             list &= "<f>" & f & "</f>"
@@ -32,12 +32,12 @@ Public Class UpdaterTests
                           version & "</version><desc>" & desc & "</desc></v><files>" & list & "</files><p>Dentist.exe</p></root>")
     End Sub
 
-    Private Function Find(ByVal name As String) As Control
+    Friend Function Find(ByVal name As String) As Control
         Return form.Controls.Find(name, True)(0)
     End Function
 
     ' Clicks a button and answers every message box it shows with OK; returns their texts.
-    Private Function Click(ByVal name As String) As List(Of String)
+    Friend Function Click(ByVal name As String) As List(Of String)
         Dim texts As New List(Of String)
         Dim boxType As Type = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic)
         Dim t As New Timer With {.Interval = 50}

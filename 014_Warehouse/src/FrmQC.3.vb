@@ -346,7 +346,7 @@ Partial Public Class FrmQC
                         rstPJ.Fields("PiNumber").Value = dgwPJ.Rows(i).Cells(5).Value
                         rstPJ.Fields("Producer").Value = dgwPJ.Rows(i).Cells(4).Value
                         rstPJ.Fields("Unit").Value = dgwPJ.Rows(i).Cells(2).Value
-                        UnitID = GetFirstRecord("SELECT ID FROM Unit WHERE PJID = " & dgwBuyInDetail.Rows(i).Cells(13).Value & " AND Unit = '" & Replace(dgwBuyInDetail.Rows(i).Cells(3).Value & "", "'", "''") & "'", 1, 0)
+                        UnitID = GetFirstRecord("SELECT ID FROM Unit WHERE PJID = " & dgwPJ.Rows(i).Cells(8).Value & " AND Unit = '" & Replace(dgwPJ.Rows(i).Cells(2).Value & "", "'", "''") & "'", 1, 0)
                         rstPJ.Fields("UnitID").Value = UnitID
                         rstPJ.Fields("Price").Value = dgwPJ.Rows(i).Cells(3).Value
                         rstPJ.Fields("QCAmount").Value = dgwPJ.Rows(i).Cells(6).Value
@@ -356,11 +356,6 @@ Partial Public Class FrmQC
                             rstPJ.Fields("Remark").Value = dgwPJ.Rows(i).Cells(7).Value
                         End If
                         rstPJ.Fields("PJID").Value = dgwPJ.Rows(i).Cells(8).Value
-                        ' This lookup replaces the UnitID set just above, so the saved value comes
-                        ' from this row's own PJID (cell 8) and unit (cell 2). PJID is
-                        ' concatenated unquoted, so it must be numeric.
-                        UnitID = GetFirstRecord("SELECT ID FROM Unit WHERE PJID = " & dgwPJ.Rows(i).Cells(8).Value & " AND Unit = '" & Replace(dgwPJ.Rows(i).Cells(2).Value & "", "'", "''") & "'", 1, 0)
-                        rstPJ.Fields("UnitID").Value = UnitID
                         rstPJ.Update()
                     Next
                     rstPJ.Close()

@@ -27,7 +27,7 @@ Partial Public Class frmBooking
             Formula = 1
         End If
 
-        sumNum = OutNum * Formula
+        sumNum = OutNum
 
         ' The list holds groups of four per batch: batch number, quantity, row ID, and Kind (0
         ' goods-received, 1 returned goods).

@@ -76,8 +76,8 @@ Partial Public Class frmBooking
                rs1.Fields("Num").Value = Trim(dgvResult.Rows(j).Cells(5).Value)
                rs1.Fields("Unit").Value = strUnit
                rs1.Fields("Price").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
-               rs.Fields("PayPercent").Value = 100.0
-               rs.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
+               rs1.Fields("PayPercent").Value = 100.0
+               rs1.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                rs1.Fields("RealPrice").Value = RealPrice
                rs1.Fields("InputRemark").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
                rs1.Fields("ApplyPerson").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
@@ -97,9 +97,6 @@ Partial Public Class frmBooking
                      If IsDBNull(rs2.Fields(2).Value) = False Then
                         rs1.Fields("PostilNumber").Value = rs2.Fields(2).Value
                      End If
-                     If IsDBNull(rs2.Fields(3).Value) = False Then
-                        rs.Fields("ApprovePostilNumber").Value = rs2.Fields(3).Value
-                     End If
                   End If
                   rs2.Close()
                End If
@@ -115,8 +112,8 @@ Partial Public Class frmBooking
                rs1.Fields("Num").Value = edf
                rs1.Fields("Unit").Value = strUnit
                rs1.Fields("Price").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
-               rs.Fields("PayPercent").Value = 100.0
-               rs.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
+               rs1.Fields("PayPercent").Value = 100.0
+               rs1.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                rs1.Fields("RealPrice").Value = dec1
                rs1.Fields("InputRemark").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
                rs1.Fields("ApplyPerson").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
@@ -148,16 +145,16 @@ Partial Public Class frmBooking
          End If
          rs.MoveNext()
          For j2 = 0 To rs.RecordCount - 2
-            If dgvResult.Rows(j2).Selected = True Then
+            If dgvResult.Rows(j).Selected = True Then
                If IsDBNull(rs.Fields("currentnum").Value) = False AndAlso IsNumeric(rs.Fields("currentnum").Value) = True Then
-                  If CDec(dgvResult.Rows(j2).Cells(5).Value) - edf <= rs.Fields("currentnum").Value Then  '控制付款数量
-                     GetPrice = dec1 + (CDec(dgvResult.Rows(j2).Cells(5).Value) - edf) * rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
+                  If CDec(dgvResult.Rows(j).Cells(5).Value) - edf <= rs.Fields("currentnum").Value Then  '控制付款数量
+                     GetPrice = dec1 + (CDec(dgvResult.Rows(j).Cells(5).Value) - edf) * rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      strs = "select top 0 * from Detail"
                      rs1.Open(strs, cnnGlobal, 2, 3)
                      rs1.AddNew()
-                     rs1.Fields("Name").Value = Trim(dgvResult.Rows(j2).Cells(3).Value)
-                     rs1.Fields("Type").Value = Trim(dgvResult.Rows(j2).Cells(4).Value)
-                     rs1.Fields("Num").Value = Trim(dgvResult.Rows(j2).Cells(5).Value) - edf
+                     rs1.Fields("Name").Value = Trim(dgvResult.Rows(j).Cells(3).Value)
+                     rs1.Fields("Type").Value = Trim(dgvResult.Rows(j).Cells(4).Value)
+                     rs1.Fields("Num").Value = Trim(dgvResult.Rows(j).Cells(5).Value) - edf
                      rs1.Fields("UnitID").Value = int
                      rs1.Fields("Price").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      rs.Fields("PayPercent").Value = 100.0
@@ -169,7 +166,7 @@ Partial Public Class frmBooking
                      rs1.Fields("SID").Value = sid
                      rs1.Fields("UnitID").Value = int
                      If lstcount > 0 Then
-                        strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j2).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j2).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
+                        strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
                         rs2.Open(strbarcode, cnnGlobal, 2, 3)
                         If rs2.RecordCount > 0 Then
                            If IsDBNull(rs2.Fields(0).Value) = False Then
@@ -197,10 +194,10 @@ Partial Public Class frmBooking
                      strs = "select top 0 * from Detail"
                      rs1.Open(strs, cnnGlobal, 2, 3)
                      rs1.AddNew()
-                     rs1.Fields("Name").Value = Trim(dgvResult.Rows(j2).Cells(3).Value)
-                     rs1.Fields("Type").Value = Trim(dgvResult.Rows(j2).Cells(4).Value)
+                     rs1.Fields("Name").Value = Trim(dgvResult.Rows(j).Cells(3).Value)
+                     rs1.Fields("Type").Value = Trim(dgvResult.Rows(j).Cells(4).Value)
                      rs1.Fields("Price").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
-                     rs1.Fields("Num").Value = rs.Fields("num").Value
+                     rs1.Fields("Num").Value = rs.Fields("currentnum").Value
                      rs1.Fields("UnitID").Value = int
                      rs.Fields("PayPercent").Value = 100.0
                      rs.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
@@ -211,7 +208,7 @@ Partial Public Class frmBooking
                      rs1.Fields("SID").Value = sid
                      rs1.Fields("UnitID").Value = int
                      If lstcount > 0 Then
-                        strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j2).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j2).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
+                        strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
                         rs2.Open(strbarcode, cnnGlobal, 2, 3)
                         If rs2.RecordCount > 0 Then
                            If IsDBNull(rs2.Fields(0).Value) = False Then

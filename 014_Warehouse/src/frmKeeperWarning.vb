@@ -82,8 +82,9 @@ Public Class frmKeeperWarning
         SqlStr = SqlStr & " WHERE KP.State = 1 And ED.IsUse <> 2 AND KPD.NextKPDate BETWEEN '" _
         & getDateAndTime(9, (Date.Now.ToShortDateString & " 00:00:00"), MoveDirectionType.Yesterday) _
         & "' AND '" & getDateAndTime(9, (Date.Now.AddDays(7).ToShortDateString & " 23:59:59"), MoveDirectionType.Yesterday) & "'"
-        ' The holder columns are grouped, so an item with in/out records for different holders
-        ' shows once per holder.
+        ' Only the latest in/out record of each item is joined, so the holder shown is the
+        ' current one.
+        SqlStr = SqlStr & " AND (IOR.ID IS NULL OR IOR.ID = (SELECT MAX(IOR2.ID) FROM EquipIODetail IOD2 JOIN EquipIORecord IOR2 ON IOR2.ID = IOD2.IORecordID WHERE IOD2.EquipID = ED.ID))"
         SqlStr = SqlStr & " GROUP BY BD.BarCode,PK.Name,PJ.Name,PJ.Type,ED.IsUse,ED.State,E.Dept,E.OtherName,KPD.NextKPDate,KP.EID"
 
         tmpDataSet = GetDataResult(SqlStr)
@@ -160,6 +161,7 @@ Public Class frmKeeperWarning
         ' Items only on inactive plans are listed here.
         SqlStr = SqlStr & " where not exists (select EquipID from EquipKPdetail kpd where exists (select id from equipkeeperplan where id = kpd.kpid and state =1) and ED.ID = EquipID)"
         SqlStr = SqlStr & " and ED.IsUse <> 2"
+        SqlStr = SqlStr & " and (ior.id is null or ior.id = (select max(ior2.id) from equipiodetail iod2 join equipiorecord ior2 on ior2.id = iod2.iorecordid where iod2.equipid = ed.id))"
         SqlStr = SqlStr & " group by BarCode,PK.Name,PJ.Name,PJ.Type,IsUse,State,E.Dept,E.OtherName"
         tmpDataSet = GetDataResult(SqlStr)
         If Not IsDBNull(tmpDataSet) And tmpDataSet.Tables.Count > 0 And tmpDataSet.Tables(0).Rows.Count > 0 Then

@@ -80,14 +80,15 @@ Partial Public Class frmPJIn
         Dim strSQL As String
         Dim strQCNumber As String
         Dim rs As Recordset
+        Dim blnInTrans As Boolean = False
         Try
             rs = New Recordset
             TotalSub = 0
             ' The header total is the sum of the line subtotals in column 5, not the figure typed
             ' into txtSub. Lines whose subtotal is empty add 0.
             For i = 0 To dgv_Result.Rows.Count - 2
-                If IsDBNull(dgv_Result.Rows.Item(i).Cells(5).Value.ToString = "" Or dgv_Result.Rows.Item(i).Cells(5).Value) = True Or _
-                    IsNothing(dgv_Result.Rows.Item(i).Cells(5).Value) = True Then
+                If IsNothing(dgv_Result.Rows.Item(i).Cells(5).Value) = True OrElse IsDBNull(dgv_Result.Rows.Item(i).Cells(5).Value) = True OrElse _
+                    dgv_Result.Rows.Item(i).Cells(5).Value.ToString = "" Then
                     TotalSub = TotalSub + 0
                 Else
                     TotalSub = TotalSub + CDec(dgv_Result.Rows.Item(i).Cells(5).Value.ToString)
@@ -101,7 +102,7 @@ Partial Public Class frmPJIn
                         rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                         If rs.RecordCount > 0 Then
                             rs.Close()
-                            cnnGlobal.RollbackTrans()
+                            If blnInTrans Then cnnGlobal.RollbackTrans()
                             MsgBox("条形码【" & dgv_Result.Rows.Item(i).Cells(6).Value & "】重复，请重新添加！", MsgBoxStyle.Information, "温馨提示")
                             BarcodeTextBox.Focus()
                             Exit Sub
@@ -118,7 +119,7 @@ Partial Public Class frmPJIn
                     rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                     If rs.RecordCount > 0 Then
                         rs.Close()
-                        cnnGlobal.RollbackTrans()
+                        If blnInTrans Then cnnGlobal.RollbackTrans()
                         MsgBox("发票号码重复！")
                         txtNO.Focus()
                         Exit Sub
@@ -129,6 +130,7 @@ Partial Public Class frmPJIn
                 ' entry writes nothing. The header is inserted first because the item lines need
                 ' its ID.
                 cnnGlobal.BeginTrans()
+                blnInTrans = True
                 strSQL = "select top 1 * from prepareBuy"
                 rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                 rs.AddNew()
@@ -243,12 +245,12 @@ Partial Public Class frmPJIn
                 dgv_Result.Rows.Clear()
             End If
 
-            cnnGlobal.CommitTrans()
+            If blnInTrans Then cnnGlobal.CommitTrans()
             ' IsInHouse tells the caller the outcome: True after the commit, False after any
             ' exception.
             Me.IsInHouse = True
         Catch ex As Exception
-            cnnGlobal.RollbackTrans()
+            If blnInTrans Then cnnGlobal.RollbackTrans()
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & _
                    "；错误描述：" & Err.Description & "。", MsgBoxStyle.OkCancel, 1)
             Call WriteErrLogFile("frmPJIn", "btnpreSave_Click", Err.Description)
@@ -365,6 +367,7 @@ Partial Public Class frmPJIn
         If JudeDetail() = 1 Then Exit Sub
 
         cnnGlobal.BeginTrans()
+        Try
         For intItem = 0 To dgv_Result.Rows.Count - 2
             If IsNothing(Me.dgv_Result.Rows.Item(intItem).Cells("ID").Value) Then
                 Continue For
@@ -411,6 +414,14 @@ Partial Public Class frmPJIn
         End If
         objRecord.Close()
         cnnGlobal.CommitTrans()
+        Catch ex As Exception
+            If objRecord.State <> ObjectStateEnum.adStateClosed Then objRecord.Close()
+            cnnGlobal.RollbackTrans()
+            MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & _
+                   "；错误描述：" & Err.Description & "。", MsgBoxStyle.OkCancel, 1)
+            Call WriteErrLogFile("frmPJIn", "SaveExistContent", ex.Message)
+            Exit Sub
+        End Try
         showMSG("修改成功")
     End Sub
 

@@ -34,6 +34,7 @@ Public Class LoginH
         ' so reordering or inserting elements in the file shifts every value.
         UName = gXmlDoc.ChildNodes.Item(1).ChildNodes.Item(5).InnerText
         UPass = gXmlDoc.ChildNodes.Item(1).ChildNodes.Item(6).InnerText
+        IsSave = gXmlDoc.ChildNodes.Item(1).ChildNodes.Item(4).InnerText
         dbServer = gXmlDoc.ChildNodes.Item(1).ChildNodes.Item(8).InnerText
         dbName = gXmlDoc.ChildNodes.Item(1).ChildNodes.Item(9).InnerText
         dbUser = gXmlDoc.ChildNodes.Item(1).ChildNodes.Item(10).InnerText

@@ -65,8 +65,10 @@ Public Class frmLogin
         Try
             Dim strName As String = "", strPass As String = "", strSave As String = ""
             LH.ReadInfo(IO.Path.Combine(Application.StartupPath, "regedit.xml"), strName, strPass, strIP, gDBName, gDBUserName, gDBPassword, strSave)
-            txtName.Text = strName
-            txtPass.Text = strPass
+            If strSave = "Yes" Then
+                txtName.Text = strName
+                txtPass.Text = strPass
+            End If
             strConStr = "Provider=sqloledb;Data Source=" & strIP & ";Initial Catalog=" & gDBName & ";User Id=" & gDBUserName & ";Password=" & gDBPassword & ";"
             ConStr = strConStr.Replace("Provider=sqloledb;", "")
         Catch ex As Exception

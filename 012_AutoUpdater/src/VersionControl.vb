@@ -36,6 +36,7 @@ Public Class VersionControl
         Dim FileList As New ArrayList
         doc.XmlResolver = Nothing
         doc.Load(FileName)
+        If doc.ChildNodes(1).ChildNodes.Count < 2 Then Return FileList
         For Count = 0 To doc.ChildNodes(1).ChildNodes(1).ChildNodes.Count - 1
             FileList.Add(doc.ChildNodes(1).ChildNodes(1).ChildNodes(Count).InnerText.Trim)
         Next

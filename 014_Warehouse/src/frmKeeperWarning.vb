@@ -125,6 +125,7 @@ Public Class frmKeeperWarning
         ' shows there and not as overdue.
         SqlStr = SqlStr & " WHERE KP.State = 1 And ED.IsUse <> 2 AND KPD.NextKPDate < '" _
         & getDateAndTime(9, (Date.Now.ToShortDateString & " 00:00:00"), MoveDirectionType.Yesterday) & "'"
+        SqlStr = SqlStr & " AND (IOR.ID IS NULL OR IOR.ID = (SELECT MAX(IOR2.ID) FROM EquipIODetail IOD2 JOIN EquipIORecord IOR2 ON IOR2.ID = IOD2.IORecordID WHERE IOD2.EquipID = ED.ID))"
         SqlStr = SqlStr & " GROUP BY BD.BarCode,PK.Name,PJ.Name,PJ.Type,ED.IsUse,ED.State,E.Dept,E.OtherName,KPD.NextKPDate,KP.EID"
         tmpDataSet = GetDataResult(SqlStr)
         If Not IsDBNull(tmpDataSet) And tmpDataSet.Tables.Count > 0 And tmpDataSet.Tables(0).Rows.Count > 0 Then

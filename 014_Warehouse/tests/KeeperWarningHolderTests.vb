@@ -24,10 +24,13 @@ Public Class KeeperWarningHolderTests
     <Fact>
     Public Sub LentEquipmentShowsOnceWithItsCurrentHolder()
         LentTwice("EQ-DUE", Today.AddDays(3))
+        LentTwice("EQ-LATE", Today.AddDays(-5))
         LentTwice("EQ-NOPLAN", Nothing)
         LogIn()
         Dim kw As frmKeeperWarning = Open(Of frmKeeperWarning)(Main.mnuKeeperWarning)
         Assert.Equal({"EQ-DUE:张三"}, Holders(kw.Dgv_Result))
+        kw.RbtUnKeeper.Checked = True
+        Assert.Equal({"EQ-LATE:张三"}, Holders(kw.Dgv_Result))
         kw.RbtHasNoPlan.Checked = True
         Assert.Equal({"EQ-NOPLAN:张三"}, Holders(kw.Dgv_Result))
     End Sub

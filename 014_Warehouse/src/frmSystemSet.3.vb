@@ -12,6 +12,9 @@ Partial Public Class frmSystemSet
             txtNumDigit.Text = dt.Rows(0)(0) & ""
             txtUnitDigit.Text = dt.Rows(0)(1) & ""
             txtAmountDigit.Text = dt.Rows(0)(2) & ""
+            If IsNumeric(dt.Rows(0)(0) & "") Then NumDigit = CInt(dt.Rows(0)(0))
+            If IsNumeric(dt.Rows(0)(1) & "") Then UnitDigit = CInt(dt.Rows(0)(1))
+            If IsNumeric(dt.Rows(0)(2) & "") Then AmountDigit = CInt(dt.Rows(0)(2))
             '入库类型
             dgvInKind.Rows.Clear()
             For Each dr As DataRow In ParamTable("select Value1,ID from SystemSet where Kind='BuyKind' order by ID").Rows

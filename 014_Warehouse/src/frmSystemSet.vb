@@ -55,9 +55,10 @@ Partial Public Class frmSystemSet
             End If
 
             Dim intNumDigit, intUnitDigit, intAmountDigit As Integer
-            intNumDigit = Convert.ToInt32(txtNumDigit.Text)
-            intUnitDigit = Convert.ToInt32(txtUnitDigit.Text)
-            intAmountDigit = Convert.ToInt32(txtAmountDigit.Text)
+            ' A blank box keeps the current setting.
+            If txtNumDigit.Text = "" Then intNumDigit = NumDigit Else intNumDigit = Convert.ToInt32(txtNumDigit.Text)
+            If txtUnitDigit.Text = "" Then intUnitDigit = UnitDigit Else intUnitDigit = Convert.ToInt32(txtUnitDigit.Text)
+            If txtAmountDigit.Text = "" Then intAmountDigit = AmountDigit Else intAmountDigit = Convert.ToInt32(txtAmountDigit.Text)
 
             Dim strSQL As String
             ' In the SystemSet row with Kind 'XiaoshuSet', Value1 holds quantity digits, Value2

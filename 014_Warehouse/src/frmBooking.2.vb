@@ -49,7 +49,7 @@ Partial Public Class frmBooking
         If dtTemp.Rows.Count > 0 Then
             If dtTemp.Rows.Count = 1 Then
                 lstPostil.Add(dtTemp.Rows(0)("批号"))
-                lstPostil.Add(OutNum * Formula)
+                lstPostil.Add(OutNum)
                 lstPostil.Add(dtTemp.Rows(0)("ID"))
                 lstPostil.Add(dtTemp.Rows(0)("Kind"))
             Else

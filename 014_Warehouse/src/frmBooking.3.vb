@@ -157,8 +157,8 @@ Partial Public Class frmBooking
                      rs1.Fields("Num").Value = Trim(dgvResult.Rows(j).Cells(5).Value) - edf
                      rs1.Fields("UnitID").Value = int
                      rs1.Fields("Price").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
-                     rs.Fields("PayPercent").Value = 100.0
-                     rs.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
+                     rs1.Fields("PayPercent").Value = 100.0
+                     rs1.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      rs1.Fields("RealPrice").Value = RealPrice
                      rs1.Fields("InputRemark").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
                      rs1.Fields("ApplyPerson").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
@@ -199,8 +199,8 @@ Partial Public Class frmBooking
                      rs1.Fields("Price").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      rs1.Fields("Num").Value = rs.Fields("currentnum").Value
                      rs1.Fields("UnitID").Value = int
-                     rs.Fields("PayPercent").Value = 100.0
-                     rs.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
+                     rs1.Fields("PayPercent").Value = 100.0
+                     rs1.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      rs1.Fields("RealPrice").Value = RealPrice
                      rs1.Fields("InputRemark").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
                      rs1.Fields("ApplyPerson").Value = Trim(dgvResult.Rows(j).Cells(1).Value)

@@ -133,9 +133,6 @@ Partial Public Class frmBooking
                      If IsDBNull(rs2.Fields(2).Value) = False Then
                         rs1.Fields("PostilNumber").Value = rs2.Fields(2).Value
                      End If
-                     If IsDBNull(rs2.Fields(3).Value) = False Then
-                        rs.Fields("ApprovePostilNumber").Value = rs2.Fields(3).Value
-                     End If
                   End If
                   rs2.Close()
                End If
@@ -178,9 +175,6 @@ Partial Public Class frmBooking
                            If IsDBNull(rs2.Fields(2).Value) = False Then
                               rs1.Fields("PostilNumber").Value = rs2.Fields(2).Value
                            End If
-                           If IsDBNull(rs2.Fields(3).Value) = False Then
-                              rs.Fields("ApprovePostilNumber").Value = rs2.Fields(3).Value
-                           End If
                         End If
                         rs2.Close()
                      End If
@@ -219,9 +213,6 @@ Partial Public Class frmBooking
                            End If
                            If IsDBNull(rs2.Fields(2).Value) = False Then
                               rs1.Fields("PostilNumber").Value = rs2.Fields(2).Value
-                           End If
-                           If IsDBNull(rs2.Fields(3).Value) = False Then
-                              rs.Fields("ApprovePostilNumber").Value = rs2.Fields(3).Value
                            End If
                         End If
                         rs2.Close()

@@ -262,7 +262,8 @@ sealed class Translator
         ConvertCall or CastCall or TryConvertCall or TryCastCall or LeftFunctionCall or RightFunctionCall or IIfCall or ParameterlessCall => true,
         GlobalVariableExpression or VariableReference => true,
         StringLiteral sl => sl.IsNational || dateLiterals.Contains(sl) || numberLiterals.Contains(sl),
-        BinaryExpression b => b.BinaryExpressionType is BinaryExpressionType.Add or BinaryExpressionType.Subtract && !(Type(b.FirstExpression)?.IsNumber == true && Type(b.SecondExpression)?.IsNumber == true),
+        BinaryExpression b => b.BinaryExpressionType is BinaryExpressionType.Add or BinaryExpressionType.Subtract && !(Type(b.FirstExpression)?.IsNumber == true && Type(b.SecondExpression)?.IsNumber == true)
+            || b.BinaryExpressionType == BinaryExpressionType.Divide && Wider(Type(b.FirstExpression), Type(b.SecondExpression)) is { IsNumber: true, Kind: not ("int" or "bigint" or "smallint" or "tinyint" or "bit") },
         QuerySpecification q => q.TopRowFilter != null,
         QueryParenthesisExpression qp => unionMembers.Contains(qp),
         TopRowFilter => true,
@@ -318,6 +319,8 @@ sealed class Translator
                     var ta = Type(b.FirstExpression); var tb = Type(b.SecondExpression);
                     string a = Text(b.FirstExpression), c = Text(b.SecondExpression);
                     if (b.BinaryExpressionType == BinaryExpressionType.Add && ta?.IsText == true && tb?.IsText == true) return "(" + a + " || " + c + ")";
+                    // SQLite divides two whole values as integers, even where a column is decimal; SQL Server keeps the fraction
+                    if (b.BinaryExpressionType == BinaryExpressionType.Divide) return "(CAST(" + a + " AS REAL) / " + c + ")";
                     return (b.BinaryExpressionType == BinaryExpressionType.Add ? "tsql_add(" : "tsql_sub(") + a + ", " + c + ")";
                 }
             case TopRowFilter: return "";

@@ -71,7 +71,7 @@ Partial Module modGlobalFunction
             If Not IsDBNull(rs.Fields("Material").Value) Then modGlobalparameter.MDetailC.strFnoMaterial = rs.Fields("Material").Value
             modGlobalparameter.MDetailC.datGDate = rs.Fields(10).Value
             modGlobalparameter.MDetailC.strCustomNum = rs.Fields(11).Value
-            intTP = rs.Fields("HID").Value
+            If Not IsDBNull(rs.Fields("HID").Value) Then intTP = rs.Fields("HID").Value
         End If
         rs.Close()
 
@@ -160,6 +160,7 @@ Partial Module modGlobalFunction
             modGlobalparameter.MDetailC.strCPayKind = ""
             modGlobalparameter.MDetailC.strFnoMaterial = ""
             modGlobalparameter.MDetailC.strLastDay = ""
+            rs.Close()
             Exit Function
 
         End If

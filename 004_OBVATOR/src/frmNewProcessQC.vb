@@ -193,6 +193,7 @@ Public Class frmNewProcessQC
             End If
             If intMPID = 0 Then
                 intMPID = RecordProcess(intMID, ParFirst("select Dept from Employ where Name=@p0", txtAssessorID.Text.Trim), txtAssessorName.Text, txtAssessorName.Text, txtDept.Text, 0, 0, 0)
+                If intMPID = 0 Then Exit Sub
                 QCItems(intMID, txtDept.Text, 3, txtAssessorName.Text, intMPID, 0)
                 dgvSet.EndEdit()
                 For Each dr As DataRow In CType(dgvSet.DataSource, DataTable).Rows

@@ -21,9 +21,10 @@ Public Class UpdaterTests
         form.Close()
         File.Delete(Path.Combine(Application.StartupPath, "UpdateLog.xml"))
         File.Delete(Path.Combine(Application.StartupPath, "newfile.txt"))
+        File.Delete(Path.Combine(Application.StartupPath, "missing.txt"))
     End Sub
 
-    Friend Sub WriteSource(ByVal version As String, ByVal desc As String, ByVal ParamArray files() As String)
+    Private Sub WriteSource(ByVal version As String, ByVal desc As String, ByVal ParamArray files() As String)
         Dim list As String = ""
         For Each f As String In files
             list &= "<f>" & f & "</f>"
@@ -32,12 +33,12 @@ Public Class UpdaterTests
                           version & "</version><desc>" & desc & "</desc></v><files>" & list & "</files><p>Dentist.exe</p></root>")
     End Sub
 
-    Friend Function Find(ByVal name As String) As Control
+    Private Function Find(ByVal name As String) As Control
         Return form.Controls.Find(name, True)(0)
     End Function
 
     ' Clicks a button and answers every message box it shows with OK; returns their texts.
-    Friend Function Click(ByVal name As String) As List(Of String)
+    Private Function Click(ByVal name As String) As List(Of String)
         Dim texts As New List(Of String)
         Dim boxType As Type = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic)
         Dim t As New Timer With {.Interval = 50}
@@ -97,5 +98,41 @@ Public Class UpdaterTests
 
         Assert.Equal("文件路径无效：../outside.txt", texts(0))
         Assert.False(File.Exists(Path.Combine(Application.StartupPath, "../outside.txt")))
+    End Sub
+
+    ' A file whose download fails (errors ignored, the default) is offered again at the next check.
+    <Fact>
+    Public Sub AFileThatFailedIsOfferedAgain()
+        WriteSource("5.0", "", "missing.txt-1.0")
+        Click("btnCheckUpdate")
+        Assert.Equal({"更新完成！"}, Click("btnUpdate"))
+
+        Assert.Empty(Click("btnCheckUpdate"))
+        Assert.True(Find("btnUpdate").Enabled)
+    End Sub
+
+    ' Switching the product after a check asks for a new check before an update; that check allows it again.
+    <Fact>
+    Public Sub SwitchingTheProductNeedsANewCheck()
+        WriteSource("6.0", "", "newfile.txt-1.0")
+        Click("btnCheckUpdate")
+        Assert.True(Find("btnUpdate").Enabled)
+
+        CType(Find("rdoDentist"), RadioButton).Checked = True
+        Assert.False(Find("btnUpdate").Enabled)
+
+        CType(Find("rdoToothfac"), RadioButton).Checked = True
+        Assert.Empty(Click("btnCheckUpdate"))
+        Assert.True(Find("btnUpdate").Enabled)
+    End Sub
+
+    ' A version file without the process element (version and file list only) still gives a check.
+    <Fact>
+    Public Sub AVersionFileWithoutTheProcessIsChecked()
+        File.WriteAllText(Path.Combine(source, "FileVersion.xml"),
+                          "<?xml version=""1.0"" encoding=""utf-8""?><root><v><version>7.0</version><desc>d</desc></v><files><f>newfile.txt-1.0</f></files></root>")
+
+        Assert.Empty(Click("btnCheckUpdate"))
+        Assert.True(Find("btnUpdate").Enabled)
     End Sub
 End Class

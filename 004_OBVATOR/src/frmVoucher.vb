@@ -204,15 +204,20 @@ Public Class frmVoucher
             Next
         End If
         rs.Close()
+        setMoney()
+    End Function
+
+    ' setMoney() puts the sum of the shown orders into txtMoney.
+    Private Sub setMoney()
         ' The leading 0 keeps the IN list valid when listID is empty, e.g. "0" or "0,12,12,15".
         ' Repeated IDs from multi-kind orders still match each Mechanic row once, so Sum(Sub)
         ' counts every order a single time.
         Dim strMoneyIDs As String = 0
-        For nIndex = 0 To listID.Count - 1
+        For nIndex As Integer = 0 To listID.Count - 1
             strMoneyIDs = strMoneyIDs & "," & listID(nIndex)
         Next
         txtMoney.Text = GetFirstRecord("select Sum(Sub) from Mechanic where ID in (" & strMoneyIDs & ")", 1, 0)
-    End Function
+    End Sub
 
     ' 读取所选加工单的所有加工明细，并一条一条显示在msgDetail中。
     Private Function getProsDetail(ByVal intMID As Integer)
@@ -657,11 +662,7 @@ Public Class frmVoucher
                 msgDetail.RemoveItem(intRRows)
             Next
             setListNum()
-            Dim strMoneyIDs As String = 0
-            For nIndex = 0 To listID.Count - 1
-                strMoneyIDs = strMoneyIDs & "," & listID(nIndex)
-            Next
-            txtMoney.Text = GetFirstRecord("select Sum(Sub) from Mechanic where ID in (" & strMoneyIDs & ")", 1, 0)
+            setMoney()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

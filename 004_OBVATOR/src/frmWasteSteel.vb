@@ -100,6 +100,9 @@ Public Class frmWasteSteel
                 Exit Sub
 
             End If
+            ' Column 5 holds the saved total for this name from WasteSteelDetail; rows not yet
+            ' saved are not counted.
+            Dim Total As Object = GetFirstRecord("select sum(Amount) from WasteSteelDetail where Name='" & Replace(cboName.Text, "'", "''") & "'", 1, 0)
             ' UpdateRow 0 means a new row goes into the blank last row; otherwise the
             ' double-clicked row is overwritten in place.
             If UpdateRow = 0 Then
@@ -109,9 +112,7 @@ Public Class frmWasteSteel
                 msgInfo.set_TextMatrix(I, 2, cboReason.Text)
                 msgInfo.set_TextMatrix(I, 3, txtAmount.Text)
                 msgInfo.set_TextMatrix(I, 4, cboDealMethod.Text)
-                ' Column 5 holds the saved total for this name from WasteSteelDetail; rows not yet
-                ' saved are not counted.
-                msgInfo.set_TextMatrix(I, 5, GetFirstRecord("select sum(Amount) from WasteSteelDetail where Name='" & Replace(cboName.Text, "'", "''") & "'", 1, 0))
+                msgInfo.set_TextMatrix(I, 5, Total)
                 msgInfo.set_TextMatrix(I, 6, txtRemark.Text)
 
                 ' A fresh blank row is appended so the entry row stays last.
@@ -121,9 +122,8 @@ Public Class frmWasteSteel
                 msgInfo.set_TextMatrix(UpdateRow, 2, cboReason.Text)
                 msgInfo.set_TextMatrix(UpdateRow, 3, txtAmount.Text)
                 msgInfo.set_TextMatrix(UpdateRow, 4, cboDealMethod.Text)
-                msgInfo.set_TextMatrix(UpdateRow, 5, GetFirstRecord("select sum(Amount) from WasteSteelDetail where Name='" & Replace(cboName.Text, "'", "''") & "'", 1, 0))
+                msgInfo.set_TextMatrix(UpdateRow, 5, Total)
                 msgInfo.set_TextMatrix(UpdateRow, 6, txtRemark.Text)
-                ' Column 5 is recalculated here for the name now in the row.
                 UpdateRow = 0
             End If
 

@@ -80,15 +80,12 @@ Public Class DBAccess
         ' rows affected still yields True.
         Try
             If Com.ExecuteNonQuery >= 0 Then
-                CloseDB()
                 Return True
             Else
-                CloseDB()
                 Return False
             End If
-        Catch
+        Finally
             CloseDB()
-            Throw
         End Try
     End Function
 

@@ -102,7 +102,6 @@ Partial Public Class frmPJIn
                         rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                         If rs.RecordCount > 0 Then
                             rs.Close()
-                            If blnInTrans Then cnnGlobal.RollbackTrans()
                             MsgBox("条形码【" & dgv_Result.Rows.Item(i).Cells(6).Value & "】重复，请重新添加！", MsgBoxStyle.Information, "温馨提示")
                             BarcodeTextBox.Focus()
                             Exit Sub
@@ -119,7 +118,6 @@ Partial Public Class frmPJIn
                     rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                     If rs.RecordCount > 0 Then
                         rs.Close()
-                        If blnInTrans Then cnnGlobal.RollbackTrans()
                         MsgBox("发票号码重复！")
                         txtNO.Focus()
                         Exit Sub

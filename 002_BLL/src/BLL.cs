@@ -97,17 +97,17 @@ namespace BLL
                 if (record == null)
                 {
                     toAdd = true;
-                    Employ espeakman = service.getSingleEmployById(item.FirstInputID);
-                    if (espeakman == null)
+                    Employ employ = service.getSingleEmployById(item.FirstInputID);
+                    if (employ == null)
                     {
-                        espeakman = new Employ();
-                        espeakman.OtherName = "（无数据）";
-                        espeakman.Dept = "（无数据）";
+                        employ = new Employ();
+                        employ.OtherName = "（无数据）";
+                        employ.Dept = "（无数据）";
                     }
                     record = new RecordPercent();
                     record.RecorderID = item.FirstInputID;
-                    record.RecorderName = espeakman.OtherName;
-                    record.Dept = espeakman.Dept;
+                    record.RecorderName = employ.OtherName;
+                    record.Dept = employ.Dept;
                     record.Total = 0;
                     record.IncorrectNum = 0;
                 }
@@ -152,16 +152,16 @@ namespace BLL
             List<IQCPercent> results = service.GetAllIQCPercentBasicInfo(dtFrom,dtTo);
             foreach(IQCPercent item in results)
             {
-                Employ espeakman = service.getSingleEmployById(item.QCID);
-                if (espeakman == null)
+                Employ employ = service.getSingleEmployById(item.QCID);
+                if (employ == null)
                 {
-                    espeakman = new Employ();
-                    espeakman.ID = 0;
-                    espeakman.OtherName = "（无数据）";
-                    espeakman.Dept = "（无数据）";
+                    employ = new Employ();
+                    employ.ID = 0;
+                    employ.OtherName = "（无数据）";
+                    employ.Dept = "（无数据）";
                 }
-                item.QCName = espeakman.OtherName;
-                item.Dept = espeakman.Dept;
+                item.QCName = employ.OtherName;
+                item.Dept = employ.Dept;
                 service.FillIQCPercentAdvancedInfo(item, dtFrom, dtTo);
             }
 
@@ -896,14 +896,14 @@ namespace BLL
             {
                 DataRow datThis = data.Rows[index];
                 DataRow datNext = data.Rows[i];
-                int ifColumnNum = this.getKindNum(datThis["SendKindString"].ToString());
-                int ifColumnNumNext = this.getKindNum(datNext["SendKindString"].ToString());
-                if(ifColumnNum == ifColumnNumNext)
+                int kindNum = this.getKindNum(datThis["SendKindString"].ToString());
+                int kindNumNext = this.getKindNum(datNext["SendKindString"].ToString());
+                if(kindNum == kindNumNext)
                 {
                     if (Convert.ToInt32(datThis["SendNum"]) < Convert.ToInt32(datNext["SendNum"]))
                         index = i;
                 }
-                if (ifColumnNum < ifColumnNumNext)
+                if (kindNum < kindNumNext)
                 {
                     index = i;
                 }

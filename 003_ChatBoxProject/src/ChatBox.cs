@@ -180,7 +180,7 @@ namespace ChatBoxProject
                 rtbTop.AppendText( Environment.NewLine );
 
                 bool notFinished = true;
-                string tempTextBox = m.Text;
+                string remainingText = m.Text;
 
                 // Tokens are looked for in order {0}, {1}, … in the text still left. The first one
                 // missing ends the loop, and the rest is appended as plain text. For example,
@@ -188,22 +188,22 @@ namespace ChatBoxProject
                 while( notFinished )
                 {
                     string hyperReplacer = "{" + ( hyperCounter++ ) + "}";
-                    newLineStart = tempTextBox.IndexOf( hyperReplacer );
+                    newLineStart = remainingText.IndexOf( hyperReplacer );
                     if( newLineStart >= 0 && hyperCounter <= m.HyperTextDatas.Count )
                     {
                         notFinished = true;
-                        rtbTop.AppendText( tempTextBox.Substring( 0 , newLineStart ) );
-                        tempTextBox = tempTextBox.Substring( newLineStart + hyperReplacer.Length );
+                        rtbTop.AppendText( remainingText.Substring( 0 , newLineStart ) );
+                        remainingText = remainingText.Substring( newLineStart + hyperReplacer.Length );
 
                         // Placeholder "{n}" stands for HyperTextDatas[n]. The counter has already
                         // advanced, so this entry belongs to the token just found. A token with
                         // no entry ends the loop and stays as plain text.
                         ChatBoxMessageData data = m.HyperTextDatas[ hyperCounter - 1 ];
-                        byte[] myBitmap = data.Data;
+                        byte[] bytes = data.Data;
 
                         // With no bytes, the token has already been cut from the text and nothing
                         // is put in its place.
-                        if( myBitmap == null ) continue;
+                        if( bytes == null ) continue;
 
                         switch( data.Type )
                         {
@@ -215,7 +215,7 @@ namespace ChatBoxProject
                                 // The stream is left open because GDI+ reads from it for as long
                                 // as the Image lives. DataBoundImages keeps the images until the
                                 // next render.
-                                Image img = Image.FromStream( new MemoryStream( myBitmap ) );
+                                Image img = Image.FromStream( new MemoryStream( bytes ) );
                                 DataBoundImages.Add( img );
                                 Clipboard.SetImage( img );
 
@@ -243,7 +243,7 @@ namespace ChatBoxProject
                     }
                     else
                     {
-                        rtbTop.AppendText( tempTextBox );
+                        rtbTop.AppendText( remainingText );
                         notFinished = false;
                     }
                 }

@@ -28,8 +28,7 @@ namespace DemoSever_1
             MyHostIP = hostEntry.AddressList[0];
             AboutServer.HostIP = MyHostIP.ToString();//放进服务端的静态字段中
             //创建本机的IPEndPoint对象。
-            System.Net.IPEndPoint IPEndPoint = new System.Net.IPEndPoint(MyHostIP, ServerTcpPort);
-            AboutServer.ServerIPEndPoint = IPEndPoint;
+            AboutServer.ServerIPEndPoint = new System.Net.IPEndPoint(MyHostIP, ServerTcpPort);
             #endregion
 
 
@@ -125,9 +124,8 @@ namespace DemoSever_1
                 /*
                  * 下面三句代码的目的就是根据客户端发过来的消息（那个ip的名字是什么），把消息拆分并且存放到客户端静态类的两个字段中，一个ip,一个port
                  */
-                string sourseStr = ReceiveStr;
                 char[] sep = new char[] { ':' };//分离的标识符
-                string[] results = sourseStr.Split(sep);
+                string[] results = ReceiveStr.Split(sep);
                 if (results.Length < 3)
                 {
                     return;

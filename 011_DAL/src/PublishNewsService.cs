@@ -166,9 +166,9 @@ namespace DAL
         {
             // Null values become empty strings, because a parameter whose value is null is treated
             // as not supplied and the command fails.
-            cmd.Parameters.AddWithValue("@type", (object)model.Type ?? string.Empty);
-            cmd.Parameters.AddWithValue("@title", (object)model.Title ?? string.Empty);
-            cmd.Parameters.AddWithValue("@content", (object)model.Conent ?? string.Empty);
+            cmd.Parameters.AddWithValue("@type", model.Type ?? string.Empty);
+            cmd.Parameters.AddWithValue("@title", model.Title ?? string.Empty);
+            cmd.Parameters.AddWithValue("@content", model.Conent ?? string.Empty);
         }
 
         private int AddHyperTextData(List<PublishNewsHyperTextData> data,int publishNewsId)
@@ -194,7 +194,7 @@ namespace DAL
                     for (int i = 0; i < data.Count; i++)
                     {
                         cmd.Parameters.Add(new SqlParameter(string.Format("@data{0}", i), data[i].Data));
-                        cmd.Parameters.Add(new SqlParameter(string.Format("@placeholder{0}", i), (object)data[i].Placeholder ?? string.Empty));
+                        cmd.Parameters.Add(new SqlParameter(string.Format("@placeholder{0}", i), data[i].Placeholder ?? string.Empty));
                     }
                     return cmd.ExecuteNonQuery();
                 }

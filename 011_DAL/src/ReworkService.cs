@@ -180,8 +180,7 @@ namespace DAL
                     sb.Append(" and exists (select null from reasonprocedure c where reasonid=" + item.ID + " and b.id=c.procedureid)");
                 }
                 //填充
-                string query = sb.ToString();
-                using (SqlDataReader reader = helper.ExecuteReader(query))
+                using (SqlDataReader reader = helper.ExecuteReader(sb.ToString()))
                 {
                     while (reader.Read())
                     {

@@ -58,7 +58,7 @@ namespace DAL
                 {
                     if (read != null)
                     {
-                        ((IDisposable)read).Dispose();
+                        read.Dispose();
                     }
                 }
             }

@@ -328,8 +328,7 @@ namespace CALRONOR.WinForm.Component
 
         private DataTable GetDataTableFromDataSource()
         {
-            object dataSource = DataGridView.DataSource;
-            return GetDataTableFromDataSource(dataSource);
+            return GetDataTableFromDataSource(DataGridView.DataSource);
         }
 
         private DataTable GetDataTableFromDataSource(object dataSource)
@@ -472,8 +471,7 @@ namespace CALRONOR.WinForm.Component
             
                 if (this.InvokeRequired)
                 {
-                    MyInvoke mi = new MyInvoke(search);
-                    this.Invoke(mi);
+                    this.Invoke(new MyInvoke(search));
                 }
                 else 
                 {

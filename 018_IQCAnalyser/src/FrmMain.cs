@@ -632,8 +632,7 @@ namespace IQCAnalyser
                     }
 
                     //生成excel
-                    Export e_xls = new Export();
-                    e_xls.toExcel(dt);
+                    new Export().toExcel(dt);
 
                     this.ssInfo.Items[0].Text = "导出成功";
                 }

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Data.SqlClient
 
-'公用过程：日志、日期、提示、查询与执行、下拉框与列表的填充、单据号（GetDataResult、SqlCommandExecute、ChangePJBState、ResultToCBO/ParResultToCBO 与带参数的 ParamTable/ParamScalar/ParamExecute 在 004 的 modGlobalFunction.15）
+'公用过程：日志、日期、提示、查询与执行、下拉框与列表的填充、单据号（GetDataResult、SqlCommandExecute、ChangePJBState、ResultToCBO/ParResultToCBO 与带参数的 ParamTable/ParamScalar/ParamExecute 在 004 的 modGlobalFunction.SharedDataAccess）
 Partial Module modGlobalFunction
 
     'getDateAndTime 的第三个参数：按传入的日期（而不是服务器的当前时间）

@@ -169,14 +169,14 @@ Public Class frmBackReDoInfo
             Next
             If strSql <> "" Then
                 ' The batch runs only when the connection state is 1, meaning open.
-                If cnnGlobal.State = 1 Then
+                If cnnGlobal.State = ObjectStateEnum.adStateOpen Then
                     cnnGlobal.Execute(strSql)
                 End If
             End If
             strSql = "select MID,IsDReason,IsEReason,NextDept,IsOk,Remark from RedoDetail where MID=" & intMID
             ' Cursor type 2 and lock type 3 give an updatable recordset, so the row can be written
             ' through Fields and Update.
-            a_Rds.Open(strSql, cnnGlobal, 2, 3)
+            a_Rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If a_Rds.RecordCount > 1 Then
                 strSql = "delete from RedoDetail where MID=" & intMID
                 cnnGlobal.Execute(strSql)
@@ -310,7 +310,7 @@ Public Class frmBackReDoInfo
         Dim NewItem As ListViewItem
         strSql = "select FactureNo,OldNum,HName,DName,PName,ReDoKind,Remark,AcceptDate,DeliverDate " & _
                  " from Mechanic where ID=" & intMID
-        a_Rds.Open(strSql, cnnGlobal, 2, 3)
+        a_Rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_Rds.RecordCount > 0 Then
             If Not IsDBNull(a_Rds.Fields(0).Value) Then
                 txtFactureNO.Text = a_Rds.Fields(0).Value
@@ -347,7 +347,7 @@ Public Class frmBackReDoInfo
         ' Finished above 4, that has the same order number.
         Me.txtOldDate.Text = GetFirstRecord("select AcceptDate from Mechanic where FactureNo='" & SqlText(Me.txtFactureNO.Text) & "' and Finished>4 and ID<" & intMID, 0, 0)
         strSql = "select * from MDetail where MID=" & intMID
-        a_Rds.Open(strSql, cnnGlobal, 2, 3)
+        a_Rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_Rds.RecordCount > 0 Then
             a_Rds.MoveFirst()
             For i = 0 To a_Rds.RecordCount - 1
@@ -380,7 +380,7 @@ Public Class frmBackReDoInfo
         ' An item shows as reworked only if it carries the 返工 mark and its position was also saved
         ' in ReDoPos.
         strSql = "select * from MDetail m where Remark='返工' and MID=" & intMID & " and exists (select * from ReDoPos r where r.MID=m.MID and r.Pos=m.TPosition)"
-        a_Rds.Open(strSql, cnnGlobal, 2, 3)
+        a_Rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_Rds.RecordCount > 0 Then
             a_Rds.MoveFirst()
             For i = 0 To a_Rds.RecordCount - 1
@@ -414,7 +414,7 @@ Public Class frmBackReDoInfo
         End If
         a_Rds.Close()
         strSql = "select Reason,OReasonID from MReason where MID=" & intMID
-        a_Rds.Open(strSql, cnnGlobal, 2, 3)
+        a_Rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_Rds.RecordCount > 0 Then
             lstReason.Items.Clear()
             For i = 0 To a_Rds.RecordCount - 1
@@ -432,7 +432,7 @@ Public Class frmBackReDoInfo
         End If
         a_Rds.Close()
         strSql = "select EName,Dept from ReasonPerson where RDMID=" & intMID
-        a_Rds.Open(strSql, cnnGlobal, 2, 3)
+        a_Rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_Rds.RecordCount > 0 Then
             Me.msgPeople.Rows = 1
             Me.msgPeople.AddItem("")
@@ -450,7 +450,7 @@ Public Class frmBackReDoInfo
         End If
         a_Rds.Close()
         strSql = "select IsDReason,IsEReason,NextDept,IsOk,Remark from RedoDetail where MID=" & intMID
-        a_Rds.Open(strSql, cnnGlobal, 2, 3)
+        a_Rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_Rds.RecordCount > 0 Then
             If Not IsDBNull(a_Rds.Fields(0).Value) Then
                 If a_Rds.Fields(0).Value = 1 Then Me.chkIsDReason.Checked = True
@@ -516,7 +516,7 @@ Public Class frmBackReDoInfo
             Else
                 strSql = "select top 1 ID from mechanic where factureno='" & SqlText(txtOldNum.Text) & "'"
             End If
-            a_coon2.Open(strSql, cnnGlobal, 2, 3)
+            a_coon2.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If a_coon2.RecordCount = 1 Then
                 intLastID = a_coon2.Fields(0).Value
             ElseIf a_coon2.RecordCount > 1 Then
@@ -543,7 +543,7 @@ Public Class frmBackReDoInfo
         If str <> "" Then
             strSql = strSql & " and eprocedure='" & SqlText(str) & "'"
         End If
-        a_coon2.Open(strSql, cnnGlobal, 2, 3)
+        a_coon2.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_coon2.RecordCount > 0 Then
             For i = 0 To a_coon2.RecordCount - 1
                 ' Staff names are added only when a department filter is given, so the first list
@@ -650,7 +650,7 @@ Public Class frmBackReDoInfo
         Dim a_coon As New ADODB.Recordset
         Dim strSql As String
         strSql = "select Value1 from SystemSet where kind='CaptionHeight'"
-        a_coon.Open(strSql, cnnGlobal, 2, 3)
+        a_coon.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_coon.RecordCount = 1 Then
             If Not IsDBNull(a_coon.Fields(0).Value) Then
                 If IsNumeric(a_coon.Fields(0).Value) Then
@@ -660,7 +660,7 @@ Public Class frmBackReDoInfo
         End If
         a_coon.Close()
         strSql = "select Value1,Value2,Value4 from SystemSet where kind='CheckPrint'"
-        a_coon.Open(strSql, cnnGlobal, 2, 3)
+        a_coon.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If a_coon.RecordCount = 1 Then
             If Not IsDBNull(a_coon.Fields(0).Value) Then
                 If a_coon.Fields(0).Value = "1" Then IsNotPrintCap = True
@@ -776,7 +776,7 @@ Public Class frmBackReDoInfo
             Dim strSql As String
             Dim a_rds As New ADODB.Recordset
             strSql = "select ID from Mechanic where FactureNO='" & SqlText(Trim(txtFactureNO.Text)) & "' and finished>=4"
-            a_rds.Open(strSql, cnnGlobal, 2, 3)
+            a_rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If a_rds.RecordCount = 1 Then
                 intMID = a_rds.Fields(0).Value
             ElseIf a_rds.RecordCount > 1 Then

@@ -233,7 +233,7 @@ Public Class frmDisinfect
         ' Orders with Finished 1 or 5 are excluded here. A negative Finished value means the order
         ' has not passed review.
         strSQL = "select ID,TryState,HName,DName,PName,BoxNo,Remark,Finished from Mechanic where FactureNO='" & SqlStr(Trim(txtFactureNO.Text)) & "' and Finished<>1 and Finished<>5"
-        rsTmp.Open(strSQL, cnnGlobal, 2, 3)
+        rsTmp.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         ' 一个订单
         If rsTmp.RecordCount = 1 Then
             If Not IsDBNull(rsTmp.Fields(7).Value) Then
@@ -387,7 +387,7 @@ SHOW_:
 
         strSQL = "select ToothKind,TPosition,Color,Material from MDetail where MID=" & intMID
 
-        rsTmp.Open(strSQL, cnnGlobal, 2, 3)
+        rsTmp.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsTmp.RecordCount > 0 Then
             Dim i As Integer
             For i = 0 To rsTmp.RecordCount - 1
@@ -438,7 +438,7 @@ SHOW_:
         strSQL = "Select Dept ,OtherName,dept.name  from Employ left join EmployProduce on Employ.id=Eid left join Dept on PID =dept.id " & _
             "Where Employ.Name='" & SqlStr(txtAssessorID.Text) & "'" & _
             "and exists (select value1 from systemset where kind ='DisinfectDept' and SystemSet.PID=Dept.ID) Order by dept.id  "
-        rsTmp.Open(strSQL, cnnGlobal, 2, 3)
+        rsTmp.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsTmp.RecordCount > 0 Then
             rsTmp.MoveFirst()
             If Not IsDBNull(rsTmp.Fields(0).Value) Then

@@ -19,8 +19,7 @@ Partial Module modGlobalFunction
         For ind = 0 To 15
             listItem.Add("")
         Next
-        ' 2 and 3 are the ADO constants adOpenDynamic and adLockOptimistic.
-        rd.Open(strSQL, cnnGlobal, 2, 3)
+        rd.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rd.RecordCount > 0 Then
             ind = 0
             For ind = 0 To 9 'Area,HName,FinishDate,DName,PName,AcceptDate,FactureNo,BoxNo,Sub,Remark
@@ -80,7 +79,7 @@ Partial Module modGlobalFunction
 
         '获取牙模和牙体树脂的钱数，一定要包括牙体树脂
         strSQL = "select ToothKind,Sum(RPrice) from MDetail where MID =" & intMID & " group by ToothKind"
-        rd.Open(strSQL, cnnGlobal, 2, 3)
+        rd.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rd.RecordCount > 0 Then
             For ind = 0 To rd.RecordCount - 1
                 If Not IsDBNull(rd.Fields(0).Value) Then
@@ -97,7 +96,7 @@ Partial Module modGlobalFunction
         End If
         rd.Close()
         strSQL = "select MName,Sum(RPrice) from  BInMaterial inner join  Mechanic on BInMaterial.MID=Mechanic.ID where MID =" & intMID & " and MCount>0 group by MName"
-        rd.Open(strSQL, cnnGlobal, 2, 3)
+        rd.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
         If rd.RecordCount > 0 Then
             For ind = 0 To rd.RecordCount - 1
@@ -138,7 +137,7 @@ Partial Module modGlobalFunction
         getRPrice = 0
         Dim rdNew As New ADODB.Recordset
         Dim strSQL As String = "select RPrice,id from PValue where PName='" & Replace(PName, "'", "''") & "' and HID in (select ID from Hospital where Name='" & Replace(HName, "'", "''") & "')"
-        rdNew.Open(strSQL, cnnGlobal, 2, 3)
+        rdNew.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rdNew.RecordCount > 0 Then
             If Not IsDBNull(rdNew.Fields(0).Value) Then
                 getRPrice = rdNew.Fields(0).Value
@@ -267,7 +266,7 @@ Partial Module modGlobalFunction
             strSQL = "select ID,MID,DName,IsFinished,IsRedo,EName,OTime,STime,ETime,FTime,OName,Remark,IsFinished,Accepter,Assessor,DProcedure,UpOrDown,PTime,Isnull(isAgain,0) isAgain  from " & strTemp & "MProcedure " & " where MID=" & intFNo & " and DProcedure='" & Replace(Procedure, "'", "''") & "' and IsFinished =0 " & UpOrDownStr '开始完成部分,对未完成的领了返工的要进行完成操作
 
             '没有在working时间内提供见工号的，避免第二次提供见工号。第二次提供见工号只能是改变过程顺序或者追加过程
-            rdMProcedure.Open(strSQL, cnnGlobal, 2, 3)
+            rdMProcedure.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             ' With no open row for this Procedure, or AddNewrow>0, a new row is added. Otherwise
             ' the first open row is overwritten, unless isAgain=1, in which case it is closed
             ' first and a fresh row is added.

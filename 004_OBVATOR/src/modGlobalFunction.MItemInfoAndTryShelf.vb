@@ -37,7 +37,7 @@ Partial Module modGlobalFunction
         strSql = "select HName,Area,DeliverDate,Sendtime,BoxNo,SendMan,FactureNo,DName,PName,Remark,AcceptDate,isnull(CustomNum,''),getdate(),FinishDate , " _
         & " ProKind,MQuality,CPayKind,Material ,(select top 1 ID From hospital where Name=Hname) HID from Mechanic where ID=" & lngMID
 
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
         If rs.RecordCount > 0 Then
             If Not IsDBNull(rs.Fields(0).Value) Then modGlobalparameter.MDetailC.strHospitalName = rs.Fields(0).Value
@@ -86,7 +86,7 @@ Partial Module modGlobalFunction
         End If
         strSql = strSql & " group by ToothKind,TPosition,IsCard,Color,MDetail.Material,isnull(product.Remark,'')  order by ToothKind,TPosition"
         VLastKind = ""
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             strToothKInds = rs.Fields(0).Value
             For intI = 0 To rs.RecordCount - 1
@@ -192,7 +192,7 @@ Partial Module modGlobalFunction
         Dim rs As New ADODB.Recordset
         Dim strB As String
         strB = "select TryState,Remark from Mechanic where ID =" & intID
-        rs.Open(strB, cnnGlobal, 2, 3)
+        rs.Open(strB, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         strB = ""
         If rs.RecordCount > 0 Then
             If Not IsDBNull(rs.Fields(0).Value) Then intTryID = rs.Fields(0).Value

@@ -33,14 +33,14 @@ Partial Module modGlobalFunction
         Dim sql As String
         sql = "insert into Log (PID,Start,CEnd,ComputerName,Version)  values ('" & _
          gUserDID & "','" & gLogTime & "','" & gExitTime & "','" & Replace(ComputerName, "'", "''") & "','" & Replace(Version, "'", "''") & "')"
-        If cnnGlobal.State = 1 Then
+        If cnnGlobal.State = ObjectStateEnum.adStateOpen Then
             cnnGlobal.Execute(sql)
         Else
             MsgBox("数据库连接错误")
             Exit Sub
         End If
 
-        If cnnGlobal.State = 1 Then cnnGlobal.Close()
+        If cnnGlobal.State = ObjectStateEnum.adStateOpen Then cnnGlobal.Close()
     End Sub
 #Region "计算年龄"
     ''' <summary>
@@ -339,7 +339,7 @@ Partial Module modGlobalFunction
         ' WorkTime uses the database server's getdate(), not the client clock.
         StrSql = "insert into BookingInLog (MID,EName,WorkContent,WorkTime,FactureNo,Content,ChageReason) " & _
                 " values ('" & Replace(strID, "'", "''") & "','" & Replace(gUserName, "'", "''") & "','" & Replace(strWork, "'", "''") & "',getdate() ,'" & Replace(tempFNo, "'", "''") & "','" & Replace(Content, "'", "''") & "','" & Replace(Reason, "'", "''") & "')"
-        If cnnGlobal.State = 1 Then
+        If cnnGlobal.State = ObjectStateEnum.adStateOpen Then
             cnnGlobal.Execute(StrSql)
         Else
             MsgBox("数据库连接错误")
@@ -364,7 +364,7 @@ Partial Module modGlobalFunction
         If tempFNo = "" Then Exit Sub
         StrSql = "insert into BookingInLog (MID,EName,WorkContent,WorkTime,FactureNo,Content,ChageReason) " & _
                 " values ('" & Replace(strID, "'", "''") & "','" & Replace(UserName, "'", "''") & "','" & Replace(strWork, "'", "''") & "',getdate() ,'" & Replace(tempFNo, "'", "''") & "','" & Replace(Content, "'", "''") & "','" & Replace(Reason, "'", "''") & "')"
-        If cnnGlobal.State = 1 Then
+        If cnnGlobal.State = ObjectStateEnum.adStateOpen Then
             cnnGlobal.Execute(StrSql)
         Else
             MsgBox("数据库连接错误")

@@ -126,7 +126,7 @@ Partial Public Class ClassExcel
                 fs = Fx.Create()
                 fs.Write(fbyte, 0, fbyte.Length)
                 fs.Close()
-                showMSG("文件创建成功,准备导出", 0)
+                showMSG("文件创建成功,准备导出", msgStyle.sysOK)
                 workbook = Common.Workbooks.Add(Application.StartupPath & "\" & strFileName) '创建文件
                 workSheet = workbook.Worksheets(1) '指定编辑第一张表
                 Common.Visible = False

@@ -202,7 +202,7 @@ Public Class frmBackReDoInfo
                 saveOne(intMID, gUserDept, gUserName, gUserName, Now, Now, "订单外返转入", "", -1, -1, 0, -1, 0, 0, "-", 0, "", 0, "")
             End If
             modGlobalFunction.SaveBLog("外返录入", intMID.ToString, Trim(txtFactureNO.Text), "", "")
-            modGlobalFunction.showMSG("保存成功", 0)
+            modGlobalFunction.showMSG("保存成功", msgStyle.sysOK)
             ' clsAll resets intMID to 0 and empties the rework grid. The order must be entered
             ' again before another save, and printing is refused until then.
             Call clsAll()

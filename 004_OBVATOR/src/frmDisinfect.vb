@@ -123,7 +123,7 @@ Public Class frmDisinfect
             cmdStart.Enabled = False
             ' The end time is the start time plus decWorkTime minutes. For example, a start of
             ' 10:00:00 with 30 minutes gives 10:30:00.
-            txtEndTime.Text = getDateAndTime(9, CDate(txtStartTime.Text).AddMinutes(decWorkTime), 1)
+            txtEndTime.Text = getDateAndTime(modGlobalFunction.[getType].type_Datetime, CDate(txtStartTime.Text).AddMinutes(decWorkTime), 1)
 
             tpRemind = CDate(txtEndTime.Text).Subtract(CDate(txtStartTime.Text))
         Catch ex As Exception
@@ -156,7 +156,7 @@ Public Class frmDisinfect
             Next
             executeSQL(strSQL)
             cmdSave.Enabled = False
-            showMSG("保存成功。", 0)
+            showMSG("保存成功。", msgStyle.sysOK)
             clsAll()
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -507,7 +507,7 @@ SHOW_:
                 Exit Sub
             End If
             If cmdStart.Enabled Then
-                txtStartTime.Text = getDateAndTime(9, Now, 1)
+                txtStartTime.Text = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
                 txtEndTime.Text = txtStartTime.Text
             Else
                 ' Completion comes when the tick count at the 1000 ms interval reaches the work

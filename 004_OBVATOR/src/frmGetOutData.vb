@@ -42,7 +42,7 @@ Public Class frmGetOutData
                 Me.cmdSave.Enabled = True
                 Exit Sub
             End If
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
 
             cnnGlobal.CommitTrans()
             Me.cmdSave.Enabled = True
@@ -316,7 +316,7 @@ Public Class frmGetOutData
         For tempRow = 1 To msgResult.Rows - 2
             strFNo = msgResult.TextMatrix(tempRow, 1)
             str = "insert into Mechanic(FactureNo,HName,Area,DName,PName,InputDate,AcceptDate,DeliverDate,FinishDate,Finished,BoxColor,MQuality,Remark,Sub,Priced,Isvip,IsPersonal,TryState,IsFree)" & _
-            " Values('" & strFNo & "','" & msgResult.TextMatrix(tempRow, 2) & "','" & getArea(msgResult.TextMatrix(tempRow, 2)) & "','" & msgResult.TextMatrix(tempRow, 3) & "','" & msgResult.TextMatrix(tempRow, 4) & "','" & getDateAndTime(9, Now, 1) & "','" & msgResult.TextMatrix(tempRow, 5) & "','" & msgResult.TextMatrix(tempRow, 6) & "','" & msgResult.TextMatrix(tempRow, 7) & "',-1,'" & msgResult.TextMatrix(tempRow, 8) & "','" & msgResult.TextMatrix(tempRow, 9) & "','" & msgResult.TextMatrix(tempRow, 10) & "'," & msgResult.TextMatrix(tempRow, 16) & ",0,'" & getIsVip(msgResult.TextMatrix(tempRow, 2)) & "',1,0,0)"
+            " Values('" & strFNo & "','" & msgResult.TextMatrix(tempRow, 2) & "','" & getArea(msgResult.TextMatrix(tempRow, 2)) & "','" & msgResult.TextMatrix(tempRow, 3) & "','" & msgResult.TextMatrix(tempRow, 4) & "','" & getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1) & "','" & msgResult.TextMatrix(tempRow, 5) & "','" & msgResult.TextMatrix(tempRow, 6) & "','" & msgResult.TextMatrix(tempRow, 7) & "',-1,'" & msgResult.TextMatrix(tempRow, 8) & "','" & msgResult.TextMatrix(tempRow, 9) & "','" & msgResult.TextMatrix(tempRow, 10) & "'," & msgResult.TextMatrix(tempRow, 16) & ",0,'" & getIsVip(msgResult.TextMatrix(tempRow, 2)) & "',1,0,0)"
             If executeSQL(str) = False Then Exit Function
 
             '新单的 ID 在保存所用的连接（及其事务）上读取

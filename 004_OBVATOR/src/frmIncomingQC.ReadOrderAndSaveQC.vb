@@ -238,7 +238,7 @@ Partial Public Class frmIncomingQC
             If intResult <= 1 And dept <> "" Then SaveOneMprocedure(Mid, dept, gUserName, strResult, dept)
             SaveBLog("入厂质检", Mid, strFNo, strResult, "")
             sate = 1
-            showMSG("订单【" & strFNo & "】" & strResult & "！", 0)
+            showMSG("订单【" & strFNo & "】" & strResult & "！", msgStyle.sysOK)
             txtFactureNo.Clear()
             ClearOrder()
             txtFactureNo.Focus()

@@ -39,10 +39,10 @@ Partial Module modGlobalFunction
                 listItem(13) = CStr(rd.Fields(12).Value)
             End If
             If Not IsDBNull(rd.Fields(13).Value) Then
-                listItem(14) = getDateAndTime(7, CDate(rd.Fields(13).Value), 1)
+                listItem(14) = getDateAndTime([getType].type_Smalldate, CDate(rd.Fields(13).Value), 1)
             End If
             If Not IsDBNull(rd.Fields(11).Value) Then '交检时间
-                listItem(15) = getDateAndTime(7, CDate(rd.Fields(11).Value), 1)
+                listItem(15) = getDateAndTime([getType].type_Smalldate, CDate(rd.Fields(11).Value), 1)
             End If
             ' Without a SendTime, slot 14 repeats the DeliverDate in slot 15.
             If listItem(14) = "" Then
@@ -62,8 +62,8 @@ Partial Module modGlobalFunction
             End If
         End If
         listItem(10) = modDataBase.GetFirstRecord("select NameCode from Hospital where Name='" & Replace(CStr(listItem(1)), "'", "''") & "'", 0, 0) '保存简码
-        If listItem(2) <> "" Then listItem(2) = getDateAndTime(7, CDate(listItem(2)), 1) '交检时间
-        If listItem(5) <> "" Then listItem(5) = getDateAndTime(7, CDate(listItem(5)), 1) '接收时间
+        If listItem(2) <> "" Then listItem(2) = getDateAndTime([getType].type_Smalldate, CDate(listItem(2)), 1) '交检时间
+        If listItem(5) <> "" Then listItem(5) = getDateAndTime([getType].type_Smalldate, CDate(listItem(5)), 1) '接收时间
         listItem(11) = modDataBase.GetFirstRecord("select Distinct TPosition from MDetail where MID=" & intMID & " order by TPosition", 0, 1)
         Call ResetPos(intMID, "", listItem(11))
         ' intKind=1 reuses the caller's listPrice without querying. It sums at most its first five
@@ -238,7 +238,7 @@ Partial Module modGlobalFunction
             '2：设成功完成，时间为当前时间。
             If gstrDealUnfinishRecord <> "0" Then
                 If gstrDealUnfinishRecord = "2" Then '将MProcedure的未完成的记录清除
-                    strSQL = "Update " & strTemp & "MProcedure Set FTime=" & gDatePar & getDateAndTime(9, CDate(GetFirstRecord("select getdate()", 0, 0)), 1) & gDatePar & ", IsFinished=1 " & strWhere
+                    strSQL = "Update " & strTemp & "MProcedure Set FTime=" & gDatePar & getDateAndTime([getType].type_Datetime, CDate(GetFirstRecord("select getdate()", 0, 0)), 1) & gDatePar & ", IsFinished=1 " & strWhere
                 Else
                     strSQL = "Delete from " & strTemp & "MProcedure " & strWhere
                 End If
@@ -286,17 +286,17 @@ Partial Module modGlobalFunction
             rdMProcedure.Fields("EName").Value = strEmploy
             '过程开始时间
             If IsDBNull(rdMProcedure.Fields("OTime").Value) Then
-                rdMProcedure.Fields("OTime").Value = getDateAndTime(9, CDate(GetFirstRecord("select getdate()", 0, 0)), 1)
+                rdMProcedure.Fields("OTime").Value = getDateAndTime([getType].type_Datetime, CDate(GetFirstRecord("select getdate()", 0, 0)), 1)
             End If
             '计划开始时间
             If IsDBNull(rdMProcedure.Fields("STime").Value) Then
-                rdMProcedure.Fields("STime").Value = getDateAndTime(9, dtpS, 1)
+                rdMProcedure.Fields("STime").Value = getDateAndTime([getType].type_Datetime, dtpS, 1)
             End If
             rdMProcedure.Fields("ETime").Value = dtpClear '计划结束时间
             rdMProcedure.FieldS("PTime").Value = dtpPlan    '临时加入的过程计划时间
             If intFinish = 1 Then
                 '过程完成时间
-                rdMProcedure.Fields("FTime").Value = getDateAndTime(9, dtpE, 1)
+                rdMProcedure.Fields("FTime").Value = getDateAndTime([getType].type_Datetime, dtpE, 1)
                 rdMProcedure.Fields("Assessor").Value = IIf(Assessor = "", strEmploy, Assessor) '后加检验员
             End If
 

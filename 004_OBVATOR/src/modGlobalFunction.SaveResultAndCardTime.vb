@@ -48,7 +48,7 @@ Partial Module modGlobalFunction
 
 
         '更新单据加工流程
-        strSQL = "Update " & strTable & "MProcedure Set EName='" & Replace(strEName, "'", "''") & "',FTime=" & gDatePar & getDateAndTime(9, tempFTime.AddMinutes(decFTime), 1) & gDatePar & ", IsFinished=" & intState & ",Assessor='" & Replace(strAssessor, "'", "''") & "' where ID=" & intMProID
+        strSQL = "Update " & strTable & "MProcedure Set EName='" & Replace(strEName, "'", "''") & "',FTime=" & gDatePar & getDateAndTime([getType].type_Datetime, tempFTime.AddMinutes(decFTime), 1) & gDatePar & ", IsFinished=" & intState & ",Assessor='" & Replace(strAssessor, "'", "''") & "' where ID=" & intMProID
 
         ' The log row below takes its time from Now plus decFTime, so intSameTime does not shift
         ' it.
@@ -57,7 +57,7 @@ Partial Module modGlobalFunction
             Exit Function
         End If
         '添加新的加工流程情况
-        strSQL = "Insert into MPRecord (MPID,FTime,Remark,EName,IsFinished) values (" & intMProID & "," & gDatePar & getDateAndTime(9, Now.AddMinutes(decFTime), 1) & gDatePar & ",'','" & Replace(strEName, "'", "''") & "'," & intState & ")"
+        strSQL = "Insert into MPRecord (MPID,FTime,Remark,EName,IsFinished) values (" & intMProID & "," & gDatePar & getDateAndTime([getType].type_Datetime, Now.AddMinutes(decFTime), 1) & gDatePar & ",'','" & Replace(strEName, "'", "''") & "'," & intState & ")"
 
         If executeSQL(strSQL) = False Then
             MsgBox("操作数据库时失败：" & strSQL)

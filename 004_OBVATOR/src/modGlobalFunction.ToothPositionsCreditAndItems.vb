@@ -364,10 +364,10 @@ Partial Module modGlobalFunction
                 listItem(13) = CStr(rs.Fields(12).Value)
             End If
             If Not IsDBNull(rs.Fields(13).Value) Then
-                listItem(14) = getDateAndTime(7, rs.Fields(13).Value, 1)
+                listItem(14) = getDateAndTime([getType].type_Smalldate, rs.Fields(13).Value, 1)
             End If
             If Not IsDBNull(rs.Fields(11).Value) Then
-                listItem(15) = getDateAndTime(7, rs.Fields(11).Value, 1)
+                listItem(15) = getDateAndTime([getType].type_Smalldate, rs.Fields(11).Value, 1)
             End If
             If listItem(14) = "" Then
                 listItem(14) = listItem(15)
@@ -384,10 +384,10 @@ Partial Module modGlobalFunction
         End If
         listItem(10) = GetFirstRecord("select NameCode from Hospital where Name='" & Replace(listItem(1), "'", "''") & "'", 0, 0)
         If listItem(2) <> "" Then
-            listItem(2) = getDateAndTime(7, CDate(listItem(2)), 1)
+            listItem(2) = getDateAndTime([getType].type_Smalldate, CDate(listItem(2)), 1)
         End If
         If listItem(5) <> "" Then
-            listItem(5) = getDateAndTime(7, CDate(listItem(5)), 1)
+            listItem(5) = getDateAndTime([getType].type_Smalldate, CDate(listItem(5)), 1)
         End If
         listItem(11) = GetFirstRecord("select Distinct TPosition from MDetail where MID=" & intMID & " order by TPosition", 0, 1)
         ' Adds bridge starts that have no detail row of their own.

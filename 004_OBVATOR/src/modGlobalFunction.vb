@@ -29,7 +29,7 @@ Partial Module modGlobalFunction
     ''' database call of the session.
     ''' </summary>
     Public Sub DateSave()
-        gExitTime = getDateAndTime(9, Now, 1)
+        gExitTime = getDateAndTime([getType].type_Datetime, Now, 1)
         Dim sql As String
         sql = "insert into Log (PID,Start,CEnd,ComputerName,Version)  values ('" & _
          gUserDID & "','" & gLogTime & "','" & gExitTime & "','" & Replace(ComputerName, "'", "''") & "','" & Replace(Version, "'", "''") & "')"
@@ -50,7 +50,7 @@ Partial Module modGlobalFunction
     Public Function CountAge(ByVal Birth As Date, Optional ByVal intKind As Integer = 1) As String
         '1--按周岁计算，2--按月计算，3--按天计算
         Dim nowDate As Date
-        nowDate = getDateAndTime(9, Now, 1)
+        nowDate = getDateAndTime([getType].type_Datetime, Now, 1)
         CountAge = nowDate.Year - Birth.Year    '先按周岁
         If intKind = 1 Then Exit Function
         Dim LiveSpan As TimeSpan = nowDate.Subtract(Birth)

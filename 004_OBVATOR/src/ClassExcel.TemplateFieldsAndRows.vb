@@ -23,15 +23,15 @@ Partial Public Class ClassExcel
         Dim ColI As Integer
         Dim sub2 As Double = 0
 
-        DirectCast(worksheet, Excel._Worksheet).Name = "汇总"
+        worksheet.Name = "汇总"
         For ColI = 0 To dt.Columns.Count - 1
-            DirectCast(worksheet, Excel._Worksheet).Cells(1, ColI + 1) = dt.Columns(ColI).ColumnName
+            worksheet.Cells(1, ColI + 1) = dt.Columns(ColI).ColumnName
         Next
 
 
         For RowI = 0 To dt.Rows.Count - 1
             For ColI = 0 To dt.Columns.Count - 1
-                DirectCast(worksheet, Excel._Worksheet).Cells(RowI + 2, ColI + 1) = dt.Rows(RowI)(ColI)
+                worksheet.Cells(RowI + 2, ColI + 1) = dt.Rows(RowI)(ColI)
             Next
             ' The last column is summed, so it must hold a number in every row.
             sub2 = sub2 + dt.Rows(RowI)(dt.Columns.Count - 1)
@@ -40,8 +40,8 @@ Partial Public Class ClassExcel
         ' After the loops, RowI equals the row count and ColI the column count. With 3 rows and 4
         ' columns, the label goes to row 5, column 1 and the sum to row 5, column 4. With no rows,
         ' a total of 0 lands in row 2.
-        DirectCast(worksheet, Excel._Worksheet).Cells(RowI + 2, 1) = "合计："
-        DirectCast(worksheet, Excel._Worksheet).Cells(RowI + 2, ColI) = sub2
+        worksheet.Cells(RowI + 2, 1) = "合计："
+        worksheet.Cells(RowI + 2, ColI) = sub2
         SetColKind(-1, worksheet, 1, 1, RowI + 2, ColI)
     End Sub
 
@@ -474,7 +474,7 @@ Partial Public Class ClassExcel
 WriteCell:
             ' The value is appended to the cell's displayed text, so a label typed in the template
             ' stays in front of it.
-            DirectCast(worksheet, Excel._Worksheet).Cells(row, col) = DirectCast(worksheet, Excel._Worksheet).Range(DirectCast(worksheet, Excel._Worksheet).Cells(row, col), DirectCast(worksheet, Excel._Worksheet).Cells(row, col)).Text + str
+            worksheet.Cells(row, col) = worksheet.Range(worksheet.Cells(row, col), worksheet.Cells(row, col)).Text + str
         Catch ex As Exception
             MsgBox(ex.Message & "| TopAndBottom")
         End Try
@@ -510,23 +510,23 @@ WriteCell:
             If ListProduct.IndexOf(col(k)) < 0 And lstNot.IndexOf(col(k)) < 0 And lst.IndexOf(dt.Columns(k).ColumnName) < 0 Then
                 If dt.Columns(k).ColumnName = "序号" Then
                     ' Numbers count down from LastRow: LastRow 10 and i 3 give 7.
-                    DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)) = LastRow - i
+                    Worksheet.Cells(row + rS, col(k)) = LastRow - i
                 ElseIf dt.Columns(k).ColumnName = "SendKind" Then
-                    DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)) = PrintKind(System.Convert.ToInt16(dt.Rows(j)("SendKind")))
+                    Worksheet.Cells(row + rS, col(k)) = PrintKind(System.Convert.ToInt16(dt.Rows(j)("SendKind")))
                 ElseIf dt.Columns(k).ColumnName = "随单附件" Then
-                    DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)) = Manexx(MID)
+                    Worksheet.Cells(row + rS, col(k)) = Manexx(MID)
                 ElseIf String.Equals(dt.Columns(k).ColumnName, "FactureNo", StringComparison.InvariantCultureIgnoreCase) Then
                     ' Text format is set before the value so Excel keeps the number as typed,
                     ' including leading zeros.
-                    DirectCast(Worksheet, Excel._Worksheet).Range(DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)), DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k))).NumberFormatLocal = "@"
-                    DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)) = Convert.ToString(dt.Rows(j)(k))
+                    Worksheet.Range(Worksheet.Cells(row + rS, col(k)), Worksheet.Cells(row + rS, col(k))).NumberFormatLocal = "@"
+                    Worksheet.Cells(row + rS, col(k)) = Convert.ToString(dt.Rows(j)(k))
                 ElseIf dt.Columns(k).ColumnName = "颜色" Then
-                    DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)) = GetToothkindColor(MID, dt.Rows(j)(k))
+                    Worksheet.Cells(row + rS, col(k)) = GetToothkindColor(MID, dt.Rows(j)(k))
                 ElseIf dt.Columns(k).ColumnName.ToLower.IndexOf("date") >= 0 Or dt.Columns(k).ColumnName.ToLower.IndexOf("time") >= 0 Then
-                    DirectCast(Worksheet, Excel._Worksheet).Range(DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)), DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k))).NumberFormatLocal = "@"
-                    If Not IsNothing(dt.Rows(j)(k)) And Not IsDBNull(dt.Rows(j)(k)) Then DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)) = TimeStyleStr(getTimeStyle(dt.Columns(k).ColumnName, Fid, 0), dt.Rows(j)(k))
+                    Worksheet.Range(Worksheet.Cells(row + rS, col(k)), Worksheet.Cells(row + rS, col(k))).NumberFormatLocal = "@"
+                    If Not IsNothing(dt.Rows(j)(k)) And Not IsDBNull(dt.Rows(j)(k)) Then Worksheet.Cells(row + rS, col(k)) = TimeStyleStr(getTimeStyle(dt.Columns(k).ColumnName, Fid, 0), dt.Rows(j)(k))
                 Else
-                    DirectCast(Worksheet, Excel._Worksheet).Cells(row + rS, col(k)) = Convert.ToString(dt.Rows(j)(k))
+                    Worksheet.Cells(row + rS, col(k)) = Convert.ToString(dt.Rows(j)(k))
                 End If
             End If
         Next

@@ -431,7 +431,6 @@ Partial Public Class ClassExcel
     Private Function FieldValue(ByVal field As String, ByVal id As Integer) As DataTable
         Try
             Dim sql As String = ""
-            Dim dt As New DataTable
             Dim infoList() As String
 
             infoList = field.Split(".")
@@ -458,8 +457,7 @@ Partial Public Class ClassExcel
                 End Select
             End If
 
-            dt = DataS(sql)
-            Return dt
+            Return DataS(sql)
         Catch ex As Exception
             MsgBox(ex.Message & "|FieldValue")
         End Try
@@ -623,8 +621,7 @@ Partial Public Class ClassExcel
             ' idstr must be a non-empty comma list such as idListStr builds. An empty one makes
             ' the query fail, which is reported and returns Nothing.
             fieldCap = "select SUM(Sub) sub from Mechanic where ID in (" & idstr & ")"
-            fieldCap = GetFirstRecord(fieldCap, 0, 0)
-            Return fieldCap
+            Return GetFirstRecord(fieldCap, 0, 0)
         Catch ex As Exception
             MsgBox(ex.Message & "|SpCount")
         End Try
@@ -652,8 +649,7 @@ Partial Public Class ClassExcel
         Try
             Dim bjhejiStr As String = ""
             bjhejiStr = "select sum(rprice) from mdetail where mid in (" & idstr & ")"
-            bjhejiStr = GetFirstRecord(bjhejiStr, 0, 0)
-            Return bjhejiStr
+            Return GetFirstRecord(bjhejiStr, 0, 0)
         Catch ex As Exception
             MsgBox(ex.Message & "| BJheji")
         End Try
@@ -665,13 +661,11 @@ Partial Public Class ClassExcel
     ''' <param name="idstr"></param>
     ''' <returns></returns>
     Private Function ToothkindCount(ByVal idstr As String) As DataTable
-        Dim dt As New DataTable
         Dim sql As String = ""
 
         ' COUNT(ToothKind) ignores nulls, so a null ToothKind group reports 0.
         sql = "select ToothKind ,COUNT (ToothKind) num from MDetail where MID in (" & idstr & ") group by ToothKind "
-        dt = DataS(sql)
-        Return dt
+        Return DataS(sql)
     End Function
     ''' <summary>
     ''' 牙齿分类类型数量及分类下的产品类型及对应数量
@@ -679,14 +673,12 @@ Partial Public Class ClassExcel
     ''' <param name="idstr"></param>
     ''' <returns></returns>
     Private Function ToothKindDlcount(ByVal idstr As String) As DataTable
-        Dim dt As New DataTable
         Dim sql As String = ""
 
         ' The filter on m.MID drops product rows with no matching detail, so only kinds with
         ' ordered products appear.
         sql = "select distinct p.Kind,COUNT(ToothKind) num  from Product p left join MDetail m on p.Name=m.ToothKind where m.MID in (" & idstr & ") group by Kind"
-        dt = DataS(sql)
-        Return dt
+        Return DataS(sql)
     End Function
 #End Region
 

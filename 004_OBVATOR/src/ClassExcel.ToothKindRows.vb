@@ -21,10 +21,7 @@ Partial Public Class ClassExcel
     ''' Returns the Value2 of the Currency setting for the country of the case's hospital.
     ''' </summary>
     Private Function getForiUnit(MID As Integer) As String
-        Dim aa As String = ""
-        Dim HCountry As String = ""
-        HCountry = GetFirstRecord("Select Isnull(Value2,'')  from SystemSet  where kind='Currency' and  Value1 =(select top 1 HCountry  from Hospital where Name =(select Hname from mechanic Where id =" & MID & ") ) ", 0, 0)
-        Return HCountry
+        Return GetFirstRecord("Select Isnull(Value2,'')  from SystemSet  where kind='Currency' and  Value1 =(select top 1 HCountry  from Hospital where Name =(select Hname from mechanic Where id =" & MID & ") ) ", 0, 0)
     End Function
 
     ''' <summary>
@@ -404,11 +401,9 @@ Partial Public Class ClassExcel
 
     Private Function GetToothkindNum(mid As Integer) As String
         Dim SqlStr As String = ""
-        Dim str As String = ""
         ' Counts tooth rows of the case.
         SqlStr = "select count(id) from mdetail where mid=" & mid & ""
-        str = GetFirstRecord(SqlStr, 0, 0)
-        Return str
+        Return GetFirstRecord(SqlStr, 0, 0)
     End Function
 
     Private Function GetToothkindColor(mid As Integer, Optional ByVal Toothkind As String = "") As String

@@ -168,7 +168,6 @@ Public Class frmBackReDoInfo
                 End If
             Next
             If strSql <> "" Then
-                ' The batch runs only when the connection state is 1, meaning open.
                 If cnnGlobal.State = ObjectStateEnum.adStateOpen Then
                     cnnGlobal.Execute(strSql)
                 End If

@@ -327,7 +327,7 @@ namespace Microsoft.Office.Interop.Excel
         }
     }
 
-    // The members of a worksheet; Worksheet is the object the callers hold, _Worksheet the interface they cast it to.
+    // The members of a worksheet, as in the interop's _Worksheet interface; Worksheet is the object the callers hold.
     public class _Worksheet
     {
         internal readonly Workbook wb;

@@ -1,5 +1,5 @@
 '材料参数设置：不用原料仓库时（系统设置 WareOutKind 的 Value4），订单录入和订单导入按产品和颜色把这里的材料记入
-'CertificateMaterial（frmInputInfo.7.vb 的 Material、frmGetOutData）：颜色相符或合金的材料，且产品在其适用产品中
+'CertificateMaterial（frmInputInfo.MaterialAndMDetail.vb 的 Material、frmGetOutData）：颜色相符或合金的材料，且产品在其适用产品中
 Public Class frmMaterialSet
     Dim intID As Integer = 0                    '当前材料的 ID，0 为新增
     Dim listPID As New ArrayList                'clbProduct 各项的产品 ID

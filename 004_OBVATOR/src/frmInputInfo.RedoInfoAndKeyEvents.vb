@@ -74,7 +74,7 @@ Partial Public Class frmInputInfo
                 strPos = strPos.Replace(",", "/")
                 ChrToPos1(strPos, strPos1, strPos2, strPos3, strPos4, strUp, strDown)
                 ' ProductID is looked up by product name for every detail line.
-                strSQL += "Insert Into OutReDoProduct (OutReDoID, ProductID, Color, Num, Pos1, Pos2, Pos3, Pos4, Up, Down)  Values(@OutReDoID," & GetFirstRecord("Select ID from Product Where Name ='" & CStr(MContent.strPName).Replace("'", "''") & "'", 1, 0) & ",'" & CStr(MContent.strColor).Replace("'", "''") & "','" & MContent.listPos.Count & "', '" & strPos1 & "','" & strPos2 & "','" & strPos3 & "','" & strPos4 & "','" & strUp & "','" & strDown & "')  "
+                strSQL += "Insert Into OutReDoProduct (OutReDoID, ProductID, Color, Num, Pos1, Pos2, Pos3, Pos4, Up, Down)  Values(@OutReDoID," & GetFirstRecord("Select ID from Product Where Name ='" & MContent.strPName.Replace("'", "''") & "'", 1, 0) & ",'" & MContent.strColor.Replace("'", "''") & "','" & MContent.listPos.Count & "', '" & strPos1 & "','" & strPos2 & "','" & strPos3 & "','" & strPos4 & "','" & strUp & "','" & strDown & "')  "
             Next
         End If
         Dim deptName As String = ""
@@ -270,9 +270,7 @@ endFor:
         Try
             ' Nothing is selected, so there is no row to remove.
             If IsNothing(Me.dgwReasonDetail.CurrentRow) Then Exit Sub
-            Dim index As Integer = 0
-            index = Me.dgwReasonDetail.CurrentRow.Index
-            Me.dgwReasonDetail.Rows.RemoveAt(index)
+            Me.dgwReasonDetail.Rows.RemoveAt(Me.dgwReasonDetail.CurrentRow.Index)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -39,8 +39,8 @@ Partial Public Class frmInputInfo
                     ",MS.Name,MS.Producer,null,MS.LotNO2,MS.LotNO1,'" & Replace(gUserName, "'", "''") & "','" & Now() & "','" & Replace(gUserDept, "'", "''") & "',MS.Type,'" & Replace(MContent.strPName, "'", "''") & "',''  from" & _
                     "(select Name,Type,LotNO2,LotNO1,Producer from MaterialSet where (type in(" & TmpType & ") " & _
                     "or IsMetal=1)  and ID in(select MID from MaterialSet_Product where PID in(select ID from Product where Name='" & Replace(MContent.strPName, "'", "''") & "'))) MS "
-        ' The SQL runs only when the connection state is 1 (open); otherwise nothing is written.
-        If cnnGlobal.State = 1 Then
+        ' The SQL runs only when the connection is open; otherwise nothing is written.
+        If cnnGlobal.State = ObjectStateEnum.adStateOpen Then
             cnnGlobal.Execute(sql)
         End If
     End Sub

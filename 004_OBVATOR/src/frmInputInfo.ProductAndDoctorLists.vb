@@ -60,7 +60,7 @@ Partial Public Class frmInputInfo
                 strSQL = strGetKindAndPro
             End If
         End If
-        rec.Open(strSQL, cnnGlobal, 2, 3)
+        rec.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rec.RecordCount > 0 Then
             rec.MoveFirst()
             Me.cboKind.Items.Clear()
@@ -128,7 +128,7 @@ Partial Public Class frmInputInfo
         Dim strSQL As String
         Dim rec As New Recordset
         strSQL = "select * from Color"
-        rec.Open(strSQL, cnnGlobal, 2, 3)
+        rec.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rec.RecordCount > 0 Then
             rec.MoveFirst()
             Me.cboColor.Items.Clear()
@@ -147,7 +147,7 @@ Partial Public Class frmInputInfo
         ' ordered by Frequency.
         If Not strInputKind = "1" Then Exit Function
         strSQL = "select Frequency,id from Hospital where Name='" & Replace(cboHName.Text, "'", "''") & "' and isnull(isexist,0)<>1"
-        rec.Open(strSQL, cnnGlobal, 2, 3)
+        rec.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rec.RecordCount > 0 Then
             rec.MoveFirst()
             If Not IsDBNull(rec.Fields(0).Value) Then
@@ -159,8 +159,8 @@ Partial Public Class frmInputInfo
             Else
                 rec.Fields(0).Value = 0
             End If
-            ' Writing back through the recordset needs the dynamic cursor (2) and optimistic lock
-            ' (3) used in Open. A null or non-numeric Frequency restarts at 0 rather than 1.
+            ' Writing back through the recordset needs the dynamic cursor and optimistic lock
+            ' used in Open. A null or non-numeric Frequency restarts at 0 rather than 1.
             rec.Update()
         End If
         rec.Close()
@@ -178,7 +178,7 @@ Partial Public Class frmInputInfo
         ' clients are not allowed, the text is cleared. Otherwise the typed text stays and doctors
         ' are still loaded.
         strSQL = "select Name from Hospital where Name='" & Replace(cboHName.Text, "'", "''") & "' and isnull(isexist,0)<>1"
-        rec.Open(strSQL, cnnGlobal, 2, 3)
+        rec.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rec.RecordCount > 0 Then
             If Not IsDBNull(rec.Fields(0).Value) Then
                 cboHName.Text = rec.Fields(0).Value
@@ -200,7 +200,7 @@ Partial Public Class frmInputInfo
         rec.Close()
         '#--- 实时搜索
         strSQL = "select Name from Hospital where NameCode='" & Replace(cboHName.Text, "'", "''") & "' and isnull(isexist,0)<>1"
-        rec.Open(strSQL, cnnGlobal, 2, 3)
+        rec.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rec.RecordCount > 0 Then
             If Not IsDBNull(rec.Fields(0).Value) Then
                 cboHName.Text = rec.Fields(0).Value
@@ -281,7 +281,7 @@ Partial Public Class frmInputInfo
 
         Dim rec As New Recordset
         Dim strShowAreaSQL As String = "select ID,Area,cast(isnull(DeductPercent,0) as int) AreaID from Hospital where Name='" & Replace(cboHName.Text, "'", "''") & "' and isnull(isexist,0)<>1"
-        rec.Open(strShowAreaSQL, cnnGlobal, 2, 3)
+        rec.Open(strShowAreaSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rec.RecordCount > 0 Then
             '#--- 当Area 为空时 不报错
 
@@ -300,7 +300,7 @@ Partial Public Class frmInputInfo
         '#--- 使用id 搜索医生
         Me.cboDoctor.Items.Clear()
         Dim strsql As String = "select Name from Doctor where HID=" & intDocID & " order by Name"
-        rec.Open(strsql, cnnGlobal, 2, 3)
+        rec.Open(strsql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rec.RecordCount > 0 Then
             rec.MoveFirst()
             For i As Integer = 0 To rec.RecordCount - 1
@@ -346,7 +346,7 @@ Partial Public Class frmInputInfo
         Dim strSQL As String = ""
         ' The lowest ID per ToothKind gives each kind exactly once.
         strSQL = " select toothkind from mdetail where  id in(select distinct min(id) from MDetail where MID=" & intMID & " group by  toothkind) "
-        rec.Open(strSQL, cnnGlobal, 2, 3)
+        rec.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rec.RecordCount > 0 Then
             For TKind = 0 To rec.RecordCount - 1
                 If Not IsDBNull(rec.Fields("ToothKind").Value) Then
@@ -362,7 +362,7 @@ Partial Public Class frmInputInfo
         listOldDetail = New ArrayList
         For TKind = 0 To listTkind.Count - 1
             strSQL = "select * from MDetail where MID=" & intMID & " and ToothKind='" & Replace(listTkind(TKind), "'", "''") & "'"
-            rec.Open(strSQL, cnnGlobal, 2, 3)
+            rec.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rec.RecordCount > 0 Then
                 rec.MoveFirst()
                 strOldProKind = New OldContent

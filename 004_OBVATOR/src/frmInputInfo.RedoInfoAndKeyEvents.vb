@@ -297,7 +297,7 @@ endFor:
     Private Sub cmdEdge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboEdge.KeyUp
         Try
             ' Enter moves focus like Tab unless OrderDefaultEnter is set.
-            If e.KeyCode = 13 And OrderDefaultEnter = False Then
+            If e.KeyCode = Keys.Enter And OrderDefaultEnter = False Then
                 SendKeys.Send("{Tab}")
             End If
         Catch ex As Exception
@@ -361,7 +361,7 @@ endFor:
 
     Private Sub txtArea_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtArea.KeyUp
         Try
-            If e.KeyCode = 13 And OrderDefaultEnter = False Then
+            If e.KeyCode = Keys.Enter And OrderDefaultEnter = False Then
                 SendKeys.Send("{Tab}")
             End If
         Catch ex As Exception

@@ -94,7 +94,7 @@ Partial Public Class frmInputInfo
         NoWareHouse = GetFirstRecord("Select Isnull(Value4,'0') from SystemSet where Kind ='WareOutKind'", 1, 0)
 
         strSql = "select value1,value2,Isnull(Value4,0) Value4 from  systemset where kind ='RedoNum' "
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         ' With zero or several RedoNum rows, RePair, Redo and RedoFree keep their previous values.
         If rs.RecordCount = 1 Then
             ' Stored in tenths, so a Value1 of 85 gives a RePair of 8.5.
@@ -115,7 +115,7 @@ Partial Public Class frmInputInfo
             executeSQL(strSql)
         Else
             strSql = "select Value1 from SystemSet where kind='ToothPro'"
-            rs.Open(strSql, cnnGlobal, 2, 3)
+            rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     ' A Value1 other than "0" or "1" leaves intAllowDelete unchanged.
@@ -130,7 +130,7 @@ Partial Public Class frmInputInfo
         End If
 
         strSql = "select Value1,Isnull(Value2,0) Value2,Isnull(Value4,0) Value4 from SystemSet where kind='BookingNO'"
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 strSBookingNO = rs.Fields(0).Value
@@ -147,7 +147,7 @@ Partial Public Class frmInputInfo
         rs.Close()
         strSql = "select Value1 from SystemSet where kind='Priced'"
 
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 strPriced = rs.Fields(0).Value
@@ -160,7 +160,7 @@ Partial Public Class frmInputInfo
         rs.Close()
         '判断产品和材料是否显示产品价格
         strSql = "select Value1,Value2 from SystemSet where kind='ProPriceKind'"
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 If IsNumeric(rs.Fields(0).Value) Then
@@ -171,7 +171,7 @@ Partial Public Class frmInputInfo
         rs.Close()
         strSql = "select Value1,Value2 from SystemSet where kind='UnDefRemind'"
 
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 If IsNumeric(rs.Fields(0).Value) Then
@@ -195,7 +195,7 @@ Partial Public Class frmInputInfo
         rs.Close()
 
         strSql = "select Value1,Value2 from SystemSet where kind='FNoCount'"
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 intFNoMidCount = rs.Fields(0).Value
@@ -208,7 +208,7 @@ Partial Public Class frmInputInfo
 
         strSql = "select Value1,Value2 from SystemSet where kind='AllowAutoIndex'"
 
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 If IsNumeric(rs.Fields(0).Value) Then
@@ -233,7 +233,7 @@ Partial Public Class frmInputInfo
 
         strSql = "select Value1,Value2,Value4 from SystemSet where kind='CheckPrint'"
 
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 If rs.Fields(0).Value = "1" Then
@@ -262,7 +262,7 @@ Partial Public Class frmInputInfo
 
         strSql = "select Value1,Value2,Value4 from SystemSet where kind='hospitalSet'"
 
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             NewHospital = rs.Fields(0).Value
             NewDoctor = rs.Fields(1).Value
@@ -272,7 +272,7 @@ Partial Public Class frmInputInfo
 
         strSql = "select value1 from systemset where kind='selecthospital'"
 
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 strDoctorH = rs.Fields(0).Value
@@ -281,7 +281,7 @@ Partial Public Class frmInputInfo
         rs.Close()
 
         strSql = "Select Isnull(value1,0),Isnull(value2,0) from systemset where kind='AutoPic'"
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             ' PicAutoSave is read only when Value1 is 1. Otherwise IsPic and PicAutoSave keep
             ' their earlier values.
@@ -293,7 +293,7 @@ Partial Public Class frmInputInfo
         rs.Close()
 
         strSql = " select value1,value2,value4 from systemset where kind='Confirmation'"
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 Order = rs.Fields(0).Value
@@ -308,7 +308,7 @@ Partial Public Class frmInputInfo
         rs.Close()
 
         strSql = "select value1 from systemset where kind='SavePName'"
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 ' A NULL Value1 gives 0, but with no row at all strSavePName keeps its earlier
@@ -423,7 +423,7 @@ Partial Public Class frmInputInfo
         ' whatever order the database returns.
         If strInputKind = "1" Then strSql = strSql & " order by Frequency desc"
 
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
         ' With no rows the old items stay in the list, but the text is still cleared below if it
         ' is not among them.

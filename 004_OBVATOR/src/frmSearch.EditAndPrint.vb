@@ -303,7 +303,7 @@ Partial Public Class frmSearch
                             ' edited. The flag is cleared before leaving.
                             If msgResult.get_TextMatrix(msgResult.Row, 4) = "是" Then
                                 g_blnSearch = False
-                                MsgBox("已上传记录不允许此操作！", 64, "温馨提示")
+                                MsgBox("已上传记录不允许此操作！", MsgBoxStyle.Information, "温馨提示")
                                 Exit Sub
                             End If
 

@@ -114,16 +114,16 @@ Partial Public Class frmInputInfo
                                         ' Strips the prefix and takes the digits after the
                                         ' category letter up to the next "-". "K5-C2" gives K6 for
                                         ' category K.
-                                        Dim baa As String = IDstr.Substring(IDstr.IndexOf(rs.Fields("ShortKind").Value) + CStr(rs.Fields("ShortKind").Value).Length)
-                                        Idcount = baa.Split("-")
+                                        Dim strAfterKind As String = IDstr.Substring(IDstr.IndexOf(rs.Fields("ShortKind").Value) + CStr(rs.Fields("ShortKind").Value).Length)
+                                        Idcount = strAfterKind.Split("-")
                                         ProductTypeNamber = rs.Fields("ShortKind").Value & CInt(Idcount(0)) + 1
                                     Else
                                         Dim IDstr As String
                                         Dim Idcount() As String
                                         IDstr = rs.Fields("IDcount").Value
                                         IDstr = IDstr.Replace(strID, "")
-                                        Dim baa As String = IDstr.Substring(IDstr.IndexOf(rs.Fields("ShortKind").Value) + CStr(rs.Fields("ShortKind").Value).Length)
-                                        Idcount = baa.Split("-")
+                                        Dim strAfterKind As String = IDstr.Substring(IDstr.IndexOf(rs.Fields("ShortKind").Value) + CStr(rs.Fields("ShortKind").Value).Length)
+                                        Idcount = strAfterKind.Split("-")
                                         ProductTypeNamber = ProductTypeNamber + "-" & rs.Fields("ShortKind").Value & CInt(Idcount(0)) + 1
                                     End If
                                 End If

@@ -177,7 +177,7 @@ NotUseSameBoxNO:
         Dim Trans As Integer                                '事物处理索引
         Dim strResult As String
         Trans = 0
-        Dim blnY As Boolean = False
+        Dim blnNewOrder As Boolean = False
         Dim intNew As Integer = 0                           '标示是否新建订单
         ' A number is generated only for a plain save of a new order that was not loaded by
         ' search, has an empty number box, and has intAllowAutoIndex = 0. Trans = 1 marks the
@@ -216,7 +216,7 @@ NotUseSameBoxNO:
                 Exit Function
             End If
             Trans = 1
-            blnY = True
+            blnNewOrder = True
             strFNoBarPrint = Trim(txtID.Text)
         End If
         If Trim(txtID.Text) = "" Then
@@ -554,7 +554,7 @@ Rep:
             Else
                 rs.AddNew()
                 intNew = 1
-                blnY = True
+                blnNewOrder = True
                 rs.Fields("FactureNO").Value = Trim(txtID.Text)
                 strFNoBarPrint = Trim(txtID.Text)
                 rs.Fields("InputDate").Value = getDateAndTime(9, Now, 1)
@@ -867,7 +867,7 @@ Rep:
                         strTemp = ""
                     End If
                     Dim blnPriceOnce As Boolean
-                    Dim blnX As Boolean
+                    Dim blnRPriceOnce As Boolean
                     If MContent.listPos.Count > 0 Then '产品的牙位 
                         ' Prices are compared in cents. For example, 30.00 over 3 positions gives
                         ' 3000 Mod 3 = 0, so each position gets 10.00. 10.00 over 3 gives
@@ -894,13 +894,13 @@ Rep:
                     ' The quote uses the same split rule, based on the quote price set above.
                     If strRPrice * 100 Mod MContent.listPos.Count = 0 Then
                         strRPrice = strRPrice / MContent.listPos.Count
-                        blnX = False
+                        blnRPriceOnce = False
                     Else
-                        blnX = True
+                        blnRPriceOnce = True
                     End If
                     ' strPrice sums the whole quoted amount per product. For example, 3 positions
                     ' at 10.00 add 30.00; an unsplit 10.00 adds 10.00 once.
-                    If blnX Then
+                    If blnRPriceOnce Then
                         strPrice = strPrice + strRPrice
                     Else
                         strPrice = strPrice + strRPrice * MContent.listPos.Count
@@ -925,7 +925,7 @@ Rep:
                         ' After the first position an unsplit amount is zeroed, so the rows still
                         ' add up to the amount entered.
                         If blnPriceOnce And j > 0 Then sngPrice = 0
-                        If blnX And j > 0 Then strRPrice = 0
+                        If blnRPriceOnce And j > 0 Then strRPrice = 0
                         ' A bad position stops here after the Mechanic row and any earlier detail
                         ' rows have already been written.
                         If CountByteNUM(Trim(MContent.listPos.Item(j))) <> 2 Then
@@ -1126,7 +1126,7 @@ nextPos:
                 UpdateDate("delete from mechanic where Factureno='" & Replace(strFNoBarPrint, "'", "''") & "'")
             End If
             strFNoBarPrint = ""
-            blnY = False
+            blnNewOrder = False
             MsgBox(ex.Message)
             showMSG("订单保存失败！", 0)
             WriteErrLogFile("frmInputInfo", "SaveAll", Err.Description & "  当时报错电脑" & ComputerName & "。程序版本号" & Version)
@@ -1136,13 +1136,13 @@ nextPos:
         ' The log is written after the database work, with every change noted in strInfo.
         SaveBLog(StrLog, intMID.ToString, Trim(txtID.Text), strInfo, strReason)
         ' The "订单录入" progress step is recorded only for orders created in this call.
-        If strSaveToProce = "1" And blnY Then
+        If strSaveToProce = "1" And blnNewOrder Then
             Dim isNeedGetOldMidProRecord As Integer = 0
             If StartNewTry > 0 And (tryKind = 2 Or tryKind = 3) Then isNeedGetOldMidProRecord = 1
             Dim strTime As String = GetFirstRecord("Select getdate()", 0, 0)
             saveOne(intMID, gUserDept, gUserName, gUserName, strTime, strTime, "订单录入", "", -1, -1, 1, -1, 0, 0, "订单录入", 0, "", isNeedGetOldMidProRecord, "")
         End If
-        If blnY Then
+        If blnNewOrder Then
             InsertDisnfect(intMID, 0, 0, False)  '消毒的插入
         End If
         '智能打印
@@ -1151,16 +1151,16 @@ nextPos:
                 strSavePrint = strSavePrint & "0"  '如果新版本没有最后一位，则添加一位0
             End If
             '新建并保存订单
-            If strSavePrint.Substring(0, 1) = "1" And blnY Then
+            If strSavePrint.Substring(0, 1) = "1" And blnNewOrder Then
                 '打印条码
                 Pdoc_tiaoma.PrinterSettings.PrinterName = strcode
                 Pdoc_tiaoma.Print()
             End If
-            If (blnY And strSavePrint.Substring(1, 1) = "1") Or (Not blnY And strSavePrint.Substring(3, 1) = "1") Then
+            If (blnNewOrder And strSavePrint.Substring(1, 1) = "1") Or (Not blnNewOrder And strSavePrint.Substring(3, 1) = "1") Then
                 pdocYdAPagesize()
                 PrintCheck()
             End If
-            If strSavePrint.Substring(2, 1) = "1" And blnY Then
+            If strSavePrint.Substring(2, 1) = "1" And blnNewOrder Then
                 Dim frmSPrint As New frmSPro
                 Dim liImid As New List(Of String)
                 ' Leaving here skips the form reset below.

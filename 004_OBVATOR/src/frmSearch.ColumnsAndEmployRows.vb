@@ -235,16 +235,16 @@ Partial Public Class frmSearch
     Private Function sPJBooking(ByVal strSQL As String)
         '东莞登记查询
         Dim rsTemp As New Recordset
-        Dim intKind As New ArrayList
+        Dim listStatus As New ArrayList
         Dim intCount As Integer
         Dim intCol As Integer
         ' Index 0 stays empty so a status code of 1 to 4 picks its text directly; code 3, for
         ' example, shows 拒绝.
-        intKind.Add("")
-        intKind.Add("待审批")
-        intKind.Add("已审批")
-        intKind.Add("拒绝")
-        intKind.Add("已发货")
+        listStatus.Add("")
+        listStatus.Add("待审批")
+        listStatus.Add("已审批")
+        listStatus.Add("拒绝")
+        listStatus.Add("已发货")
 
         rsTemp.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsTemp.RecordCount > 0 Then
@@ -265,7 +265,7 @@ Partial Public Class frmSearch
                     If IsNumeric(rsTemp.Fields(11).Value) Then
                         ' Only codes 1 to 4 get text; null, non-numeric, zero, negative or larger
                         ' codes leave column 11 blank.
-                        If rsTemp.Fields(11).Value > 0 And rsTemp.Fields(11).Value <= 4 Then msgResult.set_TextMatrix(intCount + 1, 11, intKind(rsTemp.Fields(11).Value))
+                        If rsTemp.Fields(11).Value > 0 And rsTemp.Fields(11).Value <= 4 Then msgResult.set_TextMatrix(intCount + 1, 11, listStatus(rsTemp.Fields(11).Value))
                     End If
                 End If
                 If IsDBNull(rsTemp.Fields(12).Value) = False Then msgResult.set_TextMatrix(intCount + 1, 12, rsTemp.Fields(12).Value)

@@ -11,7 +11,7 @@ Partial Public Class frmSearch
             ' refusal or a No answer commits an empty transaction, and any exception rolls back
             ' everything done since here.
             cnnGlobal.BeginTrans()
-            Dim intRowIndex As Integer
+            Dim intHID As Integer
             Select Case cboSearchClass.Text
                 Case "领料申请"
                     ' Column 11 holds the shipping status. A request already marked '已发货' cannot
@@ -44,27 +44,26 @@ Partial Public Class frmSearch
                     End If
                 Case "医院客户查询"
                     If MsgBox("您是否要删除该条记录？", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Select
-                    ' This holds the selected record's ID from selectID, not a grid row.
-                    intRowIndex = selectID(msgResult.Row - 1)
+                    intHID = selectID(msgResult.Row - 1)
                     Dim tb As New DataTable
                     Dim sqlstr As String
 
-                    If intRowIndex > 0 Then
+                    If intHID > 0 Then
                         tb = DataS("Select id from mechanic where hname='" & _
                         Replace(msgResult.TextMatrix(msgResult.Row, 2), "'", "''") & "'")
                         ' If a mechanic row still names this hospital, the hospital is only
                         ' flagged IsExist=1 instead of deleted. Its doctors and PValue rows are
                         ' removed in both cases.
                         If tb.Rows.Count > 0 Then
-                            sqlstr = " Update Hospital Set IsExist=1 Where ID=" & CStr(intRowIndex)
+                            sqlstr = " Update Hospital Set IsExist=1 Where ID=" & CStr(intHID)
                         Else
-                            sqlstr = " Delete From Hospital where ID=" & CStr(intRowIndex)
+                            sqlstr = " Delete From Hospital where ID=" & CStr(intHID)
                         End If
 
                         ' The statements are joined with spaces and sent as one batch in a single
                         ' Execute.
-                        sqlstr = sqlstr & " Delete From Doctor Where HID=" & CStr(intRowIndex)
-                        sqlstr = sqlstr & " Delete From PValue Where HID=" & CStr(intRowIndex)
+                        sqlstr = sqlstr & " Delete From Doctor Where HID=" & CStr(intHID)
+                        sqlstr = sqlstr & " Delete From PValue Where HID=" & CStr(intHID)
                     End If
                     If sqlstr.Trim <> "" Then
                         ' The shared connection is opened here if closed, with a client-side
@@ -219,10 +218,10 @@ Partial Public Class frmSearch
                 If cboTimeKind.SelectedIndex = 1 Then
                     dayKind = "DeliverDate"
                 End If
-                Dim frmHos As New frmMDetail()
+                Dim frmDetail As New frmMDetail()
 
-                frmHos.sMDay(datS, datEnd, dayKind, msgResult.TextMatrix(msgResult.Row, 1), msgResult.TextMatrix(msgResult.Row, 3))
-                frmHos.ShowDialog()
+                frmDetail.sMDay(datS, datEnd, dayKind, msgResult.TextMatrix(msgResult.Row, 1), msgResult.TextMatrix(msgResult.Row, 3))
+                frmDetail.ShowDialog()
 
             End If
 

@@ -178,7 +178,7 @@ Partial Public Class frmSearch
         End Try
     End Sub
     Private Sub pdoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pdoc.PrintPage
-        Dim SaveTo As String
+        Dim strPage As String
         Try
             Dim g As Graphics = e.Graphics
             Dim linePen As New Pen(Color.Black, 1)
@@ -259,9 +259,9 @@ Partial Public Class frmSearch
                     End If
                 End If
             Next
-            SaveTo = "第" & intPageNum & "页"
+            strPage = "第" & intPageNum & "页"
             ' The page number sits just below the printable body.
-            g.DrawString(SaveTo, MyFontContent, Brushes.Black, intLPos + (intWidth - SaveTo.Length * 30) / 2, intTPos + MyFontContent.Height + intHeight + 8)
+            g.DrawString(strPage, MyFontContent, Brushes.Black, intLPos + (intWidth - strPage.Length * 30) / 2, intTPos + MyFontContent.Height + intHeight + 8)
             linePen.Dispose()
             MyFontTitle.Dispose()
             MyFontContent.Dispose()

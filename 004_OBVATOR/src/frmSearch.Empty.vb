@@ -1,4 +1,0 @@
-Partial Public Class frmSearch
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,4 +1,4 @@
-// Stand-in for ACRptEngineX.ACRptEngine, the ActiveX report engine that 014_Warehouse (frmBooking.4) and 004_OBVATOR
+// Stand-in for ACRptEngineX.ACRptEngine, the ActiveX report engine that 014_Warehouse (frmBooking.AllRowsAndBillPrint) and 004_OBVATOR
 // (frmDisinfection, frmNewCheckQCGather) hand variables and ADO recordsets to and then preview through a designed
 // report file (.apt). The designer's layout is not rebuilt: the engine keeps what it is given and Preview shows it
 // plainly in a print preview window (the report file's name as title, the variables as "name: value" lines, each data

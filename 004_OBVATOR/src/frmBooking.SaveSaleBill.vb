@@ -118,7 +118,7 @@ Partial Public Class frmBooking
                                 ' per issue unit. For example, a price of 50 with Formula 10 and
                                 ' RateNum 10 gives 50.
                                 SQL = "SELECT BD.Price/U.Formula  FROM BDetail BD LEFT JOIN Unit U ON U.ID = BD.UnitID WHERE BD.ID = " & arrList.Item(4 * i + 2) & " AND Isnull(BD.PostilNumber,'') = '" & SqlText(arrList.Item(4 * i)) & "' AND CurrentNum > 0 "
-                                FirstPrice = CDec(GetFirstRecord(SQL, 0, 0).ToString) * RateNum
+                                FirstPrice = CDec(GetFirstRecord(SQL, 0, 0)) * RateNum
 
                                 RealOut = arrList.Item(i * 4 + 1)
                                 PostilNumber = arrList.Item(i * 4)
@@ -137,7 +137,7 @@ Partial Public Class frmBooking
                                 TotalPrice = TotalPrice + (RealOut * FirstPrice)                           '统计总额
                             Else
                                 SQL = " select  RPrice/(Select Formula from Unit where Unit.ID=OUTRefundingDetail.UnitID ) from OUTRefundingDetail Where ID=" & arrList.Item(4 * i + 2) & " AND CurrentNum > 0  "
-                                FirstPrice = CDec(GetFirstRecord(SQL, 0, 0).ToString) * RateNum                   '求基础单价
+                                FirstPrice = CDec(GetFirstRecord(SQL, 0, 0)) * RateNum                   '求基础单价
                                 RealOut = arrList.Item(i * 4 + 1)                                    '求领料数量
                                 PostilNumber = arrList.Item(i * 4)
 

@@ -148,7 +148,7 @@ Public Class frmProMiddle
 
                     Dim dt As New DataTable
                     Dim strSQL As String = ""
-                    strSQL = "select OtherName,Dept,NewDept.ID,Employ.ID from Employ,NewDept where Employ.Dept=NewDept.DName and Name='" & Replace(txtCoder.Text.ToString, "'", "''") & "'"
+                    strSQL = "select OtherName,Dept,NewDept.ID,Employ.ID from Employ,NewDept where Employ.Dept=NewDept.DName and Name='" & Replace(txtCoder.Text, "'", "''") & "'"
                     dt = modDataBase.DataS(strSQL)
                     If dt.Rows.Count < 1 Then
                         msg.strInfo = "数据库中无此工号"
@@ -283,7 +283,7 @@ Public Class frmProMiddle
                                                 " values(" & MID & "," & nowEID & ",getdate()," & comeDeptId & "," & getDeptId & ")"
                         End If
                         '判断部分
-                        Call saveOne(MID, comeDept, txtName.Text.ToString, txtName.Text.ToString, Now, Now, LastDept & ",部门交", "", -1, -1, 1, -1, 0, 0, LastDept, 0, "", 1, "")
+                        Call saveOne(MID, comeDept, txtName.Text, txtName.Text, Now, Now, LastDept & ",部门交", "", -1, -1, 1, -1, 0, 0, LastDept, 0, "", 1, "")
                         Call executeSQL(strSQL)
 
                     Else
@@ -324,9 +324,9 @@ Public Class frmProMiddle
 
                         ''以后 去掉多余的标记... 部门升至多接收成功标记 加20080827
                         Dim mCode As String = LastDept + ",部门交接"
-                        Call saveOne(MID, gUserDept, txtName.Text.ToString, txtName.Text.ToString, Now, Now, LastDept & ",部门接", "", -1, -1, 1, -1, 0, 0, LastDept, 0, "", 1, "")
+                        Call saveOne(MID, gUserDept, txtName.Text, txtName.Text, Now, Now, LastDept & ",部门接", "", -1, -1, 1, -1, 0, 0, LastDept, 0, "", 1, "")
 
-                        Call saveOne(MID, gUserDept, txtName.Text.ToString, txtName.Text.ToString, Now, Now, "", "", -1, -1, 0, -1, 0, 0, LastDept, 0, "", 1, "")
+                        Call saveOne(MID, gUserDept, txtName.Text, txtName.Text, Now, Now, "", "", -1, -1, 0, -1, 0, 0, LastDept, 0, "", 1, "")
 
                         ' ProMiddleData is written before the pending row is deleted. The delete
                         ' removes the order from the waiting list that SetDgvMList rebuilds.

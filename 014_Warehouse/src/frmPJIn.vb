@@ -203,7 +203,7 @@ Partial Public Class frmPJIn
                     ' Column 11 is tested for Nothing before it is trimmed, unlike the other
                     ' columns.
                     If dgv_Result.Rows.Item(i).Cells(11).Value Is Nothing Then
-                    ElseIf Trim(dgv_Result.Rows.Item(i).Cells(11).Value).ToString <> "" Then
+                    ElseIf Trim(dgv_Result.Rows.Item(i).Cells(11).Value) <> "" Then
                         rs.Fields("EndUseDateTime").Value = Trim(dgv_Result.Rows.Item(i).Cells(11).Value)
                     End If
 
@@ -262,7 +262,7 @@ Partial Public Class frmPJIn
                 ' Line total = quantity × price, rounded to intFloatDigits away from zero. For
                 ' example, 2.5 × 0.5 = 1.25 becomes 1.3 with one digit. The total is not
                 ' recalculated while either box is blank or exactly "0".
-                txtDetailTotal.Text = CStr(Math.Round(CDbl(Trim(txtNum.Text)) * CDbl(Trim(txtPrice.Text)), intFloatDigits, MidpointRounding.AwayFromZero)).ToString
+                txtDetailTotal.Text = CStr(Math.Round(CDbl(Trim(txtNum.Text)) * CDbl(Trim(txtPrice.Text)), intFloatDigits, MidpointRounding.AwayFromZero))
             End If
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & _
@@ -273,16 +273,13 @@ Partial Public Class frmPJIn
 
     Function GetID_WareHouse(ByVal WareHouse_Name As String) As Integer
         Dim strSQL As String
-        Dim intWareHouse_ID As Integer
         strSQL = "select id from WareHouse where name ='" & Replace(WareHouse_Name, "'", "''") & "'"
-        intWareHouse_ID = GetFirstRecord(strSQL, 1, 0)
-        Return intWareHouse_ID
+        Return GetFirstRecord(strSQL, 1, 0)
     End Function
 
     Function GetID_BuyKind(ByVal BuyKind As String) As Integer
         Dim strSQL As String
         Dim ds As New DataSet
-        Dim intBuyKind_ID As Integer
 
         strSQL = "select id from systemset where kind ='BuyKind' and value1 ='" & Replace(BuyKind, "'", "''") & "'"
         ds = GetDataResult(strSQL)
@@ -295,8 +292,7 @@ Partial Public Class frmPJIn
                 Return 0
             End If
         End If
-        intBuyKind_ID = ds.Tables(0).Rows(0)(0)
-        Return intBuyKind_ID
+        Return ds.Tables(0).Rows(0)(0)
     End Function
 
     Private Sub cbo_Storage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo_Storage.SelectedIndexChanged

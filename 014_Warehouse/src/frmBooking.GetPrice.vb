@@ -4,7 +4,7 @@ Partial Public Class frmBooking
    Private Function GetPrice(ByVal j As Integer, ByVal sid As Integer, ByVal lstcount As Integer, ByVal strBars As String, ByVal RealPrice As Decimal)
       Dim rs As New ADODB.Recordset, rs1 As New ADODB.Recordset, rs2 As New ADODB.Recordset
       Dim strsql As String, strs As String, strbarcode As String, strUnit As String, dec1 As Decimal, bf As Decimal, edf As Decimal
-      Dim pjid As Integer, bdid As Integer = 0, j1 As Integer, j2 As Integer, int As Integer = 0
+      Dim pjid As Integer, bdid As Integer = 0, j1 As Integer, j2 As Integer, intUnitID As Integer = 0
       Dim MulPrice As Decimal = 1
       strUnit = ""
       pjid = 0
@@ -12,7 +12,7 @@ Partial Public Class frmBooking
       strsql = "SELECT U.ID,U.Unit,U.Formula,U.PJID FROM Unit U LEFT JOIN NeedBooking NB ON NB.PJID = U.PJID AND NB.UnitID = U.ID WHERE NB.ID = " & dgvResult.CurrentRow.Cells(15).Value & ""
       rs.Open(strsql, cnnGlobal, 2, 3)
       If rs.RecordCount > 0 Then
-         int = rs.Fields(0).Value
+         intUnitID = rs.Fields(0).Value
          strUnit = rs.Fields(1).Value
          MulPrice = rs.Fields(2).Value
          pjid = rs.Fields(3).Value
@@ -83,7 +83,7 @@ Partial Public Class frmBooking
                rs1.Fields("ApplyPerson").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
                rs1.Fields("PJID").Value = pjid
                rs1.Fields("SID").Value = sid
-               rs1.Fields("UnitID").Value = int
+               rs1.Fields("UnitID").Value = intUnitID
                If lstcount > 0 Then
                   strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
                   rs2.Open(strbarcode, cnnGlobal, 2, 3)
@@ -119,7 +119,7 @@ Partial Public Class frmBooking
                rs1.Fields("ApplyPerson").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
                rs1.Fields("PJID").Value = pjid
                rs1.Fields("SID").Value = sid
-               rs1.Fields("UnitID").Value = int
+               rs1.Fields("UnitID").Value = intUnitID
                If lstcount > 0 Then
                   strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
                   rs2.Open(strbarcode, cnnGlobal, 2, 3)
@@ -152,7 +152,7 @@ Partial Public Class frmBooking
                      rs1.Fields("Name").Value = Trim(dgvResult.Rows(j).Cells(3).Value)
                      rs1.Fields("Type").Value = Trim(dgvResult.Rows(j).Cells(4).Value)
                      rs1.Fields("Num").Value = Trim(dgvResult.Rows(j).Cells(5).Value) - edf
-                     rs1.Fields("UnitID").Value = int
+                     rs1.Fields("UnitID").Value = intUnitID
                      rs1.Fields("Price").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      rs1.Fields("PayPercent").Value = 100.0
                      rs1.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
@@ -161,7 +161,7 @@ Partial Public Class frmBooking
                      rs1.Fields("ApplyPerson").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
                      rs1.Fields("PJID").Value = pjid
                      rs1.Fields("SID").Value = sid
-                     rs1.Fields("UnitID").Value = int
+                     rs1.Fields("UnitID").Value = intUnitID
                      If lstcount > 0 Then
                         strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
                         rs2.Open(strbarcode, cnnGlobal, 2, 3)
@@ -192,7 +192,7 @@ Partial Public Class frmBooking
                      rs1.Fields("Type").Value = Trim(dgvResult.Rows(j).Cells(4).Value)
                      rs1.Fields("Price").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      rs1.Fields("Num").Value = rs.Fields("currentnum").Value
-                     rs1.Fields("UnitID").Value = int
+                     rs1.Fields("UnitID").Value = intUnitID
                      rs1.Fields("PayPercent").Value = 100.0
                      rs1.Fields("OneSum").Value = rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      rs1.Fields("RealPrice").Value = RealPrice
@@ -200,7 +200,7 @@ Partial Public Class frmBooking
                      rs1.Fields("ApplyPerson").Value = Trim(dgvResult.Rows(j).Cells(1).Value)
                      rs1.Fields("PJID").Value = pjid
                      rs1.Fields("SID").Value = sid
-                     rs1.Fields("UnitID").Value = int
+                     rs1.Fields("UnitID").Value = intUnitID
                      If lstcount > 0 Then
                         strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
                         rs2.Open(strbarcode, cnnGlobal, 2, 3)

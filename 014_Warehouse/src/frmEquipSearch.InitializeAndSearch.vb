@@ -13,7 +13,7 @@ Partial Public Class frmEquipSearch
         Me.GroupBox7 = New GroupBox : Me.GroupBox1 = New GroupBox : Me.pnlEquipList = New Panel : Me.btnPrint = New Button : Me.pnlKeeperPlan = New Panel
         Me.Label35 = New Label : Me.Label34 = New Label : Me.dtpKPEnd = New DateTimePicker : Me.dtpKPStart = New DateTimePicker : Me.Label38 = New Label
         Me.Label32 = New Label : Me.cboKPPer = New ComboBox : Me.cboKPDept = New ComboBox : Me.txtKPEquipCode = New TextBox : Me.Label30 = New Label
-        Me.cboKPStop = New CheckBox : Me.chkKPRun = New CheckBox : Me.Label42 = New Label : Me.Label41 = New Label : Me.Label58 = New Label
+        Me.chkKPStop = New CheckBox : Me.chkKPRun = New CheckBox : Me.Label42 = New Label : Me.Label41 = New Label : Me.Label58 = New Label
         Me.Label57 = New Label : Me.Label39 = New Label : Me.cboKPType = New ComboBox : Me.cboKPName = New ComboBox : Me.cboKPKind = New ComboBox
         Me.Panel1 = New Panel : Me.dgvEquipList = New DataGridView : Me.dgvIORecord = New DataGridView : Me.dgvKeeperRecord = New DataGridView
         Me.dgvKeeperPlan = New DataGridView : Me.dgvMaintainRecord = New DataGridView : Me.dgvScrapRecord = New DataGridView : Me.PictureBox1 = New PictureBox
@@ -70,7 +70,7 @@ Partial Public Class frmEquipSearch
         Place(flp, Me.Label58, "型号") : Place(flp, Me.cboKPType, , 100) : Place(flp, Me.Label30, "设备条码") : Place(flp, Me.txtKPEquipCode, , , True)
         Place(flp, Me.Label32, "负责部门") : Place(flp, Me.cboKPDept) : Place(flp, Me.Label38, "负责人") : Place(flp, Me.cboKPPer)
         Place(flp, Me.Label34, "下次保养") : Place(flp, Me.dtpKPStart, , 100) : Place(flp, Me.Label35, "至") : Place(flp, Me.dtpKPEnd, , 100)
-        Place(flp, Me.chkKPRun, "执行中") : Place(flp, Me.cboKPStop, "已停止")
+        Place(flp, Me.chkKPRun, "执行中") : Place(flp, Me.chkKPStop, "已停止")
         Me.chkUse.Checked = True : Me.chkUnUse.Checked = True : Me.chkNormal.Checked = True : Me.chkMaintain.Checked = True : Me.chkScrap.Checked = True
         Me.chkKPRun.Checked = True
         Me.dtpListStart.Value = Today.AddMonths(-1) : Me.dtpKPStart.Value = Today : Me.dtpKPEnd.Value = Today.AddMonths(1)
@@ -178,7 +178,7 @@ Partial Public Class frmEquipSearch
                         strEquipWhere & " and (@p3='' or BD.BarCode=@p3) and (@p4='' or E.Dept=@p4) and (@p5='' or E.OtherName=@p5) order by IOR.ID desc", _
                         Cond(cboIOKind), Cond(cboIOName), Cond(cboIOType), txtIOEquipCode.Text.Trim, Cond(cboIOUseDept), Cond(cboIOUsePer))
                 Case 2
-                    Dim strPlan As String = IIf(chkKPRun.Checked, "1,", "") & IIf(cboKPStop.Checked, "0,", "") & "-1"
+                    Dim strPlan As String = IIf(chkKPRun.Checked, "1,", "") & IIf(chkKPStop.Checked, "0,", "") & "-1"
                     dgvKeeperPlan.DataSource = ParamTable(strEquip & ",Convert(varchar(10),KPD.NextKPDate,120) 下次保养时间,E.Dept 负责部门,E.OtherName 保养负责人," & _
                         "case KP.State when 1 then '执行中' else '已停止' end 计划状态" & strEquipFrom & _
                         " join EquipKPDetail KPD on KPD.EquipID=ED.ID join EquipKeeperPlan KP on KP.ID=KPD.KPID left join Employ E on E.ID=KP.EID" & _

@@ -60,11 +60,7 @@ Partial Public Class frmEquipSearch
     Friend WithEvents cboKPDept As System.Windows.Forms.ComboBox
     Friend WithEvents txtKPEquipCode As System.Windows.Forms.TextBox
     Friend WithEvents Label30 As System.Windows.Forms.Label
-    ''' <summary>
-    ''' cboKPStop is declared as a CheckBox, not a ComboBox. Code that reads it must use Checked or
-    ''' CheckState, and will not find Items or SelectedValue on it.
-    ''' </summary>
-    Friend WithEvents cboKPStop As System.Windows.Forms.CheckBox
+    Friend WithEvents chkKPStop As System.Windows.Forms.CheckBox
     Friend WithEvents chkKPRun As System.Windows.Forms.CheckBox
     Friend WithEvents Label42 As System.Windows.Forms.Label
     Friend WithEvents Label41 As System.Windows.Forms.Label

@@ -168,7 +168,7 @@ Partial Public Class frmPJOut
             dgv_Result.Rows.Add(txtPCoder.Text, cboName.Text, dtUnit.Rows(0)(0) & "", cboUnit.Text, txtPJAmount.Text, _
                                 Val(txtOneSum.Text), Val(txtPercent.Text), decReal, Math.Round(CDec(txtPJAmount.Text) * decReal, AmountDigit), BarcodeTextBox.Text, _
                                 ProducerComboBox.Text, cboPostil.Text, ApprovePostilTextBox.Text, "", EndUseDateTimePicker.Value.ToString("yyyy-MM-dd"), _
-                                OutputRemarkTextBoxTextBox.Text, intPJID, dtUnit.Rows(0)(1), _
+                                OutputRemarkTextBox.Text, intPJID, dtUnit.Rows(0)(1), _
                                 dtUnit.Rows(0)(2), txtPostilPJNum.Text, IIf(rdoRefunding.Checked, 1, 0), "")
             btnCls_Click(sender, e)
         Catch ex As Exception
@@ -179,7 +179,7 @@ Partial Public Class frmPJOut
 
     Private Sub btnCls_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCls.Click
         For Each ctl As Control In New Control() {txtPCoder, cboName, BarcodeTextBox, ProducerComboBox, cboPostil, txtPostilPJNum, ApprovePostilTextBox, txtPJAmount, _
-                                                  txtOneSum, txtPercent, txtRealPrice, OutputRemarkTextBoxTextBox, txtTKNum}
+                                                  txtOneSum, txtPercent, txtRealPrice, OutputRemarkTextBox, txtTKNum}
             ctl.Text = ""
         Next
         cboPostil.Items.Clear()
@@ -198,7 +198,7 @@ Partial Public Class frmPJOut
             txtPercent.Text = .Cells("折扣").Value & ""
             txtRealPrice.Text = .Cells("折后单价").Value & ""
             cboPostil.Text = .Cells("批号").Value & ""
-            OutputRemarkTextBoxTextBox.Text = .Cells("备注").Value & ""
+            OutputRemarkTextBox.Text = .Cells("备注").Value & ""
         End With
     End Sub
 

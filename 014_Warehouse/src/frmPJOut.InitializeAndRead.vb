@@ -12,7 +12,7 @@ Partial Public Class frmPJOut
         Me.components = New System.ComponentModel.Container
         Me.txtNO = New TextBox : Me.txtSaleNo = New TextBox : Me.txtPCoder = New TextBox : Me.txtPercent = New TextBox : Me.txtRealPrice = New TextBox
         Me.txtCCoder = New TextBox : Me.txtOneSum = New TextBox : Me.txtCell = New TextBox : Me.txtRemark = New TextBox : Me.BarcodeTextBox = New TextBox
-        Me.ApprovePostilTextBox = New TextBox : Me.OutputRemarkTextBoxTextBox = New TextBox : Me.txtPJAmount = New TextBox : Me.txtTKNum = New TextBox
+        Me.ApprovePostilTextBox = New TextBox : Me.OutputRemarkTextBox = New TextBox : Me.txtPJAmount = New TextBox : Me.txtTKNum = New TextBox
         Me.txtPostilPJNum = New TextBox : Me.txtPriced = New TextBox
         Me.cboCustom = New ComboBox : Me.cboPayFormat = New ComboBox : Me.ProducerComboBox = New ComboBox : Me.cboName = New ComboBox
         Me.cboKind = New ComboBox : Me.cboFirst = New ComboBox : Me.cbo_Storage = New ComboBox : Me.cboUnit = New ComboBox : Me.cboPostil = New ComboBox
@@ -72,7 +72,7 @@ Partial Public Class frmPJOut
         Place(flpItem, Me.Label30, "有效期") : Place(flpItem, Me.EndUseDateTimePicker, , 100, True)
         Place(flpItem, Me.Label34, "数量") : Place(flpItem, Me.txtPJAmount, , 60) : Place(flpItem, Me.cboUnit, , 60) : Place(flpItem, Me.lbCurrentUnit)
         Place(flpItem, Me.Label19, "单价") : Place(flpItem, Me.txtOneSum, , 70) : Place(flpItem, Me.Label20, "折扣%") : Place(flpItem, Me.txtPercent, , 50)
-        Place(flpItem, Me.Label21, "折后单价") : Place(flpItem, Me.txtRealPrice, , 70) : Place(flpItem, Me.Label22, "备注") : Place(flpItem, Me.OutputRemarkTextBoxTextBox)
+        Place(flpItem, Me.Label21, "折后单价") : Place(flpItem, Me.txtRealPrice, , 70) : Place(flpItem, Me.Label22, "备注") : Place(flpItem, Me.OutputRemarkTextBox)
         Place(flpItem, Me.Panel2) : Me.Panel2.Size = New Size(330, 28)
         Dim flpTK As FlowLayoutPanel = NewFlow(Me.Panel2, DockStyle.Fill)
         Place(flpTK, Me.RdoNormal, "出库") : Place(flpTK, Me.rdoRefunding, "退库") : Place(flpTK, Me.Label36, "退库数量") : Place(flpTK, Me.txtTKNum, , 60)

@@ -38,7 +38,7 @@ Partial Class frmPJOut
     Friend WithEvents Label30 As System.Windows.Forms.Label
     Friend WithEvents Label31 As System.Windows.Forms.Label
     Friend WithEvents Label32 As System.Windows.Forms.Label
-    Friend WithEvents OutputRemarkTextBoxTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents OutputRemarkTextBox As System.Windows.Forms.TextBox
     Friend WithEvents cboName As System.Windows.Forms.ComboBox
     Friend WithEvents Label33 As System.Windows.Forms.Label
     Friend WithEvents cboKind As System.Windows.Forms.ComboBox

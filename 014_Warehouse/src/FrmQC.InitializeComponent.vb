@@ -15,7 +15,7 @@ Partial Public Class FrmQC
         Me.Label5 = New Label : Me.Label8 = New Label : Me.Label10 = New Label : Me.Label12 = New Label : Me.Label13 = New Label
         Me.Label15 = New Label : Me.Label16 = New Label : Me.Label17 = New Label : Me.Label19 = New Label : Me.Label21 = New Label
         Me.Label22 = New Label : Me.Label23 = New Label : Me.Label26 = New Label
-        Me.cboPName = New ComboBox : Me.cboLinkman = New ComboBox : Me.ProviderRemarkTextBox = New ComboBox
+        Me.cboPName = New ComboBox : Me.cboLinkman = New ComboBox : Me.ProviderRemarkComboBox = New ComboBox
         Me.DealMethodComboBox = New ComboBox : Me.cboCheck = New ComboBox
         Me.txtTel = New TextBox : Me.txtPhone = New TextBox : Me.txtAddress = New TextBox : Me.txtAppNum = New TextBox
         Me.txtWareHouse = New TextBox : Me.txtShow = New TextBox : Me.PQCCountTextBox = New TextBox : Me.QCPercentTextBox = New TextBox
@@ -68,7 +68,7 @@ Partial Public Class FrmQC
         Place(flp, Me.Label5, "仓库") : Place(flp, Me.txtWareHouse, , , True)
         Place(flp, Me.lblItem04, "供应商") : Place(flp, Me.cboPName, , 200) : Place(flp, Me.Label2, "联系人") : Place(flp, Me.cboLinkman)
         Place(flp, Me.Label1, "电话") : Place(flp, Me.txtTel) : Place(flp, Me.Label3, "手机") : Place(flp, Me.txtPhone, , , True)
-        Place(flp, Me.Label8, "地址") : Place(flp, Me.txtAddress, , 320) : Place(flp, Me.Label26, "供应商评价") : Place(flp, Me.ProviderRemarkTextBox, , 200)
+        Place(flp, Me.Label8, "地址") : Place(flp, Me.txtAddress, , 320) : Place(flp, Me.Label26, "供应商评价") : Place(flp, Me.ProviderRemarkComboBox, , 200)
 
         Me.GroupBox3.Text = "进货明细 / 质检物品 / 质检内容"
         Me.GroupBox3.Dock = DockStyle.Fill

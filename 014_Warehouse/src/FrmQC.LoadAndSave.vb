@@ -7,7 +7,7 @@ Partial Public Class FrmQC
         Dim rstData As New ADODB.Recordset
         Dim strSql As String
         Dim i As Integer
-        ProviderRemarkTextBox.Items.Clear()
+        ProviderRemarkComboBox.Items.Clear()
         strSql = "select id, Value1 from SystemSet where kind='ProviderJudge'"
         rstData.Open(strSql, cnnGlobal, 2, 3)
         If rstData.RecordCount > 0 Then
@@ -16,7 +16,7 @@ Partial Public Class FrmQC
             rstData.MoveFirst()
             For i = 0 To rstData.RecordCount - 1
                 If Not IsDBNull(rstData.Fields(0).Value) Then
-                    ProviderRemarkTextBox.Items.Add(rstData.Fields(1).Value)
+                    ProviderRemarkComboBox.Items.Add(rstData.Fields(1).Value)
                 End If
                 rstData.MoveNext()
             Next
@@ -272,7 +272,7 @@ Partial Public Class FrmQC
                     rstQC.Fields("ProviderCPerson").Value = cboLinkman.Text
                     rstQC.Fields("CPersonPhone").Value = txtTel.Text
                     rstQC.Fields("ProviderAddress").Value = txtAddress.Text
-                    rstQC.Fields("ProviderRemark").Value = ProviderRemarkTextBox.Text
+                    rstQC.Fields("ProviderRemark").Value = ProviderRemarkComboBox.Text
                     rstQC.Fields("BuyInAmount").Value = BuyInAmountTextBox.Text
                     rstQC.Fields("QCAmount").Value = QCSumAmountTextBox.Text
                     rstQC.Fields("PassAmount").Value = PQCCountTextBox.Text

@@ -12,7 +12,7 @@ Partial Public Class FrmQC
 
     '清空录入的内容（供应商列表保留），质检员为当前用户
     Private Sub ClearText()
-        For Each ctl As Control In New Control() {cboPName, cboLinkman, txtTel, txtPhone, txtAddress, ProviderRemarkTextBox, txtWareHouse, _
+        For Each ctl As Control In New Control() {cboPName, cboLinkman, txtTel, txtPhone, txtAddress, ProviderRemarkComboBox, txtWareHouse, _
                                                   BuyInAmountTextBox, QCSumAmountTextBox, PQCCountTextBox, QCPercentTextBox, PassPercentTextBox, DealMethodComboBox}
             ctl.Text = ""
         Next
@@ -41,7 +41,7 @@ Partial Public Class FrmQC
         cboLinkman.Text = dr(5) & ""
         txtTel.Text = dr(6) & ""
         txtAddress.Text = dr(7) & ""
-        ProviderRemarkTextBox.Text = dr(8) & ""
+        ProviderRemarkComboBox.Text = dr(8) & ""
         BuyInAmountTextBox.Text = Val(dr(9) & "")
         QCSumAmountTextBox.Text = Val(dr(10) & "")
         PQCCountTextBox.Text = Val(dr(11) & "")

@@ -100,7 +100,7 @@ Partial Public Class FrmQC
     Friend WithEvents PQCCountTextBox As System.Windows.Forms.TextBox
     Friend WithEvents cboLinkman As System.Windows.Forms.ComboBox
     Friend WithEvents txtDate As System.Windows.Forms.DateTimePicker
-    Friend WithEvents ProviderRemarkTextBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ProviderRemarkComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents txtAddress As System.Windows.Forms.TextBox
     Friend WithEvents Label26 As System.Windows.Forms.Label
     Friend WithEvents Label15 As System.Windows.Forms.Label

@@ -197,9 +197,8 @@ Partial Public Class frmDefHospital
                 ' afterwards.
                 SaveOperatLog("Hospital", "删除", "医生名称：" & GetFirstRecord("select Name from doctor where ID in (" & strDelDocID & ")", 0, 1), iListID)
                 sStr = "delete from Doctor where ID in (" & strDelDocID & ")"
-                ' State 1 means the connection is open. Otherwise it is reopened with a client
-                ' cursor before executing.
-                If cnnGlobal.State = 1 Then
+                ' A closed connection is reopened with a client cursor before executing.
+                If cnnGlobal.State = adStateOpen Then
                     cnnGlobal.Execute(sStr)
                 Else
                     cnnGlobal.CursorLocation = CursorLocationEnum.adUseClient
@@ -242,7 +241,7 @@ Partial Public Class frmDefHospital
                 If sStr <> "" Then
 
                     SaveOperatLog("Hospital", "修改", "医生名称：" & strNames, iListID)
-                    If cnnGlobal.State = 1 Then
+                    If cnnGlobal.State = adStateOpen Then
                         cnnGlobal.Execute(sStr)
                     Else
                         cnnGlobal.CursorLocation = CursorLocationEnum.adUseClient
@@ -275,7 +274,7 @@ Partial Public Class frmDefHospital
                 Next
                 If sStr <> "" Then
                     SaveOperatLog("Hospital", "添加", "医生名称：" & strNames, iListID)
-                    If cnnGlobal.State = 1 Then
+                    If cnnGlobal.State = adStateOpen Then
                         cnnGlobal.Execute(sStr)
                     Else
                         cnnGlobal.CursorLocation = CursorLocationEnum.adUseClient
@@ -288,7 +287,7 @@ Partial Public Class frmDefHospital
             If strDelPriceID <> "" Then
                 SaveOperatLog("Hospital", "删除", "产品名称：" & GetFirstRecord("select PName from pvalue where ID in (" & strDelPriceID & ")", 0, 1), iListID)
                 sStr = "delete from PValue where ID in (" & strDelPriceID & ")"
-                If cnnGlobal.State = 1 Then
+                If cnnGlobal.State = adStateOpen Then
                     cnnGlobal.Execute(sStr)
                 Else
                     cnnGlobal.CursorLocation = CursorLocationEnum.adUseClient
@@ -320,7 +319,7 @@ Partial Public Class frmDefHospital
                         End If
                     Next
                     If sStr <> "" Then
-                        If cnnGlobal.State = 1 Then
+                        If cnnGlobal.State = adStateOpen Then
                             cnnGlobal.Execute(sStr)
                         Else
                             cnnGlobal.CursorLocation = CursorLocationEnum.adUseClient
@@ -349,7 +348,7 @@ Partial Public Class frmDefHospital
                     sStr = " Insert Into Pvalue (HID,PName,Type,Price,RPrice,IsCard) Values ( " & iListID & ",'" & Replace(listName(j - 1), "'", "''") & "','" & Replace(msgPrice.TextMatrix(j, 2), "'", "''") & "'," & dPriceServer & "," & dPriceRetain & "," & iIslabel & ")"
                     sName = listName(j - 1) & "：实价：" & dPriceServer & "报价：" & dPriceRetain
                     SaveOperatLog("Hospital", "添加", "产品名称：" & sName, iListID)
-                    If cnnGlobal.State = 1 Then
+                    If cnnGlobal.State = adStateOpen Then
                         cnnGlobal.Execute(sStr)
                     Else
                         cnnGlobal.CursorLocation = CursorLocationEnum.adUseClient
@@ -360,7 +359,7 @@ Partial Public Class frmDefHospital
 
                 Next
             End If
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
             clsAll()
             cboName.Focus()
         Catch myerror As Exception

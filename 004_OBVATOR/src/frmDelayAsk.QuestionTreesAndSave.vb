@@ -169,7 +169,7 @@ Partial Public Class frmDelayAsk
             SaveAnswers()
             SaveDeliverDate()
             SaveBLog("待问", MID, txtFactureNo.Text, "延期待问", txtRemark.Text)
-            showMSG("订单已进入待问！", 0)
+            showMSG("订单已进入待问！", msgStyle.sysOK)
             getFacInfo()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")
@@ -191,7 +191,7 @@ Partial Public Class frmDelayAsk
                 saveOne(MID, cboGotoDept.Text, "", "", Now, Now, "待问完成", "", -1, -1, 0, -1, 0, 0, cboGotoProcedure.Text, 0, "", 1, "")
             End If
             SaveBLog("待问完成", MID, txtFactureNo.Text, "延期待问", txtRemark.Text)
-            showMSG("待问已完成！", 0)
+            showMSG("待问已完成！", msgStyle.sysOK)
             getFacInfo()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")

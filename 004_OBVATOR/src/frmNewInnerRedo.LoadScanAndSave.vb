@@ -299,7 +299,7 @@ Partial Public Class frmNewInnerRedo
                 End If
                 SaveBLog("内返", intMID, LstFactureno(intIndex), strKind, strRespon)
             Next
-            showMSG("内返保存成功！", 0)
+            showMSG("内返保存成功！", msgStyle.sysOK)
             ClsAll()
             lstProcedure.Items.Clear()
             lstRProcedure.Items.Clear()

@@ -133,7 +133,7 @@ Partial Public Class frmSystem
 
             executeSQL(strSqlT)
 
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
 
         Else
 

@@ -7,8 +7,7 @@ Partial Public Class frmSystem
     Private Function GetBooking()
         ' Loads every system setting into the form's controls. One recordset is reused for every
         ' query, so each Open must be matched by a Close before the next Open, because ADO raises
-        ' an error when opening a recordset that is already open. The Open arguments 2 and 3
-        ' request a dynamic cursor with optimistic locking.
+        ' an error when opening a recordset that is already open.
         Dim rs As New ADODB.Recordset
         Dim SQL As String
         Dim i As Integer
@@ -48,7 +47,7 @@ Partial Public Class frmSystem
             Me.chkRedoFree.Checked = False
         Else
             SQL = "select Value1,Value2,Isnull(Value4,0) Value4 from SystemSet where kind='RedoNum'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     Me.txtRepairNum.Text = rs.Fields(0).Value
@@ -74,7 +73,7 @@ Partial Public Class frmSystem
             Me.cboBookingNO.SelectedIndex = 0
         Else
             SQL = "select Value1,Isnull(Value2,0) Value2,Isnull(Value4,0) Value4 from SystemSet where kind='BookingNO'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     ' Any value other than "1" selects index 0.
@@ -107,7 +106,7 @@ Partial Public Class frmSystem
             Me.cboPriced.SelectedIndex = 0
         Else
             SQL = "select Value1 from SystemSet where kind='Priced'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     If rs.Fields(0).Value <> "1" Then
@@ -130,7 +129,7 @@ Partial Public Class frmSystem
             Me.cboProPriceKind.SelectedIndex = 0
         Else
             SQL = "select Value1,Value2 from SystemSet where kind='ProPriceKind'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     ' Any value other than "0" or "1" selects index 2.
@@ -159,7 +158,7 @@ Partial Public Class frmSystem
             executeSQL(SQL)
         Else
             SQL = "select Value1,Value2 from SystemSet where kind='UnDefRemind'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     If IsNumeric(rs.Fields(0).Value) Then
@@ -184,7 +183,7 @@ Partial Public Class frmSystem
             executeSQL(SQL)
         Else
             SQL = "select Value1,Value2,Value4  from SystemSet where kind='FNoCount'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     Me.txtFNMin.Text = rs.Fields(0).Value
@@ -207,7 +206,7 @@ Partial Public Class frmSystem
             executeSQL(SQL)
         Else
             SQL = "select Value1,Value2 from SystemSet where kind='AllowAutoIndex'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     ' These flags are only ever set to True here; an unchecked state comes from
@@ -230,7 +229,7 @@ Partial Public Class frmSystem
             executeSQL(SQL)
         Else
             SQL = "select Value1,Value2 from SystemSet where kind='TimeDivision'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     If rs.Fields(0).Value = "1" Then Me.chkDivision.Checked = True
@@ -254,7 +253,7 @@ Partial Public Class frmSystem
             executeSQL(SQL)
         Else
             SQL = "select Value1,Value2 from SystemSet where kind='TimeLater'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     If rs.Fields(0).Value = "1" Then Me.chkLater.Checked = True
@@ -276,7 +275,7 @@ Partial Public Class frmSystem
             Me.cboBoxColorTime.SelectedIndex = 0
         Else
             SQL = "select Value1 from SystemSet where kind='BoxColorTime'"
-            rs.Open(SQL, cnnGlobal, 2, 3)
+            rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs.RecordCount = 1 Then
                 If Not IsDBNull(rs.Fields(0).Value) Then
                     ' A value outside "0" to "3" leaves the selection unchanged.
@@ -300,7 +299,7 @@ Partial Public Class frmSystem
         ' the cboAutoRemark item at that index, so that list must hold at least seven items; other
         ' values are skipped. The loop counts with RecordCount and advances with MoveNext.
         SQL = "select distinct Value1 from SystemSet where kind='AutoRemark'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             For i = 0 To rs.RecordCount - 1
                 If Not IsDBNull(rs.Fields(0).Value) Then
@@ -326,7 +325,7 @@ Partial Public Class frmSystem
         rs.Close()
 
         SQL = "select distinct Value1 from SystemSet where kind='SendFinishTime'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             ' Value1 is used directly as the selected index of cboSendFinishTime, and only the
             ' first row is read. With no row, the selection is cleared.
@@ -337,7 +336,7 @@ Partial Public Class frmSystem
         rs.Close()
         'Find ModifyDelayDaysTime
         SQL = "select distinct Isnull(Value1,0),Isnull(value2,0) from SystemSet where kind='ModifyLimitTime'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             Me.txtLimitTime.Text = rs.Fields(0).Value
             Me.txtFroTime.Text = rs.Fields(1).Value
@@ -346,7 +345,7 @@ Partial Public Class frmSystem
 
         '选择送货单位
         SQL = "select value1 from systemset where kind='selecthospital'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 If rs.Fields(0).Value = 1 Then
@@ -359,7 +358,7 @@ Partial Public Class frmSystem
         rs.Close()
         'Find AutoPic
         SQL = "Select Isnull(value1,0),Isnull(value2,0) from systemset where kind='AutoPic'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             ' A Value2 of 3 checks both new and old, 2 checks only old, and 1 checks only new;
             ' other values leave both unchanged. Nothing is cleared when Value1 is not 1.
@@ -381,7 +380,7 @@ Partial Public Class frmSystem
         'FindSavePName
         Me.chkSavePName.Checked = False
         SQL = "Select value1 from systemset where kind='SavePName'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             If Not IsDBNull(rs.Fields(0).Value) Then
                 If rs.Fields(0).Value = 1 Then
@@ -392,7 +391,7 @@ Partial Public Class frmSystem
         rs.Close()
         'Find PicturePlace
         SQL = "Select Isnull(Value1,0) Value1,Value2,Value4 from systemset where kind='PicturePlace'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             ' A numeric Value1 becomes cboPicSave's index. The URL and credentials are read only
             ' when Value1 is 1.
@@ -449,7 +448,7 @@ Partial Public Class frmSystem
         End If
 
         SQL = "select Value3 from SystemSet where kind='MDesign1'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         ' Exactly one row is required; none or several leave the picture unchanged.
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields("Value3").Value) Then
@@ -469,7 +468,7 @@ Partial Public Class frmSystem
         rs.Close()
 
         SQL = "select Value3 from SystemSet where kind='MDesign2'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs.Fields("Value3").Value) Then
                 Dim LastSize As Integer = UBound(rs.Fields("Value3").Value)
@@ -489,7 +488,7 @@ Partial Public Class frmSystem
         'Find chkShowHospitalProduct由于主打有的加工中心已经成型的款，而附件工厂还在加工。保留个用于控制是否显示不一致工艺的开关。
         chkShowHospitalProduct.Checked = False
         SQL = "select Isnull(Value1,0) Value1,kind from SystemSet where kind='ToothPro'"
-        rs.Open(SQL, cnnGlobal, 2, 3)
+        rs.Open(SQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             ' A Value1 of 0 leaves the box unchecked and any other value checks it; a null reads
             ' as 0.

@@ -23,7 +23,7 @@ Partial Public Class frmSystem
             executeSQL(sqlTemp)
         Else
             sqlTemp = "select Value1,Value2,Value3 from SystemSet where kind='CapName'"
-            rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+            rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rsTemp.RecordCount = 1 Then
                 If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                     txtCapName.Text = rsTemp.Fields(0).Value
@@ -75,7 +75,7 @@ Partial Public Class frmSystem
             executeSQL(sqlTemp)
         Else
             sqlTemp = "select Value1,Value2 from SystemSet where kind='CapTel'"
-            rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+            rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rsTemp.RecordCount = 1 Then
                 If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                     txtCapTel.Text = rsTemp.Fields(0).Value
@@ -98,7 +98,7 @@ Partial Public Class frmSystem
             ' Value4 fills txtCapNo0, but the default insert writes only Value1 and Value2. After
             ' a fresh insert, txtCapNo0 keeps its current text.
             sqlTemp = "select Value1,Value2,Value4 from SystemSet where kind='CapNo'"
-            rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+            rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rsTemp.RecordCount = 1 Then
                 If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                     txtCapNo1.Text = rsTemp.Fields(0).Value
@@ -121,7 +121,7 @@ Partial Public Class frmSystem
             executeSQL(sqlTemp)
         Else
             sqlTemp = "select Value1,Value2 from SystemSet where kind='CapAD'"
-            rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+            rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rsTemp.RecordCount = 1 Then
                 If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                     txtCapAD.Text = rsTemp.Fields(0).Value
@@ -143,7 +143,7 @@ Partial Public Class frmSystem
             executeSQL(sqlTemp)
         Else
             sqlTemp = "select Value1,Value2 from SystemSet where kind='CapQRCode'"
-            rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+            rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rsTemp.RecordCount = 1 Then
                 If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                     txtQRCode.Text = rsTemp.Fields(0).Value
@@ -153,7 +153,7 @@ Partial Public Class frmSystem
         End If
         ' CapProvincesInfo
         sqlTemp = "select Value1,Value2,Value4 from SystemSet where kind='CapProvincesInfo'"
-        rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+        rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsTemp.RecordCount = 1 Then
             If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                 cboProvince.Text = rsTemp.Fields(0).Value
@@ -171,7 +171,7 @@ Partial Public Class frmSystem
         ' value.
         sqlTemp = "select Value1 from SystemSet where kind='CapCreationTime'"
 
-        rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+        rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsTemp.RecordCount = 1 Then
             If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                 ' The stored value must convert to a date inside the picker's MinDate and MaxDate
@@ -192,7 +192,7 @@ Partial Public Class frmSystem
         Dim sqlTemp As String
 
         sqlTemp = "Select Value1 from systemset where kind='ProcedureDay'"
-        rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+        rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         ' Unlike the registration settings, a missing ProcedureDay row is not written back. The 3
         ' is only shown.
         If rsTemp.RecordCount > 0 Then
@@ -248,7 +248,7 @@ Partial Public Class frmSystem
             executeSQL(strSQL)
         Else
             sqlTemp = "select Value1,Value2 from SystemSet where kind='ProShowAddKind'"
-            rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+            rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rsTemp.RecordCount = 1 Then
                 If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                     ' Only the value "1" checks the box. Any other value clears it, and null
@@ -281,7 +281,7 @@ Partial Public Class frmSystem
             executeSQL(strSQL)
         Else
             sqlTemp = "select Value1,Value2 from SystemSet where kind='BigDeptProOnly'"
-            rsTemp.Open(sqlTemp, cnnGlobal, 2, 3)
+            rsTemp.Open(sqlTemp, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rsTemp.RecordCount = 1 Then
                 If Not (IsDBNull(rsTemp.Fields(0).Value)) Then
                     If rsTemp.Fields(0).Value = "1" Then

@@ -397,7 +397,7 @@ Partial Public Class frmSystem
                 ' again with Enter.
                 txtAQuestion.Text = lstAsk.SelectedItem
                 lstAsk.Items.Remove(lstAsk.SelectedItem)
-                showMSG("删除成功！", 0)
+                showMSG("删除成功！", msgStyle.sysOK)
             End If
         End If
     End Sub

@@ -370,7 +370,7 @@ Partial Public Class frmSystem
                 Rs.Close()
 #End Region
 
-                showMSG("保存成功！", 0)
+                showMSG("保存成功！", msgStyle.sysOK)
             Else
                 ' This message means an insert in the second batch failed after the deletes had
                 ' already run.

@@ -327,7 +327,7 @@ Partial Public Class frmSystem
 
         ' This message is reached only when every grid row passed and saved.
         getDodSet()
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
 
     End Sub
 
@@ -421,7 +421,7 @@ SaveAutoTransfer:
 
 ShowResult:
         If k3 >= 1 Then
-            showMSG("保存成功", 0)
+            showMSG("保存成功", msgStyle.sysOK)
         End If
     End Function
 

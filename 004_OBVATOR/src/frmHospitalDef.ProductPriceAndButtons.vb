@@ -9,7 +9,6 @@ Partial Public Class frmHospitalDef
 
   '保存治疗价格  1.添加 2.删除
   Private Function saveProductPrice() As Integer
-    Dim intRtn As Integer = 0
     Dim intRsRow As Integer = 0  '记录数量
     Dim Price As Double    '实价
     Dim RPrice As Double     '报价
@@ -183,8 +182,7 @@ Partial Public Class frmHospitalDef
       UpdateDate(strSQL)
     End If
     ' Always returns 1; execution failures are not reported through this value.
-    intRtn = 1
-    Return intRtn
+    Return 1
   End Function
 
   Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click

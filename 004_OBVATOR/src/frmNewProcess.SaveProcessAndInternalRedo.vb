@@ -13,7 +13,6 @@ Partial Public Class frmNewProcess
         Dim isSave As Boolean = True
         Dim dealCount As Integer = 0
 
-        Dim tmpFNO As FNOContent
         Dim sFNO As String = ""
         Dim lstSelectFacNo As New ArrayList
         Dim deptName As String = Trim(txtDept.Text)
@@ -21,8 +20,7 @@ Partial Public Class frmNewProcess
         ' sFNO is the comma-joined order list used in IN clauses. lstSelectFacNo holds the same
         ' IDs without duplicates.
         For i As Integer = 0 To listOk.Count - 1
-            tmpFNO = CType(listOk.Item(i), FNOContent)
-            FNOC = tmpFNO
+            FNOC = CType(listOk.Item(i), FNOContent)
             If sFNO = "" Then
                 sFNO = FNOC.FNO
             Else
@@ -96,7 +94,6 @@ Partial Public Class frmNewProcess
                 ' When the count is a multiple of 10, the last pass would start past the end, so
                 ' it is skipped.
                 If i * 10 > listOk.Count - 1 Then Exit For
-                Dim oc As FNOContent
                 If (i + 1) * 10 - 1 >= listOk.Count Then
                     RValue = listOk.Count - 1
                 Else
@@ -105,8 +102,7 @@ Partial Public Class frmNewProcess
                 MDIDStr = ""
 
                 For j As Integer = i * 10 To RValue
-                    oc = CType(listOk.Item(j), FNOContent)
-                    FNOC = oc
+                    FNOC = CType(listOk.Item(j), FNOContent)
                     MDIDStr &= FNOC.FNO.ToString & ", "
                 Next
                 ' This drops the trailing separator, e.g. "12, 15, " becomes "12, 15".
@@ -125,7 +121,7 @@ Partial Public Class frmNewProcess
 
                     IsNormalFinished = True
                     Dim orderProcedureDetail As OrderProcedureDetail = CType(orderProcedureDetailList.Item(orders), OrderProcedureDetail)
-                    Dim productProcedureDetailArr As ArrayList = CType(orderProcedureDetail.getProductProcedureDetailArr, ArrayList)
+                    Dim productProcedureDetailArr As ArrayList = orderProcedureDetail.getProductProcedureDetailArr
                     Dim orderID As Integer = orderProcedureDetail.getOrderID
 
                     ' The old date goes into FTime and the new one into PTime, both at minute
@@ -287,7 +283,7 @@ GotoAddMInfo:
                             ' match this product, see the branch below.
                             If (CountRealCount1 > 0 And RedoKind = 0) Then
                                 sqlstr &= RedoKind.ToString() & ", "
-                                TeethPos = CInt(RedoKind.ToString())
+                                TeethPos = RedoKind
                                 FrontPoint = 0
                                 AfterPoint = 0
                                 BasePoint = 0
@@ -313,7 +309,7 @@ GotoAddMInfo:
 
                                     sqlstr0 = "SELECT Count(Distinct md.id)-Count(Distinct Start) ,Count(Distinct Start)  from mdetail md left join BridgeAndLost bl   on md.mid=bl.mid and ToothKind=ProName And bl.Kind=1  And Start=TPosition   where md.mid =" & orderProcedureDetail.getOrderID.ToString & MDetailTPositionStr & " And TPosition< 50 and Toothkind='" & SqlLiteralText(productProcedureDetail.getProductName) & "' "
                                     sqlstr1 = " SELECT TPosition from Mdetail  Where MID=" & orderProcedureDetail.getOrderID.ToString & " And ToothKind='" & SqlLiteralText(productProcedureDetail.getProductName) & "' " & MDetailTPositionStr
-                                    strTeethPos = GetPos(CInt(orderProcedureDetail.getOrderID.ToString), productProcedureDetail.getProductName, MDetailTPositionStr)
+                                    strTeethPos = GetPos(orderProcedureDetail.getOrderID, productProcedureDetail.getProductName, MDetailTPositionStr)
 
                                     SetFrontAndAfter(strTeethPos, FrontPoint, AfterPoint)
                                     GetBaseAndLost(sqlstr0, BasePoint, LostPoint)

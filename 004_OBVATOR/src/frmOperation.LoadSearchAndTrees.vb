@@ -285,8 +285,7 @@ Partial Public Class frmOperation
         Me.Cursor = Cursors.Default
     End Sub
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim backgroundWorker As BackgroundWorker = DirectCast(sender, BackgroundWorker)
-        showProgress(backgroundWorker)
+        showProgress(DirectCast(sender, BackgroundWorker))
     End Sub
 
     Private Sub showProgress(ByVal worker As BackgroundWorker)

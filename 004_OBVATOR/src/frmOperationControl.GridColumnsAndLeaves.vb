@@ -332,12 +332,12 @@ Partial Public Class frmOperationControl
             For i = CInt(cboStartDate.Text) To CInt(cboEndDate.Text)
                 If chkNum.Checked Then
                     DC = New DataColumn
-                    DC.ColumnName = CStr(i & " 数量")
+                    DC.ColumnName = i & " 数量"
                     DT.Columns.Add(DC)
                 End If
                 If chkMoney.Checked And gUserPurview.Substring(28, 1) = "1" Then
                     DC = New DataColumn
-                    DC.ColumnName = CStr(i & " 金额")
+                    DC.ColumnName = i & " 金额"
                     DT.Columns.Add(DC)
                 End If
             Next

@@ -207,7 +207,7 @@ Partial Public Class frmHospitalDef
         End If
       End If
       saveOperatLog("Hospital", "删除", "删除：" & txtName.Text, HID)
-      showMSG("删除成功！", 0)
+      showMSG("删除成功！", msgStyle.sysOK)
       ' Clearing HID and reinitialising keeps a later save from writing to the deleted clinic.
       HID = 0
       InitAll(0)
@@ -316,7 +316,7 @@ Partial Public Class frmHospitalDef
 
       ' Rtn was the loop counter above and is reused here for the batch result shown to the user.
       Rtn = UpdateDate(SQLStr)
-      showMSG("执行结果为：" & Rtn & "行", 0)
+      showMSG("执行结果为：" & Rtn & "行", msgStyle.sysOK)
     Catch ex As Exception
       MsgBox(ex.Message)
     End Try
@@ -369,7 +369,7 @@ Partial Public Class frmHospitalDef
       End If
       If strSQL.Trim() <> "" Then
         UpdateDate(strSQL)
-        showMSG("变更成功！", 0)
+        showMSG("变更成功！", msgStyle.sysOK)
         ' The tree is rebuilt so the moved clinics appear under their new area.
         SetTreeNode(trvHosList, "", "")
       End If

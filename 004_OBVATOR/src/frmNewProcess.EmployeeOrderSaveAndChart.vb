@@ -187,7 +187,7 @@ Partial Public Class frmNewProcess
             If Not saveProcess(strProcedure, intPID, DID, EID) Then Return False
         Next
         InsertMprocedureLog(1)
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
         ClsAll(1)
         UpdateChart()
         Return True

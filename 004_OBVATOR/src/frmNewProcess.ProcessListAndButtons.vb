@@ -41,9 +41,9 @@ Partial Public Class frmNewProcess
         '插入日志记录
         InsertMprocedureLog(0)
         If intCount = 1 Then
-            showMSG("完成收模！", 0)
+            showMSG("完成收模！", msgStyle.sysOK)
         Else
-            showMSG("消毒工序不需要接收！", 0)
+            showMSG("消毒工序不需要接收！", msgStyle.sysOK)
         End If
         ClsAll(0)
     End Function

@@ -253,7 +253,7 @@ Partial Public Class frmParameter
         ' Entries take the form "Section*Key*Value". The success message shows only when
         ' SaveAllXml returns True.
         If Not SaveAllXml(filelist, "") Then Exit Function
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
     End Function
 #End Region
 
@@ -424,7 +424,7 @@ Partial Public Class frmParameter
         fileList.Add("ProductEnterSeq*ProductEnterValue*" & Trim(strProductSeq) & "*name*productenterfocus")
 
         If Not SaveAllXml(fileList, "") Then Exit Function
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
     End Function
 #End Region
 
@@ -446,7 +446,7 @@ Partial Public Class frmParameter
         filelist.Add("InPut*InputKind*" & Trim(strFValue1))
         filelist.Add("InPut*MenuBarHide*" & Trim(strFValue3))
         If Not SaveAllXml(filelist, "") Then Exit Function
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
     End Function
 #End Region
 

@@ -120,7 +120,7 @@ Partial Public Class frmParameter
             ' When SaveAllXml fails, the method ends without the success message.
             If SaveAllXml(arr, "") = False Then Exit Function
 
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         End If
     End Function
 
@@ -283,7 +283,7 @@ Partial Public Class frmParameter
 
         If SaveAllXml(workList, "") = False Then Exit Sub
 
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
     End Sub
 #End Region
 
@@ -336,7 +336,7 @@ Partial Public Class frmParameter
 
         If SaveAllXml(sendprint, "") = False Then Exit Sub
 
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
     End Sub
 #End Region
 

@@ -261,7 +261,7 @@ Partial Public Class frmTranOrders
                 End Try
             End Using
             SaveBLog("保存", CStr(intNewMID), Trim(txtID.Text), "网络订单转入", "")
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
             TMID = 0
             clsAll()
             setGrid()

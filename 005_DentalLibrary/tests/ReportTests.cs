@@ -3,7 +3,7 @@ using DentalLibrary.report;
 using grproLib;
 using Xunit;
 
-/// <summary>frmReport's product summary table (ProductSum.ForPrint), as frmReport.3 fills the model.</summary>
+/// <summary>frmReport's product summary table (ProductSum.ForPrint), as frmReport.GetTableTail (frmReport.TableTail.vb) fills the model.</summary>
 public class ReportTests
 {
     [Fact]

@@ -20,7 +20,7 @@ Partial Public Class frmFinished
         strAreaName = ""
         strKind = ""
         sqlStr = "select HName,DName,DeliverDate,FinishDate,PName from Mechanic where ID=" & intMID & ""
-        rd.Open(sqlStr, cnnGlobal, 2, 3)
+        rd.Open(sqlStr, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rd.RecordCount > 0 Then
             If Not IsDBNull(rd.Fields(0).Value) Then strHospitalName = rd.Fields(0).Value
             If Not IsDBNull(rd.Fields(1).Value) Then strAreaName = rd.Fields(1).Value
@@ -39,7 +39,7 @@ Partial Public Class frmFinished
         ' strTKind is placed straight inside the IN list, so it must already be a comma-separated
         ' list in SQL form.
         sqlStr = "select ToothKind,TPosition from MDetail where MID=" & intMID & " and ToothKind in (" & strTKind & ") order by ToothKind,TPosition"
-        rd.Open(sqlStr, cnnGlobal, 2, 3)
+        rd.Open(sqlStr, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rd.RecordCount > 0 Then
             For i As Integer = 0 To rd.RecordCount - 1
                 If Not IsDBNull(rd.Fields(1).Value) Then
@@ -94,14 +94,14 @@ Partial Public Class frmFinished
 
         ' Only the first distinct value is taken when several rows exist.
         Dim strSQL As String = "select distinct Value1 from SystemSet where kind='SendFinishTime'"
-        rdTemp.Open(strSQL, cnnGlobal, 2, 3)
+        rdTemp.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rdTemp.RecordCount > 0 Then
             If Not IsDBNull(rdTemp.Fields(0).Value) Then SendFinishTime = rdTemp.Fields(0).Value
         End If
         rdTemp.Close()
 
         strSQL = "select Value1,Value2 from SystemSet where kind='ProPriceKind'"
-        rdTemp.Open(strSQL, cnnGlobal, 2, 3)
+        rdTemp.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         ' Each setting is applied only when exactly one row exists; zero or duplicate rows leave
         ' the current value.
         If rdTemp.RecordCount = 1 Then
@@ -114,7 +114,7 @@ Partial Public Class frmFinished
         rdTemp.Close()
 
         strSQL = "select Value1 from SystemSet where kind='ProSafeDate'"
-        rdTemp.Open(strSQL, cnnGlobal, 2, 3)
+        rdTemp.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         ' The default of 60 applies only to a non-numeric value; a null leaves the field as it
         ' was.
         If rdTemp.RecordCount = 1 Then
@@ -129,7 +129,7 @@ Partial Public Class frmFinished
         rdTemp.Close()
 
         strSQL = "select Value1,Value2 from SystemSet where kind='CardPrintCount'"
-        rdTemp.Open(strSQL, cnnGlobal, 2, 3)
+        rdTemp.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rdTemp.RecordCount = 1 Then
             If Not IsDBNull(rdTemp.Fields(0).Value) Then
                 ' A non-numeric count falls back to one card per page; a null leaves the field as
@@ -151,7 +151,7 @@ Partial Public Class frmFinished
         rdTemp.Close()
 
         strSQL = "select Value1,Value2 from SystemSet where kind='CardPrintLeftATop'"
-        rdTemp.Open(strSQL, cnnGlobal, 2, 3)
+        rdTemp.Open(strSQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rdTemp.RecordCount = 1 Then
             If Not IsDBNull(rdTemp.Fields(0).Value) Then
                 If IsNumeric(rdTemp.Fields(0).Value) Then

@@ -57,9 +57,9 @@ Partial Public Class frmFinished
                 strFKind = ""
                 ' Details are read in TPosition order, so strs lists positions in that order.
                 StrDown = "Select * from MDetail where MID=" & listID(i - 1) & " order by TPosition"
-                ' 2 and 3 are the ADODB values adOpenDynamic and adLockOptimistic. The one
-                ' Recordset is reused, so it must be closed before the next matched row opens it.
-                Rec.Open(StrDown, cnnGlobal, 2, 3)
+                ' The one Recordset is reused, so it must be closed before the next matched row
+                ' opens it.
+                Rec.Open(StrDown, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                 If Rec.RecordCount > 0 Then
                     For j As Integer = 0 To Rec.RecordCount - 1
                         ' A row with a null Toothkind is skipped entirely, including its position.
@@ -166,7 +166,7 @@ Partial Public Class frmFinished
         Me.strSaleMan = ""
         Me.strAllPos = ""
         strSql = "select HName,Area,DeliverDate,FinishDate,BoxNo from Mechanic where ID=" & listID(Me.intPRow - 1) & ""
-        Rec.Open(strSql, cnnGlobal, 2, 3)
+        Rec.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If Rec.RecordCount > 0 Then
             If IsDBNull(Rec.Fields(0).Value) = False Then
                 Me.strHospitalName = Rec.Fields(0).Value
@@ -195,7 +195,7 @@ Partial Public Class frmFinished
         ' Sorting by ToothKind puts each kind's rows together. The loop relies on this to close a
         ' group when the kind changes.
         strSql = "select ToothKind,TPosition,IsCard,Price from MDetail where MID=" & listID(Me.intPRow - 1) & " order by ToothKind,TPosition"
-        Rec.Open(strSql, cnnGlobal, 2, 3)
+        Rec.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If Rec.RecordCount > 0 Then
             For i = 0 To Rec.RecordCount - 1
                 If IsDBNull(Rec.Fields(0).Value) = False Then
@@ -283,7 +283,7 @@ Partial Public Class frmFinished
         Me.strColor = ""
         ' Only distinct, non-empty colours are kept, joined by commas.
         strSql = "select Distinct Color from MDetail where MID=" & listID(Me.intPRow - 1) & " and Color<>''"
-        Rec.Open(strSql, cnnGlobal, 2, 3)
+        Rec.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If Rec.RecordCount > 0 Then
             For i = 0 To Rec.RecordCount - 1
                 If IsDBNull(Rec.Fields(0).Value) = False Then
@@ -301,7 +301,7 @@ Partial Public Class frmFinished
         Rec.Close()
         Me.strMaterial = ""
         strSql = "select Distinct Material from MDetail where MID=" & listID(Me.intPRow - 1) & " and Material<>''"
-        Rec.Open(strSql, cnnGlobal, 2, 3)
+        Rec.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If Rec.RecordCount > 0 Then
             For i = 0 To Rec.RecordCount - 1
                 If IsDBNull(Rec.Fields(0).Value) = False Then
@@ -320,7 +320,7 @@ Partial Public Class frmFinished
         ' Raw materials follow the teeth in strItems. Each is written as name, an optional unit
         ' price from PJ, then MCount followed by "克；".
         strSql = "select MName,MCount from BInMaterial where MID=" & listID(Me.intPRow - 1) & " and MName<>''"
-        Rec.Open(strSql, cnnGlobal, 2, 3)
+        Rec.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If Rec.RecordCount > 0 Then '原料
             For i = 0 To Rec.RecordCount - 1
                 If IsDBNull(Rec.Fields(0).Value) = False And IsDBNull(Rec.Fields(1).Value) = False Then

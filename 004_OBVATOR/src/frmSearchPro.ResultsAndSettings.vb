@@ -19,7 +19,7 @@ Partial Public Class frmSearchPro
         strSql &= getQueryLimitMID()
         strOrder &= " order by FinishDate,AcceptDate"
         strSql &= strOrder
-        rstTemp.Open(strSql, cnnGlobal, 2, 3)
+        rstTemp.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rstTemp.RecordCount > 0 Then
             Dim I As Integer = 0
             Dim intIndex As Integer = 0
@@ -163,7 +163,7 @@ Partial Public Class frmSearchPro
             If gUserPurview.Substring(29, 1) <> 1 Then strSql = strSql & " and mid in (select id from mechanic where hname in(select name from hospital where isvip <> 1) ) "
             strSql = strSql & getQueryLimitMID.Replace("Mechanic.id", "mid")
         End If
-        rstTemp.Open(strSql, cnnGlobal, 2, 3)
+        rstTemp.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rstTemp.RecordCount > 0 Then
             Dim I As Integer
             ' Each record fills the last grid row, and AddItem then leaves an empty row for the
@@ -256,7 +256,7 @@ Partial Public Class frmSearchPro
         Dim rstTemp As New ADODB.Recordset
         Dim strSql As String
         strSql = "select * from Mechanic where ID=" & intID & getQueryLimitMID() & ""
-        rstTemp.Open(strSql, cnnGlobal, 2, 3)
+        rstTemp.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rstTemp.RecordCount > 0 Then
             If IsDBNull(rstTemp.Fields("FactureNo").Value) = False Then msgResult.TextMatrix(msgResult.Rows - 1, 2) = rstTemp.Fields("FactureNo").Value
             If IsDBNull(rstTemp.Fields("Finished").Value) = False Then intTemp = rstTemp.Fields("Finished").Value

@@ -60,7 +60,7 @@ Partial Public Class frmReport
                 If D.Rows(Count)("ItemField").ToString <> "" And D.Rows(Count)("ItemField").ToString <> "CompanyPicture" And D.Rows(Count)("ItemField").ToString <> "PageNo" Then
                     IGroup.Controls.Add(grproLib.GRControlType.grctStaticBox).Name = UserStr
                     If D.Rows(Count)("IsCenter") = 1 Then
-                        IGroup.Controls(UserStr).AsStaticBox.Center = 1
+                        IGroup.Controls(UserStr).AsStaticBox.Center = GRCenterStyle.grcsHorizontal
                         IGroup.Controls(UserStr).AsStaticBox.TextAlign = grproLib.GRTextAlign.grtaTopCenter
                     ElseIf D.Rows(Count)("IsCenter") = 2 Then
                         IGroup.Controls(UserStr).AsStaticBox.AlignColumn = "(GridLeft)"
@@ -112,7 +112,7 @@ Partial Public Class frmReport
 
                     IGroup.Controls.Add(GRControlType.grctPictureBox).Name = UserStr
                     If D.Rows(Count)("IsCenter") = 1 Then
-                        IGroup.Controls(UserStr).AsPictureBox.Center = 1
+                        IGroup.Controls(UserStr).AsPictureBox.Center = GRCenterStyle.grcsHorizontal
                     ElseIf D.Rows(Count)("IsCenter") = 2 Then
                         IGroup.Controls(UserStr).AsPictureBox.AlignColumn = "(GridLeft)"
                         IGroup.Controls(UserStr).AsPictureBox.AlignColumnSide = grproLib.GRAlignColumnStyle.grpsLeftSide
@@ -169,7 +169,7 @@ Partial Public Class frmReport
                     IGroup.Controls.Add(grproLib.GRControlType.grctMemoBox).Name = UserStr
 
                     If D.Rows(Count)("IsCenter") = 1 Then
-                        IGroup.Controls(UserStr).AsMemoBox.Center = 1
+                        IGroup.Controls(UserStr).AsMemoBox.Center = GRCenterStyle.grcsHorizontal
                         IGroup.Controls(UserStr).AsMemoBox.TextAlign = grproLib.GRTextAlign.grtaMiddleCenter
 
                     ElseIf D.Rows(Count)("IsCenter") = 2 Then
@@ -222,7 +222,7 @@ Partial Public Class frmReport
 
 
                     If D.Rows(Count)("IsCenter") = 1 Then
-                        IGroup.Controls(UserStr).AsMemoBox.Center = 1
+                        IGroup.Controls(UserStr).AsMemoBox.Center = GRCenterStyle.grcsHorizontal
                         IGroup.Controls(UserStr).AsMemoBox.TextAlign = grproLib.GRTextAlign.grtaTopCenter
 
                     ElseIf D.Rows(Count)("IsCenter") = 2 Then
@@ -400,7 +400,7 @@ Partial Public Class frmReport
                     End If
 
                     If D.Rows(Count)("IsCenter") = 1 Then
-                        IGroup.Controls(UserStr).AsMemoBox.Center = 1
+                        IGroup.Controls(UserStr).AsMemoBox.Center = GRCenterStyle.grcsHorizontal
                         IGroup.Controls(UserStr).AsMemoBox.TextAlign = grproLib.GRTextAlign.grtaTopCenter
                     ElseIf D.Rows(Count)("IsCenter") = 2 Then
                         IGroup.Controls(UserStr).AsMemoBox.AlignColumn = "(GridLeft)"
@@ -439,7 +439,7 @@ Partial Public Class frmReport
                         End If
 
                         If D.Rows(Count)("IsCenter") = 1 Then
-                            IGroup.Controls(UserStr).AsMemoBox.Center = 1
+                            IGroup.Controls(UserStr).AsMemoBox.Center = GRCenterStyle.grcsHorizontal
                             IGroup.Controls(UserStr).AsMemoBox.TextAlign = grproLib.GRTextAlign.grtaTopCenter
                         ElseIf D.Rows(Count)("IsCenter") = 2 Then
                             IGroup.Controls(UserStr).AsMemoBox.AlignColumn = "(GridLeft)"

@@ -455,7 +455,7 @@ Partial Public Class frmReport
                 ' field name.
                 Report.DetailGrid.Recordset.AddField(clinfo.m_FieldName, clinfo.m_FieldType)
                 Dim fld As grproLib.IGRField = Report.FieldByName(clinfo.m_FieldName)
-                Report.DetailGrid.Columns.Item(clinfo.m_FieldName).ContentCell.TextAlign = 34
+                Report.DetailGrid.Columns.Item(clinfo.m_FieldName).ContentCell.TextAlign = GRTextAlign.grtaMiddleCenter
                 Report.DetailGrid.Columns.Item(clinfo.m_FieldName).ContentCell.ShrinkFontToFit = True
                 Report.DetailGrid.Columns.Item(clinfo.m_FieldName).ContentCell.WordWrap = True
 
@@ -602,7 +602,7 @@ Partial Public Class frmReport
                     If tbField.Rows(i).Item("columBold") = 1 Then
                         Report.ColumnByName(strFieldState).TitleCell.Font.Bold = True
                     End If
-                    Report.ColumnByName(strFieldState).TitleCell.TextAlign = 34
+                    Report.ColumnByName(strFieldState).TitleCell.TextAlign = GRTextAlign.grtaMiddleCenter
                     Report.ColumnByName(strFieldState).TitleCell.WordWrap = True
                 Next
                 Report.DetailGrid.ColumnTitle.RepeatStyle = 2

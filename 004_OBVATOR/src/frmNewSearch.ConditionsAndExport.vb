@@ -420,8 +420,7 @@ Partial Public Class frmNewSearch
 
     '获得筛选右键菜单DB
     Private Function getSetRightButtonMenuDB() As current.RightButtonMenu
-        Dim setFilterMenuDB As New RightButtonMenu(connectionInit)
-        Return setFilterMenuDB
+        Return New RightButtonMenu(connectionInit)
     End Function
 
 

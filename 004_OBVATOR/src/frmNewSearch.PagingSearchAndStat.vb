@@ -84,10 +84,8 @@ Partial Public Class frmNewSearch
             btn_goodsreport.Enabled = False
             btn_orderreport.Enabled = False
         End If
-        Dim s As String '查询按姓名还是客户编号
         xmlInfo.Load(Application.StartupPath & "\set.xml")
-        s = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(5).ChildNodes.Item(0).InnerText
-        strFValue1 = s
+        strFValue1 = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(5).ChildNodes.Item(0).InnerText '查询按姓名还是客户编号
     End Sub
 
     Private Sub paging(ByVal pageNo As Integer, ByVal firstPage As Integer, ByVal lastPage As Integer)

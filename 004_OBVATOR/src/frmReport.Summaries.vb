@@ -151,15 +151,13 @@ Partial Public Class frmReport
     ''' 不管是使用次数（count）还是金额(number)，分为所有和医院
     ''' </remarks>
     Private Function UnionBinmaterial(ByVal Name As String, Optional ByVal str As String = "", Optional ByVal Price As String = "") As String
-        Dim strUnion As String = ""
         Dim strPrice As String = ""
 
         If Price <> "" Then
             Price = ",Cast(Msub/MCount as float)"
             strPrice = ",Msub,MCount"
         End If
-        strUnion = " Union  select " & Name & " Name,sum(b.MCount) Num,Unit" & Price & " from mechanic   join mdetail  on mechanic.id=mdetail.mid  Join Hospital H on mechanic.Hname=H.Name  join binmaterial b on mechanic.id=b.mid and mdetail.toothkind=b.Proname  Left join Pvalue on Pvalue.HID=H.ID and Pvalue.PName=b.MName and Isnull(Pvalue.IsMaterial,0)=1   join PJ p on p.Name=b.MName and Isnull(p.IsMaterial,0)=1  Where 1=1 " & PublicWhere.Replace("Toothkind", "MName").Replace("Product", "PJ") & str & " group by " & Name & ",Unit " & strPrice
-        Return strUnion
+        Return " Union  select " & Name & " Name,sum(b.MCount) Num,Unit" & Price & " from mechanic   join mdetail  on mechanic.id=mdetail.mid  Join Hospital H on mechanic.Hname=H.Name  join binmaterial b on mechanic.id=b.mid and mdetail.toothkind=b.Proname  Left join Pvalue on Pvalue.HID=H.ID and Pvalue.PName=b.MName and Isnull(Pvalue.IsMaterial,0)=1   join PJ p on p.Name=b.MName and Isnull(p.IsMaterial,0)=1  Where 1=1 " & PublicWhere.Replace("Toothkind", "MName").Replace("Product", "PJ") & str & " group by " & Name & ",Unit " & strPrice
     End Function
 
 #End Region

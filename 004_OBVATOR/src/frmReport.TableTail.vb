@@ -243,9 +243,7 @@ Partial Public Class frmReport
                             End If
                         End If
                     ElseIf tb.Rows(i)("ItemField").ToString = "PageNo" Then
-                        Dim ck2 As Boolean
-                        ck2 = (tb.Rows(i)("ItemField").ToString = "PageNo")
-                        If ck2 Then
+                        If tb.Rows(i)("ItemField").ToString = "PageNo" Then
                             ' Page-number boxes are named FooterPageNo plus the row index.
                             ControlName = "FooterPageNo" & i
                         End If

@@ -9,7 +9,6 @@ Partial Public Class frmSearchPro
         Dim intFinish As Integer = 0
         Dim rstTemp As New ADODB.Recordset
         Dim strSql As String
-        Dim strOrder As String = ""
         ' gDatePar wraps strStart and strEnd on both sides, so both bounds are inclusive.
         strSql = "select * from Mechanic where AcceptDate>=" & gDatePar & strStart & gDatePar & " and AcceptDate<=" & gDatePar & strEnd & gDatePar & ""
         ' Only the 30th character of gUserPurview is read, so the string must be at least 30
@@ -17,8 +16,7 @@ Partial Public Class frmSearchPro
         ' out.
         If gUserPurview.Substring(29, 1) <> 1 Then strSql &= " and HName in (select Name from hospital where isvip <> 1) "
         strSql &= getQueryLimitMID()
-        strOrder &= " order by FinishDate,AcceptDate"
-        strSql &= strOrder
+        strSql &= " order by FinishDate,AcceptDate"
         rstTemp.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rstTemp.RecordCount > 0 Then
             Dim I As Integer = 0

@@ -245,51 +245,51 @@ Partial Public Class frmNewSearch
             dateByOneDateTimePicker.Enabled = True
         End If
         If radioByFromTo.Checked = True And radioByOneDay.Checked = False Then
-            dateFrom = Format(dateFromDateTimePicker.Value, "yyyy-MM-dd HH:mm").ToString()
-            dateTo = Format(dateToDateTimePicker.Value, "yyyy-MM-dd HH:mm").ToString()
+            dateFrom = Format(dateFromDateTimePicker.Value, "yyyy-MM-dd HH:mm")
+            dateTo = Format(dateToDateTimePicker.Value, "yyyy-MM-dd HH:mm")
         ElseIf radioByFromTo.Checked = False And radioByOneDay.Checked = True Then
-            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd").ToString()
-            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd").ToString()
+            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd")
+            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd")
         Else
-            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd").ToString()
-            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd").ToString()
+            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd")
+            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd")
         End If
     End Sub
     Private Sub dateByOneDateTimePicker_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dateByOneDateTimePicker.ValueChanged
         If radioByFromTo.Checked = True And radioByOneDay.Checked = False Then
-            dateFrom = Format(dateFromDateTimePicker.Value, "yyyy-MM-dd HH:mm").ToString()
-            dateTo = Format(dateToDateTimePicker.Value, "yyyy-MM-dd HH:mm").ToString()
+            dateFrom = Format(dateFromDateTimePicker.Value, "yyyy-MM-dd HH:mm")
+            dateTo = Format(dateToDateTimePicker.Value, "yyyy-MM-dd HH:mm")
         ElseIf radioByFromTo.Checked = False And radioByOneDay.Checked = True Then
-            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd").ToString()
-            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd").ToString()
+            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd")
+            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd")
         Else
-            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd").ToString()
-            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd").ToString()
+            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd")
+            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd")
         End If
     End Sub
 
     Private Sub dateFromDateTimePicker_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dateFromDateTimePicker.ValueChanged
         If radioByFromTo.Checked = True And radioByOneDay.Checked = False Then
-            dateFrom = Format(dateFromDateTimePicker.Value, "yyyy-MM-dd HH:mm").ToString()
-            dateTo = Format(dateToDateTimePicker.Value, "yyyy-MM-dd HH:mm").ToString()
+            dateFrom = Format(dateFromDateTimePicker.Value, "yyyy-MM-dd HH:mm")
+            dateTo = Format(dateToDateTimePicker.Value, "yyyy-MM-dd HH:mm")
         ElseIf radioByFromTo.Checked = False And radioByOneDay.Checked = True Then
-            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd").ToString()
-            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd").ToString()
+            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd")
+            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd")
         Else
-            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd").ToString()
-            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd").ToString()
+            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd")
+            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd")
         End If
     End Sub
     Private Sub dateToDateTimePicker_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dateToDateTimePicker.ValueChanged
         If radioByFromTo.Checked = True And radioByOneDay.Checked = False Then
-            dateFrom = Format(dateFromDateTimePicker.Value, "yyyy-MM-dd HH:mm").ToString()
-            dateTo = Format(dateToDateTimePicker.Value, "yyyy-MM-dd HH:mm").ToString()
+            dateFrom = Format(dateFromDateTimePicker.Value, "yyyy-MM-dd HH:mm")
+            dateTo = Format(dateToDateTimePicker.Value, "yyyy-MM-dd HH:mm")
         ElseIf radioByFromTo.Checked = False And radioByOneDay.Checked = True Then
-            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd").ToString()
-            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd").ToString()
+            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd")
+            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd")
         Else
-            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd").ToString()
-            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd").ToString()
+            dateFrom = Format(dateByOneDateTimePicker.Value, "yyyy-MM-dd")
+            dateTo = Format(dateByOneDateTimePicker.Value.AddDays(1), "yyyy-MM-dd")
         End If
     End Sub
 
@@ -352,7 +352,7 @@ Partial Public Class frmNewSearch
                         Next
 
                         For col = 0 To visableColumns.Length - 1
-                            If CStr(order.OrderColumns.columnInfoAll(CInt(visableColumns(col))).getDetailType) = "P" Then
+                            If order.OrderColumns.columnInfoAll(CInt(visableColumns(col))).getDetailType = "P" Then
                                 haspText = True
                                 Exit For
                             End If

@@ -33,8 +33,8 @@ Partial Public Class frmNewSearch
         orderInfoGrid.FixedRows = 1
         orderInfoGrid.FixedColumns = 1
         cboxSqlByDate.Text = CStr(cboxSqlByDate.Items(0))
-        dateFromDateTimePicker.Value = Format(Now.AddMonths(-1), "yyyy-MM-dd").ToString
-        dateToDateTimePicker.Value = Format(Now(), "yyyy-MM-dd 23:59").ToString
+        dateFromDateTimePicker.Value = Format(Now.AddMonths(-1), "yyyy-MM-dd")
+        dateToDateTimePicker.Value = Format(Now(), "yyyy-MM-dd 23:59")
         orderInfoGrid.Redim(0, 0)
         orderInfoGrid.ColumnsCount = visableColumns.Length + 1
         orderInfoGrid.Rows.Insert(0)
@@ -93,7 +93,7 @@ Partial Public Class frmNewSearch
         For i = 0 To pagingPanel.Controls.Count - 1
             k = firstPage
             For j = 1 To 10
-                If pagingPanel.Controls(i).Name.ToString.Equals("pLink" + j.ToString) Then
+                If pagingPanel.Controls(i).Name.Equals("pLink" + j.ToString) Then
 
                     pagingPanel.Controls(i).Text = CStr(k)
                     pagingPanel.Controls(i).ForeColor = Color.Blue
@@ -285,7 +285,7 @@ Partial Public Class frmNewSearch
                     End If
                 Next k
                 For k = 0 To visableColumns.Length - 1
-                    If CStr(OrderColumns.columnInfoAll(CInt(visableColumns(k))).getDetailType) = "P" Then
+                    If OrderColumns.columnInfoAll(CInt(visableColumns(k))).getDetailType = "P" Then
                         bProductPrinted = True '产品信息
                         Exit For
                     End If

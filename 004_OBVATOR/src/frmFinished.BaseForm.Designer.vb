@@ -1,4 +1,0 @@
-Partial Class frmFinished
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -65,11 +65,11 @@ Module modBusiness
             Dim strSQL As String
             ' The new remark goes in front of the old one. Single quotes are doubled so the text
             ' stays inside its SQL literal.
-            strSQL = "Update Mechanic set TryState=2,RealTryDate=" & gDatePar & getDateAndTime(7) & gDatePar & ",Remark='" & Replace(strRemark, "'", "''") & "'+ IsNull(Remark,'') ,finished =" & intState & " where ID=" & intID
+            strSQL = "Update Mechanic set TryState=2,RealTryDate=" & gDatePar & getDateAndTime(modGlobalFunction.[getType].type_Smalldate) & gDatePar & ",Remark='" & Replace(strRemark, "'", "''") & "'+ IsNull(Remark,'') ,finished =" & intState & " where ID=" & intID
 
             ' A State of 1 means the shared connection is open; if it is not, it is reopened with
             ' a client cursor first.
-            If cnnGlobal.State = 1 Then
+            If cnnGlobal.State = adStateOpen Then
                 cnnGlobal.Execute(strSQL)
 
             Else

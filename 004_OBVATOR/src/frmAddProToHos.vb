@@ -54,7 +54,7 @@ Public Class frmAddProToHos
         Dim strPk As String = getOperatorProductKind()
         ' An empty kind list means no Kind filter at all.
         strSql = "select Name from Product Where IsInvalid<>1 " & IIf(strPk = "", "", " And Kind in (" & strPk & ")") & " order by Name"
-        mrdGL.Open(strSql, cnnGlobal, 2, 3)
+        mrdGL.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If mrdGL.RecordCount > 0 Then
             For i As Integer = 0 To mrdGL.RecordCount - 1
                 If Not IsDBNull(mrdGL.Fields("Name").Value) Then
@@ -73,7 +73,7 @@ Public Class frmAddProToHos
         mrdGL.Close()
         '加入本国材料品
         strSql = "select Name from PJ where IsMaterial=1 " & IIf(strPk = "", "", " And Kind in (" & strPk & ")") & " order by Name"
-        mrdGL.Open(strSql, cnnGlobal, 2, 3)
+        mrdGL.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If mrdGL.RecordCount > 0 Then
             For i As Integer = 0 To mrdGL.RecordCount - 1
                 If Not IsDBNull(mrdGL.Fields("Name").Value) Then
@@ -101,7 +101,7 @@ Public Class frmAddProToHos
         ' This reads names written by selectPro, so it must run after it.
         For i = 1 To msgProduct.Rows - 2
             strSql = "select FName from CountryP where CName='" & Replace(strCountry, "'", "''") & "' and PName='" & Replace(msgProduct.TextMatrix(i, 1), "'", "''") & "'"
-            mrdGL.Open(strSql, cnnGlobal, 2, 3)
+            mrdGL.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If mrdGL.RecordCount > 0 Then
                 If Not IsDBNull(mrdGL.Fields(0).Value) Then
                     msgProduct.TextMatrix(i, 2) = mrdGL.Fields(0).Value

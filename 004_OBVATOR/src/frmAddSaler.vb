@@ -184,7 +184,7 @@ Public Class frmAddSaler
                         " values('" & QuoteSql(txtName.Text.Trim) & "','男','" & QuoteSql(txtTel.Text.Trim) & "',getdate(),getdate(),'在职','" & QuoteSql(txtDept.Text.Trim()) & "','" & QuoteSql(txtOthername.Text.Trim()) & "',0,0) "
             End If
             UpdateDate(strSql)
-            showMSG("保存成功", 0)
+            showMSG("保存成功", msgStyle.sysOK)
             Close()
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -44,10 +44,10 @@ Public Class frmAreaDef
             ' deleted name restores it.
             If listArea.IndexOf(Trim(txtAreaName.Text)) >= 0 Or listDelArea.IndexOf(Trim(txtAreaName.Text)) >= 0 Then
                 EditArea()
-                showMSG("修改成功！", 0)
+                showMSG("修改成功！", msgStyle.sysOK)
             Else
                 SaveArea()
-                showMSG("保存成功！", 0)
+                showMSG("保存成功！", msgStyle.sysOK)
             End If
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
@@ -67,7 +67,7 @@ Public Class frmAreaDef
             UpdateDate(sqlstr)
             listArea(intRow) = Nothing
             listDelArea.Add(txtAreaName.Text)
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmAreaDef", "txtDelete_Click", Err.Description)

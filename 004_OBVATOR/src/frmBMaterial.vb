@@ -125,7 +125,7 @@ Public Class frmBMaterial
             If dgvList.CurrentRow Is Nothing Then Exit Sub
             If MsgBox("确定要删除材料【" & dgvList.CurrentRow.Cells(1).Value & "】吗？", MsgBoxStyle.YesNo, "温馨提示") = MsgBoxResult.No Then Exit Sub
             ParamExecute("update PJ set IsDelete=1 where ID=@p0", dgvList.CurrentRow.Cells(0).Value)
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
             ReadMaterial()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)

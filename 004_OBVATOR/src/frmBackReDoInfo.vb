@@ -173,7 +173,7 @@ Public Class frmBackReDoInfo
                 End If
             End If
             strSql = "select MID,IsDReason,IsEReason,NextDept,IsOk,Remark from RedoDetail where MID=" & intMID
-            ' Cursor type 2 and lock type 3 give an updatable recordset, so the row can be written
+            ' A dynamic cursor with optimistic locking gives an updatable recordset, so the row can be written
             ' through Fields and Update.
             a_Rds.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If a_Rds.RecordCount > 1 Then

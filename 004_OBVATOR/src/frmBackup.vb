@@ -249,7 +249,7 @@ Public Class frmBackup
             End If
             xmlInfo.ChildNodes.Item(1).ChildNodes.Item(1).ChildNodes.Item(2).InnerText = lblDisplay.Text
             xmlInfo.Save(gAppPath & "\set.xml")
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
             cmdSave.Enabled = False
         Catch ex As Exception
             WriteErrLogFile("frmBackup", "cmdSave_ClickEvent", Err.Description)

@@ -171,7 +171,7 @@ Public Class frmBigRemind
 			' A handled reminder is kept and stamped with time and user, so it still appears in
 			' the all-reminders grid.
 			strSql = "update BigRemind set IsRemind=1," & _
-					"AcceptTime='" & getDateAndTime(7, Now, 1) & "'," & _
+					"AcceptTime='" & getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now, 1) & "'," & _
 					"AcceptMan='" & Replace(gUserName, "'", "''") & "' where ID=" & listRID(intOI)
 			If cnnGlobal.State = ObjectStateEnum.adStateOpen Then cnnGlobal.Execute(strSql)
 
@@ -297,7 +297,7 @@ NextRecord:
 		rstTemp = New ADODB.Recordset
 		' Shows unhandled reminders dated up to tomorrow, including overdue ones.
 		strSql = "select * from BigRemind where IsRemind=0 and RTime<=" & gDatePar & _
-				getDateAndTime(7, Now.AddDays(1), 1) & gDatePar
+				getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now.AddDays(1), 1) & gDatePar
 		rstTemp.Open(strSql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 		If rstTemp.RecordCount > 0 Then
 			For intI = 0 To rstTemp.RecordCount - 1

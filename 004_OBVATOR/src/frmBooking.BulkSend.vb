@@ -23,7 +23,7 @@ Partial Public Class frmBooking
         ' highest number.
         strSql = "select TOP 1 ISNULL(BillNo,'') from Sale WHERE BillNo LIKE '" & strBillNo & "%' ORDER BY ID DESC"
         ' In ADO, 2 is adOpenDynamic and 3 is adLockOptimistic.
-        rs.Open(strSql, cnnGlobal, 2, 3)
+        rs.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             ' An empty value comes from ISNULL on a null BillNo. Numbering then restarts at 001.
             If rs(0).Value = "" Then

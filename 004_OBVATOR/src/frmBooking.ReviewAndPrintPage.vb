@@ -8,7 +8,7 @@ Partial Public Class frmBooking
         Dim rs As New ADODB.Recordset
         Dim StrSql As String
         StrSql = "select Value1 from SystemSet where kind='WareOutKind'"
-        rs.Open(StrSql, cnnGlobal, 2, 3)
+        rs.Open(StrSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rs.RecordCount = 1 Then
             If Not IsDBNull(rs(0).Value) Then
                 If IsNumeric(rs(0).Value) Then

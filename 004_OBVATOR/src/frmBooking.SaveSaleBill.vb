@@ -71,7 +71,7 @@ Partial Public Class frmBooking
                 ' Value2 (production date) is tested before Value1 (expiry date), so production
                 ' date wins if both are set. A missing row means no date management.
                 SQL = "select ISNULL(Value1,0),ISNULL(Value2,0) from systemset where kind ='WareOutKind'" '出库的方式独立设置，查时只能查到一个记录
-                rs.Open(SQL, cnnGlobal, 2, 3)
+                rs.Open(SQL, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
                 If rs.RecordCount > 0 Then
                     If rs.Fields(1).Value = 1 Then

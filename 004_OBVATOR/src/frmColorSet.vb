@@ -118,7 +118,7 @@ Public Class frmColorSet
             If Not CheckCode() Then Exit Sub
             ParamExecute("insert into Color (Code) values (@p0)", txtCode.Text.Trim)
             lstColor.SelectedIndex = lstColor.Items.Add(txtCode.Text.Trim)
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmColorSet", "cmdAdd_Click", Err.Description)
@@ -134,7 +134,7 @@ Public Class frmColorSet
             If Not CheckCode() Then Exit Sub
             ParamExecute("update Color set Code=@p0 where Code=@p1", txtCode.Text.Trim, lstColor.SelectedItem & "")
             lstColor.Items(lstColor.SelectedIndex) = txtCode.Text.Trim
-            showMSG("修改成功！", 0)
+            showMSG("修改成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmColorSet", "cmdEdit_Click", Err.Description)
@@ -151,7 +151,7 @@ Public Class frmColorSet
             ParamExecute("delete from Color where Code=@p0", lstColor.SelectedItem & "")
             lstColor.Items.RemoveAt(lstColor.SelectedIndex)
             txtCode.Text = ""
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmColorSet", "cmdDel_Click", Err.Description)

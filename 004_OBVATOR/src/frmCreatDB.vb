@@ -83,7 +83,7 @@ Public Class frmCreatDB
             Finally
                 ' cnnGlobal is closed here because InputDate opens it again, and ADO will not
                 ' open a connection that is already open.
-                If cnnGlobal.State = 1 Then cnnGlobal.Close()
+                If cnnGlobal.State = adStateOpen Then cnnGlobal.Close()
             End Try
 
             ' The order matters: the CREATE DATABASE above must succeed first, since osql
@@ -260,7 +260,7 @@ Public Class frmCreatDB
 
                         strSQL = "insert into " & lstTName(lngInt) & "(" & strFields & ")" & " values (" & strValue & ")"
                         ' When cnnGlobal is not open, rows are skipped without any message.
-                        If cnnGlobal.State = 1 Then
+                        If cnnGlobal.State = adStateOpen Then
                             cnnGlobal.Execute(strSQL)
                         End If
                         rsTemp.MoveNext()
@@ -275,6 +275,6 @@ Public Class frmCreatDB
         ' Links the default login Heng9 to the named employee. If no match is found, pid
         ' becomes Null. If there are several matches, the subquery raises an error.
         Dim mySql As String = "use heng9 update Users set pid=(select id from Employ where Name='王明') where UName='Heng9'"
-        If cnnGlobal.State = 1 Then cnnGlobal.Execute(mySql)
+        If cnnGlobal.State = adStateOpen Then cnnGlobal.Execute(mySql)
     End Function
 End Class

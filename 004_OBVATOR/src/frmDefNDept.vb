@@ -204,7 +204,7 @@ Public Class frmDefNDept
             ' This uses the lists filled by InsertAndDelete: Type 1 for steps added, -1 for steps
             ' removed.
             InsertDeptProcedureChange(NewDID)
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
             txtName.Text = ""
             lstProduce.Items.Clear()
             chkIsSalesMan.Checked = False
@@ -401,7 +401,7 @@ Public Class frmDefNDept
                 cnnGlobal.CommitTrans()
                 blnTrans = False
             End If
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
             ResultToList(lstAllProduce, "select Distinct Name,DOrder from Dept  Where isExist <> 1 order by DOrder ")
 
             ' RemoveAt must run before Items.Remove, because removing the selected item resets

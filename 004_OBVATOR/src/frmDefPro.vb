@@ -174,11 +174,11 @@ Public Class frmDefPro
             Const strKindID As String = "(select top 1 ID from SecondKind where KindName=@p4)"
             If ParamExecute("update Product set Type=@p1,NameJP=@p2,OtherName=@p3,Kind=@p4,KindID=" & strKindID & ",ShortKind=@p5,BigKind=@p6,BigDept=@p7,Price=@p8," & _
                             "NetCode=@p9,ProRegNum=@p10,LastYear=@p11,Remark=@p12,IsInvalid=0 where Name=@p0", values) > 0 Then
-                showMSG("修改成功！", 0)
+                showMSG("修改成功！", msgStyle.sysOK)
             Else
                 ParamExecute("insert into Product (Name,Type,NameJP,OtherName,Kind,KindID,ShortKind,BigKind,BigDept,Price,NetCode,ProRegNum,LastYear,Remark,IsInvalid) " & _
                              "values (@p0,@p1,@p2,@p3,@p4," & strKindID & ",@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,0)", values)
-                showMSG("保存成功！", 0)
+                showMSG("保存成功！", msgStyle.sysOK)
             End If
             ReadPro()
         Catch ex As Exception
@@ -193,7 +193,7 @@ Public Class frmDefPro
             Dim strName As String = dgvList.CurrentRow.Cells(0).Value & ""
             If MsgBox("确定要删除产品【" & strName & "】吗？", MsgBoxStyle.YesNo, "温馨提示") = MsgBoxResult.No Then Exit Sub
             ParamExecute("update Product set IsInvalid=1 where Name=@p0", strName)
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
             ReadPro()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)

@@ -154,7 +154,7 @@ Public Class frmDisinfection
             Dim TempRs As New ADODB.Recordset
 
             If radDates.Checked = True Then
-                upTime = getDateAndTime(18, CDate(Trim(dtpStart.Text)), 1) & ":00"
+                upTime = getDateAndTime(modGlobalFunction.[getType].type_DateMinute, CDate(Trim(dtpStart.Text)), 1) & ":00"
                 downTime = dtpEnd.Value.ToShortDateString & " 23:59:59"
             Else
                 upTime = dtpDate.Value.ToShortDateString & " 00:00:00"
@@ -256,7 +256,7 @@ Public Class frmDisinfection
             ' The grid row is removed only when executeSQL reports success.
             If executeSQL("Delete from Mprocedure Where ID =" & dgwSet.CurrentRow.Cells("MPID").Value & " Delete from Disinfect Where ID =" & dgwSet.CurrentRow.Cells("ID").Value) Then
                 dgwSet.Rows.RemoveAt(index)
-                showMSG("删除成功！", 0)
+                showMSG("删除成功！", msgStyle.sysOK)
             End If
 
         Catch ex As Exception

@@ -128,17 +128,17 @@ Public Class frmEmpRemind
         If strContr = "No" Then
             ' "No" puts all three limits at 23:59:59 on the date from getDateAndTime, so <=
             ' comparisons include that whole day.
-            datRemind = CDate(getDateAndTime(9, Now(), 1)).ToShortDateString & " 23:59:59"
-            CEndTime = CDate(getDateAndTime(9, Now(), 1)).ToShortDateString & " 23:59:59"
-            HCardTime = CDate(getDateAndTime(9, Now(), 1)).ToShortDateString & " 23:59:59"
+            datRemind = CDate(getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now(), 1)).ToShortDateString & " 23:59:59"
+            CEndTime = CDate(getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now(), 1)).ToShortDateString & " 23:59:59"
+            HCardTime = CDate(getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now(), 1)).ToShortDateString & " 23:59:59"
         ElseIf strContr <> "" Then
             ' For example, "7/30/15" gives probation +7 days, contract +30 and health certificate
             ' +15, each ending at 23:59:59. If the node is empty, the limits keep their previous
             ' values.
             ArrReg = strContr.Split("/")
-            datRemind = CDate(getDateAndTime(9, Now(), 1)).AddDays(ArrReg(0)).ToShortDateString & " 23:59:59"
-            CEndTime = CDate(getDateAndTime(9, Now(), 1)).AddDays(ArrReg(1)).ToShortDateString & " 23:59:59"
-            HCardTime = CDate(getDateAndTime(9, Now(), 1)).AddDays(ArrReg(2)).ToShortDateString & " 23:59:59"
+            datRemind = CDate(getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now(), 1)).AddDays(ArrReg(0)).ToShortDateString & " 23:59:59"
+            CEndTime = CDate(getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now(), 1)).AddDays(ArrReg(1)).ToShortDateString & " 23:59:59"
+            HCardTime = CDate(getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now(), 1)).AddDays(ArrReg(2)).ToShortDateString & " 23:59:59"
         End If
     End Function
     ''' <summary>

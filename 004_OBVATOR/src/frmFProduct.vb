@@ -125,7 +125,7 @@ Public Class frmFProduct
             End If
             ParamExecute("update CountryP set FName=@p2 where CName=@p0 and PName=@p1; if @@ROWCOUNT=0 insert into CountryP (CName,PName,FName) values (@p0,@p1,@p2)",
                          cboCountry.Text.Trim, cboPName.Text.Trim, txtFName.Text.Trim)
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
             ReadFPro()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
@@ -140,7 +140,7 @@ Public Class frmFProduct
             Dim strPName As String = dgvList.CurrentRow.Cells(1).Value & ""
             If MsgBox("确定要删除【" & strCountry & "】的外单产品【" & strPName & "】吗？", MsgBoxStyle.YesNo, "温馨提示") = MsgBoxResult.No Then Exit Sub
             ParamExecute("delete from CountryP where CName=@p0 and PName=@p1", strCountry, strPName)
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
             ReadFPro()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)

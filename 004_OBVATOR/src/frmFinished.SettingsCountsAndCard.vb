@@ -272,7 +272,7 @@ Partial Public Class frmFinished
 
                     ' Today's date is set first so a date still prints if getItemInfo does not
                     ' overwrite it.
-                    datFDate = getDateAndTime(9, Now, 1) '获取年月日 
+                    datFDate = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1) '获取年月日 
                     getItemInfo()
 
                     strItems = ""

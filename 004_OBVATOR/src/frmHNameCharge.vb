@@ -81,7 +81,7 @@ Public Class frmHNameCharge
                 strSql = strSql & " Update MCDInsert Set HospitalName='" & SqlText(strNewHName) & "' Where HospitalName='" & SqlText(strOldHName) & "' "
                 executeSQL(strSql)
             End If
-            showMSG("更新成功！", 0)
+            showMSG("更新成功！", msgStyle.sysOK)
             Me.Close()
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -52,7 +52,7 @@ Partial Public Class frmInputInfo
             txtBoxNo.Clear()
             txtCustomNum.Clear()
             clsAll()
-            showMSG("订单删除成功！", 0)
+            showMSG("订单删除成功！", msgStyle.sysOK)
             txtID.Focus()
         Catch ex As Exception
             MsgBox(ex.Message)

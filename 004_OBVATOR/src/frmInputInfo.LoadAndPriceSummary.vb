@@ -126,7 +126,7 @@ Partial Public Class frmInputInfo
             strSQL = strSQL & " Update Mechanic Set Finished=5,NeedSend=1,FinishDate=getdate()  where Finished=4 and ID =" & CStr(intMID)
             modDataBase.executeSQL(strSQL)
             ' This is shown after the update whether or not any row changed.
-            modGlobalFunction.showMSG("订单交货成功！", 0)
+            modGlobalFunction.showMSG("订单交货成功！", msgStyle.sysOK)
         End If
     End Sub
 
@@ -150,11 +150,11 @@ Partial Public Class frmInputInfo
         dt = modDataBase.DataS(strSQL)
         If dt.Rows.Count > 0 Then
             decDays = CDec(dt.Rows(0)(0))
-            ' Due date = getDateAndTime(7, Now, 1) plus TimeLongth days, and fractions count: 2.5
+            ' Due date = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now, 1) plus TimeLongth days, and fractions count: 2.5
             ' adds 2 days 12 hours. Zero, a negative value or no matching area leaves both dates
             ' unchanged.
             If decDays > 0 Then
-                dtpEnd.Value = CDate(modGlobalFunction.getDateAndTime(7, Now, 1)).AddDays(Convert.ToDouble(decDays))
+                dtpEnd.Value = CDate(modGlobalFunction.getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now, 1)).AddDays(Convert.ToDouble(decDays))
                 ' The value is copied through Text, so only what dtpEnd's format displays carries
                 ' over to dtpFinish.
                 dtpFinish.Text = dtpEnd.Text

@@ -557,7 +557,7 @@ Rep:
                 blnNewOrder = True
                 rs.Fields("FactureNO").Value = Trim(txtID.Text)
                 strFNoBarPrint = Trim(txtID.Text)
-                rs.Fields("InputDate").Value = getDateAndTime(9, Now, 1)
+                rs.Fields("InputDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
                 If chkReDo.Checked = True Then
                     rs.Fields("Finished").Value = 4
                 Else
@@ -575,17 +575,17 @@ Rep:
                         strEmployDept = GetFirstRecord("select Finished from Mechanic where ID=" & rs.Fields("ID").Value, 0, 0)
                     End If
                     If strEmployDept <> "1" And strEmployDept <> "5" Then
-                        rs.Fields("FinishDate").Value = getDateAndTime(9, Now, 1)
+                        rs.Fields("FinishDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
                     End If
                 Else
                     If Not StrLog = "保存" Then
                         If Not IsDBNull(rs.Fields("FinishDate").Value) Then
-                            If Not rs.Fields("FinishDate").Value = getDateAndTime(9, dtpFinish.Value, 1) Then
-                                strInfo = strInfo & " 制作完成时间由：" & rs.Fields("FinishDate").Value & "改为：" & getDateAndTime(9, dtpFinish.Value, 1)
+                            If Not rs.Fields("FinishDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpFinish.Value, 1) Then
+                                strInfo = strInfo & " 制作完成时间由：" & rs.Fields("FinishDate").Value & "改为：" & getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpFinish.Value, 1)
                             End If
                         End If
                     End If
-                    rs.Fields("FinishDate").Value = getDateAndTime(9, Now, 1)
+                    rs.Fields("FinishDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
                 End If
                 If chkReDo.Checked = True Then
                     rs.Fields("Finished").Value = 5
@@ -601,12 +601,12 @@ Rep:
             Else
                 If Not StrLog = "保存" Then
                     If Not IsDBNull(rs.Fields("FinishDate").Value) Then
-                        If Not rs.Fields("FinishDate").Value = getDateAndTime(9, dtpFinish.Value, 1) Then
-                            strInfo = strInfo & " 制作完成时间由：" & rs.Fields("FinishDate").Value & "改为：" & getDateAndTime(9, dtpFinish.Value, 1)
+                        If Not rs.Fields("FinishDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpFinish.Value, 1) Then
+                            strInfo = strInfo & " 制作完成时间由：" & rs.Fields("FinishDate").Value & "改为：" & getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpFinish.Value, 1)
                         End If
                     End If
                 End If
-                rs.Fields("FinishDate").Value = getDateAndTime(9, dtpFinish.Value, 1)
+                rs.Fields("FinishDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpFinish.Value, 1)
             End If
             ' For a new try, IsPersonal is set only when empty: 1 when tryKind is 0, 2 when it is
             ' above 0. Rework kind 3 always forces 2.
@@ -640,8 +640,8 @@ Rep:
             If Trim(txtAge.Text) <> "" Then
                 rs.Fields("Page").Value = Trim(txtAge.Text)
             End If
-            rs.Fields("AcceptDate").Value = getDateAndTime(9, dtpStart.Value, 1)
-            rs.Fields("DeliverDate").Value = getDateAndTime(9, dtpEnd.Value, 1)
+            rs.Fields("AcceptDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpStart.Value, 1)
+            rs.Fields("DeliverDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpEnd.Value, 1)
             If StrLog = "保存" Then
                 ' Cooperation counts are written only for new orders. The text check keeps a
                 ' re-save from appending the remark twice.
@@ -709,7 +709,7 @@ Rep:
                 rs.Fields("Priced").Value = 0
             End If
             ' Only the date part of the start picker is kept.
-            rs.Fields("CountDate").Value = getDateAndTime(9, CDate(dtpStart.Value.ToShortDateString), 1)
+            rs.Fields("CountDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, CDate(dtpStart.Value.ToShortDateString), 1)
             rs.Fields("ProKind").Value = cboProKind.Text
             rs.Fields("MQuality").Value = Trim(cboMQuality.Text)
             If chkTry.Checked Then
@@ -719,10 +719,10 @@ Rep:
                     '设置行为时可以进入的条件
                     If IsDBNull(rs.Fields("TryState").Value) Then
                         rs.Fields("TryState").Value = 1
-                        rs.Fields("TryDate").Value = getDateAndTime(9, dtpEnd.Value, 1)
+                        rs.Fields("TryDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpEnd.Value, 1)
                     ElseIf rs.Fields("TryState").Value < 2 Then
                         rs.Fields("TryState").Value = 1
-                        rs.Fields("TryDate").Value = getDateAndTime(9, dtpEnd.Value, 1)
+                        rs.Fields("TryDate").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpEnd.Value, 1)
                     End If
                 ElseIf StartNewTry > 0 And tryKind = 2 Then
                     rs.Fields("TryState").Value = 3
@@ -748,8 +748,8 @@ Rep:
             If dtpSendTime.Enabled Then
                 If Not StrLog = "保存" Then
                     If Not IsDBNull(rs.Fields("SendTime").Value) Then
-                        If Not rs.Fields("SendTime").Value = getDateAndTime(9, dtpSendTime.Value, 1) Then
-                            strInfo = strInfo & " 发货时间由：" & rs.Fields("SendTime").Value & "改为：" & getDateAndTime(9, dtpSendTime.Value, 1)
+                        If Not rs.Fields("SendTime").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpSendTime.Value, 1) Then
+                            strInfo = strInfo & " 发货时间由：" & rs.Fields("SendTime").Value & "改为：" & getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpSendTime.Value, 1)
                         End If
                     End If
                 End If
@@ -757,7 +757,7 @@ Rep:
                 If intNew = 1 Then
                     rs.Fields("SendTime").Value = "9990-09-09"
                 Else
-                    rs.Fields("SendTime").Value = getDateAndTime(9, dtpSendTime.Value, 1)
+                    rs.Fields("SendTime").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpSendTime.Value, 1)
                 End If
             End If
             If Not Trim(txtDocRemark.Text) = "" Then
@@ -1085,7 +1085,7 @@ nextPos:
                 saveOne(intMID, "", "", "", CDate(sToday), CDate(sToday), "", "", -1, 1, 0, -1, 1, 1, "-", 0, "", 0, "")
             End If
             If intKind = 1 Then
-                showMSG("交货成功！", 0)
+                showMSG("交货成功！", msgStyle.sysOK)
             Else
                 If IsPic = 1 Then
                     If PicAutoSave = 3 Or (PicAutoSave = 2 And StrLog = "修改") Or (PicAutoSave = 1 And StrLog = "保存") Then
@@ -1117,7 +1117,7 @@ nextPos:
                     ocBll.SaveOrderCostCheckRecordByMIDAndEventArgs(intMID, checkArgs, gUserDID)
                     checkArgs = Nothing
                 End If
-                showMSG("保存成功！", 0)
+                showMSG("保存成功！", msgStyle.sysOK)
             End If
         Catch ex As Exception
             ' After a failure, an order created under a generated number is removed, but only if
@@ -1128,7 +1128,7 @@ nextPos:
             strFNoBarPrint = ""
             blnNewOrder = False
             MsgBox(ex.Message)
-            showMSG("订单保存失败！", 0)
+            showMSG("订单保存失败！", msgStyle.sysOK)
             WriteErrLogFile("frmInputInfo", "SaveAll", Err.Description & "  当时报错电脑" & ComputerName & "。程序版本号" & Version)
             Exit Function
         End Try

@@ -115,7 +115,7 @@ Public Class frmIssueSalary
                 Exit Sub
             End If
         Next
-        showMSG("发放成功！", 0)
+        showMSG("发放成功！", msgStyle.sysOK)
         ' In single-row mode Index equals rowLast, so only that row is removed; with one listed
         ' row the bulk path ends the same way.
         If Index = rowLast Then

@@ -82,7 +82,7 @@ Public Class frmMaterialSet
                 ParamExecute("insert into MaterialSet_Product (MID,PID) values (@p0,@p1)", intID, listPID(i))
             Next
             ReadMaterial()
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmMaterialSet", "cmdSave_Click", Err.Description)
@@ -98,7 +98,7 @@ Public Class frmMaterialSet
             ParamExecute("delete from MaterialSet_Product where MID=@p0 delete from MaterialSet where ID=@p0", intID)
             cmdNew_Click(sender, e)
             ReadMaterial()
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmMaterialSet", "cmdDelete_Click", Err.Description)

@@ -136,10 +136,10 @@ nextpp:
             If strsql <> "" Then
                 If (UpdateDate(strsql) > 0) Then
                     SaveBLog("修改", MID, "", "订单统计界面修改价格 " & remark, "")
-                    showMSG("保存成功！", 0)
+                    showMSG("保存成功！", msgStyle.sysOK)
                 End If
             Else
-                showMSG("未做修改无需保存！", 0)
+                showMSG("未做修改无需保存！", msgStyle.sysOK)
             End If
             Me.Close()
 

@@ -39,7 +39,7 @@ Public Class frmNWorkCount
                 intCount += intDay
                 datDay = datDay.AddDays(1)
             Loop
-            showMSG("保存成功！共 " & intCount & " 条。", 0)
+            showMSG("保存成功！共 " & intCount & " 条。", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmNWorkCount", "cmdSave_Click", Err.Description)

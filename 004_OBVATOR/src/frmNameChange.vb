@@ -86,7 +86,7 @@ Public Class frmNameChange
                 End If
 
                 executeSQL(st)
-                showMSG("名称变更完成。", 0)
+                showMSG("名称变更完成。", msgStyle.sysOK)
                 ' Callers read strProName and intSame after the dialog closes.
                 strProName = txtProName.Text
                 Me.Close()

@@ -52,8 +52,8 @@ Public Class frmNewCheckQCGather
         Dim dateStart, dateEnd As String
         ' Covers whole days: the start is at 00:00:00 and the end at 23:59:59, both included by
         ' BETWEEN. With both pickers on the same day, the query covers that one day.
-        dateStart = getDateAndTime(7, Me.dtpStart.Value, 1) + " 00:00:00"
-        dateEnd = getDateAndTime(7, Me.dtpend.Value, 1) + " 23:59:59"
+        dateStart = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Me.dtpStart.Value, 1) + " 00:00:00"
+        dateEnd = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Me.dtpend.Value, 1) + " 23:59:59"
         Dim Where1 As String = "" '全部
 
         SqlItem = ""
@@ -143,8 +143,8 @@ Public Class frmNewCheckQCGather
     ''' </summary>
     Private Sub GetProcedure()
         Dim dateStart, dateEnd As String
-        dateStart = getDateAndTime(7, Me.dtpStart.Value, 1) + " 00:00:00"
-        dateEnd = getDateAndTime(7, Me.dtpend.Value, 1) + " 23:59:59"
+        dateStart = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Me.dtpStart.Value, 1) + " 00:00:00"
+        dateEnd = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Me.dtpend.Value, 1) + " 23:59:59"
         Dim Sql As String = ""
         Dim dt As New DataTable
         Dim i As Integer = 0
@@ -171,8 +171,8 @@ Public Class frmNewCheckQCGather
         Dim sql As String = "", ColumnEN As String = "", ColumnCN As String = ""
         Dim i As Integer = 0, dt As New DataTable, dt2 As New DataTable
         Dim dateStart, dateEnd As String
-        dateStart = getDateAndTime(7, Me.dtpStart.Value, 1) + " 00:00:00"
-        dateEnd = getDateAndTime(7, Me.dtpend.Value, 1) + " 23:59:59"
+        dateStart = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Me.dtpStart.Value, 1) + " 00:00:00"
+        dateEnd = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Me.dtpend.Value, 1) + " 23:59:59"
         Dim Col As List(Of String) = New List(Of String)
         Dim ColIndex As List(Of String) = New List(Of String)
         ' An empty list would put "in ()" into DgwItems and the query below, so the search stops
@@ -711,8 +711,8 @@ Public Class frmNewCheckQCGather
     Private Sub dtpDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDate.ValueChanged
         Dim sql As String = "", DT As New DataTable, i As Integer = 0, dateStart As String, dateEnd As String
         Try
-            dateStart = getDateAndTime(7, Me.dtpDate.Value, 1) + " 00:00:00"
-            dateEnd = getDateAndTime(7, Me.dtpDate.Value, 1) + " 23:59:59"
+            dateStart = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Me.dtpDate.Value, 1) + " 00:00:00"
+            dateEnd = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Me.dtpDate.Value, 1) + " 23:59:59"
             sql = " select distinct isnull(Factureno,'') from mechanic where id in " & _
                         "(Select MID From StanderCheck Where OperatTime>='" + dateStart & "' " & _
                         "And OperatTime<='" + dateEnd & "' ) "

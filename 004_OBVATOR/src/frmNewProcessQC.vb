@@ -202,7 +202,7 @@ Public Class frmNewProcessQC
             End If
             ParamExecute("update StanderCheck set Content=@p0,CheckPerson=@p1,OperatPerson=@p2,OperatTime=getdate() where MPID=@p3",
                          IIf(radNextResultOk.Checked, 1, 0), txtAssessorName.Text, gUserName & "", intMPID)
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
             Me.Close()
         Catch ex As Exception
             MsgBox(ex.Message)

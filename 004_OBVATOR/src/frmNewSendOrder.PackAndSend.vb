@@ -166,7 +166,7 @@ Partial Public Class frmNewSendOrder
             For i As Integer = dgvDetail.Rows.Count - 1 To 0 Step -1
                 If Not dgvDetail.Rows(i).IsNewRow AndAlso lstSend.Contains(CInt(dgvDetail.Rows(i).Cells("MID").Value)) Then dgvDetail.Rows.RemoveAt(i)
             Next
-            showMSG("送货单【" & txtSendNum.Text & "】已发货，共" & lstSend.Count & "份订单！", 0)
+            showMSG("送货单【" & txtSendNum.Text & "】已发货，共" & lstSend.Count & "份订单！", msgStyle.sysOK)
             If chkSend.Checked Then PrintSendNum(lstPrint, PrintPreviewDialog1, "Invoice")
             If chkDeliverNo.Checked Then PrintSendNum(lstPrint, PrintPreviewDialog1)
             chkTryWithShelf.Checked = False

@@ -330,8 +330,8 @@ Partial Public Class frmOperation
         IsDateChanging = True
         ' The added seconds make the start the first second and the end the last second of the
         ' chosen minutes, so the end bound is inclusive.
-        datStart = getDateAndTime(18, dtpStart.Value, 1) & ":00"
-        datEnd = getDateAndTime(18, dtpEnd.Value, 1) & ":59"
+        datStart = getDateAndTime(modGlobalFunction.[getType].type_DateMinute, dtpStart.Value, 1) & ":00"
+        datEnd = getDateAndTime(modGlobalFunction.[getType].type_DateMinute, dtpEnd.Value, 1) & ":59"
 
         ' Picks which order date the range applies to; any other index leaves strDateK as it was.
         If cboTimeKind.SelectedIndex = 0 Then

@@ -59,8 +59,8 @@ Partial Public Class frmOperation
             ' Each of these assignments raises TextChanged, which runs searchProOrCli.
             dtpStart.Value = Now.AddDays(-30)
             dtpEnd.Value = Now
-            dtpStart.Text = getDateAndTime(7, dtpStart.Value, 1) & " 00:00"
-            dtpEnd.Text = getDateAndTime(7, dtpEnd.Value, 1) & " 23:59"
+            dtpStart.Text = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, dtpStart.Value, 1) & " 00:00"
+            dtpEnd.Text = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, dtpEnd.Value, 1) & " 23:59"
             clsPro(1)
             ChangeKind()
             getCustomTree()

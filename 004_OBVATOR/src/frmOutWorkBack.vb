@@ -120,7 +120,7 @@ Public Class frmOutWorkBack
         ' Both deletes run as one batch: the "外加工送出" procedure records, then the dispatch itself.
         executeSQL(" Delete MProcedure where MID =" & intOutWorkSendID & " and DProcedure ='外加工送出' " & _
                     "delete from OutWorkSend where MID=" & intOutWorkSendID)
-        showMSG("外加工订单删除成功！", 0)
+        showMSG("外加工订单删除成功！", msgStyle.sysOK)
     End Sub
 
     Private Sub changeMState(ByVal strFactureNo As String)
@@ -129,7 +129,7 @@ Public Class frmOutWorkBack
         getMechanicList(0, strFactureNo)
         ' Only the trailing new row is left, so this order number has no dispatch.
         If Me.dgvMechanic.Rows.Count = 1 Then
-            showMSG("当前扫描的订单号没有外送", 0)
+            showMSG("当前扫描的订单号没有外送", msgStyle.sysOK)
             Return
         End If
 
@@ -146,7 +146,7 @@ Public Class frmOutWorkBack
         ' Updates the grid in place rather than reloading it.
         Me.dgvMechanic.Rows(0).Cells("返回时间").Value = Date.Now
         Me.dgvMechanic.Rows(0).Cells("接收人").Value = gUserName
-        showMSG("扫描成功！", 0)
+        showMSG("扫描成功！", msgStyle.sysOK)
     End Sub
     Private Sub Export(ByVal dgv As DataGridView, ByVal path As String)
         path = disposePath(path)

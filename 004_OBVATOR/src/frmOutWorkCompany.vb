@@ -56,7 +56,7 @@ Public Class frmOutWorkCompany
             ParamExecute("update OutWorkCompany set IsDelete=0 where CompanyName=@p0; if @@ROWCOUNT=0 insert into OutWorkCompany (CompanyName,IsDelete) values (@p0,0)", strName)
             ReadCompany()
             lstCompany.SelectedIndex = lstCompany.FindStringExact(strName)
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmOutWorkCompany", "cmdSave_Click", Err.Description)
@@ -71,7 +71,7 @@ Public Class frmOutWorkCompany
             End If
             ParamExecute("update OutWorkCompany set IsDelete=1 where ID=@p0", CompanyID())
             ReadCompany()
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmOutWorkCompany", "cmdDelete_Click", Err.Description)

@@ -265,7 +265,7 @@ errHandler:
         ' The grid and tree are cleared only when something was saved; otherwise the selections
         ' stay for another try.
         If str.Trim <> "" Then
-            Call showMSG("保存成功！", 0)
+            Call showMSG("保存成功！", msgStyle.sysOK)
             dgvMechanicList.Rows.Clear()
             trvHalfPro.Nodes.Clear()
             Call modGlobalFunction.GetImage(dgvMechanicList, dgvMechanicList.Columns("牙位").Index)

@@ -78,7 +78,7 @@ Public Class frmPJBooking
                 ParamExecute("update NeedBooking set PJID=@p0,UnitID=@p1,WareName=@p2,WareType=@p3,Num=@p4,RealNum=@p4,PName=@p5,Person=@p6,Phone=@p7,Remark=@p8 where ID=@p9", _
                              objPJID, objUnitID, cboWareName.Text, cboWareType.Text, CDec(txtNum.Text), Trim(cboPName.Text), Trim(txtPerson.Text), Trim(txtPhone.Text), Trim(txtRemark.Text), Val(strID))
             End If
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmPJBooking", "cmdSave_Click", Err.Description)

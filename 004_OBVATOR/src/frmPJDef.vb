@@ -26,10 +26,10 @@ Public Class frmPJDef
             If g_blnSearch = True Then
                 readDBInfo(strID)
             Else
-                txtDefTime.Text = getDateAndTime(7, Now, 1)
+                txtDefTime.Text = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now, 1)
             End If
             ' An edited row whose DefTime is null also gets the current time.
-            If txtDefTime.Text = "" Then txtDefTime.Text = getDateAndTime(7, Now, 1)
+            If txtDefTime.Text = "" Then txtDefTime.Text = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now, 1)
             Me.ActiveControl = txtName
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -224,7 +224,7 @@ Public Class frmPJDef
                 End If
                 rstTemp.Close()
 
-                showMSG("修改成功！", 0)
+                showMSG("修改成功！", msgStyle.sysOK)
                 ' 改完即关闭，Closed 复位 blnPJDef 与 g_blnSearch。只隐藏时，Mono 下以 ShowDialog
                 ' 打开它的程序其余窗口一直不可用。
                 Me.Close()
@@ -268,7 +268,7 @@ Public Class frmPJDef
                 rstTemp.Fields("symbols").Value = Trim(txtsymbols.Text)
                 rstTemp.Update()
                 rstTemp.Close()
-                showMSG("保存成功！", 0)
+                showMSG("保存成功！", msgStyle.sysOK)
             End If
             ' The reload runs on the same connection before commit, so it already sees a new
             ' category. Unlike the list built at load, it has no warehouse-class filter.

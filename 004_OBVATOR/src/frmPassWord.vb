@@ -91,7 +91,7 @@ Public Class frmPassWord
                 Exit Sub
             End If
             gUserPass = txtNew.Text
-            showMSG("密码修改成功！", 0)
+            showMSG("密码修改成功！", msgStyle.sysOK)
             Me.Close()
         Catch ex As Exception
             MsgBox(ex.Message)

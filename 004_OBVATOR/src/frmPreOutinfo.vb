@@ -100,7 +100,7 @@ Public Class frmPreOutinfo
                                     "(select Sum(Detail.Num) from Sale,Detail where Sale.ID=Detail.SID and " & _
                                     "Detail.Name=n.WareName and Detail.Type=n.WareType and CName=n.PName" & _
                                     " and Person=n.Person and Sale.SDate>='" & _
-                                    getDateAndTime(7, Now.AddDays(-30), 1) & "')," & _
+                                    getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now.AddDays(-30), 1) & "')," & _
                                     "PJ.Num,PJ.ID,N.UnitID" & _
                                     " from NeedBooking n,PJ where n.Saled<>'4' and n.WareName=PJ.Name and n.WareType=PJ.Type"
             If gUserPurview <> "" Then
@@ -140,8 +140,8 @@ Public Class frmPreOutinfo
                     g_frmBooking.dgvResult.Rows(m).Cells(4).Value = Trim(rst(4).Value) '型号
                     g_frmBooking.dgvResult.Rows(m).Cells(5).Value = Trim(rst(5).Value) '申请数
                     If IsDBNull(rst(13).Value) = False Then g_frmBooking.dgvResult.Rows(m).Cells(6).Value = Trim(rst(13).Value) '实领数
-                    g_frmBooking.dgvResult.Rows(m).Cells(7).Value = getDateAndTime(11, rst(6).Value, 1) '申请日期
-                    If IsDBNull(rst(7).Value) = False Then g_frmBooking.dgvResult.Rows(m).Cells(8).Value = getDateAndTime(11, rst(7).Value, 1) '需要日期
+                    g_frmBooking.dgvResult.Rows(m).Cells(7).Value = getDateAndTime(modGlobalFunction.[getType].type_MonthDay, rst(6).Value, 1) '申请日期
+                    If IsDBNull(rst(7).Value) = False Then g_frmBooking.dgvResult.Rows(m).Cells(8).Value = getDateAndTime(modGlobalFunction.[getType].type_MonthDay, rst(7).Value, 1) '需要日期
                     If IsDBNull(rst(14).Value) = False Then g_frmBooking.dgvResult.Rows(m).Cells(9).Value = rst(14).Value
                     If IsDBNull(rst(15).Value) = False Then g_frmBooking.dgvResult.Rows(m).Cells(10).Value = rst(15).Value
                     If IsDBNull(rst(9).Value) = False Then g_frmBooking.dgvResult.Rows(m).Cells(11).Value = Trim(rst(9).Value) '申请人
@@ -232,7 +232,7 @@ SkipRecord:
                 '删除主信息
                 executeSQL("delete from PreOutDetail where PreOutInfoID=" & prepareID & "")
                 executeSQL("delete from PreOutinfo where id=" & prepareID & "")
-                showMSG("删除成功！", 0)
+                showMSG("删除成功！", msgStyle.sysOK)
                 ' The row index was taken before the deletes, and the grid row is dropped only
                 ' after all three deletes have run.
                 dgv_Result.Rows.RemoveAt(row)

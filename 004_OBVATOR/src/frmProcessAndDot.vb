@@ -207,7 +207,7 @@ Public Class frmProcessAndDot
             ' Open.
             Rs.Close()
         Next
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
 
 
     End Sub
@@ -351,7 +351,7 @@ Public Class frmProcessAndDot
 
             End If
         Next
-        showMSG("复制成功！", 0)
+        showMSG("复制成功！", msgStyle.sysOK)
     End Sub
 
     Private Sub frmProcessAndDot_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -46,7 +46,7 @@ Public Class frmProductKind
                 lstKind.Items.Add(strName)
             End If
             lstKind.SelectedItem = strName
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmProductKind", "cmdSaveKind_Click", Err.Description)

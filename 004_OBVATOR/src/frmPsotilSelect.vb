@@ -67,7 +67,7 @@ Public Class frmPsotilSelect
             If dTest > CDec(txtTotalNum.Text) Then
                 dTest = dTest - dgvList.CurrentCell.Value
                 dgvList.CurrentCell.Value = 0
-                showMSG("输入的数量超出物料总的出库数量！", 0)
+                showMSG("输入的数量超出物料总的出库数量！", msgStyle.sysOK)
             End If
             txtNum.Text = dTest
 
@@ -93,7 +93,7 @@ Public Class frmPsotilSelect
 
             ' The dialog closes only when the chosen sum equals the required total.
             If CDec(txtNum.Text) <> CDec(txtTotalNum.Text) Then
-                showMSG("所选择的出库数量不等于总的出库数量！", 0)
+                showMSG("所选择的出库数量不等于总的出库数量！", msgStyle.sysOK)
                 Exit Sub
             Else
                 Close()

@@ -71,7 +71,7 @@ Public Class frmQCContent
                 ParamExecute("update StanderKindContent set FirstKind=@p0,SecKind=@p1,Content=@p2,Result=@p3,Remark=@p4 where ID=@p8", values)
             End If
             ReadContent()
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmQCContent", "cmdSave_Click", Err.Description)
@@ -102,7 +102,7 @@ Public Class frmQCContent
             frm.QCContent = intID
             frm.QCKind = cboKind.Text
             frm.ShowDialog()
-            If frm.QCTrue Then showMSG("复制成功！", 0)
+            If frm.QCTrue Then showMSG("复制成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmQCContent", "cmdCopy_Click", Err.Description)

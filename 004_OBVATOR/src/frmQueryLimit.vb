@@ -71,7 +71,7 @@ Public Class frmQueryLimit
 
             If sSql <> "" Then
                 SqlCommandExecute(sSql)
-                showMSG("保存成功！", 0)
+                showMSG("保存成功！", msgStyle.sysOK)
             End If
         Catch ex As Exception
             Dim str As String() = {"发生错误！错误号：", Err.Number.ToString(), "；错误源：", Err.Source, "；错误描述：", Err.Description}
@@ -87,7 +87,7 @@ Public Class frmQueryLimit
             GroupBox1.Enabled = False   '置为FALSE,文本置为”设置（&S)
             btnSure.Text = "设置(&S)"
             SqlCommandExecute(" Delete from SystemSet Where Kind ='QueryLimit' ")
-            showMSG("取消成功！", 0)
+            showMSG("取消成功！", msgStyle.sysOK)
         Catch ex As Exception
             Dim str As String() = {"发生错误！错误号：", Err.Number.ToString(), "；错误源：", Err.Source, "；错误描述：", Err.Description}
             MsgBox(String.Concat(str))

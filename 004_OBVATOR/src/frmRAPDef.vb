@@ -29,7 +29,7 @@ Public Class frmRAPDef
             End If
             ParamExecute("update RAPDef set price=@p1 where Items=@p0; if @@ROWCOUNT=0 insert into RAPDef (Items,price) values (@p0,@p1)", Trim(txtItems.Text), Val(txtPrice.Text))
             ReadRAP()
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmRAPDef", "cmdSave_Click", Err.Description)
@@ -45,7 +45,7 @@ Public Class frmRAPDef
             txtItems.Text = ""
             txtPrice.Text = ""
             ReadRAP()
-            showMSG("删除成功！", 0)
+            showMSG("删除成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmRAPDef", "cmdDelete_Click", Err.Description)

@@ -325,7 +325,7 @@ Public Class frmReProS
         If Me.txtFNo.Text <> "" Then
             strSearch = strSearch & " and Mechanic.FactureNo like '%" & Replace(Me.txtFNo.Text, "'", "''") & "%'"
         End If
-        rsSearch.Open(strSearch, cnnGlobal, 2, 3)
+        rsSearch.Open(strSearch, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsSearch.RecordCount > 0 Then
             Me.listMID.Clear()
             rsSearch.MoveFirst()
@@ -336,7 +336,7 @@ Public Class frmReProS
                 Me.listMID.Add(rsSearch.Fields(10).Value)
                 If Not IsDBNull(rsSearch.Fields(1).Value) = True Then Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 1) = CType(rsSearch.Fields(1).Value, String)
                 If Not IsDBNull(rsSearch.Fields(2).Value) = True Then Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 2) = CType(rsSearch.Fields(2).Value, String)
-                If Not IsDBNull(rsSearch.Fields(3).Value) = True Then Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 3) = getDateAndTime(10, CType(rsSearch.Fields(3).Value, Date), 1)
+                If Not IsDBNull(rsSearch.Fields(3).Value) = True Then Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 3) = getDateAndTime(modGlobalFunction.[getType].type_MonthDayTime, CType(rsSearch.Fields(3).Value, Date), 1)
                 If Not IsDBNull(rsSearch.Fields(4).Value) = True Then Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 4) = CType(rsSearch.Fields(4).Value, String)
                 If Not IsDBNull(rsSearch.Fields(5).Value) = True Then Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 5) = CType(rsSearch.Fields(5).Value, String)
                 If Not IsDBNull(rsSearch.Fields(6).Value) = True Then Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 6) = CType(rsSearch.Fields(6).Value, String)
@@ -436,7 +436,7 @@ Public Class frmReProS
         strp1 = strp1 & " left join InternalRedoDetail ird on mi.miid=ird.internalRedoID and ird.ProCessName=mi.dn "
         strp1 = strp1 & " order by fno"
 
-        rsSearch.Open(strp1, cnnGlobal, 2, 3)
+        rsSearch.Open(strp1, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsSearch.RecordCount > 0 Then
             ' Row 0 is the header and the last row stays blank, so 5 records give 7 rows.
             Me.msgResult.Rows = rsSearch.RecordCount + 2
@@ -500,7 +500,7 @@ Public Class frmReProS
             lstTP.Add("")
         Next
         strSearchT = "select InternalRedoID,TeethName,TeethPosition  from InternalRedoProduct where InternalRedoID in (" & Me.strMRID & ") order by InternalRedoID,TeethName"
-        rsT.Open(strSearchT, cnnGlobal, 2, 3)
+        rsT.Open(strSearchT, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsT.RecordCount > 0 Then
             For i = 0 To rsT.RecordCount - 1
                 tid = rsT.Fields(0).Value
@@ -569,7 +569,7 @@ Public Class frmReProS
         Dim strSearchRR As String = ""
         Dim rsRR As New ADODB.Recordset
         strSearchRR = "select distinct InternalRedoID,Reason from InternalRedoReason where InternalRedoID in (" & Me.strMRID & ")"
-        rsRR.Open(strSearchRR, cnnGlobal, 2, 3)
+        rsRR.Open(strSearchRR, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rsRR.RecordCount > 0 Then
             For i = 0 To rsRR.RecordCount - 1
                 ' listMRID is indexed by grid row minus one, hence the + 1. Every row with that ID

@@ -185,7 +185,7 @@ Partial Public Class frmRedoInput
                 tran.Commit()
             End Using
             SaveBLog("外返分析", intMID, txtFactureNo.Text, IIf(rdbRepair.Checked, "返修", "重做"), "")
-            showMSG("外返分析保存成功！", 0)
+            showMSG("外返分析保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")
             WriteErrLogFile("frmRedoInput", "btnSave_Click", Err.Description)

@@ -254,36 +254,36 @@ Partial Public Class frmReport
         If Kind = 0 Then
             '分类得时间
             If SP = 0 Then
-                getTimeFormat = getDateAndTime(7, Fileld, 1)
+                getTimeFormat = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Fileld, 1)
             ElseIf SP = 1 Then
-                getTimeFormat = getDateAndTime(13, Fileld, 1)
+                getTimeFormat = getDateAndTime(modGlobalFunction.[getType].type_ChineseDate, Fileld, 1)
             End If
         ElseIf Kind = 1 Then
             '分类得时间
             If SP = 0 Then
-                getTimeFormat = getDateAndTime(11, Fileld, 1)
+                getTimeFormat = getDateAndTime(modGlobalFunction.[getType].type_MonthDay, Fileld, 1)
             ElseIf SP = 1 Then
                 ' These Substring offsets assume the format-13 text is long enough. A shorter
                 ' string throws.
-                getTimeFormat = getDateAndTime(13, Fileld, 1).Substring(2)
+                getTimeFormat = getDateAndTime(modGlobalFunction.[getType].type_ChineseDate, Fileld, 1).Substring(2)
             End If
         ElseIf Kind = 2 Then
             If SP = 0 Then
-                getTimeFormat = getDateAndTime(16, Fileld, 1)
+                getTimeFormat = getDateAndTime(modGlobalFunction.[getType].type_Day, Fileld, 1)
             ElseIf SP = 1 Then
-                getTimeFormat = getDateAndTime(13, Fileld, 1).Substring(5)
+                getTimeFormat = getDateAndTime(modGlobalFunction.[getType].type_ChineseDate, Fileld, 1).Substring(5)
             End If
         ElseIf Kind = 3 Then
             If SP = 0 Then
-                getTimeFormat = getDateAndTime(12, Fileld, 1)
+                getTimeFormat = getDateAndTime(modGlobalFunction.[getType].type_HourMinute, Fileld, 1)
             ElseIf SP = 1 Then
-                getTimeFormat = getDateAndTime(13, Fileld, 1).Substring(0, 8)
+                getTimeFormat = getDateAndTime(modGlobalFunction.[getType].type_ChineseDate, Fileld, 1).Substring(0, 8)
             End If
         End If
         If getTimeFormat <> "" Then
             If Detail = 1 Then
                 ' Adds the first five characters of format 8 after a space.
-                getTimeFormat = getTimeFormat & " " & getDateAndTime(8, Fileld, 1).Substring(0, 5)
+                getTimeFormat = getTimeFormat & " " & getDateAndTime(modGlobalFunction.[getType].type_Time, Fileld, 1).Substring(0, 5)
             End If
         End If
     End Function

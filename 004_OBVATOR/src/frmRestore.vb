@@ -184,7 +184,7 @@ ErrCatch:
                 Next
                 ' RestoreSQL closes cnnGlobal before this thread starts, so on the first pass it
                 ' is reopened against master. A session on the target database would keep it busy.
-                If cnnGlobal.State = 1 Then
+                If cnnGlobal.State = adStateOpen Then
                     cnnGlobal.Execute(sqlRestore)
                 Else
                     cnnGlobal.CursorLocation = ADODB.CursorLocationEnum.adUseClient

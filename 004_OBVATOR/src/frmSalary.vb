@@ -255,7 +255,7 @@ Public Class frmSalary
                 Exit Sub
             End If
         Next
-        Call showMSG("确认成功！", 0)
+        Call showMSG("确认成功！", msgStyle.sysOK)
         ' Equal bounds mean one row was confirmed, so only that row is removed. A full confirm
         ' clears the grid.
         If Index = IntCount Then

@@ -189,7 +189,7 @@ Partial Public Class frmSearch
                 End If
 
                 ' Column 2 shows the start date datS for every row, not a date from the record.
-                msgResult.set_TextMatrix(intCount, 2, getDateAndTime(12, CDate(datS), 1))
+                msgResult.set_TextMatrix(intCount, 2, getDateAndTime(modGlobalFunction.[getType].type_HourMinute, CDate(datS), 1))
                 If IsDBNull(rsTemp.Fields(1).Value) = False Then
                     msgResult.set_TextMatrix(intCount, 3, rsTemp.Fields(1).Value)
                 End If

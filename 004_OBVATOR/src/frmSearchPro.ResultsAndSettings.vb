@@ -56,7 +56,7 @@ Partial Public Class frmSearchPro
                 If IsDBNull(rstTemp.Fields("DeliverDate").Value) = False Then msgResult.TextMatrix(I + 1 + intIndex, 6) = rstTemp.Fields("DeliverDate").Value : datRes = rstTemp.Fields("DeliverDate").Value
                 If IsDBNull(rstTemp.Fields("FinishDate").Value) = False Then msgResult.TextMatrix(I + 1 + intIndex, 7) = rstTemp.Fields("FinishDate").Value : datSend = rstTemp.Fields("FinishDate").Value
                 If IsDBNull(rstTemp.Fields("Remark").Value) = False Then msgResult.TextMatrix(I + 1 + intIndex, 8) = rstTemp.Fields("Remark").Value
-                datEnd = getDateAndTime(9, datSend, 1)
+                datEnd = getDateAndTime(modGlobalFunction.[getType].type_Datetime, datSend, 1)
                 ' A part is written only when it is positive. For 2 days 3 hours 0 minutes this
                 ' gives "2天3时", and for 45 minutes "45分". A span under one minute or a negative
                 ' span leaves the cell empty.
@@ -66,7 +66,7 @@ Partial Public Class frmSearchPro
                 If span.Hours > 0 Then strSql &= span.Hours & "时"
                 If span.Minutes > 0 Then strSql &= span.Minutes & "分"
                 msgResult.TextMatrix(I + 1 + intIndex, 9) = strSql
-                datEnd = getDateAndTime(9, datSend, 1)
+                datEnd = getDateAndTime(modGlobalFunction.[getType].type_Datetime, datSend, 1)
                 span = datEnd.Subtract(datRes)
                 strSql = ""
                 If span.Days > 0 Then strSql = span.Days & "天"
@@ -95,10 +95,10 @@ Partial Public Class frmSearchPro
 
     Private Function getResult(Optional ByVal strBoxColor As String = "")
         Dim intTemp As Integer = 0
-        Dim datFTime1 As Date = getDateAndTime(9, Now, 1)
-        Dim datFTime2 As Date = getDateAndTime(9, Now, 1)
-        Dim datETime1 As Date = getDateAndTime(9, Now, 1)
-        Dim datETime2 As Date = getDateAndTime(9, Now, 1)
+        Dim datFTime1 As Date = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
+        Dim datFTime2 As Date = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
+        Dim datETime1 As Date = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
+        Dim datETime2 As Date = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
         Dim rstTemp As New ADODB.Recordset
         ' listMPID and listID stay index-aligned with the data rows. Null IDs are stored as 0 so
         ' the alignment holds.
@@ -183,25 +183,25 @@ Partial Public Class frmSearchPro
 
                 If IsDBNull(rstTemp.Fields(2).Value) = False Then msgResult.TextMatrix((msgResult.Rows - 1), 1) = rstTemp.Fields(2).Value
                 If IsDBNull(rstTemp.Fields(4).Value) = False Then
-                    msgResult.TextMatrix((msgResult.Rows - 1), 4) = getDateAndTime(10, rstTemp.Fields(4).Value, 1) : datFTime1 = rstTemp.Fields(4).Value
+                    msgResult.TextMatrix((msgResult.Rows - 1), 4) = getDateAndTime(modGlobalFunction.[getType].type_MonthDayTime, rstTemp.Fields(4).Value, 1) : datFTime1 = rstTemp.Fields(4).Value
                 Else
-                    msgResult.TextMatrix((msgResult.Rows - 1), 4) = getDateAndTime(10, Now, 1) : datFTime1 = getDateAndTime(9, Now, 1)
+                    msgResult.TextMatrix((msgResult.Rows - 1), 4) = getDateAndTime(modGlobalFunction.[getType].type_MonthDayTime, Now, 1) : datFTime1 = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
                 End If
                 If IsDBNull(rstTemp.Fields(6).Value) = False Then
-                    msgResult.TextMatrix((msgResult.Rows - 1), 5) = getDateAndTime(10, rstTemp.Fields(6).Value, 1)
+                    msgResult.TextMatrix((msgResult.Rows - 1), 5) = getDateAndTime(modGlobalFunction.[getType].type_MonthDayTime, rstTemp.Fields(6).Value, 1)
                 Else
-                    msgResult.TextMatrix((msgResult.Rows - 1), 5) = getDateAndTime(10, Now, 1)
+                    msgResult.TextMatrix((msgResult.Rows - 1), 5) = getDateAndTime(modGlobalFunction.[getType].type_MonthDayTime, Now, 1)
                 End If
                 If IsDBNull(rstTemp.Fields(3).Value) = False Then msgResult.TextMatrix((msgResult.Rows - 1), 6) = rstTemp.Fields(3).Value
                 If IsDBNull(rstTemp.Fields(5).Value) = False Then msgResult.TextMatrix((msgResult.Rows - 1), 8) = rstTemp.Fields(5).Value
                 If IsDBNull(rstTemp.Fields(6).Value) = False Then
                     datETime1 = rstTemp.Fields(6).Value
                 Else
-                    datETime1 = getDateAndTime(9, Now, 1)
+                    datETime1 = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
                 End If
                 ' datFTime2 and datETime2 are reset to now for each record. If the order has no
                 ' InputDate or no Mechanic row is found, datFTime2 stays at now.
-                datFTime2 = getDateAndTime(9, Now, 1) : datETime2 = getDateAndTime(9, Now, 1)
+                datFTime2 = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1) : datETime2 = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
                 getMainInfo(rstTemp.Fields(1).Value, datFTime2, datETime2)
 
                 ' The result is the countKind value for unfinished MPRecord rows of this step.
@@ -260,11 +260,11 @@ Partial Public Class frmSearchPro
             If IsDBNull(rstTemp.Fields("Finished").Value) = False Then intTemp = rstTemp.Fields("Finished").Value
             If IsDBNull(rstTemp.Fields("AcceptDate").Value) = False Then msgResult.TextMatrix(msgResult.Rows - 1, 3) = rstTemp.Fields("AcceptDate").Value
 
-            If IsDBNull(rstTemp.Fields("DeliverDate").Value) = False Then msgResult.TextMatrix(msgResult.Rows - 1, 8) = getDateAndTime(10, (rstTemp.Fields("DeliverDate").Value), 1)
+            If IsDBNull(rstTemp.Fields("DeliverDate").Value) = False Then msgResult.TextMatrix(msgResult.Rows - 1, 8) = getDateAndTime(modGlobalFunction.[getType].type_MonthDayTime, (rstTemp.Fields("DeliverDate").Value), 1)
             If IsDBNull(rstTemp.Fields("InputDate").Value) = False Then datGet = rstTemp.Fields("InputDate").Value
             ' A null finishDate is treated as not yet finished, and the elapsed time is measured
             ' up to now.
-            If IsDBNull(rstTemp.Fields("finishDate").Value) = False Then datSend = rstTemp.Fields("finishDate").Value Else datSend = getDateAndTime(9, Now, 1)
+            If IsDBNull(rstTemp.Fields("finishDate").Value) = False Then datSend = rstTemp.Fields("finishDate").Value Else datSend = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1)
             If IsDBNull(rstTemp.Fields("DName").Value) = False Then msgResult.TextMatrix(msgResult.Rows - 1, 12) = rstTemp.Fields("DName").Value
             If IsDBNull(rstTemp.Fields("PName").Value) = False Then msgResult.TextMatrix(msgResult.Rows - 1, 13) = rstTemp.Fields("PName").Value
         End If

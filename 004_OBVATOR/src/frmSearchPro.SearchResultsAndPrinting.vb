@@ -122,15 +122,15 @@ Partial Public Class frmSearchPro
     '查询时间：某一天或一段时间（整天）；结束早于开始时返回 False
     Private Function SetSearchTime() As Boolean
         If radDates.Checked Then
-            strStart = getDateAndTime(7, dtpStart.Value, 1) & " 00:00:00"
-            strEnd = getDateAndTime(7, dtpEnd.Value, 1) & " 23:59:59"
+            strStart = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, dtpStart.Value, 1) & " 00:00:00"
+            strEnd = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, dtpEnd.Value, 1) & " 23:59:59"
             If CDate(strStart) > CDate(strEnd) Then
                 MsgBox("请选择正确的时间！")
                 Return False
             End If
         Else
-            strStart = getDateAndTime(7, dtpDate.Value, 1) & " 00:00:00"
-            strEnd = getDateAndTime(7, dtpDate.Value, 1) & " 23:59:59"
+            strStart = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, dtpDate.Value, 1) & " 00:00:00"
+            strEnd = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, dtpDate.Value, 1) & " 23:59:59"
         End If
         Return True
     End Function

@@ -66,8 +66,8 @@ Partial Public Class frmSearchPro
     ''' fixed once when the form instance is created. A form left open keeps that creation-time
     ''' value until code reassigns it.
     ''' </summary>
-    Private strStart As String = modGlobalFunction.getDateAndTime(7, Now, 1)
-    Private strEnd As String = modGlobalFunction.getDateAndTime(7, Now, 1)
+    Private strStart As String = modGlobalFunction.getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now, 1)
+    Private strEnd As String = modGlobalFunction.getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now, 1)
     ''' <summary>
     ''' An ArrayList holds Object, so items read back need a cast to their real type.
     ''' </summary>

@@ -238,7 +238,7 @@ Public Class frmSendInfo
         Next
 
         ' This message also shows when every marked row was skipped.
-        showMSG("保存成功！", 0)
+        showMSG("保存成功！", msgStyle.sysOK)
 
         lstEdit.Clear()
 
@@ -265,9 +265,9 @@ Public Class frmSendInfo
 
     Private Sub frmSendInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            dtpStart.Value = CDate(getDateAndTime(7, Now.AddDays(-1), 1) & " 00:00")
+            dtpStart.Value = CDate(getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now.AddDays(-1), 1) & " 00:00")
 
-            dtpEnd.Value = CDate(getDateAndTime(7, Now(), 1) & " 23:59")
+            dtpEnd.Value = CDate(getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now(), 1) & " 23:59")
 
             dgvDetail.Width = 0
 

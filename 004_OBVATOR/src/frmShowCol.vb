@@ -45,7 +45,7 @@ Public Class frmShowCol
         If SaveAllXml(alTemp, "") = False Then
             Exit Sub
         Else
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
             Me.Close()
         End If
     End Sub

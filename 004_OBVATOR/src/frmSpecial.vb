@@ -16,8 +16,8 @@ Public Class frmSpecial
             ' The default range is the last three days up to today.
             dtpStart.Value = Now.AddDays(-3)
             dtpEnd.Value = Now
-            dtpStart.Value = CDate(getDateAndTime(7, dtpStart.Value, 1) & " 00:00")
-            dtpEnd.Value = CDate(getDateAndTime(7, dtpEnd.Value, 1) & " 23:59")
+            dtpStart.Value = CDate(getDateAndTime(modGlobalFunction.[getType].type_Smalldate, dtpStart.Value, 1) & " 00:00")
+            dtpEnd.Value = CDate(getDateAndTime(modGlobalFunction.[getType].type_Smalldate, dtpEnd.Value, 1) & " 23:59")
             cboTimeKind.SelectedIndex = 0
             ' Rebinding with -1 creates the step grid's columns before any order is clicked.
             GetMIDMprocedure(-1)

@@ -134,7 +134,7 @@ Public Class frmToothCC
             ' The shared limit refers to Mechanic.id; it is rewritten to MID because here it
             ' filters on toothcountchange's own MID column.
             Query += " and kind  " & strkind & getQueryLimitMID().Replace("Mechanic.id", "MID") & ""
-            rst.Open(Query, cnnGlobal, 2, 3)
+            rst.Open(Query, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rst.RecordCount > 0 Then
                 Me.lv_Total.Items.Clear()
                 rst.MoveFirst()   '将记录指针移动到首条记录
@@ -172,7 +172,7 @@ Public Class frmToothCC
             ' Rows are grouped by employee, tooth kind and kind, so one tooth kind that was both
             ' added and deleted shows as two rows.
             Query += " group by e.othername,tcc.toothkind,tcc.kind "
-            rst.Open(Query, cnnGlobal, 2, 3)
+            rst.Open(Query, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rst.RecordCount > 0 Then
                 Me.lv_Total.Items.Clear()
                 rst.MoveFirst()   '将记录指针移动到首条记录

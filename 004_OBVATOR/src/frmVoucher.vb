@@ -69,7 +69,7 @@ Public Class frmVoucher
             executeSQL(xStrSQL)
             xStrSQL = "Delete from Voucher where VNumber='" & SqlText(txtVNum.Text) & "'"
             executeSQL(xStrSQL)
-            showMSG("删除成功。", 0)
+            showMSG("删除成功。", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -165,7 +165,7 @@ Public Class frmVoucher
         If strMIDs = "" Then Exit Function
         Dim rs As New ADODB.Recordset
         Dim strSQL As String = "select ID,SendMan,FactureNo,Area,HName,DName,PName,Sub from Mechanic where ID in (" & strMIDs & ")"
-        rs.Open(strSQL, cnnGlobal, 2, 3)
+        rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         Dim nIndex As Integer
         If rs.RecordCount > 0 Then
             ' Only the first order of the result is checked. If it is already in listID the whole
@@ -224,7 +224,7 @@ Public Class frmVoucher
         Dim rs As New ADODB.Recordset
         Dim strsql As String = "select Distinct ToothKind from MDetail where MID=" & intMID
 
-        rs.Open(strsql, cnnGlobal, 2, 3)
+        rs.Open(strsql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
             For index As Integer = 0 To rs.RecordCount - 1
                 ' The first tooth kind shares the order's own row. Each later kind gets a new row
@@ -350,9 +350,9 @@ Public Class frmVoucher
         ' Opened only to get an updatable recordset for AddNew; after Update, field 0 holds the ID
         ' of the new row, which every detail row then references.
         strSQL = "select ID,OTime,Operator,VNumber,SumMoney,Remark from Voucher where ID=0"
-        rs.Open(strSQL, cnnGlobal, 2, 3)
+        rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         rs.AddNew()
-        rs.Fields(1).Value = getDateAndTime(9, dtpVDate.Value, 1)
+        rs.Fields(1).Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, dtpVDate.Value, 1)
         rs.Fields(2).Value = gUserName
         rs.Fields(3).Value = txtVNum.Text
         rs.Fields(4).Value = txtMoney.Text
@@ -370,7 +370,7 @@ Public Class frmVoucher
                 executeSQL("insert into VoucherDetail (VID,MID,SalesMan,Price) Values (" & strVID & "," & listID(nIndex - 1) & ",'" & SqlText(msgDetail.TextMatrix(nIndex, 1)) & "'," & msgDetail.TextMatrix(nIndex, 9) & ")")
             End If
         Next
-        showMSG("凭证保存成功！", 0)
+        showMSG("凭证保存成功！", msgStyle.sysOK)
     End Function
 
     ''' <summary>
@@ -513,7 +513,7 @@ Public Class frmVoucher
             ' cmdPrint_Click.
             intNowY = intNowY * 2
             g.DrawString("示例齿科", printFont, Brushes.Black, New RectangleF(intNowY + 5, intPageTop, intColumnWidth / 4, printFontCK.Height))
-            g.DrawString(getDateAndTime(13, Now, 1), printFontHead, Brushes.Black, New RectangleF(intNowY + intColumnWidth / 4, intPageTop, intColumnWidth / 2, printFontHead.Height), MoneyFormat)
+            g.DrawString(getDateAndTime(modGlobalFunction.[getType].type_ChineseDate, Now, 1), printFontHead, Brushes.Black, New RectangleF(intNowY + intColumnWidth / 4, intPageTop, intColumnWidth / 2, printFontHead.Height), MoneyFormat)
             g.DrawString("凭证号 " & txtVNum.Text, printFontHead, Brushes.Black, New RectangleF(intNowY + intColumnWidth * 3 / 4, intPageTop, intColumnWidth * 3 / 8, printFontCK.Height))
             intOffsetY = printFont.Height / 4
             intPageTop = intPageTop + printFontHead.Height + 2
@@ -590,7 +590,7 @@ Public Class frmVoucher
 
             Dim strSendMan As String
 
-            rs.Open(strSQL, cnnGlobal, 2, 3)
+            rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
             If rs.RecordCount > 0 Then
                 intnj = 1

@@ -220,7 +220,7 @@ Public Class frmWasteSearch
                         rs.MoveNext()
                         ' Every staff row is stamped with the current date and not with the search
                         ' period.
-                        msgResult.TextMatrix(k, 1) = getDateAndTime(7, Now(), 1)
+                        msgResult.TextMatrix(k, 1) = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, Now(), 1)
                         Application.DoEvents()
                     Next
                 End If
@@ -283,7 +283,7 @@ Public Class frmWasteSearch
         If rs.RecordCount > 0 Then
             For i = 1 To rs.RecordCount
                 If Not IsDBNull(rs.Fields(0).Value) Then
-                    msgResult.TextMatrix(i, 1) = getDateAndTime(7, rs.Fields(0).Value, 1)
+                    msgResult.TextMatrix(i, 1) = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, rs.Fields(0).Value, 1)
                 End If
                 If Not IsDBNull(rs.Fields(1).Value) Then
                     msgResult.TextMatrix(i, 2) = rs.Fields(1).Value
@@ -344,7 +344,7 @@ Public Class frmWasteSearch
             For i = 1 To rs.RecordCount
                 MIDlist.Add(rs.Fields(0).Value)
                 If Not IsDBNull(rs.Fields(1).Value) Then
-                    msgResult.TextMatrix(i, 1) = getDateAndTime(7, rs.Fields(1).Value, 1)
+                    msgResult.TextMatrix(i, 1) = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, rs.Fields(1).Value, 1)
                 End If
                 ' Fields 2 to 6 (hospital, category, name, design number, count) map straight onto
                 ' grid columns 2 to 6.
@@ -406,7 +406,7 @@ Public Class frmWasteSearch
         If rs.RecordCount > 0 Then
             For i = 1 To rs.RecordCount
                 If Not IsDBNull(rs.Fields(0).Value) Then
-                    msgResult.TextMatrix(i, 1) = getDateAndTime(7, rs.Fields(0).Value, 1)
+                    msgResult.TextMatrix(i, 1) = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, rs.Fields(0).Value, 1)
                 End If
                 If Not IsDBNull(rs.Fields(1).Value) Then
                     msgResult.TextMatrix(i, 2) = rs.Fields(1).Value
@@ -545,7 +545,7 @@ Public Class frmWasteSearch
             rs.Open(sql, cnnGlobal, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
             If rs.RecordCount > 0 Then
                 For i = 1 To rs.RecordCount
-                    msgUpLoad.TextMatrix(i, 1) = getDateAndTime(7, rs.Fields(0).Value, 1)
+                    msgUpLoad.TextMatrix(i, 1) = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, rs.Fields(0).Value, 1)
                     msgUpLoad.TextMatrix(i, 2) = rs.Fields(1).Value
                     UpLoadIDList.Add(rs.Fields(2).Value)
                     msgUpLoad.AddItem("")
@@ -594,7 +594,7 @@ Public Class frmWasteSearch
             rs.Open(sql, cnnGlobal, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
             If rs.RecordCount > 0 Then
                 For i = 1 To rs.RecordCount
-                    msgUpLoad.TextMatrix(i, 1) = getDateAndTime(7, rs.Fields(0).Value, 1)
+                    msgUpLoad.TextMatrix(i, 1) = getDateAndTime(modGlobalFunction.[getType].type_Smalldate, rs.Fields(0).Value, 1)
                     msgUpLoad.TextMatrix(i, 2) = rs.Fields(1).Value
                     UpLoadIDList.Add(rs.Fields(2).Value)
                     msgUpLoad.AddItem("")
@@ -630,7 +630,7 @@ Public Class frmWasteSearch
                 rs.Open(sql, cnnGlobal, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
                 rs.AddNew()
                 rs.Fields("UpLoadType").Value = cbokind.SelectedIndex
-                rs.Fields("UpLoadTime").Value = getDateAndTime(9, Now(), 1)
+                rs.Fields("UpLoadTime").Value = getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now(), 1)
                 rs.Fields("UpLoadPerson").Value = gUserName
                 rs.Update()
                 ' This reads the key of the row just added. Every detail row below stores it as
@@ -737,7 +737,7 @@ Public Class frmWasteSearch
                     rs.Close()
                 End If
                 cnnGlobal.CommitTrans()
-                showMSG("保存成功。", 0)
+                showMSG("保存成功。", msgStyle.sysOK)
             End If
         Catch ex As Exception
             UID = 0
@@ -1099,9 +1099,9 @@ Public Class frmWasteSearch
                             UpLoadIDList.RemoveAt(i - 1)
                             msgUpLoad.RemoveItem(i)
                         Next
-                        showMSG("删除成功。", 0)
+                        showMSG("删除成功。", msgStyle.sysOK)
                     Else
-                        showMSG("删除失败。", 0)
+                        showMSG("删除失败。", msgStyle.sysOK)
                     End If
                 End If
 

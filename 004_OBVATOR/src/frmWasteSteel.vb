@@ -201,7 +201,7 @@ Public Class frmWasteSteel
             Next
             RS.Close()
             cnnGlobal.CommitTrans()
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
             If IsFromSearch = True Then
                 IsFromSearch = False
                 Me.Close()

@@ -38,7 +38,7 @@ Public Class frmleft
             ParamExecute("insert into MaterialLeft (Name,AMount,InPutDate) values (@p0,@p1,@p2)", Trim(cboName.Text), CDec(txtAmount.Text), dtpDate.Value.Date)
             ReadLeft()
             txtAmount.Text = ""
-            showMSG("保存成功！", 0)
+            showMSG("保存成功！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
             WriteErrLogFile("frmleft", "cmdSave_Click", Err.Description)

@@ -9,7 +9,7 @@ Partial Public Class FrmQC
         Dim i As Integer
         ProviderRemarkComboBox.Items.Clear()
         strSql = "select id, Value1 from SystemSet where kind='ProviderJudge'"
-        rstData.Open(strSql, cnnGlobal, 2, 3)
+        rstData.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rstData.RecordCount > 0 Then
             ' MoveFirst is called only when rows exist, because moving on an empty recordset
             ' raises an error.
@@ -38,7 +38,7 @@ Partial Public Class FrmQC
             End If
             Call GetProviderJudge()
             strSql = "select Name from Provide"
-            rstData.Open(strSql, cnnGlobal, 2, 3)
+            rstData.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If rstData.RecordCount > 0 Then
                 rstData.MoveFirst()
                 For i = 0 To rstData.RecordCount - 1
@@ -91,7 +91,7 @@ Partial Public Class FrmQC
             ' Doubling single quotes keeps supplier names containing a quote valid in the SQL
             ' literal.
             strSql = "select Person,Tel,Phone,ID,Address from Provide where Name='" & Replace(cboPName.Text, "'", "''") & "'"
-            rstData.Open(strSql, cnnGlobal, 2, 3)
+            rstData.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If rstData.RecordCount > 0 Then
                 rstData.MoveFirst()
                 If Not IsDBNull(rstData.Fields(0).Value) Then
@@ -118,7 +118,7 @@ Partial Public Class FrmQC
             ' listTel stays parallel to cboLinkman.Items. Every contact added to the combo gets
             ' exactly one phone entry, "" when null, so combo index i matches listTel(i).
             strSql = "select Person,Tel from BLinkman where PID=" & ID & ""
-            rstData.Open(strSql, cnnGlobal, 2, 3)
+            rstData.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If rstData.RecordCount > 0 Then
                 For i = 0 To rstData.RecordCount - 1
                     If Not IsDBNull(rstData.Fields(0).Value) Then
@@ -248,7 +248,7 @@ Partial Public Class FrmQC
             cnnGlobal.BeginTrans()
             Try
                 strSql = "select * from QualityCheck where QCNumber='" & Replace(txtAppNum.Text, "'", "''") & "'"
-                rstQC.Open(strSql, cnnGlobal, 2, 3)
+                rstQC.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                 ' The number is checked again inside the transaction, so a number generated or
                 ' typed earlier is refused if another save has since used it.
                 If rstQC.RecordCount > 0 Then
@@ -296,7 +296,7 @@ Partial Public Class FrmQC
                     ' already carry this number, the whole save is rolled back instead of adding
                     ' to them.
                     strSql = "select * from QCBuyInDetail where QCNumber='" & Replace(txtAppNum.Text, "'", "''") & "' "
-                    rstBuyin.Open(strSql, cnnGlobal, 2, 3)
+                    rstBuyin.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                     If rstBuyin.RecordCount = 0 Then
                         For i = 0 To dgwBuyInDetail.Rows.Count - 2
                             rstBuyin.AddNew()
@@ -337,7 +337,7 @@ Partial Public Class FrmQC
                     ' "top 0" opens an empty, updatable recordset only to append rows, without
                     ' fetching existing records.
                     strSql = "select top 0 * from QualityCheckDetail "
-                    rstPJ.Open(strSql, cnnGlobal, 2, 3)
+                    rstPJ.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                     For i = 0 To dgwPJ.Rows.Count - 2
                         rstPJ.AddNew()
                         rstPJ.Fields("QCID").Value = MaxID
@@ -360,7 +360,7 @@ Partial Public Class FrmQC
                     Next
                     rstPJ.Close()
                     strSql = "select top 0 * from QualityCheckContent "
-                    rstQCcontent.Open(strSql, cnnGlobal, 2, 3)
+                    rstQCcontent.Open(strSql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                     For i = 0 To dgwQCContent.Rows.Count - 2
                         rstQCcontent.AddNew()
                         rstQCcontent.Fields("QCID").Value = MaxID

@@ -10,7 +10,7 @@ Partial Public Class frmBooking
       pjid = 0
 '基药数量
       strsql = "SELECT U.ID,U.Unit,U.Formula,U.PJID FROM Unit U LEFT JOIN NeedBooking NB ON NB.PJID = U.PJID AND NB.UnitID = U.ID WHERE NB.ID = " & dgvResult.CurrentRow.Cells(15).Value & ""
-      rs.Open(strsql, cnnGlobal, 2, 3)
+      rs.Open(strsql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
       If rs.RecordCount > 0 Then
          intUnitID = rs.Fields(0).Value
          strUnit = rs.Fields(1).Value
@@ -19,7 +19,7 @@ Partial Public Class frmBooking
       End If
       rs.Close()
       strsql = "select Num from PJ where Name = '" & Replace(dgvResult.Rows(j).Cells(3).Value & "", "'", "''") & "'" & "and Type = '" & Replace(dgvResult.Rows(j).Cells(4).Value & "", "'", "''") & "'"
-      rs.Open(strsql, cnnGlobal, 2, 3)
+      rs.Open(strsql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
       If rs.RecordCount = 1 Then
          If IsDBNull(rs.Fields(0).Value) = False Then '到货批次数量
             If rs.Fields(0).Value <= 0 Then
@@ -39,7 +39,7 @@ Partial Public Class frmBooking
       End If
       rs.Close()
       strsql = "select * from BDetail where pjid = " & pjid & " ORDER BY id desc"
-      rs.Open(strsql, cnnGlobal, 2, 3)
+      rs.Open(strsql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
       If rs.RecordCount > 0 Then
          rs.MoveFirst()
          For j1 = 0 To rs.RecordCount - 1
@@ -62,10 +62,10 @@ Partial Public Class frmBooking
       End If
 
       strsql = "select bd.Price,U.Formula,currentnum from BDetail bd left join unit u on u.id = bd.unitid where bd.pjid = " & pjid & " and currentnum > 0 ORDER BY bd.id"
-      rs.Open(strsql, cnnGlobal, 2, 3)
+      rs.Open(strsql, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
       If rs.RecordCount > 0 Then
          strs = "select top 0 * from Detail"
-         rs1.Open(strs, cnnGlobal, 2, 3)
+         rs1.Open(strs, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
          rs1.AddNew()
          rs.MoveFirst()
          If IsDBNull(rs.Fields("currentnum").Value) = False AndAlso IsNumeric(rs.Fields("currentnum").Value) = True Then
@@ -86,7 +86,7 @@ Partial Public Class frmBooking
                rs1.Fields("UnitID").Value = intUnitID
                If lstcount > 0 Then
                   strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
-                  rs2.Open(strbarcode, cnnGlobal, 2, 3)
+                  rs2.Open(strbarcode, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                   If rs2.RecordCount > 0 Then
                      If IsDBNull(rs2.Fields(0).Value) = False Then
                         rs1.Fields("Barcode").Value = rs2.Fields(0).Value
@@ -122,7 +122,7 @@ Partial Public Class frmBooking
                rs1.Fields("UnitID").Value = intUnitID
                If lstcount > 0 Then
                   strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
-                  rs2.Open(strbarcode, cnnGlobal, 2, 3)
+                  rs2.Open(strbarcode, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                   If rs2.RecordCount > 0 Then
                      If IsDBNull(rs2.Fields(0).Value) = False Then
                         rs1.Fields("Barcode").Value = rs2.Fields(0).Value
@@ -147,7 +147,7 @@ Partial Public Class frmBooking
                   If CDec(dgvResult.Rows(j).Cells(5).Value) - edf <= rs.Fields("currentnum").Value Then  '控制付款数量
                      GetPrice = dec1 + (CDec(dgvResult.Rows(j).Cells(5).Value) - edf) * rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      strs = "select top 0 * from Detail"
-                     rs1.Open(strs, cnnGlobal, 2, 3)
+                     rs1.Open(strs, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                      rs1.AddNew()
                      rs1.Fields("Name").Value = Trim(dgvResult.Rows(j).Cells(3).Value)
                      rs1.Fields("Type").Value = Trim(dgvResult.Rows(j).Cells(4).Value)
@@ -164,7 +164,7 @@ Partial Public Class frmBooking
                      rs1.Fields("UnitID").Value = intUnitID
                      If lstcount > 0 Then
                         strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
-                        rs2.Open(strbarcode, cnnGlobal, 2, 3)
+                        rs2.Open(strbarcode, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                         If rs2.RecordCount > 0 Then
                            If IsDBNull(rs2.Fields(0).Value) = False Then
                               rs1.Fields("Barcode").Value = rs2.Fields(0).Value
@@ -186,7 +186,7 @@ Partial Public Class frmBooking
                      dec1 = dec1 + rs.Fields("currentnum").Value * rs.Fields("Price").Value / rs.Fields(1).Value * MulPrice
                      edf = edf + rs.Fields("currentnum").Value
                      strs = "select top 0 * from Detail"
-                     rs1.Open(strs, cnnGlobal, 2, 3)
+                     rs1.Open(strs, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                      rs1.AddNew()
                      rs1.Fields("Name").Value = Trim(dgvResult.Rows(j).Cells(3).Value)
                      rs1.Fields("Type").Value = Trim(dgvResult.Rows(j).Cells(4).Value)
@@ -203,7 +203,7 @@ Partial Public Class frmBooking
                      rs1.Fields("UnitID").Value = intUnitID
                      If lstcount > 0 Then
                         strbarcode = "select Barcode,Producer,PostilNumber,ApprovePostilNumber from BDetail where Name='" & Replace(Trim(dgvResult.Rows(j).Cells(3).Value), "'", "''") & "' and Type='" & Replace(Trim(dgvResult.Rows(j).Cells(4).Value), "'", "''") & "' and Barcode in (" & strBars & ")"
-                        rs2.Open(strbarcode, cnnGlobal, 2, 3)
+                        rs2.Open(strbarcode, cnnGlobal, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                         If rs2.RecordCount > 0 Then
                            If IsDBNull(rs2.Fields(0).Value) = False Then
                               rs1.Fields("Barcode").Value = rs2.Fields(0).Value

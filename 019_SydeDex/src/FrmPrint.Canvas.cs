@@ -691,16 +691,12 @@ namespace SydeDex
         --------------------------------------------*/
         public static double InterFaceWUnit(int w)
         {
-            double wh = 0;
             // For example, 10 mm at 96 DPI and ratio 1 gives 10 * 96 / 25.4 ≈ 37.8 px.
-            wh = w * MagnificationRatio * DPI_x / 25.4;
-            return wh;
+            return w * MagnificationRatio * DPI_x / 25.4;
         }
         public static double InterFaceHUnit(int h)
         {
-            double hh = 0;
-            hh = h * MagnificationRatio * DPI_y / 25.4;
-            return hh;
+            return h * MagnificationRatio * DPI_y / 25.4;
         }
         #region 转换宽高（毫米与像素互换）
         /// <summary>
@@ -719,8 +715,8 @@ namespace SydeDex
             }
             else if (i == 2)
             {
-                myReturn[0] = CurrentWidth / MagnificationRatio * ((double)25.4 / DPI_x);
-                myReturn[1] = CurrentHeight / MagnificationRatio * ((double)25.4 / DPI_y);
+                myReturn[0] = CurrentWidth / MagnificationRatio * (25.4 / DPI_x);
+                myReturn[1] = CurrentHeight / MagnificationRatio * (25.4 / DPI_y);
                 return myReturn;
             }
             else if (i == 3)

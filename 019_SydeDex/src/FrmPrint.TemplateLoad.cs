@@ -220,25 +220,17 @@ namespace SydeDex
         //拼接查询语句
         private string select(string tb_name, string where)
         {
-            string tsql = "select * from " + tb_name + " where " + where;
-
-            return tsql;
+            return "select * from " + tb_name + " where " + where;
         }
         //拼接UPDATE语句
         private string updata(string tb_name, string rowname, string where)
         {
-            string tsql;
-            tsql = "update " + tb_name + " set " + rowname + " where " + where;
-
-            return tsql;
+            return "update " + tb_name + " set " + rowname + " where " + where;
         }
         //拼接insert语句
         private string insert(string tb_name, string values)
         {
-            string tsql;
-            tsql = "insert into " + tb_name + " " + values + " ";
-
-            return tsql;
+            return "insert into " + tb_name + " " + values + " ";
         }
         /// <summary>
         /// 添加项目

@@ -456,8 +456,7 @@ namespace SydeDex
                             fuhe = fuhe + "('0','" + Convert.ToInt32(zbtag[0]) + "','" + Convert.ToInt32(zbtag[1]) + "'," +
                                 "'" + mbid + "','" + Convert.ToSingle(namehw[1]) + "','" + Convert.ToSingle(namehw[0]) + "')";
 
-                            string strLine = insert(tableName, fuhe);
-                            sqlcmd.CommandText = strLine;
+                            sqlcmd.CommandText = insert(tableName, fuhe);
                             sqlcmd.Parameters.Clear();
                             sqlcmd.ExecuteNonQuery();
                         }
@@ -474,8 +473,7 @@ namespace SydeDex
                             // pictures keep decimals.
                             fuhe = fuhe + " ('-2','" + Convert.ToInt32(zbtag[0]) + "','" + Convert.ToInt32(zbtag[1]) + "','" + mbid + "'," +
                                 " '" + Convert.ToInt32(Convert.ToSingle(namehw[1])) + "','" + Convert.ToInt32(Convert.ToSingle(namehw[0])) + "',@ztid)";
-                            string strLine = insert(tableName, fuhe);
-                            sqlcmd.CommandText = strLine;
+                            sqlcmd.CommandText = insert(tableName, fuhe);
                             sqlcmd.Parameters.Clear();
                             sqlcmd.Parameters.AddWithValue("@ztid", astext ?? "");
                             sqlcmd.ExecuteNonQuery();
@@ -567,8 +565,7 @@ namespace SydeDex
                                 "'" + isbold + "','" + mbid + "','" + Convert.ToSingle(sizehw[0]) + "','" + Convert.ToSingle(sizehw[1]) + "'," +
                                 "@othername,'" + issetnewline + "',@timeLX)";
 
-                            string strLabel = insert(tableName, fuhe);
-                            sqlcmd.CommandText = strLabel;
+                            sqlcmd.CommandText = insert(tableName, fuhe);
                             sqlcmd.Parameters.Clear();
                             sqlcmd.Parameters.AddWithValue("@ztid", c.Font.FontFamily.Name);
                             sqlcmd.Parameters.AddWithValue("@othername", strOtherTxt ?? "");
@@ -593,8 +590,7 @@ namespace SydeDex
                                 "'" + Convert.ToSingle(sizehw[1]) + "','" + Convert.ToSingle(sizehw[0]) + "'," +
                                 "'" + mbid + "',@othername)"; //矩形
 
-                            string strLabel = insert(tableName, fuhe);
-                            sqlcmd.CommandText = strLabel;
+                            sqlcmd.CommandText = insert(tableName, fuhe);
                             sqlcmd.Parameters.Clear();
                             sqlcmd.Parameters.AddWithValue("@othername", tuxiangname);
                             sqlcmd.ExecuteNonQuery();

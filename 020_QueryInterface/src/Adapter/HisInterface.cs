@@ -99,7 +99,7 @@ namespace QueryInterface.Adapter
         {
             try
             {
-                int outPut = Uninitialize();
+                Uninitialize();
             }
             catch (Exception)
             {

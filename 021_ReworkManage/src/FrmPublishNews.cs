@@ -135,7 +135,7 @@ namespace ReworkManage
                 {
                     // Only groups without children reach here, and in GetTimeGroup those are the
                     // month groups whose Data is a news list.
-                    List<PublishNewsShot> list = (List<PublishNewsShot>)(object)group.Data;
+                    List<PublishNewsShot> list = (List<PublishNewsShot>)group.Data;
                     foreach (var l in list)
                     {
                         TreeNode leaf = new TreeNode();

@@ -21,13 +21,13 @@ namespace SQLCode
             this.password = password;
             this.method = method;
         }
-        dbData dbname = new dbData();
+        dbData dbData = new dbData();
         //窗口加载
         private void Fm_File_Load(object sender, EventArgs e)
         {
             try
             {
-                this.Text = "定位数据库文件-" + dbname.getServer(serverID, username, password, method);
+                this.Text = "定位数据库文件-" + dbData.getServer(serverID, username, password, method);
                 GetTreeview(tvw_showfile);
                 cmb_FType.Text = "数据库文件(*.mdf)";
             }
@@ -42,7 +42,7 @@ namespace SQLCode
             try
             {
                 List<string> Drids = new List<string>();
-                Drids = dbname.getDrive(serverID, username, password, method);
+                Drids = dbData.getDrive(serverID, username, password, method);
                 for (int i = 0; i < Drids.Count; i++)
                 {
                     TreeNode node = new TreeNode(Drids[i].ToString());
@@ -77,7 +77,7 @@ namespace SQLCode
             try
             {
                 DataSet ds = new DataSet();
-                ds = dbname.getFile(serverID, username, password, path, method);
+                ds = dbData.getFile(serverID, username, password, path, method);
                 DataTable dtable = ds.Tables[0];
                 for (int i = 0; i < dtable.Rows.Count; i++)
                 {
@@ -129,10 +129,10 @@ namespace SQLCode
         {
             try
             {
-                Fm_AddDB xx = (Fm_AddDB)this.Owner;
-                xx.path = txt_path.Text;
+                Fm_AddDB fm_adddb = (Fm_AddDB)this.Owner;
+                fm_adddb.path = txt_path.Text;
                 
-                xx.flag = true;
+                fm_adddb.flag = true;
                 this.Close();
             }
             catch (Exception ex)

@@ -81,9 +81,7 @@ namespace SQLCode
                 DataTable dtable = ds.Tables[0];
                 for (int i = 0; i < dtable.Rows.Count; i++)
                 {
-                    string filePath;
-                    filePath = path;
-                    filePath = System.IO.Path.Combine(filePath + "\\", dtable.Rows[i]["Name"].ToString());
+                    string filePath = System.IO.Path.Combine(path + "\\", dtable.Rows[i]["Name"].ToString());
                     if (Convert.ToByte(dtable.Rows[i]["isFile"]) != 0 && !System.IO.Path.GetExtension(filePath).Equals(".mdf"))
                     {
                         continue;

@@ -168,7 +168,6 @@ namespace SQLCode
         public bool Conn_Sql()
         {
             bool flag = false;
-            string sqlcon;
             SqlConnectionStringBuilder builder = new SqlConnectionStringBuilder();
             builder.DataSource = txb_serverID.Text;
             builder.InitialCatalog = "master";
@@ -183,8 +182,7 @@ namespace SQLCode
                 builder.IntegratedSecurity = true;
                 method = 1;
             }
-            sqlcon = builder.ConnectionString;
-            SqlConnection sqlConn = new SqlConnection(sqlcon);
+            SqlConnection sqlConn = new SqlConnection(builder.ConnectionString);
             try
             {
                 sqlConn.Open();

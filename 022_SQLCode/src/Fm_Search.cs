@@ -350,10 +350,8 @@ namespace SQLCode
         {
             try
             {
-                int i;
-                i = dbData.DeleteDBExcute(serverID, username, password, trv_dbshow.SelectedNode.Text, method);
                 // Only a return of -1 removes the node. Any other value leaves the tree as it is.
-                if (i == -1)
+                if (dbData.DeleteDBExcute(serverID, username, password, trv_dbshow.SelectedNode.Text, method) == -1)
                 {
                     trv_dbshow.SelectedNode.Remove();
                     trv_dbshow.Refresh();

@@ -97,13 +97,11 @@ namespace SQLCode_Data
         /// <returns></returns>
         public System.Collections.Generic.List<String> GetDB(String serverID, String username, String password, int flag)
         {
-            System.Collections.Generic.List<String> data = new System.Collections.Generic.List<String>();
             // sysdatabases is queried in master, so the list covers every database on the server.
             String sql = "select name from sysdatabases order by name";
             String dbname = "master";
             String col = "name";
-            data = ChangeList(serverID, username, password, sql, dbname, col, flag);
-            return data;
+            return ChangeList(serverID, username, password, sql, dbname, col, flag);
         }
         /// <summary>
         /// 获取数据库表
@@ -115,12 +113,10 @@ namespace SQLCode_Data
         /// <returns></returns>
         public System.Collections.Generic.List<String> GetTab(String serverID, String username, String password, String dbname, int flag)
         {
-            System.Collections.Generic.List<String> data = new System.Collections.Generic.List<String>();
             // xtype 'u' limits the list to user tables in the database given by dbname.
             String sql = "select name  from SysObjects  where xtype='u' order by name";
             String col = "name";
-            data = ChangeList(serverID, username, password, sql, dbname, col, flag);
-            return data;
+            return ChangeList(serverID, username, password, sql, dbname, col, flag);
         }
 
         public System.Collections.Generic.List<String> ChangeList(String serverID, String username, String password, String sql, String dbname, String col, int flag)
@@ -148,7 +144,6 @@ namespace SQLCode_Data
         /// <returns></returns>
         public System.Collections.Generic.List<String> getDrive(String serverID, String username, String password, int flag)
         {
-            System.Collections.Generic.List<String> data = new System.Collections.Generic.List<String>();
             // Each xp_fixeddrives call inserts rows with Type NULL, and the next update labels
             // only those rows, so every insert must come before its own update. The order is
             // fixed, remote, removable, then CD-ROM. The last update turns "C" into "C:".
@@ -156,8 +151,7 @@ namespace SQLCode_Data
             // DataTable column lookup ignores case, so "name" matches the [Name] alias.
             String col = "name";
             String dbname = "master";
-            data = ChangeList(serverID, username, password, sql, dbname, col, flag);
-            return data;
+            return ChangeList(serverID, username, password, sql, dbname, col, flag);
         }
         public String getVersion(String serverID, String username, String password,int flag)
         {
@@ -189,7 +183,6 @@ namespace SQLCode_Data
         /// <returns></returns>
         public System.Data.DataSet getFile(String serverID, String username, String password, String path, int flag)
         {
-            System.Data.DataSet data = new System.Data.DataSet();
             StringBuilder sb = new StringBuilder("declare @Path nvarchar(255)  declare @Name nvarchar(255) select @Path ='");
             sb.AppendFormat("{0}", EscapeLiteral(path));
             // xp_dirtree with depth 1 and file flag 1 lists only the direct children of @Path,
@@ -199,8 +192,7 @@ namespace SQLCode_Data
             sb.Append(" if(NOT @Name is null)  begin  declare @FullName nvarchar(300) if(@Path is null) select @FullName = @Name   else select @FullName = @Path     + '' + @Name create table #filetmp2 ( Exist bit NOT NULL, IsDir bit NOT NULL, DirExist bit NULL )  insert #filetmp2 EXECUTE master.dbo.xp_fileexist @FullName  insert #filetmpfin select @Name, 1-IsDir from #filetmp2 where Exist = 1 or IsDir = 1 drop table #filetmp2  end  SELECT  Name AS [Name],IsFile AS [IsFile] FROM #filetmpfin  ORDER BY[IsFile] ASC,[Name] ASC drop table #filetmpfin");
             String sql = sb.ToString();
             String dbname = "master";
-            data = ExecuteQuery(serverID, username, password, sql, dbname, flag);
-            return data;
+            return ExecuteQuery(serverID, username, password, sql, dbname, flag);
         }
         /// <summary>
         /// 附加数据库
@@ -233,14 +225,12 @@ namespace SQLCode_Data
         /// <returns></returns>
         public int DeleteDBExcute(String serverID, String username, String password, String dbname, int flag)
         {
-            int result=0;
             // SINGLE_USER with rollback immediate drops other connections before sp_detach_db
             // runs, because a database still in use cannot be detached. The second argument true
             // skips updating statistics on detach.
             String sql = "alter database  " + QuoteIdentifier(dbname) + " set SINGLE_USER  with rollback immediate  Exec sp_detach_db'"+EscapeLiteral(dbname)+"',true  ";
 
-            result = ExecuteSql(serverID, username, password, sql, "master", flag);
-            return result;
+            return ExecuteSql(serverID, username, password, sql, "master", flag);
         }
 
         public int FileExeist(String serverID, String username, String password, String path,int flag)

@@ -45,15 +45,15 @@ Public Class frmSearch
         Dim dt As New DataTable
         Dim strExportFieldValue As String = ""
 
-        Dim strEndDate As String = ""
         Dim strStartDate As String = ""
+        Dim strEndDate As String = ""
 
         If radOne.Checked = True Then
-            strEndDate = dtpOneDay.Value.ToShortDateString & " 00:00:00"
-            strStartDate = dtpOneDay.Value.ToShortDateString & " 23:59:59"
+            strStartDate = dtpOneDay.Value.ToShortDateString & " 00:00:00"
+            strEndDate = dtpOneDay.Value.ToShortDateString & " 23:59:59"
         Else
-            strEndDate = dtpStart.Value.ToString("yyyy-MM-dd 00:00:00")
-            strStartDate = dtpEnd.Value.ToString("yyyy-MM-dd 23:59:59")
+            strStartDate = dtpStart.Value.ToString("yyyy-MM-dd 00:00:00")
+            strEndDate = dtpEnd.Value.ToString("yyyy-MM-dd 23:59:59")
         End If
 
         Select Case cboDateKind.SelectedIndex
@@ -81,13 +81,13 @@ Public Class frmSearch
         strSQL += " '' as '标准名称', "
         strSQL += " '' as '支架',MD.Color '产品颜色',SendTime '出货日期及时间',M.psex '性别',M.page '年龄',dbo.getpos(MID) '牙位',M.ID "
         strSQL += " FROM (select MAX(M.ID) 'ID',M.FactureNo FROM MDetail MD LEFT JOIN Mechanic M ON M.ID = MD.MID"
-        strSQL += " WHERE " & strExportFieldValue & " BETWEEN '" & strEndDate & "' AND '" & strStartDate & "' "
+        strSQL += " WHERE " & strExportFieldValue & " BETWEEN '" & strStartDate & "' AND '" & strEndDate & "' "
 
         strSQL += " AND EXISTS (SELECT P.Name FROM StandardName S LEFT JOIN Product P ON P.ID = S.ProductID WHERE MD.ToothKind = P.Name ) "
         strSQL += " GROUP BY M.FactureNo) I LEFT JOIN MDetail MD ON MD.MID = I.ID"
         strSQL += " LEFT JOIN Mechanic M ON M.ID = MD.MID "
 
-        strSQL += " WHERE  " & strExportFieldValue & " BETWEEN '" & strEndDate & "' AND '" & strStartDate & "' "
+        strSQL += " WHERE  " & strExportFieldValue & " BETWEEN '" & strStartDate & "' AND '" & strEndDate & "' "
         strSQL += " AND EXISTS (SELECT P.Name FROM StandardName S LEFT JOIN Product P ON P.ID = S.ProductID WHERE MD.ToothKind = P.Name ) "
         dt = New DataTable
         dt = GetData(strSQL)

@@ -5,7 +5,7 @@ Imports System.IO
 Public Class frmTongBu
     Public strConntion As Integer = 0
     Public aa As String = ""
-    Public cc As String = ""
+    Public CurrentTable As String = ""
     Dim comm As New SqlCommand
     Dim IsError As Boolean = False
 #Region "数据库连接测试"
@@ -240,7 +240,7 @@ Public Class frmTongBu
             PublicConn.Conn.Close()
             Controls_Take(1)
         Catch ex As Exception
-            MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & cc)
+            MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & CurrentTable)
             PublicConn.Conn.Close()
             Controls_Take(1)
         End Try
@@ -379,7 +379,7 @@ Public Class frmTongBu
         Dim StrField As New ArrayList()
         Dim AltAud As Boolean = False
         For iSt = 0 To SomeList.Count - 1
-            cc = SomeList(iSt)
+            CurrentTable = SomeList(iSt)
             ExSql = " Select o.Name as 表名 ,c.name as 字段名 from SysColumns as c Left join SysObjects as o On o.ID=c.ID Where o.name='" & Replace(SomeList(iSt), "'", "''") & "' order by c.colid "
             dsLocal.Rows.Clear()
             StrField.Clear()

@@ -88,8 +88,7 @@ Public Class VersionControl
     '获得文件版本号
     Public Function GetFileVersion(ByVal Name As String) As String
 
-        Dim fInfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(Name)
-        Return fInfo.FileVersion
+        Return FileVersionInfo.GetVersionInfo(Name).FileVersion
 
     End Function
 

@@ -103,9 +103,8 @@ namespace SydeDex
                 }
                 //根据像素点计算真实距离
                 double[] whdistance = WidthAndHeight(2);
-                string d = Convert.ToString(Convert.ToInt32(whdistance[0]))+"mm";
 
-                toolTip1.SetToolTip(btn, d);
+                toolTip1.SetToolTip(btn, Convert.ToString(Convert.ToInt32(whdistance[0]))+"mm");
             }
         }
         /// <summary>

@@ -431,8 +431,7 @@ namespace SydeDex
                         // Placeholder bars in the Code 128 font so the barcode area shows its size
                         // on the canvas.
                         lab.Text = "llIIlllllIIllIIIIllllIIIIIIllllllllIIlllllIIllIIIIllllIIIIIIllllll";
-                        Font font = new System.Drawing.Font("Code 128", 12F, System.Drawing.FontStyle.Bold);
-                        lab.Font = font;
+                        lab.Font = new System.Drawing.Font("Code 128", 12F, System.Drawing.FontStyle.Bold);
                         lab.BorderStyle = BorderStyle.FixedSingle;
                         lab.MouseClick += new MouseEventHandler(lab_Y_MouseClick);//鼠标单击
                         lab.MouseDown += new MouseEventHandler(peL_MouseDown);
@@ -806,14 +805,12 @@ namespace SydeDex
             {
                 case 1:
                     {
-                        Font T = new System.Drawing.Font(cmb_zt.SelectedItem.ToString(), lfont.Size, lfont.Style);
-                        C.Font = T;
+                        C.Font = new System.Drawing.Font(cmb_zt.SelectedItem.ToString(), lfont.Size, lfont.Style);
                         break;
                     }
                 case 2:
                     {
-                        Font O = new System.Drawing.Font(lfont.FontFamily, Convert.ToInt32(cmb_ztsize.SelectedItem.ToString()), lfont.Style);
-                        C.Font = O;
+                        C.Font = new System.Drawing.Font(lfont.FontFamily, Convert.ToInt32(cmb_ztsize.SelectedItem.ToString()), lfont.Style);
                         break;
                     }
                 case 3:
@@ -821,15 +818,13 @@ namespace SydeDex
                         // XOR toggles, so Bold|Underline becomes Underline. This is why the
                         // checkbox sync in lab_Y_MouseDown must not fire this path.
                         FontStyle ourFS = lfont.Style ^ FontStyle.Bold;
-                        Font T = new System.Drawing.Font(lfont.FontFamily, lfont.Size, ourFS);
-                        C.Font = T;
+                        C.Font = new System.Drawing.Font(lfont.FontFamily, lfont.Size, ourFS);
                         break;
                     }
                 case 4:
                     {
                         FontStyle ourFS = lfont.Style ^ FontStyle.Underline;
-                        Font T = new System.Drawing.Font(lfont.FontFamily, lfont.Size, ourFS);
-                        C.Font = T;
+                        C.Font = new System.Drawing.Font(lfont.FontFamily, lfont.Size, ourFS);
                         break;
                     }
                 default:

@@ -297,17 +297,14 @@ namespace SydeDex
                     double[] rtsize1 = WidthAndHeight(1);
                     pic[i].BackColor = Color.Transparent;
                     pic[i].BorderStyle = BorderStyle.FixedSingle;
-                    Size rtsize = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
-                    pic[i].Size = rtsize;
+                    pic[i].Size = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
                     CurrentHeight = Convert.ToSingle(style[i][4]);
                     CurrentWidth = Convert.ToSingle(style[i][5]);
                     double[] loca1 = WidthAndHeight(1);
-                    Point point = new System.Drawing.Point(Convert.ToInt32(loca1[0]), Convert.ToInt32(loca1[1]));
-                    pic[i].Location = point;
+                    pic[i].Location = new System.Drawing.Point(Convert.ToInt32(loca1[0]), Convert.ToInt32(loca1[1]));
                     // Tag holds the stored x*y text from the database. xytag later overwrites it
                     // with rounded millimetre values.
-                    string tag = style[i][4] + "*" + style[i][5];//坐标
-                    pic[i].Tag = tag;
+                    pic[i].Tag = style[i][4] + "*" + style[i][5];//坐标
                     pic[i].AccessibleName = "";     //设置其名字识别是否为图片
                     pic[i].MouseClick += pbE_MouseClick;
                     pic[i].MouseDown += pbE_MouseDown;
@@ -333,8 +330,7 @@ namespace SydeDex
                         CurrentWidth = Convert.ToSingle(style[i][9]);
                         MagnificationRatio = 1;
                         double[] rtsize1 = WidthAndHeight(1);
-                        Size rtsize = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
-                        label[i].Size = rtsize;
+                        label[i].Size = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
                         label[i].AccessibleName = "线条";
                     }
                     else
@@ -343,8 +339,7 @@ namespace SydeDex
                         // txb_crossH_TextChanged and cboCode_SelectedIndexChanged find the label
                         // by comparing Text with this string, so every copy must stay identical.
                         label[i].Text = "llIIlllllIIllIIIIllllIIIIIIllllllllIIlllllIIllIIIIllllIIIIIIllllll";
-                        Font ft = new Font(style[i][1], 12, FontStyle.Bold);//style[i][1]为条形码名称
-                        label[i].Font = ft;
+                        label[i].Font = new Font(style[i][1], 12, FontStyle.Bold);//style[i][1]为条形码名称
                         label[i].BorderStyle = BorderStyle.FixedSingle;
                         // For barcodes, column 9 is the height and column 8 the width, which is
                         // the reverse of lines and boxes. Over-large values are clamped: height
@@ -414,8 +409,7 @@ namespace SydeDex
                                 double[] rtsize1 = WidthAndHeight(1);
                                 label[i].BorderStyle = BorderStyle.FixedSingle;
                                 label[i].AutoSize = false;
-                                Size rtsize = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
-                                label[i].Size = rtsize;
+                                label[i].Size = new System.Drawing.Size(Convert.ToInt32(Convert.ToSingle(rtsize1[0])), Convert.ToInt32(Convert.ToSingle(rtsize1[1])));
                                 label[i].AccessibleDescription = style[i][8] + "*" + style[i][9];
                             }
                             else
@@ -445,8 +439,7 @@ namespace SydeDex
                     label[i].MouseMove += lab_Y_MouseMove;
                     label[i].SizeChanged += lab_Y_SizeChanged;
                     label[i].MouseDown += lab_Y_MouseDown;
-                    string tag = style[i][4] + "*" + style[i][5];//坐标
-                    label[i].Tag = tag;
+                    label[i].Tag = style[i][4] + "*" + style[i][5];//坐标
                     label[i].BringToFront();
                     panel.Controls.Add(label[i]);
 

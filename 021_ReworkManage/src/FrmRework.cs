@@ -155,8 +155,7 @@ namespace ReworkManage
                     TreeNode[] foundtn = root.Nodes.Find(procedure.DID.ToString(), false);//查找是否有这个部门的节点，无法进行完整性校验，在调用处校验
                     if(foundtn.GetLength(0) > 0)//该部门存在
                     {
-                        TreeNode currntn = foundtn[0];
-                        currntn.Nodes.Add(tn);
+                        foundtn[0].Nodes.Add(tn);
                     }
                     else                        //不存在这个部门
                     {

@@ -1479,8 +1479,7 @@ step2:
             printPreview.Document = MyPrintFORextr.MyPrintD
 
             If chkPreView.Checked = True Then
-                Dim PreView As DialogResult = printPreview.ShowDialog()
-                If PreView <> Windows.Forms.DialogResult.Cancel Then
+                If printPreview.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
                     MyPrintFORextr.my()
                     MyPrintFORextr.MyPrintD.Print()
                 End If

@@ -142,7 +142,7 @@ Public Class frmBackup
             '备份`这个文件夹............
             If IO.File.Exists(time_BackupPath) = True Then
                 ' Style 4 is Yes/No; "No" re-enables the buttons and leaves the existing file.
-                If MsgBox("今天已经备份，是否还要进行备份？", 4) = vbNo Then
+                If MsgBox("今天已经备份，是否还要进行备份？", MsgBoxStyle.YesNo) = vbNo Then
                     cmdBackup.Enabled = True
                     cmdClose.Enabled = True
                     Exit Function
@@ -184,7 +184,7 @@ Public Class frmBackup
             End If
             SaveFileName = SaveFileName & BackupFileName
             If IO.File.Exists(SaveFileName) Then
-                If MsgBox("今天已经备份，是否还要进行备份？", 4) = vbNo Then
+                If MsgBox("今天已经备份，是否还要进行备份？", MsgBoxStyle.YesNo) = vbNo Then
                     cmdBackup.Enabled = True
                     cmdClose.Enabled = True
                     Exit Function

@@ -5,7 +5,7 @@ Public Class frmSendSelector
     ''' <summary>
     ''' 用户已选择的对象在datasource中的索引，&lt;0为取消选择
     ''' </summary>
-    Public sangreal As Int32 = -1
+    Public selectedIndex As Int32 = -1
 
     ''' <summary>
     ''' 数据源
@@ -37,7 +37,7 @@ Public Class frmSendSelector
     Public Sub autoChoose()
         ' Lets a caller get an automatic choice without showing the form.
         If Me.flag_loaded = False Then load()
-        Me.sangreal = ssm.autoChoose(dataSource)
+        Me.selectedIndex = ssm.autoChoose(dataSource)
     End Sub
 
     Public Sub load()
@@ -55,13 +55,13 @@ Public Class frmSendSelector
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        sangreal = -1
+        selectedIndex = -1
         Me.Close()
     End Sub
 
     Private Sub btnConfirm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConfirm.Click
         If Me.dgvSelector.SelectedRows.Count > 0 Then
-            sangreal = Me.dgvSelector.SelectedRows(0).Index
+            selectedIndex = Me.dgvSelector.SelectedRows(0).Index
             flag_manualClosed = False
             Me.Close()
         End If
@@ -80,7 +80,7 @@ Public Class frmSendSelector
     End Sub
 
     Private Sub frmSendSelector_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If flag_manualClosed = True Then sangreal = -1
+        If flag_manualClosed = True Then selectedIndex = -1
     End Sub
 
     Private Sub tmrAutoChoose_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrAutoChoose.Tick

@@ -191,7 +191,7 @@ Public Class frmSendInfo
 
         Dim i As Integer = 0
         Dim strAll As String = ""
-        Dim SendMan As String = ""
+        Dim DeliverCom As String = ""
         Dim DeliveryN As String = ""
         Dim Aim As String = ""
         Dim AcceptTime As String = ""
@@ -210,7 +210,7 @@ Public Class frmSendInfo
             ' Values are reset for each row so a DBNull cell is written as empty or 0, not as the
             ' previous row's value.
             DeliveryN = ""
-            SendMan = ""
+            DeliverCom = ""
             Aim = ""
             AcceptTime = ""
             Days = 0
@@ -219,7 +219,7 @@ Public Class frmSendInfo
             Comment = ""
 
             If Not IsDBNull(dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("快递单号").Index).Value) Then DeliveryN = dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("快递单号").Index).Value
-            If Not IsDBNull(dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("快递公司").Index).Value) Then SendMan = dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("快递公司").Index).Value
+            If Not IsDBNull(dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("快递公司").Index).Value) Then DeliverCom = dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("快递公司").Index).Value
             If Not IsDBNull(dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("目的").Index).Value) Then Aim = dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("目的").Index).Value
             If Not IsDBNull(dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("到货日期").Index).Value) Then AcceptTime = dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("到货日期").Index).Value
             If Not IsDBNull(dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("运时/天").Index).Value) Then Days = dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("运时/天").Index).Value
@@ -228,7 +228,7 @@ Public Class frmSendInfo
             If Not IsDBNull(dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("备注").Index).Value) Then Comment = dgvTotal.Rows(lstEdit(i)).Cells(dgvTotal.Columns("备注").Index).Value
 
             strAll = " UPDATE SendInfo Set DeliveryNum='" & Replace(DeliveryN, "'", "''") & "' " & _
-                         ",Delivercom='" & Replace(SendMan, "'", "''") & "',aim='" & Replace(Aim, "'", "''") & "',Accepttime='" & Replace(AcceptTime, "'", "''") & "',days=" & CStr(Days) & _
+                         ",Delivercom='" & Replace(DeliverCom, "'", "''") & "',aim='" & Replace(Aim, "'", "''") & "',Accepttime='" & Replace(AcceptTime, "'", "''") & "',days=" & CStr(Days) & _
                          ",Weight=" & CStr(Weight) & "" & _
                          ",feight=" & CStr(Feight) & ",comment='" & Replace(Comment, "'", "''") & "' " & _
                          " WHERE ID =" & dgvTotal.Rows(lstEdit(i)).Cells(0).Value
@@ -624,7 +624,7 @@ Public Class frmSendInfo
             If IsDBNull(dgvTotal.CurrentRow.Cells("SIID").Value) Then Exit Sub
             If Not IsNumeric(dgvTotal.CurrentRow.Cells("SIID").Value) Then Exit Sub
 
-            Dim isOk As Integer = 0
+            Dim intSendKind As Integer = 0
             Dim intSIID As Integer = 0
             Dim strSql As String = ""
             Dim dt As New DataTable
@@ -638,14 +638,14 @@ Public Class frmSendInfo
             ' Maps the shown customer type back to its SendKind code, using the same mapping as
             ' the CASE in Search. If none matches, the code stays 0.
             If dgvTotal.CurrentRow.Cells("客户类型").Value = "医院" Then
-                isOk = 0
+                intSendKind = 0
             ElseIf dgvTotal.CurrentRow.Cells("客户类型").Value = "地区" Then
-                isOk = 1
+                intSendKind = 1
             ElseIf dgvTotal.CurrentRow.Cells("客户类型").Value = "业务员" Then
-                isOk = 2
+                intSendKind = 2
             End If
 
-            intSIID = GetFirstRecord("Select top 1 id from Sendinfo  where  IsSend=0 and sendkind=" & isOk & " and CustomName=(select CustomName from sendInfo Where id=" & dgvTotal.CurrentRow.Cells("SIID").Value & ") ", 1, 0)
+            intSIID = GetFirstRecord("Select top 1 id from Sendinfo  where  IsSend=0 and sendkind=" & intSendKind & " and CustomName=(select CustomName from sendInfo Where id=" & dgvTotal.CurrentRow.Cells("SIID").Value & ") ", 1, 0)
             ' A positive ID means the customer already has a shipment still being packed
             ' (IsSend=0), with the same kind and name.
             If intSIID > 0 Then

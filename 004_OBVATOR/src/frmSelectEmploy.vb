@@ -48,24 +48,24 @@ Partial Public Class frmSelectEmploy
 
     End Function
 
-    Private Function delHos(ByVal strName As String)
+    Private Function delEmploy(ByVal strName As String)
         Dim rs As Recordset = New Recordset
         Dim strsql As String
-        Dim strID As Integer
+        Dim intID As Integer
         ' If two staff share a name, only the first ID returned is used.
         strsql = "select ID from Employ where OtherName='" & Replace(strName, "'", "''") & "'"
         rs.Open(strsql, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If rs.RecordCount > 0 Then
-            strID = rs(0).Value
+            intID = rs(0).Value
         End If
         rs.Close()
         ' ArrayList.Remove drops only the first matching ID and does nothing if it is absent.
-        listID.Remove(strID)
+        listID.Remove(intID)
 
         lstSelected.Items.Remove(strName)
 
     End Function
-    Private Function selectHos(ByVal strName As String)
+    Private Function selectEmploy(ByVal strName As String)
         ' Empty or already-listed names are skipped so listID gets no duplicate IDs.
         If strName = "" Then
             Exit Function
@@ -96,7 +96,7 @@ Partial Public Class frmSelectEmploy
     Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
         Try
             If lstAll.SelectedIndex >= 0 Then
-                selectHos(lstAll.SelectedItem)
+                selectEmploy(lstAll.SelectedItem)
             End If
 
         Catch ex As Exception
@@ -107,7 +107,7 @@ Partial Public Class frmSelectEmploy
     Private Sub cmdDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDel.Click
         Try
             If lstSelected.SelectedIndex >= 0 Then
-                delHos(lstSelected.SelectedItem)
+                delEmploy(lstSelected.SelectedItem)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -139,7 +139,7 @@ Partial Public Class frmSelectEmploy
     Private Sub lstAll_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstAll.DoubleClick
         Try
             If lstAll.SelectedIndex >= 0 Then
-                selectHos(lstAll.SelectedItem)
+                selectEmploy(lstAll.SelectedItem)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -27,8 +27,8 @@ Public Class frmProcessAndDot
     Private Sub SetDgvProductAndDot(ByVal PID As Integer)
         Dim mdtTemp As New DataTable
         Dim SqlStr As String = ""
-        Dim Index, StardIndex As Integer
-        StardIndex = 0
+        Dim Index, IsModle As Integer
+        IsModle = 0
         lstStandard.Clear()
         lstStandard.Add("总点数")
         lstStandard.Add("前/后牙")
@@ -37,8 +37,8 @@ Public Class frmProcessAndDot
 
         ' IsModle above 0 means the step is computed per model (1) or per order (2). In that case
         ' the grid shows a single row with one total and no per-product standard.
-        StardIndex = CInt(GetFirstRecord("select IsModle from dept Where  IsExist<>1 And id =" & PID, 1, 0))
-        If StardIndex > 0 Then
+        IsModle = CInt(GetFirstRecord("select IsModle from dept Where  IsExist<>1 And id =" & PID, 1, 0))
+        If IsModle > 0 Then
             '只读单个部门，取部门本身的点数
             SqlStr = "select d.ID PID, (case IsModle when 1 then -1 when 2 then -2 end ) ProductID, (case IsModle when 1 then '模型' when 2 then '订单' end)  '产品',Isnull(pd.dot,-1) '总点数' " & _
                     "from dept d  left join (select PID,ProductID,dot from processproductdot Where ProductID <0 ) pd on pd.PID=d.id  Where d.ID=" & PID & ""
@@ -58,7 +58,7 @@ Public Class frmProcessAndDot
             dgwProductAndDot.Columns("产品").Width = 170
             dgwProductAndDot.Columns("产品").ReadOnly = True
             dgwProductAndDot.Columns("总点数").Width = 70
-            If StardIndex = 0 Then
+            If IsModle = 0 Then
                 dgwProductAndDot.Columns("前牙点数").Width = 65
                 dgwProductAndDot.Columns("后牙点数").Width = 65
                 dgwProductAndDot.Columns("基牙点数").Width = 65
@@ -72,7 +72,7 @@ Public Class frmProcessAndDot
                 dgwProductAndDot.Columns("点数标准").Visible = False
             End If
         End If
-        If StardIndex = 0 Then '多部门的情况下才会出现不同的点数，这里进行处理
+        If IsModle = 0 Then '多部门的情况下才会出现不同的点数，这里进行处理
             ' Rows.Count - 2 leaves out the last row, which is the grid's empty new-row line.
             For Index = 0 To dgwProductAndDot.Rows.Count - 2
                 ' Standard must be 0, 1 or 2; any other stored value makes the lstStandard lookup

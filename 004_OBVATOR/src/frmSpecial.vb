@@ -210,7 +210,7 @@ Public Class frmSpecial
     Private Function getAllContent() As String
         Dim SQL As String = ""
         Dim strContent As String = ""
-        Dim strAcceptDate As String = ""
+        Dim strStartDate As String = ""
         Dim strEndDate As String = ""
         Dim intTime As Integer = 0
 
@@ -235,10 +235,10 @@ Public Class frmSpecial
         End If
 
         ' Both ends cover whole days, from 00:00:00 on the start date to 23:59:59 on the end date.
-        strAcceptDate = dtpStart.Value.ToShortDateString & " 00:00:00"
+        strStartDate = dtpStart.Value.ToShortDateString & " 00:00:00"
         strEndDate = dtpEnd.Value.ToShortDateString & " 23:59:59"
 
-        SQL = " And " & TimeName & " Between '" & strAcceptDate & "' and '" & strEndDate & "'"
+        SQL = " And " & TimeName & " Between '" & strStartDate & "' and '" & strEndDate & "'"
         strContent = strContent & SQL
         Return strContent
     End Function

@@ -41,8 +41,7 @@ Public Class frmQueryLimit
                 btnSure.Text = "设置(&S)"
             End If
         Catch ex As Exception
-            Dim str As String() = {"发生错误！错误号：", Err.Number.ToString(), "；错误源：", Err.Source, "；错误描述：", Err.Description}
-            MsgBox(String.Concat(str))
+            MsgBox(String.Concat(New String() {"发生错误！错误号：", Err.Number.ToString(), "；错误源：", Err.Source, "；错误描述：", Err.Description}))
             WriteErrLogFile("frmQueryLimit", "frmQueryLimit_Load", Err.Description)
         End Try
     End Sub
@@ -74,8 +73,7 @@ Public Class frmQueryLimit
                 showMSG("保存成功！", msgStyle.sysOK)
             End If
         Catch ex As Exception
-            Dim str As String() = {"发生错误！错误号：", Err.Number.ToString(), "；错误源：", Err.Source, "；错误描述：", Err.Description}
-            MsgBox(String.Concat(str))
+            MsgBox(String.Concat(New String() {"发生错误！错误号：", Err.Number.ToString(), "；错误源：", Err.Source, "；错误描述：", Err.Description}))
             WriteErrLogFile("frmQueryLimit", "btnSure_Click", Err.Description)
         End Try
     End Sub
@@ -89,8 +87,7 @@ Public Class frmQueryLimit
             SqlCommandExecute(" Delete from SystemSet Where Kind ='QueryLimit' ")
             showMSG("取消成功！", msgStyle.sysOK)
         Catch ex As Exception
-            Dim str As String() = {"发生错误！错误号：", Err.Number.ToString(), "；错误源：", Err.Source, "；错误描述：", Err.Description}
-            MsgBox(String.Concat(str))
+            MsgBox(String.Concat(New String() {"发生错误！错误号：", Err.Number.ToString(), "；错误源：", Err.Source, "；错误描述：", Err.Description}))
             WriteErrLogFile("frmQueryLimit", "btnCancle_Click", Err.Description)
         End Try
     End Sub

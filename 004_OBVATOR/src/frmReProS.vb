@@ -270,7 +270,6 @@ Public Class frmReProS
         Dim strItems As String = ""
         Dim rsSearch As New ADODB.Recordset
         Dim intHWidth As Integer = 0
-        Dim strReDoReason As String = ""
         Dim sngSpace As Integer = -35
         Dim sngHWidth As Integer = 0
         Dim pnLine As New Pen(Color.Black, 1)
@@ -330,7 +329,6 @@ Public Class frmReProS
             Me.listMID.Clear()
             rsSearch.MoveFirst()
             For i As Integer = 0 To rsSearch.RecordCount - 1
-                strReDoReason = ""
                 ' listMID gets field 10, the order ID, so it stays aligned with the row filled
                 ' below.
                 Me.listMID.Add(rsSearch.Fields(10).Value)
@@ -354,13 +352,12 @@ Public Class frmReProS
                 gphPos.DrawLine(pnLine, sngSpace + 35, sngHWidth + fntPos.Height - 1, sngSpace + 135, sngHWidth + fntPos.Height - 1)
                 gphPos.DrawLine(pnLine, sngSpace + 85, sngHWidth + fntPos.Height + 16, sngSpace + 85, sngHWidth + fntPos.Height - 11)
                 Call ResetPos(CInt(rsSearch.Fields(10).Value), "", strPos)
-                Dim strPosT As String = strPos
                 '结果
                 Dim strPosTRsult1 As String = ""
                 Dim strPosTRsult2 As String = ""
                 Dim strPosTRsult3 As String = ""
                 Dim strPosTRsult4 As String = ""
-                Call ChrToPos(strPosT, strNP1, strNP2, strNP3, strNP4, strM, strP, strPosTRsult1, strPosTRsult2, strPosTRsult3, strPosTRsult4, 0)
+                Call ChrToPos(strPos, strNP1, strNP2, strNP3, strNP4, strM, strP, strPosTRsult1, strPosTRsult2, strPosTRsult3, strPosTRsult4, 0)
                 ' The four strings go above-left, above-right, below-right and below-left of the
                 ' cross. The left ones move left by 4 per character so they end near x 30; three
                 ' characters start at x 18.
@@ -378,8 +375,7 @@ Public Class frmReProS
                     Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 10) = "                             " & strPos
                 End If
                 Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 11) = GetFirstRecord("select Distinct Reason from InternalRedoReason where InternalRedoID=" & rsSearch.Fields(0).Value & " and DepartmentName='" & Replace(rsSearch.Fields(1).Value & "", "'", "''") & "'", 0, 1) '内返原因
-                strReDoReason = GetFirstRecord("select RedoContent from InternalRedo where ID=" & rsSearch.Fields(0).Value, 0, 0)
-                Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 12) = strReDoReason   '内返原因
+                Me.msgResult.TextMatrix(Me.msgResult.Rows - 1, 12) = GetFirstRecord("select RedoContent from InternalRedo where ID=" & rsSearch.Fields(0).Value, 0, 0)   '内返原因
                 rsSearch.MoveNext()
                 ' AddItem leaves a fresh blank last row for the next record, so the grid always
                 ' ends with one blank row.
@@ -528,13 +524,12 @@ Public Class frmReProS
             gphPos.FillRectangle(Brushes.White, 0, 0, bmpPos.Width, bmpPos.Height)
             gphPos.DrawLine(pnLine, sngSpace + 35, sngHWidth + fntPos.Height - 1, sngSpace + 135, sngHWidth + fntPos.Height - 1)
             gphPos.DrawLine(pnLine, sngSpace + 85, sngHWidth + fntPos.Height + 16, sngSpace + 85, sngHWidth + fntPos.Height - 11)
-            Dim strPosT As String = lstTP(i)
             '结果
             Dim strPosTRsult1 As String = ""
             Dim strPosTRsult2 As String = ""
             Dim strPosTRsult3 As String = ""
             Dim strPosTRsult4 As String = ""
-            Call ChrToPos(strPosT, strNP1, strNP2, strNP3, strNP4, strM, strP, strPosTRsult1, strPosTRsult2, strPosTRsult3, strPosTRsult4, 0)
+            Call ChrToPos(lstTP(i), strNP1, strNP2, strNP3, strNP4, strM, strP, strPosTRsult1, strPosTRsult2, strPosTRsult3, strPosTRsult4, 0)
             gphPos.DrawString(strNP1, fntTiny, Brushes.Black, sngSpace + 35 + 30 - strNP1.Length * 4, sngHWidth + fntPos.Height - CInt(fntTiny.Height * 3 / 2) + 5)
             gphPos.DrawString(strNP2 & strM, fntTiny, Brushes.Black, sngSpace + 35 + 75 - strNP2.Length * 3, sngHWidth + fntPos.Height - CInt(fntTiny.Height * 3 / 2) + 5)
             gphPos.DrawString(strNP3 & strP, fntTiny, Brushes.Black, sngSpace + 35 + 75 - strNP3.Length * 3, sngHWidth + fntPos.Height + CInt(fntTiny.Height / 2) - 7)

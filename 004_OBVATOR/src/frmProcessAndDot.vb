@@ -25,7 +25,6 @@ Public Class frmProcessAndDot
     End Sub
 
     Private Sub SetDgvProductAndDot(ByVal PID As Integer)
-        Dim mdtTemp As New DataTable
         Dim SqlStr As String = ""
         Dim Index, IsModle As Integer
         IsModle = 0
@@ -50,8 +49,7 @@ Public Class frmProcessAndDot
                 "(select PID,ProductID, Dot,FDot,BDot,BasicDot,LostDot,Standard from processproductdot Where PID = " & PID & " ) pd on pd.PID=DID  and ProductID=p.id Where DID = " & PID & "  Order by PName "
         End If
 
-        mdtTemp = DataS(SqlStr)
-        dgwProductAndDot.DataSource = mdtTemp
+        dgwProductAndDot.DataSource = DataS(SqlStr)
         If dgwProductAndDot.Columns.Count > 0 Then
             dgwProductAndDot.Columns("PID").Visible = False
             dgwProductAndDot.Columns("ProductID").Visible = False

@@ -215,7 +215,6 @@ Public Class frmSalary
         Dim SQLt As String = ""
         Dim i As New Integer
         Dim IntCount As New Integer
-        Dim blnSuccess As Boolean
         If Index >= 0 Then
             IntCount = Index
         Else
@@ -245,10 +244,9 @@ Public Class frmSalary
             SQLt = SQLt & " Update employwork Set IsSettlement=1 Where Eid=" & SqlNumber(dgvDetail.Rows.Item(i).Cells("EID").Value) & _
                 " and EWDate Between '" & datStart & "' and '" & datEnd & "' and IsSettlement=0 "
             ' The insert and the update are sent together, one employee at a time.
-            blnSuccess = executeSQL(SQLt)
             ' On failure, rows already confirmed stay written and are removed from the grid, so they
             ' cannot be confirmed again.
-            If Not blnSuccess Then
+            If Not executeSQL(SQLt) Then
                 For j As Integer = Index To i - 1
                     dgvDetail.Rows.RemoveAt(Index)
                 Next

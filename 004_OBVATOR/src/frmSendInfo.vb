@@ -338,9 +338,7 @@ Public Class frmSendInfo
         ' Each row index is stored once, however many of its cells are edited.
         If lstEdit.IndexOf(dgvTotal.CurrentRow.Index) < 0 Then lstEdit.Add(dgvTotal.CurrentRow.Index)
 
-        Dim p As System.Drawing.Point
-        p = dgvTotal.CurrentCellAddress
-        If (p.X = dgvTotal.Columns("运时/天").Index) Then
+        If (dgvTotal.CurrentCellAddress.X = dgvTotal.Columns("运时/天").Index) Then
 
             If IsNothing(dgvTotal.CurrentRow.Cells(dgvTotal.Columns("发货日期").Index).Value) Then Exit Sub
             If Not IsNumeric(dgvTotal.CurrentRow.Cells(dgvTotal.Columns("运时/天").Index).Value) Then Exit Sub

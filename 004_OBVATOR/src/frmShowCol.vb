@@ -5,12 +5,9 @@ Public Class frmShowCol
         Dim i As Integer = 0
         '文件NODE排序不能乱
         Dim strUserCaption() As String = {"返工类型", "返工时间", "订单号", "医院", "医生", "患者", "盒号", "返工义齿", "数量", "收模时间", "发货时间", "原单号", "返工责任人", "返工原因", "返工备注"}
-        Dim strDisplayCol As String = ""
         Dim strTemp() As String
 
-        strDisplayCol = ReadTheOneXmlNode("ColOrder", "InterOuterDetailCol", "")
-
-        strTemp = strDisplayCol.Split("/"c)
+        strTemp = ReadTheOneXmlNode("ColOrder", "InterOuterDetailCol", "").Split("/"c)
         tvlst.Nodes.Clear()
 
         For i = 0 To strUserCaption.Length - 1

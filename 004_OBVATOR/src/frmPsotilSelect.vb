@@ -40,7 +40,7 @@ Public Class frmPsotilSelect
             If e.ColumnIndex <> 1 Then
                 Exit Sub
             End If
-            Dim dTest As Decimal = 0
+            Dim dSum As Decimal = 0
             Dim i As Integer = 0
 
             ' An empty, non-numeric or negative entry becomes 0, so the sum and the comparisons
@@ -59,17 +59,17 @@ Public Class frmPsotilSelect
                 dgvList.CurrentCell.Value = dgvList.CurrentRow.Cells(2).Value
             End If
             For i = 0 To dgvList.Rows.Count - 1
-                dTest = dTest + dgvList.Rows(i).Cells(1).Value
+                dSum = dSum + dgvList.Rows(i).Cells(1).Value
             Next
 
             ' For example, with a total of 10 and rows of 4 and 7, the sum is 11, so the edited
             ' cell is reset to 0 and txtNum shows the sum without it.
-            If dTest > CDec(txtTotalNum.Text) Then
-                dTest = dTest - dgvList.CurrentCell.Value
+            If dSum > CDec(txtTotalNum.Text) Then
+                dSum = dSum - dgvList.CurrentCell.Value
                 dgvList.CurrentCell.Value = 0
                 showMSG("输入的数量超出物料总的出库数量！", msgStyle.sysOK)
             End If
-            txtNum.Text = dTest
+            txtNum.Text = dSum
 
             ' The list is rebuilt from every row on each edit, with four entries per row whose
             ' quantity is above 0.

@@ -28,9 +28,9 @@ Public Class frmEmployWork
             ReadXML()
             showDetailVariable()
             ClsDgw(0)
-            ' getBar sets the table prefix that every detailed query needs. Only ClsDgw(0) runs
+            ' getNowTable sets the table prefix that every detailed query needs. Only ClsDgw(0) runs
             ' before it, and that call uses no table.
-            getBar()
+            getNowTable()
             If isSetContent = 1 Then
                 Label5.Visible = True
             End If
@@ -56,7 +56,7 @@ Public Class frmEmployWork
         End Try
     End Sub
 
-    Private Sub getBar()
+    Private Sub getNowTable()
         ' With "Temp" the queries read Tempmddetail instead of mddetail.
         If GetFirstRecord("Select Value1 from SystemSet where Kind='OpenTemp'", 1, 0) = 1 Then
             NowTable = "Temp"
@@ -242,22 +242,22 @@ Public Class frmEmployWork
         strIsShowDeliverDate = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(14).InnerText
         strIsShowCustomerNo = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(15).InnerText
 
-        Dim strTemp As String = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(6).InnerText
-        Dim strReturns = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(5).InnerText
+        Dim strFirst As String = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(6).InnerText
+        Dim strRework = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(5).InnerText
         Dim strReworkState = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(7).InnerText
         Dim strReturnState = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(9).InnerText
         Dim strUnReturnState = xmlInfo.ChildNodes.Item(1).ChildNodes.Item(10).ChildNodes.Item(10).InnerText
 
         ' Node 5 drives Rework and node 6 drives First. Any enabled filter sets isSetContent,
         ' which shows the warning label at load.
-        If strReturns = "1" Then
+        If strRework = "1" Then
             Rework = True
             isSetContent = 1
         Else
             Rework = False
         End If
 
-        If strTemp = "1" Then
+        If strFirst = "1" Then
             First = True
             isSetContent = 1
         Else
@@ -344,7 +344,7 @@ Public Class frmEmployWork
         Dim i, j As Integer
         dgwDetail.Rows.Clear()
         Dim sSQL As String = ""
-        Dim strProOrEName As String = ""
+        Dim strDetailSQL As String = ""
         Dim strDetail As String = ""
 
         strDetail = showDetailVariable(1)
@@ -359,10 +359,10 @@ Public Class frmEmployWork
         End If
         ' strDetail begins with a comma, so the same fragment can follow md.EProcedure in both the
         ' select list and the group by.
-        strProOrEName = " select EName,ProName,sum(TeethCount),md.EProcedure " & strDetail & " from mechanic m join " & NowTable & "mddetail md on m.id =md.mid  " & _
+        strDetailSQL = " select EName,ProName,sum(TeethCount),md.EProcedure " & strDetail & " from mechanic m join " & NowTable & "mddetail md on m.id =md.mid  " & _
                         "  Where md.ename='" & Replace(Trim(txtName.Text), "'", "''") & "' and md.DoTime between '" & datStart & "' and '" & datEnd & "' " & _
                         sSQL & " group by  EName,ProName,md.EProcedure  " & strDetail & ""
-        tb = DataS(strProOrEName)
+        tb = DataS(strDetailSQL)
 
         If tb.Rows.Count > 0 Then
             dgwDetail.Rows.Add(tb.Rows.Count)

@@ -5,7 +5,7 @@ Public Class frmNewCheckQCGather
     ''' Set while FnoListBox_SelectedIndexChanged removes an item. The removal changes the selection
     ''' and would otherwise re-enter that handler.
     ''' </summary>
-    Dim Bol As Boolean = False
+    Dim blnRemovingItem As Boolean = False
     ''' <summary>
     ''' Comma-joined list of quoted procedure names from the systemset kind DirectOut; for example,
     ''' rows A and B give 'A','B'. It goes straight into SQL IN (...) lists, and it is split on ","
@@ -119,7 +119,7 @@ Public Class frmNewCheckQCGather
     ''' <summary>
     ''' Appends to OutProcedure rather than resetting it, so it is called only once, from Load.
     ''' </summary>
-    Private Sub getBar()
+    Private Sub getOutProcedure()
         Dim sTemp As Integer = 0
         Dim Sql As String = ""
         Sql = "select isnull(Value1,'') Value1 from systemset where kind='DirectOut'"
@@ -159,9 +159,9 @@ Public Class frmNewCheckQCGather
                 Next
             End If
         Else
-            Dim mm() As String = OutProcedure.Split(",")
-            For i = 0 To mm.Length - 1
-                Me.lstProcedure.Items.Add(mm(i).Replace("'", ""))
+            Dim outProcedureNames() As String = OutProcedure.Split(",")
+            For i = 0 To outProcedureNames.Length - 1
+                Me.lstProcedure.Items.Add(outProcedureNames(i).Replace("'", ""))
             Next
         End If
 
@@ -355,7 +355,7 @@ Public Class frmNewCheckQCGather
             End If
             ' Must run before rdbProcess is checked below. Checking it raises CheckedChanged and
             ' GetProcedure, which read OutProcedure.
-            getBar()
+            getOutProcedure()
             Me.dtpDate.Value = Now
             ' Raises the radio CheckedChanged handler, which fills lstProcedure for the chosen
             ' date range.
@@ -413,7 +413,7 @@ Public Class frmNewCheckQCGather
         Dim i As Integer = 0
         Dim sql As String = ""
         Try
-            If Bol = True Then Exit Sub
+            If blnRemovingItem = True Then Exit Sub
             sql = ""
             dt = New DataTable
             i = 0
@@ -449,10 +449,10 @@ Public Class frmNewCheckQCGather
             Else
                 ' The flag stops the Remove below from running this handler again for the item
                 ' that becomes selected next.
-                Bol = True
+                blnRemovingItem = True
                 MsgBox("当前订单没有过程质检内容！")
                 Me.FnoListBox.Items.Remove(Me.FnoListBox.SelectedItem)
-                Bol = False
+                blnRemovingItem = False
                 Exit Sub
             End If
         Catch ex As Exception
@@ -984,13 +984,13 @@ Public Class frmNewCheckQCGather
         Dim i As Integer = 0, k As Integer = 0
         Dim KindDT As DataTable
         Dim SelList As ArrayList
-        Dim q As String()
+        Dim outProcedureNames As String()
         Dim ItemList As ArrayList
         Dim SqlStr As String = ""
         Try
             If Me.dgwSet.Rows.Count < 2 Then Exit Sub
             i = 0 : k = 0
-            q = OutProcedure.Split(",")
+            outProcedureNames = OutProcedure.Split(",")
             SqlStr = ""
             QCDeptDT = New DataTable
             SelList = New ArrayList                   '存储选中记录行号
@@ -999,7 +999,7 @@ Public Class frmNewCheckQCGather
             For i = 0 To Me.dgwSet.Rows.Count - 2
                 ' OutProcedure entries keep their quotes, so the cell text is wrapped in quotes
                 ' before matching.
-                If Array.IndexOf(q, "'" & Me.dgwSet.Rows(i).Cells("工序名称").Value.ToString & "'") >= 0 Then
+                If Array.IndexOf(outProcedureNames, "'" & Me.dgwSet.Rows(i).Cells("工序名称").Value.ToString & "'") >= 0 Then
                     If Me.dgwSet.Rows(i).Cells("工序名称").Style.BackColor = Color.LightBlue Then
                         ' Rows come ordered by STime. When a procedure repeats, the later row
                         ' replaces the earlier one, so only the latest check of each outgoing

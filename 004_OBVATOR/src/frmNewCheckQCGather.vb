@@ -19,7 +19,6 @@ Public Class frmNewCheckQCGather
     ''' </summary>
     Private Sub dgwSetload(ByVal Kind As String)
         Dim sql As String = ""
-        Dim DT As New DataTable
         Select Case Kind
             Case "单张报表"
                 sql = " Select top 0 '' '工序名称','' '操作人员','' '加工时间','' '自检结果','' '下个工序接收人','' '接收时间','' '过程质检结果','' '过程质检操作人','' '质检时间','' '备注' "
@@ -37,8 +36,7 @@ Public Class frmNewCheckQCGather
                 Me.btnPrint.Visible = False
         End Select
         If sql <> "" Then
-            dt = GetDataResult(sql).Tables(0)
-            Me.dgwSet.DataSource = dt
+            Me.dgwSet.DataSource = GetDataResult(sql).Tables(0)
         End If
     End Sub
     ''' <summary>
@@ -48,7 +46,6 @@ Public Class frmNewCheckQCGather
     ''' </summary>
     Private Function DgwItems(ByVal OutProcedure As String) As DataTable
         Dim Sql As String = "", SqlItem As String
-        Dim DT As New DataTable
         Dim dateStart, dateEnd As String
         ' Covers whole days: the start is at 00:00:00 and the end at 23:59:59, both included by
         ' BETWEEN. With both pickers on the same day, the query covers that one day.
@@ -83,8 +80,7 @@ Public Class frmNewCheckQCGather
             vbTab & vbTab & "join Product P on m.toothkind=p.Name " & _
             vbTab & vbTab & "join StanderProduct sp on sp.ProductID=P.ID and sp.KindID=skc.KindID        Where m.MID>0 " & Where1
 
-        DT = GetDataResult(Sql).Tables(0)
-        Return DT
+        Return GetDataResult(Sql).Tables(0)
     End Function
     ''' <summary>
     ''' Tidies the pivot grid after binding. It hides the ID columns, freezes the order number, and
@@ -297,8 +293,8 @@ Public Class frmNewCheckQCGather
             Application.DoEvents()
         Next
 
-        Excel.Cells.HorizontalAlignment = -4108
-        Excel.WindowState = -4137
+        Excel.Cells.HorizontalAlignment = Microsoft.Office.Interop.Excel.Constants.xlCenter
+        Excel.WindowState = Microsoft.Office.Interop.Excel.XlWindowState.xlMaximized
         Excel.Visible = True
 
         Excel.Visible = True
@@ -597,7 +593,7 @@ Public Class frmNewCheckQCGather
         Dim DeptQC As frmNewProcessQC
         Dim ex As Exception
         Try
-            If Not CType(Me.cboKind.SelectedIndex = 0, Boolean) Then Exit Sub
+            If Not Me.cboKind.SelectedIndex = 0 Then Exit Sub
             ' The last grid row is not opened.
             If e.RowIndex = Me.dgwSet.Rows.Count - 1 Then Exit Sub
             If CType(Me.dgwSet.CurrentRow.Cells("SID").Value > 0, Boolean) = True Then
@@ -609,7 +605,7 @@ Public Class frmNewCheckQCGather
                 sqlstr = " Select M.MID,CheckProcedure,(Select Factureno From Mechanic where ID=M.MID) 单号,Content,CheckPerson From MProcedure M join  "
                 sqlstr += " StanderCheck S on M.ID=S.MPID Where M.id=" & Me.dgwSet.CurrentRow.Cells(10).Value & " and s.ID=" & Me.dgwSet.CurrentRow.Cells("SID").Value & " "
                 Dt = GetDataResult(sqlstr).Tables(0)
-                If CType(Dt.Rows.Count > 0, Boolean) = True Then
+                If Dt.Rows.Count > 0 Then
                     DeptQC = New frmNewProcessQC
                     DeptQC.txtAssessorName.Text = Dt.Rows(0).Item(4)
                     DeptQC.txtAssessorID.Text = GetFirstRecord("Select Name From Employ Where OtherName ='" & Dt.Rows(0).Item(4).ToString.Replace("'", "''") & "'", 0, 0)
@@ -781,7 +777,7 @@ Public Class frmNewCheckQCGather
 
         ' The company name setting chooses the wording of the result columns, 符合 or 合格, with 不
         ' prefixed for failures.
-        If CBool(GetFirstRecord("select Value1 from systemset where Kind ='CapName'", 0, 0).IndexOf("ixsanor") > -1) = True Then
+        If GetFirstRecord("select Value1 from systemset where Kind ='CapName'", 0, 0).IndexOf("ixsanor") > -1 Then
             PrintKind = "符合"
         Else
             PrintKind = "合格"
@@ -803,13 +799,13 @@ Public Class frmNewCheckQCGather
         DT = DataS(sb.ToString)
         Dim CurrentSg As String = ""
 
-        If CBool(DT.Rows.Count > 0) = True Then
+        If DT.Rows.Count > 0 Then
             For j = 0 To DT.Rows.Count - 1
                 DR = DataToPrint.NewRow
                 ' The joins repeat each content item once per matching product and detail row. A
                 ' row enters the report only when content, kind and clause differ from the
                 ' previous row's. 序号 counts only the rows added.
-                If CBool(CurrentSg <> CType(DT.Rows(j).Item("Content") & DT.Rows(j).Item("CheckKind") & DT.Rows(j).Item("FirstKind"), String)) = True Then
+                If CurrentSg <> CType(DT.Rows(j).Item("Content") & DT.Rows(j).Item("CheckKind") & DT.Rows(j).Item("FirstKind"), String) Then
                     iCol = iCol + 1
 
                     DR("序号") = iCol
@@ -1041,8 +1037,8 @@ Public Class frmNewCheckQCGather
         ' The delete item shows only in single-report mode, for a procedure whose department is
         ' QC, and only when character 77 of gUserPurview is 1. tsmiDelete_Click checks the
         ' department again.
-        If CBool(Me.cboKind.SelectedIndex = 0) = True And Me.dgwSet.Rows.Count > 1 Then
-            If CBool(IsQCdept(Me.dgwSet.CurrentRow.Cells(0).Value) = True) = True And gUserPurview.Substring(77, 1) = 1 Then
+        If Me.cboKind.SelectedIndex = 0 And Me.dgwSet.Rows.Count > 1 Then
+            If IsQCdept(Me.dgwSet.CurrentRow.Cells(0).Value) = True And gUserPurview.Substring(77, 1) = 1 Then
                 Me.tsmiDelete.Visible = True
             Else
                 Me.tsmiDelete.Visible = False

@@ -7,7 +7,7 @@ Public Class frmManagementProductMeterialCost
     Dim lstNum As New ArrayList
     Private Sub getProductTree()
 
-        Dim strDoctorSQL As String = ""
+        Dim strSQL As String = ""
         Dim intI As Integer
         Dim intJ As Integer
         Dim intK As Integer
@@ -16,34 +16,34 @@ Public Class frmManagementProductMeterialCost
         Dim dtNumber As New DataTable
         tvProduct.Nodes.Clear()
 
-        strDoctorSQL = "select FirstKindName,ID from FirstKind "
+        strSQL = "select FirstKindName,ID from FirstKind "
         If CDbl(GetFirstRecord("Select Count(ID) from Product Where Kind='' or kind is null or Isnull(KindID,0)=0 ", 1, 0)) > 0 Then
-            strDoctorSQL = strDoctorSQL & " Union Select '" & "未定义大类" & "',0 "
+            strSQL = strSQL & " Union Select '" & "未定义大类" & "',0 "
         End If
         If CDbl(GetFirstRecord("Select Count(ID) from Product Where IsInvalid=1 ", 1, 0)) > 0 Then
-            strDoctorSQL = strDoctorSQL & " Union Select '" & "作废大类" & "',0 "
+            strSQL = strSQL & " Union Select '" & "作废大类" & "',0 "
         End If
 
         Try
-            dtKind = DataS(strDoctorSQL)
+            dtKind = DataS(strSQL)
             For intI = 0 To dtKind.Rows.Count - 1
                 tvProduct.Nodes.Add(dtKind.Rows(intI).Item(0))
                 If dtKind.Rows(intI).Item(0) = "未定义大类" Then
-                    strDoctorSQL = "select distinct Isnull(kind,'') kind from product where IsInvalid<>1 And (Kind='' or kind is null or Isnull(KindID,0)=0) order by  kind"
+                    strSQL = "select distinct Isnull(kind,'') kind from product where IsInvalid<>1 And (Kind='' or kind is null or Isnull(KindID,0)=0) order by  kind"
                 ElseIf dtKind.Rows(intI).Item(0) = "作废大类" Then
-                    strDoctorSQL = " Select '" & "作废大类" & "' "
+                    strSQL = " Select '" & "作废大类" & "' "
                 Else
-                    strDoctorSQL = "select isnull(KindName,'') KindName from SecondKind where FirstKindID=" & dtKind.Rows(intI).Item(1)
+                    strSQL = "select isnull(KindName,'') KindName from SecondKind where FirstKindID=" & dtKind.Rows(intI).Item(1)
                 End If
-                dtProduct = DataS(strDoctorSQL)
+                dtProduct = DataS(strSQL)
                 For intJ = 0 To dtProduct.Rows.Count - 1
                     tvProduct.Nodes(intI).Nodes.Add(dtProduct.Rows(intJ).Item(0))
                     If dtProduct.Rows(intJ).Item(0) = "作废大类" Then
-                        strDoctorSQL = "select distinct Name from product where IsInvalid=1 order by Name"
+                        strSQL = "select distinct Name from product where IsInvalid=1 order by Name"
                     Else
-                        strDoctorSQL = "select distinct Name from product where IsInvalid<>1 and kind ='" & EscapeSql(dtProduct.Rows(intJ).Item(0)) & "'  order by Name"
+                        strSQL = "select distinct Name from product where IsInvalid<>1 and kind ='" & EscapeSql(dtProduct.Rows(intJ).Item(0)) & "'  order by Name"
                     End If
-                    dtNumber = DataS(strDoctorSQL)
+                    dtNumber = DataS(strSQL)
 
                     For intK = 0 To dtNumber.Rows.Count - 1
                         tvProduct.Nodes(intI).Nodes(intJ).Nodes.Add(dtNumber.Rows(intK).Item(0))
@@ -280,7 +280,7 @@ Public Class frmManagementProductMeterialCost
         Dim intH As Integer
         Dim dArverageCost As Double = 0
         Dim dOneTimeBuyNum As Double = 0
-        Dim dProductNum As Double = 0
+        Dim dProductCost As Double = 0
         Dim intIndex As Integer = -1
         Dim dbCurrentMaterial As New DataTable   '选择这几个材料生产改产品
         Dim strSQl As String = ""
@@ -305,10 +305,10 @@ Public Class frmManagementProductMeterialCost
                 If dSelectNum > 0 Then
                     DMaterial = dArverageCost / dSelectNum * dOneTimeBuyNum
                 End If
-                dProductNum += DMaterial
+                dProductCost += DMaterial
             Next
         End If
-        Return dProductNum
+        Return dProductCost
     End Function
 
 
@@ -336,35 +336,35 @@ Public Class frmManagementProductMeterialCost
         Dim i As Integer
         Dim j As Integer
 
-        Dim intSaleNum As Integer
+        Dim intSpanDays As Integer
         If dbList.Rows.Count > 0 Then
             If startIntvenNum <> 0 Then
-                intSaleNum = DateDiff(DateInterval.Day, datInvtTime, CDate(dbList.Rows(0)("SDate")))
+                intSpanDays = DateDiff(DateInterval.Day, datInvtTime, CDate(dbList.Rows(0)("SDate")))
                 i = DateDiff(DateInterval.Day, Convert.ToDateTime(strStart), CDate(dbList.Rows(0)("SDate")))
-                dbSub = startIntvenNum / intSaleNum * i * dMaterialPrice
+                dbSub = startIntvenNum / intSpanDays * i * dMaterialPrice
             End If
             For j = 0 To dbList.Rows.Count - 1
                 dRealSub = dRealSub + dbList.Rows(j)("RealPrice")
             Next
             If endIntvenNum <> 0 Then
-                intSaleNum = DateDiff(DateInterval.Day, CDate(dbList.Rows(dbList.Rows.Count - 1)("SDate")), datSalsTime)
+                intSpanDays = DateDiff(DateInterval.Day, CDate(dbList.Rows(dbList.Rows.Count - 1)("SDate")), datSalsTime)
                 i = DateDiff(DateInterval.Day, CDate(dbList.Rows(dbList.Rows.Count - 1)("SDate")), Convert.ToDateTime(strEnd))
-                dOutOneNum = (dbList.Rows(dbList.Rows.Count - 1)("Num") + endIntvenNum) / intSaleNum * i * dMaterialPrice
+                dOutOneNum = (dbList.Rows(dbList.Rows.Count - 1)("Num") + endIntvenNum) / intSpanDays * i * dMaterialPrice
             End If
 
         Else
             If endIntvenNum > 0 And startIntvenNum > 0 Then
-                intSaleNum = DateDiff(DateInterval.Day, datInvtTime, datSalsTime)
+                intSpanDays = DateDiff(DateInterval.Day, datInvtTime, datSalsTime)
                 i = DateDiff(DateInterval.Day, Convert.ToDateTime(strStart), Convert.ToDateTime(strEnd))
-                dOutOneNum = (startIntvenNum + endIntvenNum) / intSaleNum * i * dMaterialPrice
+                dOutOneNum = (startIntvenNum + endIntvenNum) / intSpanDays * i * dMaterialPrice
             ElseIf endIntvenNum > 0 And startIntvenNum <= 0 Then
-                intSaleNum = DateDiff(DateInterval.Day, Convert.ToDateTime(strStart), datSalsTime)
+                intSpanDays = DateDiff(DateInterval.Day, Convert.ToDateTime(strStart), datSalsTime)
                 i = DateDiff(DateInterval.Day, Convert.ToDateTime(strStart), Convert.ToDateTime(strEnd))
-                dOutOneNum = (startIntvenNum + endIntvenNum) / intSaleNum * i * dMaterialPrice
+                dOutOneNum = (startIntvenNum + endIntvenNum) / intSpanDays * i * dMaterialPrice
             ElseIf endIntvenNum <= 0 And startIntvenNum > 0 Then
-                intSaleNum = DateDiff(DateInterval.Day, datInvtTime, Convert.ToDateTime(strEnd))
+                intSpanDays = DateDiff(DateInterval.Day, datInvtTime, Convert.ToDateTime(strEnd))
                 i = DateDiff(DateInterval.Day, Convert.ToDateTime(strStart), Convert.ToDateTime(strEnd))
-                dOutOneNum = (startIntvenNum + endIntvenNum) / intSaleNum * i * dMaterialPrice
+                dOutOneNum = (startIntvenNum + endIntvenNum) / intSpanDays * i * dMaterialPrice
             End If
         End If
         Return dbSub + dRealSub + dOutOneNum

@@ -9,7 +9,7 @@ Public Class frmKinds
     ''' Set in cmsDelete_Opening to the control that opened the shared delete menu;
     ''' dtsmiDelete_Click uses it to choose between tree delete and grid delete.
     ''' </summary>
-    Private c As Control
+    Private menuSourceControl As Control
 
     Private Sub txtFirstKind_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFirstKind.KeyDown
     End Sub
@@ -202,7 +202,7 @@ Public Class frmKinds
         Try
             Dim strSQL As String
 
-            If c.GetType.Name = "TreeView" Then
+            If menuSourceControl.GetType.Name = "TreeView" Then
                 If tvFirstKind.SelectedNode Is Nothing Then Exit Sub
 
                 ' Deletion is refused if any product's Kind matches a child category name.
@@ -241,7 +241,7 @@ Public Class frmKinds
 
     Private Sub cmsDelete_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsDelete.Opening
         Try
-            c = cmsDelete.SourceControl
+            menuSourceControl = cmsDelete.SourceControl
         Catch ex As Exception
             MsgBox(ex.Message)
             Call WriteErrLogFile("frmKinds", "cmsDelete_Opening", Err.Description)

@@ -26,20 +26,20 @@ Public Class frmNameChange
                 Return
             Else
                 Dim st As String
-                Dim str_1 As String
+                Dim strSameSQL As String
                 Dim strOld As String = Replace(strProName, "'", "''")
                 Dim strNew As String = Replace(txtProName.Text, "'", "''")
                 '----------要把材料吸移走---------
                 Dim iPJID As Integer = GetFirstRecord(" select ID from PJ where Name ='" & strOld & "' and Isnull(IsMaterial,0)=1 ", 1, 0)
-                str_1 = ""
+                strSameSQL = ""
                 ' A nonzero iPJID means the old name is also a material part, so the duplicate
                 ' check looks in PJ as well as Product.
                 If iPJID = 0 Then
-                    str_1 = "select ID from Product where Name='" & strNew & "'"
+                    strSameSQL = "select ID from Product where Name='" & strNew & "'"
                 Else
-                    str_1 = "select ID from PJ where Name='" & strNew & "'"
+                    strSameSQL = "select ID from PJ where Name='" & strNew & "'"
                 End If
-                intSame = GetFirstRecord(str_1, 1, 0)
+                intSame = GetFirstRecord(strSameSQL, 1, 0)
                 If intSame = 0 And iPJID <> 0 Then
                     intSame = Val(ParFirst("select ID from Product where Name=@p0", txtProName.Text))
                 End If

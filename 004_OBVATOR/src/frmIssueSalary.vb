@@ -66,17 +66,15 @@ Public Class frmIssueSalary
         Dim sql As String = ""
         Dim dt As New DataTable
         Dim i, j As Integer
-        Dim AddEmployTree As String = ""
         i = 0
         j = 0
         dgvDetail.Rows.Clear()
-        AddEmployTree = SetSearchT()
         ' The selected columns must match the grid's column order from ESID to 计算时间, because cells
         ' are filled by position.
         sql = "SELECT Es.ID, Dept,Othername,Convert(varchar(10),es.StartTime,120)+ ' 到 '+Convert(varchar(10),es.EndTime,120),Convert(varchar(10),e.StartTime,120), " & _
             " BaseSalary, ExMoney, RPMoney, AdjustMent, AllSumMoney, ComputerPerson, ComputerTime " & _
             " FROM  EmploySalary es left join employ e on es.eid=e.id " & _
-            " Where Type = 1 " & AddEmployTree
+            " Where Type = 1 " & SetSearchT()
         dt = DataS(sql)
         If dt.Rows.Count > 0 Then
             For i = 0 To dt.Rows.Count - 1

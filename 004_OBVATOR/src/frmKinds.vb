@@ -252,8 +252,7 @@ Public Class frmKinds
         Try
             ' Relinks every product whose Kind text matches a SecondKind name but whose KindID
             ' differs. This label is hidden by default.
-            Dim total As Integer = UpdateDate("update p set kindID=sk.id from product p join SecondKind sk on p.Kind=sk.KindName and Isnull(p.KindID,0)<>sk.ID ")
-            showMSG(total & "行受影响！", msgStyle.sysOK)
+            showMSG(UpdateDate("update p set kindID=sk.id from product p join SecondKind sk on p.Kind=sk.KindName and Isnull(p.KindID,0)<>sk.ID ") & "行受影响！", msgStyle.sysOK)
         Catch ex As Exception
             MsgBox(ex.Message)
             Call WriteErrLogFile("frmKinds", "lblUpdate_Click", Err.Description)

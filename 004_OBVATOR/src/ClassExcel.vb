@@ -138,7 +138,7 @@ Partial Public Class ClassExcel
                             If dt.Columns(colIdx).ColumnName = "牙位" Then
 
                                 ' -4108 is Excel's center alignment, -4152 right and -4131 left.
-                                worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = -4108
+                                worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = Excel.Constants.xlCenter
                                 Dim zp As String = Toothkind(iSfn, idlist(index))
                                 If tpos = 1 Or tpos = 5 Or tpos = 6 Then
                                     ' The "@" text format keeps position strings such as "11,12"
@@ -166,10 +166,10 @@ Partial Public Class ClassExcel
 
                                     Dim arrs As List(Of String) = TposKind(2, idlist(index), zp, isUSA)
 
-                                    worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = -4152
-                                    worksheet.Range(worksheet.Cells(s1, j + 2), worksheet.Cells(s1, j + 2)).HorizontalAlignment = -4131
-                                    worksheet.Range(worksheet.Cells(s1 + 1, j + 2), worksheet.Cells(s1 + 1, j + 2)).HorizontalAlignment = -4131
-                                    worksheet.Range(worksheet.Cells(s1 + 1, j + 1), worksheet.Cells(s1 + 1, j + 1)).HorizontalAlignment = -4152
+                                    worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = Excel.Constants.xlRight
+                                    worksheet.Range(worksheet.Cells(s1, j + 2), worksheet.Cells(s1, j + 2)).HorizontalAlignment = Excel.Constants.xlLeft
+                                    worksheet.Range(worksheet.Cells(s1 + 1, j + 2), worksheet.Cells(s1 + 1, j + 2)).HorizontalAlignment = Excel.Constants.xlLeft
+                                    worksheet.Range(worksheet.Cells(s1 + 1, j + 1), worksheet.Cells(s1 + 1, j + 1)).HorizontalAlignment = Excel.Constants.xlRight
 
                                     worksheet.Cells(s1, j + 1) = arrs(0)
                                     worksheet.Cells(s1, j + 2) = TposUL(isUl, arrs(1))
@@ -182,7 +182,7 @@ Partial Public Class ClassExcel
                                 If tpos = 3 Then
 
                                     Dim arrs As List(Of String) = TposKind(2, idlist(index), zp, isUSA)
-                                    worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 4)).HorizontalAlignment = -4108
+                                    worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 4)).HorizontalAlignment = Excel.Constants.xlCenter
                                     worksheet.Cells(s1, j + 1) = arrs(0)
                                     worksheet.Cells(s1, j + 2) = TposUL(isUl, arrs(1))
                                     worksheet.Cells(s1, j + 4) = arrs(2)
@@ -203,7 +203,7 @@ Partial Public Class ClassExcel
                                 iSfn = iSfn + 1
 
                             ElseIf dt.Columns(colIdx).ColumnName = "牙位合计" Then
-                                worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = -4108
+                                worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = Excel.Constants.xlCenter
                                 If tpos = 1 Or tpos = 5 Or tpos = 6 Then
                                     worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).NumberFormatLocal = "@"
                                     Dim stringzp As String = TposCount(idlist(index), 1, isUSA)(0)
@@ -227,10 +227,10 @@ Partial Public Class ClassExcel
 
                                     Dim arrs As List(Of String) = TposCount(idlist(index), tpos, isUSA)
 
-                                    worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = -4152
-                                    worksheet.Range(worksheet.Cells(s1, j + 2), worksheet.Cells(s1, j + 2)).HorizontalAlignment = -4131
-                                    worksheet.Range(worksheet.Cells(s1 + 1, j + 2), worksheet.Cells(s1 + 1, j + 2)).HorizontalAlignment = -4131
-                                    worksheet.Range(worksheet.Cells(s1 + 1, j + 1), worksheet.Cells(s1 + 1, j + 1)).HorizontalAlignment = -4152
+                                    worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = Excel.Constants.xlRight
+                                    worksheet.Range(worksheet.Cells(s1, j + 2), worksheet.Cells(s1, j + 2)).HorizontalAlignment = Excel.Constants.xlLeft
+                                    worksheet.Range(worksheet.Cells(s1 + 1, j + 2), worksheet.Cells(s1 + 1, j + 2)).HorizontalAlignment = Excel.Constants.xlLeft
+                                    worksheet.Range(worksheet.Cells(s1 + 1, j + 1), worksheet.Cells(s1 + 1, j + 1)).HorizontalAlignment = Excel.Constants.xlRight
 
                                     worksheet.Cells(s1, j + 1) = arrs(0)
                                     worksheet.Cells(s1, j + 2) = TposUL(isUl, arrs(1))
@@ -240,7 +240,7 @@ Partial Public Class ClassExcel
                                 End If
                                 If tpos = 3 Then
                                     Dim arrs As List(Of String) = TposCount(idlist(index), tpos, isUSA)
-                                    worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 4)).HorizontalAlignment = -4108
+                                    worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 4)).HorizontalAlignment = Excel.Constants.xlCenter
                                     worksheet.Cells(s1, j + 1) = arrs(0)
                                     worksheet.Cells(s1, j + 2) = TposUL(isUl, arrs(1))
                                     worksheet.Cells(s1, j + 4) = arrs(2)

@@ -270,7 +270,7 @@ Module modFunctionality
         Dim i As Integer = 0
         Dim intIndex As Integer = 0
 
-        Dim aCollege As New ArrayList()
+        Dim aParentValues As New ArrayList()
         trv.Nodes.Clear()
 
         For i = 0 To dt.Rows.Count - 1
@@ -278,18 +278,18 @@ Module modFunctionality
 
             ' Rows need not be sorted: a child always joins the node made by the first row with
             ' the same column 0 value.
-            intIndex = aCollege.IndexOf(dt.Rows(i)(0))
+            intIndex = aParentValues.IndexOf(dt.Rows(i)(0))
 
             If intIndex >= 0 Then
 
                 trv.Nodes(intIndex).Nodes.Add(dt.Rows(i)(1))
 
-                ' aCollege and trv.Nodes are filled together after the Clear, so a value's index
-                ' in aCollege is also the index of its top node.
+                ' aParentValues and trv.Nodes are filled together after the Clear, so a value's index
+                ' in aParentValues is also the index of its top node.
                 trv.Nodes(intIndex).Nodes(trv.Nodes(intIndex).Nodes.Count - 1).Tag = dt.Rows(i)(2)
 
             Else
-                aCollege.Add(dt.Rows(i)(0))
+                aParentValues.Add(dt.Rows(i)(0))
                 trv.Nodes.Add(dt.Rows(i)(0))
                 trv.Nodes(trv.Nodes.Count - 1).Nodes.Add(dt.Rows(i)(1))
                 trv.Nodes(trv.Nodes.Count - 1).Nodes(trv.Nodes(trv.Nodes.Count - 1).Nodes.Count - 1).Tag = dt.Rows(i)(2)

@@ -4,7 +4,7 @@ Public Class FrmSelectDept
     ''' True only after Save with a listed step, so callers should read StrDept only when this is
     ''' set.
     ''' </summary>
-    Public StrBol As Boolean = False
+    Public blnSelected As Boolean = False
 
     Private Sub FrmSelectDept_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.Close()
@@ -27,13 +27,13 @@ Public Class FrmSelectDept
         ' Typed text that matches no listed step is ignored, but the form still closes.
         If cboDept.Items.IndexOf(cboDept.Text) >= 0 Then
             StrDept = cboDept.Text
-            StrBol = True
+            blnSelected = True
         End If
         Me.Close()
     End Sub
 
     Private Sub btnCanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCanel.Click
-        StrBol = False
+        blnSelected = False
         Me.Close()
     End Sub
 End Class

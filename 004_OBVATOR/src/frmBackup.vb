@@ -82,7 +82,7 @@ Public Class frmBackup
     Public Function CBNBackupDatabase(ByVal sFile As String) As Boolean
 
         Dim Sysdev As ADODB.Recordset
-        Dim SelectCommand As Long
+        Dim SavedTimeout As Long
         Dim Cmd As String
         Dim cnnBackup As ADODB.Connection = cnnGlobal
         ' An empty sFile returns False without touching the connection.
@@ -101,8 +101,8 @@ Public Class frmBackup
                 cnnBackup.Execute(Cmd)
             End If
             '保存连接的超时时间
-            SelectCommand = cnnBackup.CommandTimeout
-            ' ADO timeout is in seconds; raised for the backup, then restored from SelectCommand.
+            SavedTimeout = cnnBackup.CommandTimeout
+            ' ADO timeout is in seconds; raised for the backup, then restored from SavedTimeout.
             cnnBackup.CommandTimeout = 500
 
             ' Doubling "]" keeps the bracketed identifier intact.
@@ -112,7 +112,7 @@ Public Class frmBackup
             Cmd = "USE [" & Replace(gDBName, "]", "]]") & "]"
             cnnBackup.Execute(Cmd)
             '恢复保存的连接.............................
-            cnnBackup.CommandTimeout = SelectCommand
+            cnnBackup.CommandTimeout = SavedTimeout
             CBNBackupDatabase = True
         End If
         ' Clears only this local reference; cnnGlobal stays open.

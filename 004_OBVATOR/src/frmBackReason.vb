@@ -1314,11 +1314,11 @@ Public Class frmBackReason
     Private Sub mnuProc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProc.Click
         Try
             If listMID.Count < Me.msgResult.Row Then Exit Sub
-            Dim frmreason As New frmNewControl
+            Dim frmControl As New frmNewControl
             ' listMID(Row-1) holds the Mechanic.ID of the clicked grid row.
-            frmreason.getReCount(listMID(Me.msgResult.Row - 1))
-            frmreason.ShowDialog()
-            frmreason.Dispose()
+            frmControl.getReCount(listMID(Me.msgResult.Row - 1))
+            frmControl.ShowDialog()
+            frmControl.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -1327,10 +1327,10 @@ Public Class frmBackReason
     Private Sub mnuInput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInput.Click
         Try
             If listMID.Count < Me.msgResult.Row Then Exit Sub
-            Dim frmspro As New frmBackReDoInfo
-            frmspro.intMID = listMID(Me.msgResult.Row - 1)
-            frmspro.ShowDialog()
-            frmspro.Dispose()
+            Dim frmReDoInfo As New frmBackReDoInfo
+            frmReDoInfo.intMID = listMID(Me.msgResult.Row - 1)
+            frmReDoInfo.ShowDialog()
+            frmReDoInfo.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -1370,9 +1370,9 @@ Public Class frmBackReason
 
     Private Sub cmdReDoInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReDoInfo.Click
         Try
-            Dim frmspro As New frmBackReDoInfo
-            frmspro.ShowDialog()
-            frmspro.Dispose()
+            Dim frmReDoInfo As New frmBackReDoInfo
+            frmReDoInfo.ShowDialog()
+            frmReDoInfo.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -226,10 +226,7 @@ Public Class WorkLoadDB
         Dim sqlCommand As SqlCommand
         Dim conn As New SqlConnection()
 
-        Dim count As Integer = 0
-
         Try
-            count = 0
 
             conn = New SqlConnection(dbConn)
             conn.Open()
@@ -275,9 +272,7 @@ Public Class WorkLoadDB
 
             sqlCommand = New SqlCommand(sSQL, conn)
             sqlCommand.Parameters.AddWithValue("@inputDate", DateTime)
-            count = sqlCommand.ExecuteNonQuery()
-
-            Return count
+            Return sqlCommand.ExecuteNonQuery()
 
         Catch ex As Exception
 

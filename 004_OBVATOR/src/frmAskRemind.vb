@@ -23,12 +23,10 @@ Public Class frmAskRemind
     End Sub
     '设置dgvCustom的内容
     Private Sub SetDgvCustomContent()
-        Dim CustomSet As New DataTable
         Dim strSql As String = ""
         dgvCustom.Rows.Clear()
         strSql = "select aq.HName,aq.OtherName,Count(aq.MID) OrdersSum from (select AskQues.MID,Mechanic.HName,Employ.OtherName from AskQues,Mechanic,Employ where AskQues.MID=Mechanic.ID and AskQues.AcceptEID=Employ.ID and AskQues.AQState=0) aq group by aq.HName,aq.OtherName"
-        CustomSet = modDataBase.DataS(strSql)
-        dgvCustom.DataSource = CustomSet
+        dgvCustom.DataSource = modDataBase.DataS(strSql)
         dgvCustom.AllowUserToAddRows = False
         dgvCustom.ReadOnly = True
     End Sub

@@ -67,8 +67,8 @@ Module modBusiness
             ' stays inside its SQL literal.
             strSQL = "Update Mechanic set TryState=2,RealTryDate=" & gDatePar & getDateAndTime(modGlobalFunction.[getType].type_Smalldate) & gDatePar & ",Remark='" & Replace(strRemark, "'", "''") & "'+ IsNull(Remark,'') ,finished =" & intState & " where ID=" & intID
 
-            ' A State of 1 means the shared connection is open; if it is not, it is reopened with
-            ' a client cursor first.
+            ' The shared connection is used when open; if it is not, it is reopened with a client
+            ' cursor first.
             If cnnGlobal.State = adStateOpen Then
                 cnnGlobal.Execute(strSQL)
 

@@ -141,7 +141,7 @@ Public Class frmBackup
             time_BackupPath = BackupPath & "BACKUP\" & Today.ToString("yyyy-MM-dd") & ".hj"
             '备份`这个文件夹............
             If IO.File.Exists(time_BackupPath) = True Then
-                ' Style 4 is Yes/No; "No" re-enables the buttons and leaves the existing file.
+                ' "No" re-enables the buttons and leaves the existing file.
                 If MsgBox("今天已经备份，是否还要进行备份？", MsgBoxStyle.YesNo) = vbNo Then
                     cmdBackup.Enabled = True
                     cmdClose.Enabled = True

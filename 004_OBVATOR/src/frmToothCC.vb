@@ -83,7 +83,7 @@ Public Class frmToothCC
     Private Sub SelectDataResult()
         Dim Query As String = ""
         Dim rst As New ADODB.Recordset
-        Dim DtStart, DtEnd, strkind, strkind1, Person As String
+        Dim DtStart, DtEnd, strkind, strFactureNo, Person As String
         Dim i As Integer
         DtStart = "" : DtEnd = ""
         Me.lv_Total.Items.Clear()
@@ -109,9 +109,9 @@ Public Class frmToothCC
             MsgBox("请选择正确的操作类型！")
         End If
         If Me.txt_mid.Text = "" Then
-            strkind1 = " like '%'"
+            strFactureNo = " like '%'"
         Else
-            strkind1 = " = '" & Trim(Me.txt_mid.Text).Replace("'", "''") & " '"
+            strFactureNo = " = '" & Trim(Me.txt_mid.Text).Replace("'", "''") & " '"
         End If
         ' The range covers whole days, from 00:00:00 on the start date to 23:59:59 on the end
         ' date. Choosing the same date for both gives that one full day. The strings use the
@@ -130,7 +130,7 @@ Public Class frmToothCC
             Query += " from  toothcountchange  tcc "
             Query += " left join employ e on e.id = tcc.Workerid "
             Query += " where e.othername  " & Person & " and tcc.operatdate between '" & DtStart & "' and '" & DtEnd & "'"
-            Query += "  and tcc.Factureno  " & strkind1 & "  "
+            Query += "  and tcc.Factureno  " & strFactureNo & "  "
             ' The shared limit refers to Mechanic.id; it is rewritten to MID because here it
             ' filters on toothcountchange's own MID column.
             Query += " and kind  " & strkind & getQueryLimitMID().Replace("Mechanic.id", "MID") & ""
@@ -168,7 +168,7 @@ Public Class frmToothCC
             Query = "select e.othername,tcc.toothkind,sum(isnull(tcc.toothcount,0)),sum(isnull(tcc.dotcount,0)),tcc.kind from toothcountchange tcc "
             Query += " left join employ e on e.id = tcc.workerid "
             Query += " where e.othername  " & Person & " and tcc.operatdate between  '" & DtStart & "' and '" & DtEnd & "'"
-            Query += "  and tcc.Factureno  " & strkind1 & "  and kind  " & strkind & getQueryLimitMID().Replace("Mechanic.id", "MID") & ""
+            Query += "  and tcc.Factureno  " & strFactureNo & "  and kind  " & strkind & getQueryLimitMID().Replace("Mechanic.id", "MID") & ""
             ' Rows are grouped by employee, tooth kind and kind, so one tooth kind that was both
             ' added and deleted shows as two rows.
             Query += " group by e.othername,tcc.toothkind,tcc.kind "

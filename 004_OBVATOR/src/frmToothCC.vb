@@ -75,10 +75,8 @@ Public Class frmToothCC
         Call ResultToCBO(Cbo, Query, 0)
     End Sub
     Private Sub btpDateTime()
-        Dim dtmStart As String
         ' The default start is one month before today. Only this tab's start picker is set.
-        dtmStart = Date.Now.AddMonths(-1).ToShortDateString
-        dtp_Start.Value = CDate(dtmStart)
+        dtp_Start.Value = CDate(Date.Now.AddMonths(-1).ToShortDateString)
     End Sub
     Private Sub SelectDataResult()
         Dim Query As String = ""
@@ -228,7 +226,7 @@ Public Class frmToothCC
                 If actCol >= ListView.Items(rowI).SubItems.Count OrElse IsDBNull(ListView.Items(rowI).SubItems(actCol).Text) OrElse ListView.Items(rowI).SubItems(actCol).Text Is Nothing Then
                     xlsApp.Cells(rowI + 2, actCol + 1).FormulaR1C1 = ""
                 Else
-                    xlsApp.Cells(rowI + 2, actCol + 1).FormulaR1C1 = Trim(ListView.Items(rowI).SubItems(actCol).Text.ToString)
+                    xlsApp.Cells(rowI + 2, actCol + 1).FormulaR1C1 = Trim(ListView.Items(rowI).SubItems(actCol).Text)
                 End If
             Next
             ' DoEvents keeps the form repainting while a long list is written cell by cell.
@@ -307,7 +305,6 @@ Public Class frmToothCC
     '流程扫描错误记录
     Private Sub getResult(Optional ByVal Init As Boolean = False)
         Dim Limit As String = ""
-        Dim d As New DataTable
         '开始日期
         Dim dtStart As String = dtpStarTime.Value.ToShortDateString & " 00:00:00"
         '结束日期
@@ -330,9 +327,8 @@ Public Class frmToothCC
             ' 1<>1 matches nothing, so the grid gets its column headers and no data.
             Limit = " And 1<>1  "
         End If
-        d = DataS(" Select Isnull(FactureNo,'') '订单号',Operson '扫描人',OTime '扫描时间',Remark '备注'  from MprocedureErrLog Where Otime between '" _
+        dgvDetail.DataSource = DataS(" Select Isnull(FactureNo,'') '订单号',Operson '扫描人',OTime '扫描时间',Remark '备注'  from MprocedureErrLog Where Otime between '" _
         & dtStart & "' and '" & dtEnd & "' " & Limit)
-        dgvDetail.DataSource = d
     End Sub
 
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click

@@ -35,7 +35,7 @@ Public Class frmToothPosAll
         End Try
     End Sub
 
-    Private Sub frmToothPos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmToothPosAll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         ' Clearing first keeps values from an earlier showing of this instance out of the boxes.

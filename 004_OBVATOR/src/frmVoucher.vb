@@ -588,26 +588,26 @@ Public Class frmVoucher
             Next
             strSQL = "select Sendman,sum(sub) from Mechanic where Mechanic.ID in (" & strSID & ") group by Sendman"
 
-            Dim strSendMan As String
+            Dim strSum As String
 
             rs.Open(strSQL, cnnGlobal, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
             If rs.RecordCount > 0 Then
                 intnj = 1
                 n1 = 1
-                ' Here strSID receives the salesman and strSendMan the summed amount. Pairs print
+                ' Here strSID receives the salesman and strSum the summed amount. Pairs print
                 ' two per line, the name at 1/4 or 1/2 of the width and the amount at 1/3 or 7/12.
                 For index = 0 To rs.RecordCount - 1
                     strSID = ""
-                    strSendMan = ""
+                    strSum = ""
                     If Not IsDBNull(rs.Fields(0).Value) Then
                         strSID = rs.Fields(0).Value
                     End If
                     If Not IsDBNull(rs.Fields(1).Value) Then
-                        strSendMan = rs.Fields(1).Value
+                        strSum = rs.Fields(1).Value
                     End If
                     g.DrawString(strSID, printFontContentS, Brushes.Black, New RectangleF(intNowY + CInt(intColumnWidth * intnj / 4), intPageTop + intRowHeight * (n1 - 1) + 5, intColumnWidth / 12, intRowHeight), MoneyFormat)
-                    g.DrawString(strSendMan, printFontContentS, Brushes.Black, New RectangleF(intNowY + CInt(intColumnWidth / 3) + (intnj - 1) * CInt(intColumnWidth / 4), intPageTop + intRowHeight * (n1 - 1) + 5, intColumnWidth / 12, intRowHeight), MoneyFormat1)
+                    g.DrawString(strSum, printFontContentS, Brushes.Black, New RectangleF(intNowY + CInt(intColumnWidth / 3) + (intnj - 1) * CInt(intColumnWidth / 4), intPageTop + intRowHeight * (n1 - 1) + 5, intColumnWidth / 12, intRowHeight), MoneyFormat1)
 
                     If intnj = 2 Then
                         n1 = n1 + 1

@@ -500,11 +500,10 @@ Public Class frmVoucher
             End If
 
             intSetX = 0
-            Dim FOrA As String = "管 理 凭 证"
 
             ' 写标头
             intPageTop = intSetLeft
-            g.DrawString(FOrA, printFontCK, Brushes.Black, New RectangleF(intNowY * 2, intPageTop, intColumnWidth, printFontCK.Height + 5), MoneyFormat)
+            g.DrawString("管 理 凭 证", printFontCK, Brushes.Black, New RectangleF(intNowY * 2, intPageTop, intColumnWidth, printFontCK.Height + 5), MoneyFormat)
 
             ' 写题头
             intSetX = 0

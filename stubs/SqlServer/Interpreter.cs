@@ -15,8 +15,7 @@ sealed partial class Session
 
     public void RunBatch(string text)
     {
-        var parser = new TSql160Parser(true);
-        var script = parser.Parse(new StringReader(text), out var errors) as TSqlScript;
+        var script = new TSql160Parser(true).Parse(new StringReader(text), out var errors) as TSqlScript;
         if (errors.Count > 0)
         {
             var e = errors[0];

@@ -35,15 +35,16 @@ Public Class frmCardHP
     End Sub
 
     Private Sub SetdgwRowCol(Optional ByVal Kind As String = "", Optional ByVal Area As String = "")
-        ' sPIDList and sHIDList hold product IDs in column order. PIDList and HIDList hold
-        ' hospital IDs in row order. The lists map database IDs back to column and row indexes.
+        ' sPIDList holds product IDs in column order and strPIDs joins them with commas. rowHIDs
+        ' holds hospital IDs in row order and HIDList joins them. The lists map database IDs back
+        ' to column and row indexes.
         Dim strSQL As String = "", j As Integer = 0, dt As New DataTable, sPIDList As ArrayList
         dgvDetail.Rows.Clear()
         dgvDetail.Columns.Clear()
         sPIDList = New ArrayList
-        Dim PIDList As ArrayList, sHIDList As String, HIDList As String
-        PIDList = New ArrayList
-        sHIDList = ""
+        Dim rowHIDs As ArrayList, strPIDs As String, HIDList As String
+        rowHIDs = New ArrayList
+        strPIDs = ""
         HIDList = ""
 
         strSQL = " Select distinct Name,ID from product Where 1=1 "
@@ -63,10 +64,10 @@ Public Class frmCardHP
             dgvDetail.Columns(j).Width = 40
             dgvDetail.Columns(j).SortMode = DataGridViewColumnSortMode.NotSortable
             sPIDList.Add(dt.Rows(j)("ID"))
-            If sHIDList = "" Then
-                sHIDList = dt.Rows(j)("ID")
+            If strPIDs = "" Then
+                strPIDs = dt.Rows(j)("ID")
             Else
-                sHIDList = sHIDList & "," & dt.Rows(j)("ID")
+                strPIDs = strPIDs & "," & dt.Rows(j)("ID")
             End If
         Next
         strSQL = "Select distinct Name,ID from hospital Where Isnull(IsExist,0)<>1 "
@@ -82,7 +83,7 @@ Public Class frmCardHP
 
         If dt.Rows.Count > 0 Then
             For j = 0 To dt.Rows.Count - 1
-                PIDList.Add(dt.Rows(j)("ID"))
+                rowHIDs.Add(dt.Rows(j)("ID"))
                 dgvDetail.Rows.Add()
                 dgvDetail.Rows(j).Height = 21
                 dgvDetail.Rows(j).HeaderCell.Value = dt.Rows(j).Item(0)
@@ -95,15 +96,15 @@ Public Class frmCardHP
             Next
         End If
 
-        strSQL = "Select * from ProductNotCard Where HID in (" & HIDList & ") and PID in (" & sHIDList & ")"
+        strSQL = "Select * from ProductNotCard Where HID in (" & HIDList & ") and PID in (" & strPIDs & ")"
         dt = modDataBase.DataS(strSQL)
 
         If dt.Rows.Count > 0 Then
             For j = 0 To dt.Rows.Count - 1
                 ' Only records whose hospital and product are both on screen are marked. Others
                 ' under the same filter are left untouched.
-                If PIDList.IndexOf(dt.Rows(j)("HID")) > -1 And sPIDList.IndexOf(dt.Rows(j)("PID")) > -1 Then
-                    dgvDetail.Rows(PIDList.IndexOf(dt.Rows(j)("HID"))).Cells(sPIDList.IndexOf(dt.Rows(j)("PID"))).Value = "√"
+                If rowHIDs.IndexOf(dt.Rows(j)("HID")) > -1 And sPIDList.IndexOf(dt.Rows(j)("PID")) > -1 Then
+                    dgvDetail.Rows(rowHIDs.IndexOf(dt.Rows(j)("HID"))).Cells(sPIDList.IndexOf(dt.Rows(j)("PID"))).Value = "√"
                 End If
             Next
         End If

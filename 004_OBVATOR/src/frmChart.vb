@@ -82,11 +82,11 @@ Public Class frmChart
             ElseIf intKind = 2 Then
                 Me.CreateMoreChart(ZGChart)
             ElseIf intKind = 3 Then
-                Me.cr(ZGChart)
+                Me.CreateFourPieChart(ZGChart)
             ElseIf intKind = 4 Then
                 Me.CreateTwoChart(ZGChart)
             ElseIf intKind = 5 Then
-                Me.crTwo(ZGChart)
+                Me.CreateTwoPieChart(ZGChart)
             ElseIf intKind = 6 Then
                 Me.CreateWGraph(ZGChart)
             Else
@@ -212,7 +212,7 @@ Public Class frmChart
     ''' Builds four pie panes in the master pane: order volume, rework volume, repair versus remake,
     ''' and rework rate.
     ''' </summary>
-    Private Sub cr(ByVal zgc As ZedGraphControl)
+    Private Sub CreateFourPieChart(ByVal zgc As ZedGraphControl)
         Dim myMaster As MasterPane
         myMaster = zgc.MasterPane
         ' Clearing removes the default pane. As a result, strContent and the axis titles are not
@@ -378,10 +378,10 @@ BB1:
 
     End Sub
     ''' <summary>
-    ''' Builds the same two pie panes as the first half of cr. Here the pane titles come from
-    ''' strYContent and strXContent.
+    ''' Builds the same two pie panes as the first half of CreateFourPieChart. Here the pane titles
+    ''' come from strYContent and strXContent.
     ''' </summary>
-    Private Sub crTwo(ByVal zgc As ZedGraphControl)
+    Private Sub CreateTwoPieChart(ByVal zgc As ZedGraphControl)
         Dim myMaster As MasterPane
         myMaster = zgc.MasterPane
         myMaster.PaneList.Clear()
@@ -397,8 +397,8 @@ BB1:
         pane1.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane1.Legend.FontSpec.Size = 12
 
-        ' Same rule as in cr: slices stop at the first zero count, and without a zero the list
-        ' must hold ten entries.
+        ' Same rule as in CreateFourPieChart: slices stop at the first zero count, and without a
+        ' zero the list must hold ten entries.
         If listCount1(0) = 0 Then
             GoTo BB
         Else

@@ -115,7 +115,7 @@ Public Class frmDefNDept
         End Try
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColse.Click
+    Private Sub btnColse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColse.Click
         Me.Close()
     End Sub
 

@@ -565,7 +565,7 @@ Public Class frmDeptWorkDetail
 
     End Sub
 
-    Private Sub DateTimePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpTodayE.ValueChanged
+    Private Sub dtpTodayE_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpTodayE.ValueChanged
 
     End Sub
 End Class

@@ -115,11 +115,9 @@ Public Class frmCreatDB
         ps.StartInfo.RedirectStandardOutput = True
         ps.StartInfo.RedirectStandardError = True
         ps.StartInfo.CreateNoWindow = True
-        Dim StrSQL As String
         Dim SQLPath As String = Application.StartupPath
-        StrSQL = "-U " + QuoteArg(UserName) + " -P " + QuoteArg(Pwd) + " -S " + QuoteArg(Sever) + _
+        ps.StartInfo.Arguments = "-U " + QuoteArg(UserName) + " -P " + QuoteArg(Pwd) + " -S " + QuoteArg(Sever) + _
             " -d " + strDateName + "  -i " & QuoteArg(SQLPath & "\" & strScript)
-        ps.StartInfo.Arguments = StrSQL
 
         Try
             ps.Start()

@@ -106,18 +106,18 @@ Public Class frmDeptCondition
         Dim dt As New DataTable
         Dim index As Integer = 0
         Dim strDept As String = ""
-        Dim x As Integer = 0
+        Dim intWKDays As Integer = 0
 
         strDept = getDeptStr()
         If strDept.Trim = "" Then
             Exit Sub
         End If
         strDept = " And DName IN (" & strDept & ")"
-        ' x is the smallest RemindDays among the processes of the chosen departments. The cutoff
-        ' is today minus (x - 1) days. For example, x = 3 gives DateAdd(Day, -2), so only orders
-        ' accepted at least two days ago count. x = 0 gives +1, which lets in orders accepted up
-        ' to tomorrow.
-        x = GetFirstRecord("Select min(RemindDays) from dept where ID in (select PID from NewDeptProcedure  where newdid in(select id from newdept where IsExist<>1 " & strDept & "))", 1, 0)
+        ' intWKDays is the smallest RemindDays among the processes of the chosen departments. The
+        ' cutoff is today minus (intWKDays - 1) days. For example, 3 gives DateAdd(Day, -2), so
+        ' only orders accepted at least two days ago count. 0 gives +1, which lets in orders
+        ' accepted up to tomorrow.
+        intWKDays = GetFirstRecord("Select min(RemindDays) from dept where ID in (select PID from NewDeptProcedure  where newdid in(select id from newdept where IsExist<>1 " & strDept & "))", 1, 0)
 
         ' This counts open orders (finished 0 or 4) whose tooth kind belongs to a chosen
         ' department, but which have never been scanned at any chosen department. They are grouped
@@ -130,7 +130,7 @@ Public Class frmDeptCondition
         & "  		  join mdetail md on m.id=md.mid " _
         & "           join dept d on d.ID in(select PID from NewDeptProcedure where  1=1 " & strDept.Replace("DName", "NDName") & " ) " _
         & "               and Isnull(IsExist,0)<>1 And ToothKind in (select PName from DProduct where DID=d.ID ) " _
-        & "        Where AcceptDate <= DateAdd(Day, " & (0 - (x - 1)) & ", getdate()) And (finished = 0 Or finished = 4) " _
+        & "        Where AcceptDate <= DateAdd(Day, " & (0 - (intWKDays - 1)) & ", getdate()) And (finished = 0 Or finished = 4) " _
         & "            and  m.id not in (select mid from mprocedure where 1=1  " & strDept & " group by mid )  ) mm  " _
         & " group by mm.DProcedure "
         dt = DataS(strSql)

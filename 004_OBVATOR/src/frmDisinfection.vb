@@ -15,15 +15,15 @@ Public Class frmDisinfection
         Next
 
     End Sub
-    Private Sub SelectHName(Optional ByVal BContent As String = "")
+    Private Sub SelectHName(Optional ByVal strPerson As String = "")
         Dim Content As String = "  "
         Dim tabTemp As New DataTable
         Dim intI As Integer = 0
         Content = "Select Distinct HName From Disinfect d Left Join Mechanic m on m.ID=d.MID"
-        If BContent.Trim <> "" Then
+        If strPerson.Trim <> "" Then
             Content = Content & " Where d.EName=@p0"
         End If
-        tabTemp = ParamTable(Content, BContent)
+        tabTemp = ParamTable(Content, strPerson)
         cboHName.Items.Clear()
         For intI = 0 To tabTemp.Rows.Count - 1
             ' A null HName comes from a disinfect row with no matching Mechanic and is skipped.

@@ -345,9 +345,7 @@ Public Class frmEmploySanction
         ws.Activate() '将插入的工作表设置为活动的
         '写标题(并设置字体大小)
         ws.Range("A1:P2").Merge()
-        ' -4108 is Excel's centre alignment value. 1 on the later border line is its continuous
-        ' line style.
-        ws.Range("A1:P2").HorizontalAlignment = -4108
+        ws.Range("A1:P2").HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
         ws.Cells(1, 1) = "员工奖罚单"
         ws.Range("A1:P2").Characters.Font.Size = 16
         '写列名及设置列名字体,单元格铺色
@@ -405,7 +403,7 @@ Public Class frmEmploySanction
         Next
         ' The border covers the taller block. For example, 3 penalties and 5 rewards give NO=7 and
         ' IDI=9, so borders span A4:P9.
-        xp.Range(xp.Cells(4, 1), xp.Cells(IIf(IDI > NO, IDI, NO), 16)).Borders.LineStyle = 1
+        xp.Range(xp.Cells(4, 1), xp.Cells(IIf(IDI > NO, IDI, NO), 16)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
 
         Rg = ws.Range("A4:P" & IIf(IDI > NO, IDI, NO) & "")
         Rg.EntireColumn.AutoFit() '自动调整列宽

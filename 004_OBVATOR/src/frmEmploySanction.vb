@@ -367,45 +367,45 @@ Public Class frmEmploySanction
         ws.Cells(4, 15) = "开单时间"
         ws.Cells(4, 16) = "操作时间"
 
-        ' NO counts penalty rows and IDI counts reward rows. Both start below the header on row 4,
-        ' and each block fills downward on its own.
-        Dim NO As Integer = 4
-        Dim IDI As Integer = 4
+        ' intPenaltyRow and intRewardRow are the last rows written in each block. Both start on
+        ' the header row 4, and each block fills downward on its own.
+        Dim intPenaltyRow As Integer = 4
+        Dim intRewardRow As Integer = 4
         For row As Integer = 0 To Dgw.Rows.Count - 2
             If IsNothing(Dgw.Rows(row).Cells("ID").Value) Then Continue For
             If IsDBNull(Dgw.Rows(row).Cells("ID").Value) Then Continue For
             ' Negative amounts go to the penalty block (A–H) and all others, including zero, go to
             ' the reward block (I–P), matching the hint on label14.
             If Dgw.Rows(row).Cells("金额").Value < 0 Then
-                NO += 1
-                ws.Cells(NO, 1) = Dgw.Rows(row).Cells("部门").Value
-                ws.Cells(NO, 2) = Dgw.Rows(row).Cells("员工").Value
-                ws.Cells(NO, 3) = Dgw.Rows(row).Cells("奖惩事由").Value
-                ws.Cells(NO, 4) = Dgw.Rows(row).Cells("金额").Value
-                ws.Cells(NO, 5) = Dgw.Rows(row).Cells("备注").Value
-                ws.Cells(NO, 6) = Dgw.Rows(row).Cells("操作员").Value
-                ws.Cells(NO, 7) = Dgw.Rows(row).Cells("开单时间").Value
-                ws.Cells(NO, 8) = Dgw.Rows(row).Cells("操作时间").Value
+                intPenaltyRow += 1
+                ws.Cells(intPenaltyRow, 1) = Dgw.Rows(row).Cells("部门").Value
+                ws.Cells(intPenaltyRow, 2) = Dgw.Rows(row).Cells("员工").Value
+                ws.Cells(intPenaltyRow, 3) = Dgw.Rows(row).Cells("奖惩事由").Value
+                ws.Cells(intPenaltyRow, 4) = Dgw.Rows(row).Cells("金额").Value
+                ws.Cells(intPenaltyRow, 5) = Dgw.Rows(row).Cells("备注").Value
+                ws.Cells(intPenaltyRow, 6) = Dgw.Rows(row).Cells("操作员").Value
+                ws.Cells(intPenaltyRow, 7) = Dgw.Rows(row).Cells("开单时间").Value
+                ws.Cells(intPenaltyRow, 8) = Dgw.Rows(row).Cells("操作时间").Value
             Else
-                IDI += 1
-                ws.Cells(IDI, 9) = Dgw.Rows(row).Cells("部门").Value
-                ws.Cells(IDI, 10) = Dgw.Rows(row).Cells("员工").Value
-                ws.Cells(IDI, 11) = Dgw.Rows(row).Cells("奖惩事由").Value
-                ws.Cells(IDI, 12) = Dgw.Rows(row).Cells("金额").Value
-                ws.Cells(IDI, 13) = Dgw.Rows(row).Cells("备注").Value
-                ws.Cells(IDI, 14) = Dgw.Rows(row).Cells("操作员").Value
-                ws.Cells(IDI, 15) = Dgw.Rows(row).Cells("开单时间").Value
-                ws.Cells(IDI, 16) = Dgw.Rows(row).Cells("操作时间").Value
+                intRewardRow += 1
+                ws.Cells(intRewardRow, 9) = Dgw.Rows(row).Cells("部门").Value
+                ws.Cells(intRewardRow, 10) = Dgw.Rows(row).Cells("员工").Value
+                ws.Cells(intRewardRow, 11) = Dgw.Rows(row).Cells("奖惩事由").Value
+                ws.Cells(intRewardRow, 12) = Dgw.Rows(row).Cells("金额").Value
+                ws.Cells(intRewardRow, 13) = Dgw.Rows(row).Cells("备注").Value
+                ws.Cells(intRewardRow, 14) = Dgw.Rows(row).Cells("操作员").Value
+                ws.Cells(intRewardRow, 15) = Dgw.Rows(row).Cells("开单时间").Value
+                ws.Cells(intRewardRow, 16) = Dgw.Rows(row).Cells("操作时间").Value
             End If
             ' Each cell is written separately through Interop, so the form keeps processing
             ' messages during long exports.
             Application.DoEvents()
         Next
-        ' The border covers the taller block. For example, 3 penalties and 5 rewards give NO=7 and
-        ' IDI=9, so borders span A4:P9.
-        xp.Range(xp.Cells(4, 1), xp.Cells(IIf(IDI > NO, IDI, NO), 16)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
+        ' The border covers the taller block. For example, 3 penalties and 5 rewards give rows 7
+        ' and 9, so borders span A4:P9.
+        xp.Range(xp.Cells(4, 1), xp.Cells(IIf(intRewardRow > intPenaltyRow, intRewardRow, intPenaltyRow), 16)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
 
-        Rg = ws.Range("A4:P" & IIf(IDI > NO, IDI, NO) & "")
+        Rg = ws.Range("A4:P" & IIf(intRewardRow > intPenaltyRow, intRewardRow, intPenaltyRow) & "")
         Rg.EntireColumn.AutoFit() '自动调整列宽
         xp.WindowState = Excel.XlWindowState.xlMaximized
         ' Excel is shown and left open with the unsaved workbook so the user can save or print it

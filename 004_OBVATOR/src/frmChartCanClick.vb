@@ -102,7 +102,7 @@ Public Class frmChartCanClick
     ''' gathers the smallest groups.
     ''' </summary>
     Private Sub SetDetailPieChart(ByVal strSQL As String, Optional Kind As Integer = 0)
-        Dim MyPieItemOther As Nexus.Windows.Forms.PieChartItem
+        Dim MyPieItem As Nexus.Windows.Forms.PieChartItem
         Dim dtPie As New DataTable
         Dim iRows As Integer = 0
         Dim iAll As Decimal = 0
@@ -129,11 +129,11 @@ Public Class frmChartCanClick
                 ' sum to 85 gives 其他 = 15, shown as 15%. With exactly ten rows, 其他 is simply the
                 ' tenth row under another name.
                 If iRows < 9 Then
-                    MyPieItemOther = New Nexus.Windows.Forms.PieChartItem(dtPie.Rows(iRows).Item(1).ToString, colors(iRows), dtPie.Rows(iRows).Item(0).ToString, dtPie.Rows(iRows).Item(0).ToString & "  " & Format((dtPie.Rows(iRows).Item(1).ToString / (CDbl(iAll) * 0.01)), "#.##") & "%")
+                    MyPieItem = New Nexus.Windows.Forms.PieChartItem(dtPie.Rows(iRows).Item(1).ToString, colors(iRows), dtPie.Rows(iRows).Item(0).ToString, dtPie.Rows(iRows).Item(0).ToString & "  " & Format((dtPie.Rows(iRows).Item(1).ToString / (CDbl(iAll) * 0.01)), "#.##") & "%")
                     iNum = iNum + dtPie.Rows(iRows).Item(1).ToString
                 Else
                     If iAll >= iNum Then
-                        MyPieItemOther = New Nexus.Windows.Forms.PieChartItem(iAll - iNum, colors(iRows), "其他", "其他  " & Format(((iAll - iNum) / (CDbl(iAll) * 0.01)), "#.##") & "%")
+                        MyPieItem = New Nexus.Windows.Forms.PieChartItem(iAll - iNum, colors(iRows), "其他", "其他  " & Format(((iAll - iNum) / (CDbl(iAll) * 0.01)), "#.##") & "%")
                     End If
                     ' -1 records that the remainder slice was built; the check after the Add below
                     ' ends the loop.
@@ -144,9 +144,9 @@ Public Class frmChartCanClick
 
                 If Kind = 0 Then
 
-                    PieChart2.Items.Add(MyPieItemOther)
+                    PieChart2.Items.Add(MyPieItem)
                 Else
-                    PieChart3.Items.Add(MyPieItemOther)
+                    PieChart3.Items.Add(MyPieItem)
                 End If
                 If iNum = -1 Then
                     Exit For

@@ -113,13 +113,13 @@ Public Class frmOutWorkBack
     End Sub
 
     '外加工订单删除
-    Private Sub delMechanic(ByVal intOutWorkSendID As Integer)
-        ' The argument is an MID. Details go first, before their OutWorkSend row. The "in" subquery
+    Private Sub delMechanic(ByVal intMID As Integer)
+        ' Details go first, before their OutWorkSend row. The "in" subquery
         ' covers every OutWorkSend row for this MID.
-        executeSQL("Delete from OutWorkSendDetail where OutWorkSendID in (select ID from OutWorkSend where MID=" & intOutWorkSendID & ")")
+        executeSQL("Delete from OutWorkSendDetail where OutWorkSendID in (select ID from OutWorkSend where MID=" & intMID & ")")
         ' Both deletes run as one batch: the "外加工送出" procedure records, then the dispatch itself.
-        executeSQL(" Delete MProcedure where MID =" & intOutWorkSendID & " and DProcedure ='外加工送出' " & _
-                    "delete from OutWorkSend where MID=" & intOutWorkSendID)
+        executeSQL(" Delete MProcedure where MID =" & intMID & " and DProcedure ='外加工送出' " & _
+                    "delete from OutWorkSend where MID=" & intMID)
         showMSG("外加工订单删除成功！", msgStyle.sysOK)
     End Sub
 

@@ -28,7 +28,7 @@ Public Class frmPrintEmployInfo
         End Try
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPrintEmployInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             cboBarCode.Text = "Code 128"
             DPI_X_Y = ClassDPI.CDPI.DPI()

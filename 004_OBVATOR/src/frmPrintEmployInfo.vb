@@ -2,7 +2,7 @@ Imports BarcodeLib
 
 Public Class frmPrintEmployInfo
     Dim imgCard As Image
-    Dim b As New Barcode
+    Dim barcodeEncoder As New Barcode
     Dim DPI_X_Y As String
     Dim DPI_X, DPI_Y As Integer
     Private Structure Employ
@@ -71,13 +71,13 @@ Public Class frmPrintEmployInfo
         If (nType = TYPE.UNSPECIFIED) Then
             Exit Sub
         End If
-        b.IncludeLabel = True
-        b.Alignment = al
-        b.RotateFlipType = RotateFlipType.RotateNoneFlipNone
+        barcodeEncoder.IncludeLabel = True
+        barcodeEncoder.Alignment = al
+        barcodeEncoder.RotateFlipType = RotateFlipType.RotateNoneFlipNone
 
         ' The image is 25 px shorter than the box, leaving a blank strip where lbDept is placed 21
         ' px above the bottom.
-        imgCard = b.Encode(nType, "0012", intW, intH - 25)
+        imgCard = barcodeEncoder.Encode(nType, "0012", intW, intH - 25)
         pic.Image = imgCard
         lbDept.Text = "车瓷组  张小明"
         lbDept.Top = pic.Top + pic.Height - 21
@@ -90,10 +90,10 @@ Public Class frmPrintEmployInfo
     ''' </summary>
     Private Function Encoding(ByVal intH As Integer, ByVal intW As Integer, ByVal EmployCode As String, ByVal SinH As Integer) As Image
         Dim al As AlignmentPositions = AlignmentPositions.CENTER
-        b.IncludeLabel = True
-        b.Alignment = al
-        b.RotateFlipType = RotateFlipType.RotateNoneFlipNone
-        imgCard = b.Encode(barType, EmployCode, intW, intH - SinH)
+        barcodeEncoder.IncludeLabel = True
+        barcodeEncoder.Alignment = al
+        barcodeEncoder.RotateFlipType = RotateFlipType.RotateNoneFlipNone
+        imgCard = barcodeEncoder.Encode(barType, EmployCode, intW, intH - SinH)
         Return imgCard
     End Function
 

@@ -66,13 +66,12 @@ Public Class frmPrintEmployInfo
     Private Sub Demo_Encodeing(ByVal pic As PictureBox, ByVal intH As Integer, ByVal intW As Integer)
         pic.Height = intH
         pic.Width = intW
-        Dim al As AlignmentPositions = AlignmentPositions.CENTER
         Dim nType As TYPE = TYPE.CODE128
         If (nType = TYPE.UNSPECIFIED) Then
             Exit Sub
         End If
         barcodeEncoder.IncludeLabel = True
-        barcodeEncoder.Alignment = al
+        barcodeEncoder.Alignment = AlignmentPositions.CENTER
         barcodeEncoder.RotateFlipType = RotateFlipType.RotateNoneFlipNone
 
         ' The image is 25 px shorter than the box, leaving a blank strip where lbDept is placed 21
@@ -89,9 +88,8 @@ Public Class frmPrintEmployInfo
     ''' is printed and 0 otherwise. The image is kept in the shared imgCard.
     ''' </summary>
     Private Function Encoding(ByVal intH As Integer, ByVal intW As Integer, ByVal EmployCode As String, ByVal SinH As Integer) As Image
-        Dim al As AlignmentPositions = AlignmentPositions.CENTER
         barcodeEncoder.IncludeLabel = True
-        barcodeEncoder.Alignment = al
+        barcodeEncoder.Alignment = AlignmentPositions.CENTER
         barcodeEncoder.RotateFlipType = RotateFlipType.RotateNoneFlipNone
         imgCard = barcodeEncoder.Encode(barType, EmployCode, intW, intH - SinH)
         Return imgCard

@@ -153,10 +153,9 @@ Public Class frmPicEdit
                 Case 5 '另存图片
                     Me.Cursor = Cursors.Default
                     sfdPic.Filter = "bmp文件(*.bmp)|*.bmp"
-                    Dim dlgResult As DialogResult = sfdPic.ShowDialog()
                     ' An empty name means no file was chosen. The saved bitmap is the
                     ' original-size curImage, not the zoomed view.
-                    If dlgResult <> DialogResult.OK OrElse sfdPic.FileName = "" Then
+                    If sfdPic.ShowDialog() <> DialogResult.OK OrElse sfdPic.FileName = "" Then
                     Else
                         Dim objbit As New Bitmap(curImage)
                         Dim newbit As Bitmap = Nothing

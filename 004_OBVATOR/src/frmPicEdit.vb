@@ -30,7 +30,7 @@ Public Class frmPicEdit
     Dim y1 As Integer
     Dim x2 As Integer
     Dim y2 As Integer
-    Dim whm As Boolean
+    Dim IsToolsPressed As Boolean
     Public imagepen
     Public newbit
     Public changiamge
@@ -78,7 +78,7 @@ Public Class frmPicEdit
     Private Sub frmPicEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '窗体载入时，初始化应有的参数，图片位置大小等
         Try
-            whm = False
+            IsToolsPressed = False
             intPicWidth = curImage.Width
             intPicHeight = curImage.Height
             intOranWidth = curImage.Width
@@ -194,13 +194,13 @@ Public Class frmPicEdit
 
         End If
         ' This is set on every button, not only the left one, and nothing shown clears it.
-        whm = True
+        IsToolsPressed = True
     End Sub
 #End Region
 
 #Region "移动鼠标画线"
     Private Sub picTools_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picTools.MouseMove
-        If whm = True Then
+        If IsToolsPressed = True Then
             If tlbRuler.Pushed = True Then
                 Dim pkk As Pen
                 pkk = New Pen(Color.Gray)

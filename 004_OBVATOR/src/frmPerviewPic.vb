@@ -20,8 +20,8 @@ Public Class frmPerviewPic
     Public WareNameStr As String = ""
     Public ProviderStr As String = ""
     Private PicAmount As Integer = 1
-    Private widthPic As Integer = 0
-    Private heightPic As Integer = 10
+    Private leftPic As Integer = 0
+    Private topPic As Integer = 10
 
     Private Sub frmPerviewPic_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GetPPic()
@@ -53,19 +53,19 @@ Public Class frmPerviewPic
     ''' </summary>
     Private Sub getPictinfo(ByRef picnew As ucPicView)
         If PicAmount Mod 3 = 1 Then
-            widthPic = 30
+            leftPic = 30
         ElseIf PicAmount Mod 3 = 2 Then
-            widthPic = widthPic + picnew.Width + 2
+            leftPic = leftPic + picnew.Width + 2
         Else
-            widthPic = widthPic + picnew.Width + 2
+            leftPic = leftPic + picnew.Width + 2
         End If
         If PicAmount Mod 3 = 1 And PicAmount <> 1 Then
-            heightPic = heightPic + picnew.Height + 2
+            topPic = topPic + picnew.Height + 2
         End If
-        picnew.Left = widthPic
+        picnew.Left = leftPic
         ' AutoScrollPosition.Y is negative once scrolled, so adding it keeps new controls aligned
         ' with the scrolled grid.
-        picnew.Top = heightPic + AutoScrollPosition.Y
+        picnew.Top = topPic + AutoScrollPosition.Y
         picnew.Name = "Picnew " & PicAmount
         Me.Controls.Add(picnew)
         PicAmount += 1

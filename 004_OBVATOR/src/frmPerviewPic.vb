@@ -39,7 +39,7 @@ Public Class frmPerviewPic
                     Dim Bytpic() As Byte
                     Bytpic = rsPic.Fields("PPicture").Value
                     picnew.PictureBox.Image = Image.FromStream(New MemoryStream(Bytpic))
-                    getPictinfo(picnew)
+                    PlacePicture(picnew)
                 End If
                 rsPic.MoveNext()
             Next
@@ -51,7 +51,7 @@ Public Class frmPerviewPic
     ''' Lays pictures out three per row, counting PicAmount from 1: slots 1, 2 and 3 get Left 30,
     ''' 30+w+2 and 30+2(w+2); slot 4 starts a new row at Left 30, Top raised by height+2.
     ''' </summary>
-    Private Sub getPictinfo(ByRef picnew As ucPicView)
+    Private Sub PlacePicture(ByRef picnew As ucPicView)
         If PicAmount Mod 3 = 1 Then
             leftPic = 30
         ElseIf PicAmount Mod 3 = 2 Then

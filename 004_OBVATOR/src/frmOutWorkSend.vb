@@ -7,7 +7,7 @@ Imports DentalLibrary
 ''' </summary>
 Public Class frmOutWorkSend
     '记录trvHalfPro当前节点的数量
-    Private j As Integer = 0
+    Private intNodeCount As Integer = 0
     Private Sub frmOutWorkSend_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo errHandler
         ' Places the form a quarter of the way down and centred across sizePForm.
@@ -293,10 +293,10 @@ errHandler:
         If lstCompany.SelectedIndex < 0 Then Exit Sub
         Dim lstCount As Integer
         lstCount = lstCompany.SelectedIndex
-        ' The tree is cleared and j reset together, since node indexing relies on j matching the
-        ' node count.
+        ' The tree is cleared and intNodeCount reset together, since node indexing relies on
+        ' intNodeCount matching the node count.
         trvHalfPro.Nodes.Clear()
-        j = 0
+        intNodeCount = 0
         waitstart()
         Application.DoEvents()
         getMechanicList(lstCompany.Items(lstCompany.SelectedIndex)(1))
@@ -321,8 +321,9 @@ errHandler:
         Else
             Call getProList(lstCompany.Items(0)(1))
         End If
-        ' saveMechanic clears the tree on success, so j is set to match the tree's node count.
-        j = trvHalfPro.Nodes.Count
+        ' saveMechanic clears the tree on success, so intNodeCount is set to match the tree's node
+        ' count.
+        intNodeCount = trvHalfPro.Nodes.Count
         Exit Sub
 errHandler:
         MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" + Err.Description())
@@ -361,22 +362,22 @@ errHandler:
                         rstHalf = DataS("select OutWorkHalfPro.HalfPro,OutWorkHalfPro.ID from OutWorkHalfPro,OutWorkHalfAndPro where OutWorkHalfPro.ID=OutWorkHalfAndPro.HalfProID and OutWorkHalfAndPro.ProID=" & rst.Rows(i)(0) & " ")
                         If rstHalf.Rows.Count > 0 Then
                             trvHalfPro.Nodes.Add(rst.Rows(i)(1))
-                            ' Nodes(j) addresses the node just added, which only holds while j
-                            ' equals the top-level node count before the add.
-                            trvHalfPro.Nodes(j).Tag = rst.Rows(i)(0)
+                            ' Nodes(intNodeCount) addresses the node just added, which only holds
+                            ' while intNodeCount equals the top-level node count before the add.
+                            trvHalfPro.Nodes(intNodeCount).Tag = rst.Rows(i)(0)
                             ' New product nodes start checked, meaning the whole product is sent
                             ' unless a semi-finished part is chosen.
-                            trvHalfPro.Nodes(j).Checked = True
+                            trvHalfPro.Nodes(intNodeCount).Checked = True
                             For k = 0 To rstHalf.Rows.Count - 1
-                                trvHalfPro.Nodes(j).Nodes.Add(rstHalf.Rows(k)(0))
-                                trvHalfPro.Nodes(j).Nodes(k).Tag = rstHalf.Rows(k)(1)
+                                trvHalfPro.Nodes(intNodeCount).Nodes.Add(rstHalf.Rows(k)(0))
+                                trvHalfPro.Nodes(intNodeCount).Nodes(k).Tag = rstHalf.Rows(k)(1)
                             Next
-                            j = j + 1
+                            intNodeCount = intNodeCount + 1
                         Else
                             trvHalfPro.Nodes.Add(rst.Rows(i)(1))
-                            trvHalfPro.Nodes(j).Tag = rst.Rows(i)(0)
-                            trvHalfPro.Nodes(j).Checked = True
-                            j = j + 1
+                            trvHalfPro.Nodes(intNodeCount).Tag = rst.Rows(i)(0)
+                            trvHalfPro.Nodes(intNodeCount).Checked = True
+                            intNodeCount = intNodeCount + 1
                         End If
                     End If
                 Next

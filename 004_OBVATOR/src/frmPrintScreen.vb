@@ -92,7 +92,7 @@ Public Class frmPrintScreen
         End Try
     End Sub
 
-    Private Sub TextBox1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFactureNo.KeyUp, txtCustomNum.KeyUp
+    Private Sub OrderLookup_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFactureNo.KeyUp, txtCustomNum.KeyUp
         Try
             If e.KeyCode <> Keys.Enter Then
                 Return
@@ -113,7 +113,7 @@ Public Class frmPrintScreen
             txtBox.SelectAll()
         Catch ex As Exception
             MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description)
-            WriteErrLogFile("frmPrintScreen", "TextBox1_KeyUp", Err.Description)
+            WriteErrLogFile("frmPrintScreen", "OrderLookup_KeyUp", Err.Description)
         End Try
 
     End Sub

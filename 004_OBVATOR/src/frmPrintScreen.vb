@@ -239,8 +239,7 @@ Public Class frmPrintScreen
     Private Function GetSelectedHandle(ByVal p As Point) As Integer
         Dim index As Integer = -1
         For i As Integer = 1 To 8
-            Dim rect As Rectangle = Me.GetHandleRect(i)
-            If rect.Contains(p) Then
+            If Me.GetHandleRect(i).Contains(p) Then
                 index = i
                 Exit For
             End If
@@ -591,8 +590,7 @@ Public Class frmPrintScreen
             Dim con As New SqlConnection(dbConn)
             con.Open()
             Dim comm As New SqlCommand(sql, con)
-            Dim para As New SqlParameter("@imageByte", buf) '得到要插入的二进制代码。
-            comm.Parameters.Add(para)
+            comm.Parameters.Add(New SqlParameter("@imageByte", buf)) '得到要插入的二进制代码。
             comm.ExecuteNonQuery()
             con.Close()
             comm.Dispose()

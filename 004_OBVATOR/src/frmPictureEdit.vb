@@ -284,7 +284,7 @@ Public Class frmPictureEdit
     End Sub
 
     Private Sub GetCurImage(ByVal ID As Integer)
-        Dim Adp As DataTable
+        Dim dt As DataTable
         Dim Buffer() As Byte
         Dim mStream As System.IO.MemoryStream
         Dim MPicture As System.IO.FileStream
@@ -292,12 +292,12 @@ Public Class frmPictureEdit
         Dim tempbyt() As Byte
         Dim FileStr As String
 
-        Adp = DataS("select ID,MID,MPic,FNO,Kind from MPicture Where ID=" & ID & "")
+        dt = DataS("select ID,MID,MPic,FNO,Kind from MPicture Where ID=" & ID & "")
 
         '判断照片的属性
-        If IsDBNull(Adp.Rows(0).Item(3)) = True Then
+        If IsDBNull(dt.Rows(0).Item(3)) = True Then
             '照片存在图片库中
-            Buffer = Adp.Rows(0).Item(2)
+            Buffer = dt.Rows(0).Item(2)
             mStream = New System.IO.MemoryStream()
             mStream.Write(Buffer, 0, UBound(Buffer) + 1)
             ' The stream stays open because Image.FromStream needs it for the lifetime of the
@@ -305,8 +305,8 @@ Public Class frmPictureEdit
             curImage = Image.FromStream(mStream)
         Else
             '照片存在本地文件夹中,首先判断是绝对路径还是相对路径
-            If InStr(Adp.Rows(0).Item(3), "Picture") <> 1 Then
-                MPicture = New System.IO.FileStream(Adp.Rows(0).Item(3), System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            If InStr(dt.Rows(0).Item(3), "Picture") <> 1 Then
+                MPicture = New System.IO.FileStream(dt.Rows(0).Item(3), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                 '绝对路径
                 BufferLen = MPicture.Length
                 ' ReDim gives BufferLen + 1 bytes, and the extra last byte stays zero.
@@ -319,7 +319,7 @@ Public Class frmPictureEdit
                 curImage = Image.FromStream(mStream)
             Else
                 '相对路径
-                FileStr = Application.StartupPath & "\" & Adp.Rows(0).Item(3)
+                FileStr = Application.StartupPath & "\" & dt.Rows(0).Item(3)
                 MPicture = New System.IO.FileStream(FileStr, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
                 BufferLen = MPicture.Length
@@ -333,7 +333,7 @@ Public Class frmPictureEdit
             End If
         End If
 
-        Adp.Dispose()
+        dt.Dispose()
     End Sub
 
     Private Sub GetCureImageFromOrderAttachment(ByVal ID As Integer)

@@ -416,7 +416,7 @@ Public Class frmPicEdit
             For j = 0 To H - 1
                 Dim rgb As Color = bit.GetPixel(i, j)
                 '取得当前处理的象素的颜色
-                x = rgb.Name.ToString
+                x = rgb.Name
                 x = "&H" & x
                 x = Hex(&HFFFFFFFF - x)
                 x = CStr(x).Substring(8, 8)

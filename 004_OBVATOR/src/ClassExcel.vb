@@ -137,7 +137,6 @@ Partial Public Class ClassExcel
 
                             If dt.Columns(colIdx).ColumnName = "牙位" Then
 
-                                ' -4108 is Excel's center alignment, -4152 right and -4131 left.
                                 worksheet.Range(worksheet.Cells(s1, j + 1), worksheet.Cells(s1, j + 1)).HorizontalAlignment = Excel.Constants.xlCenter
                                 Dim zp As String = Toothkind(iSfn, idlist(index))
                                 If tpos = 1 Or tpos = 5 Or tpos = 6 Then

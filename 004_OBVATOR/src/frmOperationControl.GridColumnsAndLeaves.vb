@@ -506,10 +506,11 @@ Partial Public Class frmOperationControl
                 Exit Function
             End If
             For i = 0 To tvSB.Nodes.Count - 1
+                Dim StrTemp As String = GetTreeLeafNode(tvSB.Nodes(i))
                 If Str = "" Then
-                    Str = GetTreeLeafNode(tvSB.Nodes(i))
-                ElseIf GetTreeLeafNode(tvSB.Nodes(i)) <> "" Then
-                    Str = Str & "," & GetTreeLeafNode(tvSB.Nodes(i))
+                    Str = StrTemp
+                ElseIf StrTemp <> "" Then
+                    Str = Str & "," & StrTemp
                 End If
             Next
         End If

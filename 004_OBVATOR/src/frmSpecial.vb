@@ -148,10 +148,11 @@ Public Class frmSpecial
             Return ""
         End If
         For i = 0 To tvProduct.Nodes.Count - 1
+            Dim strLeaves As String = GetTreeLeafNode(tvProduct.Nodes(i))
             If strSelect = "" Then
-                strSelect = GetTreeLeafNode(tvProduct.Nodes(i))
-            ElseIf GetTreeLeafNode(tvProduct.Nodes(i)) <> "" Then
-                strSelect = strSelect & "," & GetTreeLeafNode(tvProduct.Nodes(i))
+                strSelect = strLeaves
+            ElseIf strLeaves <> "" Then
+                strSelect = strSelect & "," & strLeaves
             End If
         Next
         Return strSelect

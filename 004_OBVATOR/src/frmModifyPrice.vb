@@ -93,9 +93,6 @@ Public Class frmModifyPrice
             If Not (IsNumeric(dgwDetail.CurrentCell.Value)) Then
                 MsgBox("请输入正确的单价！")
                 dgwDetail.CurrentCell.Value = dgwDetail.CurrentRow.Cells("OldPrice").Value
-                dgwDetail.CurrentRow.Cells("小计").Value = dgwDetail.CurrentCell.Value * dgwDetail.CurrentRow.Cells("数量").Value
-                getsumPrice()
-                Exit Sub
             End If
             dgwDetail.CurrentRow.Cells("小计").Value = dgwDetail.CurrentCell.Value * dgwDetail.CurrentRow.Cells("数量").Value
             getsumPrice()

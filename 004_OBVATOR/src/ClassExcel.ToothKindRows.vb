@@ -79,7 +79,7 @@ Partial Public Class ClassExcel
                 Dim moidfirst As String = ""
                 ' Keeps only the newest CertificateMaterial row per case, material, product
                 ' and colour, so the joins below add at most one row per match.
-                moidfirst = "  and ID in ( Select Max(id) From CertificateMaterial Where MID " & IIf(IsAllSql = 1, "In (" & idListStr(idlist) & ")", "=" & idlist(pos)) & " Group by  mid,material,Product,Color  ) "
+                moidfirst = "  and ID in ( Select Max(id) From CertificateMaterial Where MID " & If(IsAllSql = 1, "In (" & idListStr(idlist) & ")", "=" & idlist(pos)) & " Group by  mid,material,Product,Color  ) "
                 ' HeJin takes metal materials, from the UpLoadHeJin settings or IsMetal = 1.
                 ' CiFen takes non-metal ones and must also match the tooth colour.
                 If LastSql.IndexOf("CiFen") > -1 Or LastSql.IndexOf("HeJin") > -1 Then

@@ -520,7 +520,7 @@ SHOW_:
                 ' TimeSpan.ToString begins with hh:mm:ss, so the first 8 characters drop the
                 ' fraction of a second.
                 txtRemainTime.Text = tpRemind.ToString.Substring(0, 8)
-                If intSecNum >= decWorkTime * 60 Or Now >= CDate(txtEndTime.Text) Then
+                If intSecNum >= decWorkTime * 60 Or tpRemind <= TimeSpan.Zero Then
                     txtRemainTime.Text = "00:00:00"
                     cmdStart.Enabled = True
                     intSecNum = 0

@@ -230,7 +230,7 @@ Public Class frmChartCanClick
                 ' subquery next to strPRedo rather than into mm.
                 MStr = " And ReasonPerson ='" & SelectStr.Replace("'", "''") & "'"
                 SQL = " Select ToothKind ,Count(Distinct IRPID) MCount from ( Select Hname,m.Id MID,Md.ID MDID,ToothKind,Finished,ReDoKind,TPosition,Hospital.Area,Hospital.Salesman    from Mechanic m join Mdetail md On m.id =md.mid Join Hospital on m.Hname=Hospital.Name  " _
-                    & "   Where 1=1 " & strPNormal.Replace("Mechanic", "m") _
+                    & "   Where 1=1 " & strPNormal.Replace("Mechanic", "m").Replace("Mdetail", "md") _
                     & "  ) mm    join( select  OrderID,InternalRedoproduct.ID IRPID,OrderDetailID,TeethName,TeethPosition,DepartmentName,Reason,ReasonPerson" _
                     & " 	          from Internalredo  join InternalRedoproduct" _
                     & "               on Internalredo.orderID=InternalRedoproduct.orderDetailID and Internalredo.id=InternalRedoproduct.internalredoID " _
@@ -238,7 +238,7 @@ Public Class frmChartCanClick
                     & "	          on OrderID=mm.MID  and mm.toothkind=qq.TeethName  group by ToothKind   Order by MCount Desc "
                 SetDetailPieChart(SQL)
                 SQL = " Select Reason ,Count(Distinct IRPID) MCount from ( Select Hname,m.Id MID,Md.ID MDID,ToothKind,Finished,ReDoKind,TPosition,Hospital.Area,Hospital.Salesman    from Mechanic m join Mdetail md On m.id =md.mid Join Hospital on m.Hname=Hospital.Name  " _
-                    & "   Where 1=1 " & strPNormal.Replace("Mechanic", "m") _
+                    & "   Where 1=1 " & strPNormal.Replace("Mechanic", "m").Replace("Mdetail", "md") _
                     & "  ) mm    join( select  OrderID,InternalRedoproduct.ID IRPID,OrderDetailID,TeethName,TeethPosition,DepartmentName,Reason,ReasonPerson" _
                     & " 	          from Internalredo  join InternalRedoproduct" _
                     & "               on Internalredo.orderID=InternalRedoproduct.orderDetailID and Internalredo.id=InternalRedoproduct.internalredoID " _

@@ -181,9 +181,9 @@ Public Class frmBackReDoInfo
                 cnnGlobal.Execute(strSql)
                 a_Rds.Requery()
                 a_Rds.AddNew()
+            ElseIf a_Rds.RecordCount = 0 Then
                 ' The first save for this order adds the row, and only that case can trigger the
                 ' transfer record below.
-            ElseIf a_Rds.RecordCount = 0 Then
                 a_Rds.AddNew()
                 IsAddNew = True
             End If

@@ -20,14 +20,8 @@ Public Class DBAccess
         Try
             If Con.State <> ConnectionState.Closed Then Con.Close()
             Con.ConnectionString = StrConn
-            If Con.State = ConnectionState.Closed Then
-                Con.Open()
-                OpenDB = True
-            Else
-                Con.Close()
-                Con.Open()
-                OpenDB = True
-            End If
+            Con.Open()
+            OpenDB = True
         Catch ex As Exception
             ' Any failure, including a bad connection string, is reported as False instead of
             ' thrown.

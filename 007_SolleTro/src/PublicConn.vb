@@ -32,14 +32,9 @@ Module PublicConn
         Dim doapt As SqlDataAdapter
         Dim docmd As SqlCommand
         ' Always reads from database A, whichever string openDB last tested.
-        If Conn.State = ConnectionState.Closed Then
-            Conn.ConnectionString = strConStrA
-            Conn.Open()
-        Else
-            Conn.Close()
-            Conn.ConnectionString = strConStrA
-            Conn.Open()
-        End If
+        If Conn.State <> ConnectionState.Closed Then Conn.Close()
+        Conn.ConnectionString = strConStrA
+        Conn.Open()
         docmd = New SqlCommand(SqlString, Conn)
         ' Allows up to 240 seconds per query, not the 30-second default.
         docmd.CommandTimeout = 240

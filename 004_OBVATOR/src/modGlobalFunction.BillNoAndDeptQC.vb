@@ -509,7 +509,7 @@ Mark01:
                     ' process start and end times both land at NTime + BlnTime minutes.
                     MPID = RecordProcess(Mid(i), LeaderDept, LeaderOtherName, LeaderOtherName, DT1.Rows(0).Item(1), DifferenceTime, NTime, BlnTime)
                     '插入部门质检细项
-                    If MPID > 0 Then QCItems(Mid(i), DT1.Rows(0).Item(1), Kind, LeaderOtherName, MPID, NTime + DifferenceTime + BlnTime)
+                    QCItems(Mid(i), DT1.Rows(0).Item(1), Kind, LeaderOtherName, MPID, NTime + DifferenceTime + BlnTime)
 
                     '自动完工
                     If Value And IsAutoFinish.Substring(1, 1) = "1" Then
@@ -534,6 +534,8 @@ Mark:
 
     '根据指定产品保存质检记录
     Public Sub QCItems(ByVal MID As Integer, ByVal QCProcedure As String, ByVal Kind As Integer, ByVal CheckPerson As String, ByVal MPID As Integer, ByVal OpTime As Decimal)
+        ' With no process record (RecordProcess returned 0 after an error) no check record is written.
+        If MPID <= 0 Then Exit Sub
         Dim SQL As String = ""
         Dim Content As DataTable = New DataTable
         Dim intPart1, intPart2, StanderCheckID As Integer
@@ -643,7 +645,7 @@ Mark:
 
             RecordProcess = MPID
         Catch ex As Exception
-            ' After an error the message is shown and the function returns 0. DeptQC then writes
+            ' After an error the message is shown and the function returns 0. QCItems then writes
             ' no check record for that order.
             MsgBox(ex.Message)
         End Try

@@ -351,7 +351,7 @@ gotoL:
             If oo = "" Then oo = getDeptEmploy(tempdept, "")
             n = RecordProcess(MID, GetFirstRecord("Select top 1 Isnull(nd.DName,'') DName  from NewDept nd join  NewDeptProcedure ndp on nd.ID =ndp.NewDID  where PID in(Select id from Dept where Name ='" & Replace(tempdept, "'", "''") & "') ", 0, 0), oo, oo, tempdept, DiffTime, 1, 1, NewDept)
 
-            If n > 0 Then QCItems(MID, tempdept, 3, oo, n, DiffTime + 2)
+            QCItems(MID, tempdept, 3, oo, n, DiffTime + 2)
 
         End If
 jkL:

@@ -103,15 +103,15 @@ Public Class LocalSet
         Else
             Dim TotalItem As Integer = 8
             Dim ChildCount As Integer
-            ChildCount = modPra.xmlInfo.ChildNodes(1).ChildNodes.Count
+            ChildCount = xmlDoc.ChildNodes(1).ChildNodes.Count
 
 
             If ChildCount < TotalItem Then
                 For i As Integer = 0 To TotalItem - ChildCount
                     Dim xmlElm As System.Xml.XmlElement
-                    xmlElm = modPra.xmlInfo.CreateElement("h" & (TotalItem - i).ToString)
+                    xmlElm = xmlDoc.CreateElement("h" & (TotalItem - i).ToString)
                     xmlElm.InnerText = ""
-                    modPra.xmlInfo.ChildNodes(1).AppendChild(xmlElm)
+                    xmlDoc.ChildNodes(1).AppendChild(xmlElm)
                 Next
             End If
 

@@ -261,13 +261,13 @@ Public Class LocalSet
     End Sub
 
     ''' <summary>
-    ''' Reads set.xml, not LocalSetting.xml. Value is Nothing for an element, so the twelfth child
-    ''' node of the root's sixth child must itself be a text node.
+    ''' Reads set.xml, not LocalSetting.xml: the text of the twelfth child of the root's sixth child
+    ''' (the card printer).
     ''' </summary>
     Public Sub LoadPrinterName(ByRef PrinterName As String)
         Dim xmlDoc As New XmlDocument
         xmlDoc.Load(Application.StartupPath + "/set.xml")
-        PrinterName = xmlDoc.ChildNodes(1).ChildNodes(5).ChildNodes(11).Value
+        PrinterName = xmlDoc.ChildNodes(1).ChildNodes(5).ChildNodes(11).InnerText
 
     End Sub
 

@@ -265,22 +265,20 @@ namespace SydeDex
             {
                 if (ClassAddControl.MidList.Count > 0)
                 {
-                    for (int i = 0; i < ClassAddControl.MidList.Count; i++)
-                    {
-                        // For each id in MidList, orderID and MID are set from that record right
-                        // before PrintD.Print, so each Print call runs with that record's values.
-                        SqlConnection con = new SqlConnection(ClassSQL.M_str_sqlcon);
-                        SqlCommand SQLcmd1 = new SqlCommand("use drarolio select factureno from Mechanic where id = @id", con);
-                        SQLcmd1.Parameters.AddWithValue("@id", Convert.ToString(ClassAddControl.MidList[i]));
-                        con.Open();
-                        // With no matching Mechanic row, ExecuteScalar returns null and orderID
-                        // becomes null. A NULL factureno comes back as DBNull, fails the cast and
-                        // lands in the catch below.
-                        ClassAddControl.orderID = (string)SQLcmd1.ExecuteScalar();
-                        ClassAddControl.MID = Convert.ToInt32(ClassAddControl.MidList[i]);
-                        PrintD.Print();
-                        con.Close();
-                    }
+                    // Each page takes the first id off MidList and sets orderID and MID from
+                    // that record; HasMorePages asks for the next page while ids remain.
+                    SqlConnection con = new SqlConnection(ClassSQL.M_str_sqlcon);
+                    SqlCommand SQLcmd1 = new SqlCommand("use drarolio select factureno from Mechanic where id = @id", con);
+                    SQLcmd1.Parameters.AddWithValue("@id", Convert.ToString(ClassAddControl.MidList[0]));
+                    con.Open();
+                    // With no matching Mechanic row, ExecuteScalar returns null and orderID
+                    // becomes null. A NULL factureno comes back as DBNull, fails the cast and
+                    // lands in the catch below.
+                    ClassAddControl.orderID = (string)SQLcmd1.ExecuteScalar();
+                    ClassAddControl.MID = Convert.ToInt32(ClassAddControl.MidList[0]);
+                    ClassAddControl.MidList.RemoveAt(0);
+                    e.HasMorePages = ClassAddControl.MidList.Count > 0;
+                    con.Close();
                 }
                 else
                 {

@@ -1,9 +1,13 @@
 using System;
+using System.Collections.Generic;
 using System.Data;
+using System.Drawing;
+using System.Drawing.Printing;
 using System.IO;
 using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
+using DentalLibrary;
 using SydeDex;
 using Xunit;
 
@@ -159,6 +163,46 @@ public class FrmPrintTests : IDisposable
             Assert.Equal(new[] { "1 医院名称 Mechanic.HName 1", "67 条码号 Mechanic.FactureNo 1" },
                          db.Query("select xmid,xmname,xmdata,lxid from tb_xm order by xmid").Rows.Cast<DataRow>().Select(r => string.Join(" ", r.ItemArray)));
             Assert.False(form.Visible);
+        }
+    }
+
+    [Fact]
+    public void PrintingTheListGivesEachOrderItsOwnPage()
+    {
+        // The handler reads the order numbers from the suite's default database, which it names.
+        db.Scalar("create database drarolio");
+        try
+        {
+            db.Scalar("use drarolio create table Mechanic (id int identity primary key, factureno varchar(20))");
+            int a = db.Insert("use drarolio insert into Mechanic (factureno) values ('D-1')");
+            int b = db.Insert("use drarolio insert into Mechanic (factureno) values ('D-2')");
+            ClassAddControl.MidList = new List<string> { a.ToString(), b.ToString() };
+            var pages = new List<string>();
+
+            var texts = Ui.Answer(() =>
+            {
+                bool more = true;
+                for (int n = 0; more && n < 3; n++)
+                {
+                    // A page drawn on a bitmap, as no printer exists here.
+                    using (var bmp = new Bitmap(100, 100))
+                    using (Graphics g = Graphics.FromImage(bmp))
+                    {
+                        var e = new PrintPageEventArgs(g, new Rectangle(0, 0, 100, 100), new Rectangle(0, 0, 100, 100), new PageSettings());
+                        typeof(PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form.PrintD, new object[] { e });
+                        more = e.HasMorePages;
+                        pages.Add(ClassAddControl.orderID + " " + ClassAddControl.MID + " " + more);
+                    }
+                }
+            }, f => f.Close());
+
+            Assert.Empty(texts);
+            Assert.Equal(new[] { "D-1 " + a + " True", "D-2 " + b + " False" }, pages);
+        }
+        finally
+        {
+            System.Data.SqlClient.SqlConnection.ClearAllPools();
+            try { db.Scalar("drop database drarolio"); } catch (System.Data.SqlClient.SqlException) { }
         }
     }
 }

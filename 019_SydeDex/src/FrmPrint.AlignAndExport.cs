@@ -159,25 +159,40 @@ namespace SydeDex
             
             if (System.IO.File.Exists(@"tb_xm.txt"))
             {
-                // All rows are removed before any insert. A failure partway leaves the table
-                // holding only the lines inserted so far.
-                string stsql = "delete from tb_xm";
-                Database.getsqlcom(stsql);
+                // All rows are removed before any insert, in one transaction on the shared
+                // connection: a line that fails rolls the delete back and tb_xm keeps its rows.
+                Database.con_open();
+                Database.getsqlcom("begin transaction");
                 StreamReader sr = new StreamReader(@"tb_xm.txt");
-                int i = 0;
-                for (i = 0; i < count; i++)
+                try
                 {
-                    //再读入一个item并取得id与描述
-                    String TxtName;
-                    TxtName = sr.ReadLine();
-                    String[] name = TxtName.Split('|');
-                    
-                     stsql = "insert into tb_xm (xmid,xmname,xmdata,lxid,xmnum) values ";
-                    stsql += " ('" + (Convert.ToInt32(name[0])) + "','" + SqlText(name[1]) + "','" + SqlText(name[2]) + "','" + Convert.ToInt32(name[3]) + "','" + Convert.ToInt32(name[4]) + "')";
-
+                    string stsql = "delete from tb_xm";
                     Database.getsqlcom(stsql);
+                    int i = 0;
+                    for (i = 0; i < count; i++)
+                    {
+                        //再读入一个item并取得id与描述
+                        String TxtName;
+                        TxtName = sr.ReadLine();
+                        String[] name = TxtName.Split('|');
+
+                         stsql = "insert into tb_xm (xmid,xmname,xmdata,lxid,xmnum) values ";
+                        stsql += " ('" + (Convert.ToInt32(name[0])) + "','" + SqlText(name[1]) + "','" + SqlText(name[2]) + "','" + Convert.ToInt32(name[3]) + "','" + Convert.ToInt32(name[4]) + "')";
+
+                        Database.getsqlcom(stsql);
+                    }
+                    Database.getsqlcom("commit transaction");
                 }
-                sr.Close();
+                catch
+                {
+                    Database.getsqlcom("rollback transaction");
+                    throw;
+                }
+                finally
+                {
+                    sr.Close();
+                    Database.con_close();
+                }
                 FileInfo DFT = new FileInfo(@"tb_xm.txt");
                 DFT.Delete();
             }

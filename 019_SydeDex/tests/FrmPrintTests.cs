@@ -167,6 +167,25 @@ public class FrmPrintTests : IDisposable
     }
 
     [Fact]
+    public void AnUpdateThatFailsPartwayKeepsThePrintItems()
+    {
+        using (var server = new Db())
+        {
+            server.Insert("insert into tb_xm (xmid,xmname,xmdata,lxid,xmnum) values (67,'条码号','Mechanic.FactureNo',1,NULL)");
+            SydeDex.Properties.Settings.Default["UpdateServer"] = server.ConnStr;
+
+            Label update = Ui.Get<Label>(form, "lab_update");
+            var texts = Ui.Answer(() => typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                                            .Invoke(update, new object[] { EventArgs.Empty }), f => f.Close());
+            File.Delete("tb_xm.txt");
+
+            Assert.Equal(new[] { "系统数据已经更新，是否进行数据更新？", "Input string was not in a correct format." }, texts);
+            Assert.Equal(new[] { "1 医院名称 Mechanic.HName 1" },
+                         db.Query("select xmid,xmname,xmdata,lxid from tb_xm order by xmid").Rows.Cast<DataRow>().Select(r => string.Join(" ", r.ItemArray)));
+        }
+    }
+
+    [Fact]
     public void PrintingTheListGivesEachOrderItsOwnPage()
     {
         // The handler reads the order numbers from the suite's default database, which it names.

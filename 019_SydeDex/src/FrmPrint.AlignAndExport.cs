@@ -664,12 +664,14 @@ namespace SydeDex
         {
             String sqlstr = "select mbid from tb_mb where mbname='" + SqlText(mbname) + "'";
             SqlDataReader dr = Database.gettable(sqlstr);
+            int r = -1;
             if (dr.HasRows)
             {
                 dr.Read();
-                return Convert.ToInt32(dr[0]);
+                r = Convert.ToInt32(dr[0]);
             }
-            return -1;
+            clos(dr);
+            return r;
 
         }
 

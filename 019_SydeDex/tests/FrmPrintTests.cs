@@ -167,6 +167,25 @@ public class FrmPrintTests : IDisposable
     }
 
     [Fact]
+    public void ImportingATemplateLeavesNoConnectionOpen()
+    {
+        string file = Path.Combine(Path.GetTempPath(), "019-template-" + db.Name + ".txt");
+        File.WriteAllText(file, "小票>100*150\n////\n发货单|0|1.5||实价|0|0\n////\n1|宋体|9|0|10|20|1|5|30|元素\n");
+        Func<int> sessions = () => db.Query("select spid from sysprocesses where dbid = db_id()").Rows.Count;
+        int before = sessions();
+        OpenFileDialog dialog = Ui.Get<OpenFileDialog>(form, "openFileDialog1");
+        dialog.FileName = file;
+
+        var texts = Ui.Answer(() => typeof(FileDialog).GetMethod("OnFileOk", BindingFlags.NonPublic | BindingFlags.Instance)
+                                        .Invoke(dialog, new object[] { new System.ComponentModel.CancelEventArgs() }), f => f.Close());
+        File.Delete(file);
+
+        Assert.Equal(new[] { "导入成功，请重新进入窗体" }, texts);
+        Assert.Equal(1, db.Query("select * from tb_xmys where mbid = (select mbid from tb_mb where mbname = 'x_发货单')").Rows.Count);
+        Assert.Equal(before, sessions());
+    }
+
+    [Fact]
     public void AnUpdateThatFailsPartwayKeepsThePrintItems()
     {
         using (var server = new Db())

@@ -877,7 +877,7 @@ Public Class frmNewCheckQCGather
                     End If
                 Else
                     If PNAME.IndexOf(DT.Rows(j).Item("Toothkind")) < 0 Then
-                        PNAME = CType(DT.Rows(j).Item("Toothkind"), String)
+                        PNAME = IIf(PNAME = "", "", PNAME & ",") & DT.Rows(j).Item("Toothkind")
                     End If
                 End If
             Next

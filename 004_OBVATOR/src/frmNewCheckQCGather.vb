@@ -409,7 +409,7 @@ Public Class frmNewCheckQCGather
         Dim i As Integer = 0
         Dim sql As String = ""
         Try
-            If blnRemovingItem = True Then Exit Sub
+            If blnRemovingItem = True Or Me.FnoListBox.SelectedItem Is Nothing Then Exit Sub
             sql = ""
             dt = New DataTable
             i = 0

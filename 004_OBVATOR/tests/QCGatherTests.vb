@@ -8,6 +8,23 @@ Partial Public Class ReportSearchTests
     End Sub
 
     <Fact>
+    Public Sub QCGather_EnterOnAnEmptyOrderBox_ClearsTheSelectionQuietlyAndTheNextOrderStillLoads()
+        QCCheck(NewOrder("QE1", "质检医院", Today, "清选冠" & sfx, 100, 11), "工序一" & sfx, Now, 1)
+        QCCheck(NewOrder("QE2", "质检医院", Today, "清选冠" & sfx, 100, 21), "工序二" & sfx, Now, 1)
+        Dim f As frmNewCheckQCGather = OpenQCGather()
+        f.cboKind.SelectedIndex = 0
+        Using dlg As New Dialogs()
+            For Each fno As String In {"QE1" & sfx, "", "QE2" & sfx}
+                PressEnter(f, fno)
+            Next
+            Assert.Empty(dlg.Texts)
+        End Using
+        Assert.Equal({"工序二" & sfx}, f.dgwSet.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("工序名称").Value)).ToArray())
+        f.FnoListBox.Items.Clear()
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub QCGather_PrintOfAnOrderWithTwoUnnamedStandardProducts_NamesBothToothKinds()
         Dim proc As String = "出厂" & sfx, crown As String = "报告冠" & sfx, bridge As String = "报告桥" & sfx
         Dim kid As Integer = fx.Id("insert into StanderKind (Name) values (@p0)", "报告大类" & sfx)

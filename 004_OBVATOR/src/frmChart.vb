@@ -231,8 +231,14 @@ Public Class frmChart
         pane1.Legend.FontSpec.Size = 12
 
         ' Slices are added in list order and stop at the first zero count, so counts 5, 0, 3 give
-        ' only one slice. With no zero, indexes 0 to 9 are all read. A list shorter than ten then
-        ' throws, and Load's catch ends the chart with this pane not yet added.
+        ' only one slice. A list shorter than ten is first padded with zero counts, as
+        ' frmOperation's FillPie pads the lists it fills.
+        Do While listCount1.Count < 10
+            listCount1.Add(0)
+        Loop
+        Do While listCount2.Count < 10
+            listCount2.Add(0)
+        Loop
         If listCount1(0) = 0 Then
             GoTo BB
         Else
@@ -397,8 +403,14 @@ BB1:
         pane1.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane1.Legend.FontSpec.Size = 12
 
-        ' Same rule as in CreateFourPieChart: slices stop at the first zero count, and without a
-        ' zero the list must hold ten entries.
+        ' Same rule as in CreateFourPieChart: slices stop at the first zero count, and a list
+        ' shorter than ten is first padded with zero counts.
+        Do While listCount1.Count < 10
+            listCount1.Add(0)
+        Loop
+        Do While listCount2.Count < 10
+            listCount2.Add(0)
+        Loop
         If listCount1(0) = 0 Then
             GoTo BB
         Else

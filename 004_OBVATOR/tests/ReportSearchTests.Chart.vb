@@ -66,6 +66,23 @@ Partial Public Class ReportSearchTests
     End Sub
 #End Region
 
+#Region "饼图 frmChart"
+    <Fact>
+    Public Sub Chart_PiesOfFewerThanTenCategories_DrawEverySliceInEveryPane()
+        For Each kind As Integer In {3, 5}
+            Dim f As New frmChart With {.intKind = kind, .intReM = 1, .intReR = 2, .intFir = 9, .intRe = 1}
+            f.listName1.AddRange({"烤瓷冠", "全瓷冠", "桥", "贴面"})
+            f.listCount1.AddRange({5, 4, 3, 2})
+            f.listName2.AddRange({"烤瓷冠", "全瓷冠"})
+            f.listCount2.AddRange({2, 1})
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal(If(kind = 3, {4, 2, 2, 2}, {4, 2}), f.ZGChart.MasterPane.PaneList.Select(Function(p) p.CurveList.Count).ToArray())
+            f.Close()
+        Next
+    End Sub
+#End Region
+
 #Region "Excel模板 FormExcel，订单统计的自定义导出 frmSPro"
     ''' <summary>A field of the Excel templates (tb_xm): the shipped item of that name, else a new one reading the given column; returns its ID.</summary>
     Private Function XmField(ByVal name As String, ByVal data As String) As Integer

@@ -180,6 +180,8 @@ Partial Public Class frmOperation
             sdTableS.Columns.Add(sdcolS)
         Next
         System.GC.Collect()
+        ' The search's own columns (SetResultColumns) go first, so the grid holds only this table's.
+        dgwDetail.Columns.Clear()
         dgwDetail.DataSource = sdTableS
         sdTableS = Nothing
 

@@ -34,6 +34,9 @@ Partial Public Class frmOperation
             MsgBox("请选择客户！")
             Exit Function
         End If
+        ' One less than the chosen customers, so the grid below gets a row for each and one for
+        ' the totals.
+        intI = strCOn.Split(","c).Length - 1
         ' Cleared first so the column list holds only this run's tooth kinds.
         listContrastCols.Clear()
         sdTableS = New DataTable
@@ -166,7 +169,7 @@ Partial Public Class frmOperation
             Exit Function
         End If
         ' This query only shapes the table: two empty text columns for customer and amount, and
-        ' "top intI + 2" rows, which is 2 while intI stays 0.
+        ' "top intI + 2" rows, one per chosen customer and one for the totals.
         sdTableS = DataS("select top " & intI + 2 & " '' '单位','' '金额' from mechanic  ")
         System.GC.Collect()
 

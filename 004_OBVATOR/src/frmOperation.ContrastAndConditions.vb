@@ -55,13 +55,13 @@ Partial Public Class frmOperation
                 strTry = strTry & " and ReDoKind=1"
             End If
         ElseIf chkFirst.Checked = True And chkReDo.Checked = True Then
-            strTry = strTry & " and ( m.Finished<4 "
+            strTry = strTry & " and ( Mechanic.Finished<4 "
             If cboReDoKind.Text = "返修" Then
-                strTry = strTry & " or ( m.Finished>=4 and ReDoKind=0 ) ) "
+                strTry = strTry & " or ( Mechanic.Finished>=4 and ReDoKind=0 ) ) "
             ElseIf cboReDoKind.Text = "重做" Then
-                strTry = strTry & " or ( m.Finished>=4 and ReDoKind=1 ) ) "
+                strTry = strTry & " or ( Mechanic.Finished>=4 and ReDoKind=1 ) ) "
             Else
-                strTry = strTry & " or m.Finished>=4 ) "
+                strTry = strTry & " or Mechanic.Finished>=4 ) "
             End If
         End If
         ' For each of these box pairs, only one checked box narrows the query; both or neither
@@ -83,11 +83,13 @@ Partial Public Class frmOperation
             strMOn = strMOn & " and isfree=1"
         End If
 
+        ' With StartNewTry off the load leaves both try-in boxes hidden and checked; they add nothing
+        ' then.
         If chkFirstTry.Checked = True And chkTry.Checked = False Then
             strTry = strTry & "  and Isnull(Mechanic.IsPersonal,0)=1 "
         ElseIf chkFirstTry.Checked = False And chkTry.Checked = True Then
             strTry = strTry & " and Isnull(Mechanic.IsPersonal,0)>1 "
-        ElseIf chkFirstTry.Checked = True And chkTry.Checked = True Then
+        ElseIf StartNewTry > 0 And chkFirstTry.Checked = True And chkTry.Checked = True Then
             strTry = strTry & " and Mechanic.TryState>0 "
         End If
         ' The chosen stages are joined by OR inside one pair of brackets so they don't break the
@@ -154,7 +156,7 @@ Partial Public Class frmOperation
         ' becomes one grid column, in the order the query returns them.
         strSQL = "select Distinct MDetail.ToothKind  from ( select id " & _
                    "from Mechanic " & _
-                   "Where " & strDateKind & " and Mechanic.HName in (" & strCOn & ") " & strMOn & " ) Mechanic join MDetail " & _
+                   "Where " & strDateKind & " and Mechanic.HName in (" & strCOn & ") " & strMOn & strTry & " ) Mechanic join MDetail " & _
                    "on Mechanic.ID=MDetail.MID and MDetail.TPosition>10 and MDetail.TPosition<70 "
 
         Dim FrmDotS As New frmShowMSG
@@ -215,7 +217,7 @@ Partial Public Class frmOperation
         ' together; CusMPResult starts a new grid row only when HName changes. The columns are 0
         ' count, 1 price sum, 2 tooth kind, 3 HName.
         strSQL = "select count(MDetail.ID),sum(Price),MDetail.ToothKind,Mechanic.HName  from ( Select id ,HName from Mechanic " & _
-                  "Where " & strDateKind & " and Mechanic.HName in (" & strCOn & ") " & strMOn & ") Mechanic " & _
+                  "Where " & strDateKind & " and Mechanic.HName in (" & strCOn & ") " & strMOn & strTry & ") Mechanic " & _
                    " join  MDetail " & _
                   "on Mechanic.ID=MDetail.MID and MDetail.TPosition>10 and MDetail.TPosition<70 "
         strSQL = strSQL & " group by Mechanic.HName,MDetail.ToothKind order by Mechanic.HName"

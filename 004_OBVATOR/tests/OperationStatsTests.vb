@@ -71,4 +71,25 @@ Public Class OperationStatsTests
             f.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Operation_Contrast_CountsOnlyTheChosenFirstAndRedoOrders()
+        Dim crown As String = "对比冠" & sfx, h As String = NewHospital("对比丙")
+        NewOrder(h, crown, 1)
+        NewOrder(h, crown, 2, 4, 0)             '返修
+        NewOrder(h, crown, 4, 4, 1)             '重做
+        Dim f As frmOperation = OpenForDay(h)
+        Try
+            Dim teeth As Func(Of Boolean, Boolean, String, String) =
+                Function(first, redo, kind)
+                    f.chkFirst.Checked = first
+                    f.chkReDo.Checked = redo
+                    f.cboReDoKind.Text = kind
+                    Return Contrast(f, crown)(0)
+                End Function
+            Assert.Equal({h & " 700 7", h & " 200 2", h & " 500 5"}, {teeth(False, False, "全部"), teeth(False, True, "返修"), teeth(True, True, "重做")})
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class

@@ -351,7 +351,7 @@ Partial Public Class frmOperation
                     Else
                         ' Single quotes are doubled before the kind name goes into the SQL
                         ' literal.
-                        strSql = "select distinct Name from product where IsInvalid<>1 and kind ='" & dt2.Rows(j)(0).ToString().Replace("'", "''") & "'  order by Name"
+                        strSql = "select distinct Name from product where IsInvalid<>1 and Isnull(kind,'') ='" & dt2.Rows(j)(0).ToString().Replace("'", "''") & "'  order by Name"
                     End If
                     dt3 = DataS(strSql)
                     For k = 0 To dt3.Rows.Count - 1

@@ -56,6 +56,21 @@ Public Class OperationStatsTests
 #End Region
 
     <Fact>
+    Public Sub Operation_ProductTree_ListsProductsOfNoKindUnderTheUndefinedCategory()
+        Dim product As String = "无类冠" & sfx
+        fx.Query("insert into Product (Name,Kind,KindID,IsInvalid) values (@p0,null,null,0)", product)
+        Dim f As frmOperation = OpenForDay()
+        Try
+            Dim undefined As TreeNode = f.tvSB.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "未定义大类")
+            Assert.Contains(product, undefined.Nodes.Cast(Of TreeNode)().Where(Function(n) n.Text = "").
+                            SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Select(Function(n) n.Text))
+        Finally
+            f.Close()
+            fx.Query("delete from Product where Name=@p0", product)     'a null kind sorts first in frmDefPro's list
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Operation_Contrast_ListsEachChosenCustomerUnderItsToothKinds()
         Dim crown As String = "对比冠" & sfx, bridge As String = "对比桥" & sfx
         Dim h1 As String = NewHospital("对比甲"), h2 As String = NewHospital("对比乙")

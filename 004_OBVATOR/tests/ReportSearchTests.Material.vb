@@ -20,15 +20,18 @@ Partial Public Class ReportSearchTests
         Assert.Equal({"材料医院" & sfx, "医生", "金" & sfx, "4"}, {CStr(r.Cells(0).Value), CStr(r.Cells(1).Value), CStr(r.Cells(2).Value), CDec(r.Cells(3).Value).ToString("0.#")})
         '双击该行：明细窗列出两单的材料记录
         Dim detail As New List(Of String)
+        Dim w As frmMCountDetail = Nothing
         Using dlg As New Dialogs()
-            OnModal(Of frmMCountDetail)(Sub(w)
-                                            For i As Integer = 1 To w.msgDetail.Rows - 1
-                                                If w.msgDetail.TextMatrix(i, 1) <> "" Then detail.Add(w.msgDetail.TextMatrix(i, 1) & " " & w.msgDetail.TextMatrix(i, 5) & " " & CDec(w.msgDetail.TextMatrix(i, 6)).ToString("0.#"))
-                                            Next
+            '明细窗的 Load 逐行 DoEvents，计时器可能在装完前就关窗：关窗后再读它的表格
+            OnModal(Of frmMCountDetail)(Sub(x)
+                                            w = x
                                             w.Close()
                                         End Sub, Sub() Raise(f.dgvResult, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0)))
             Assert.Empty(dlg.Texts)
         End Using
+        For i As Integer = 1 To w.msgDetail.Rows - 1
+            If w.msgDetail.TextMatrix(i, 1) <> "" Then detail.Add(w.msgDetail.TextMatrix(i, 1) & " " & w.msgDetail.TextMatrix(i, 5) & " " & CDec(w.msgDetail.TextMatrix(i, 6)).ToString("0.#"))
+        Next
         Assert.Equal({"MM1" & sfx & " 金" & sfx & " 2.5", "MM2" & sfx & " 金" & sfx & " 1.5"}, detail)
         '结束日期早于开始日期：不统计
         f.dtpEnd.Value = day.AddDays(-1)

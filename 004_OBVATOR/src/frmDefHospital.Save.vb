@@ -305,14 +305,14 @@ Partial Public Class frmDefHospital
                     For j = 1 To listPriceID.Count
                         If listPriceContent(j - 1) <> msgPrice.TextMatrix(j, 1) & "," & msgPrice.TextMatrix(j, 2) & "," & msgPrice.TextMatrix(j, 3) & "," & msgPrice.TextMatrix(j, 4) & "," & msgPrice.TextMatrix(j, 5) Then
 
+                            ' A non-numeric price is saved as 0, as for new rows below.
+                            If IsNumeric(msgPrice.TextMatrix(j, 3)) Then dPriceServer = CDec(msgPrice.TextMatrix(j, 3)) Else dPriceServer = 0
+                            If IsNumeric(msgPrice.TextMatrix(j, 4)) Then dPriceRetain = CDec(msgPrice.TextMatrix(j, 4)) Else dPriceRetain = 0
                             If msgPrice.TextMatrix(j, 5) = "" Then
-                                ' The price columns go through CDec with no fallback, unlike new
-                                ' rows. A non-numeric value throws into the Catch after the clinic
-                                ' row is already saved.
-                                sStr = sStr & " update pvalue set price=" & CDec(msgPrice.TextMatrix(j, 3)) & ",RPrice=" & CDec(msgPrice.TextMatrix(j, 4)) & ",IsCard=0 where id=" & listPriceID(j - 1)
+                                sStr = sStr & " update pvalue set price=" & dPriceServer & ",RPrice=" & dPriceRetain & ",IsCard=0 where id=" & listPriceID(j - 1)
                             Else
                                 ' A non-empty column 5 marks the price as a card price (IsCard=1).
-                                sStr = sStr & " update pvalue set price=" & CDec(msgPrice.TextMatrix(j, 3)) & ",RPrice=" & CDec(msgPrice.TextMatrix(j, 4)) & ",IsCard=1 where id=" & listPriceID(j - 1)
+                                sStr = sStr & " update pvalue set price=" & dPriceServer & ",RPrice=" & dPriceRetain & ",IsCard=1 where id=" & listPriceID(j - 1)
                             End If
                             SaveOperatLog("Hospital", "修改", "价格修改前：" & listPriceContent(j - 1), iListID)
                             SaveOperatLog("Hospital", "修改", "价格修改后：" & msgPrice.TextMatrix(j, 3) & "," & msgPrice.TextMatrix(j, 4) & "," & msgPrice.TextMatrix(j, 5), iListID)

@@ -108,10 +108,12 @@ Public Class frmEmploySanction
     End Sub
     Private Sub setControlDetail()
         cboDept.Text = dgvDetail.CurrentRow.Cells("部门").Value
-        ' Setting the employee can raise cboEmploy_TextChanged, which reloads the grid and clears
-        ' the entry fields. The fields assigned after this line are therefore the ones that
-        ' remain.
+        ' The grid already lists this employee's records. A text differing only in case or a
+        ' trailing space would raise cboEmploy_TextChanged, whose reload moves the current row to
+        ' the first record, so the handler is held off while the name is set.
+        RemoveHandler cboEmploy.TextChanged, AddressOf cboEmploy_TextChanged
         cboEmploy.Text = dgvDetail.CurrentRow.Cells("员工").Value
+        AddHandler cboEmploy.TextChanged, AddressOf cboEmploy_TextChanged
         cboReason.Text = dgvDetail.CurrentRow.Cells("奖惩事由").Value
         txtMoney.Text = dgvDetail.CurrentRow.Cells("金额").Value
         txtRemark.Text = dgvDetail.CurrentRow.Cells("备注").Value

@@ -361,7 +361,7 @@ Partial Module modGlobalFunction
 
 
                 If Not blnHaveCardFormat Then
-                    gx.DrawString(str1, fontCardBottom, Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 100, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 1)
+                    gx.DrawString(str1, fontCardBottom, Brushes.Black, intCardLeft + fontCardBottom.Height * 3 + 100, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 2)
                 Else
                     If PKC.IsSendDatePrint = 1 Then
                         If PKC.IsSendDateExist = 1 Then
@@ -520,7 +520,7 @@ Partial Module modGlobalFunction
                 End If
                 '义齿数量
                 If Not blnHaveCardFormat Then
-                    gx.DrawString("义齿数量:" & strTemp, fontCardBottom, Brushes.Black, New RectangleF(intCardLeft, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 2, 320, fontCardBottom.Height * 2 + 5))
+                    gx.DrawString("义齿数量:" & strTemp, fontCardBottom, Brushes.Black, New RectangleF(intCardLeft, intCardTop + PrtCount * intCardHeight + (5 + fontCardBottom.Height) * 4, 320, fontCardBottom.Height * 2 + 5))
                 Else
                     If PKC.IsCountIDPrint = 1 Then
                         If PKC.IsCountIDExist = 1 Then

@@ -1,0 +1,60 @@
+Imports System.Drawing
+Imports System.Drawing.Printing
+
+''' <summary>
+''' The production card (PrintDefCardF) in its plain layout: what a card page handler (frmSPro's, frmFinished's) draws when
+''' the card format it read beforehand has no rows, here on a bitmap as the printer would get it.
+''' </summary>
+<Collection("OBVATOR")>
+Public Class PrintDefCardTests
+    Private ReadOnly fx As ObvatorFixture
+    Private ReadOnly sfx As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+
+    Public Sub New(ByVal fx As ObvatorFixture)
+        Me.fx = fx
+    End Sub
+
+    ''' <summary>
+    ''' Another factory date and another tooth: the receiving date's row and the product names' row look the same, so the
+    ''' factory date and the denture count each stand on a row of their own.
+    ''' </summary>
+    <Fact>
+    Public Sub PlainLayout_FactoryDateAndCount_DoNotOverprintTheReceivingDateAndProducts()
+        Dim strCard As String = "h7卡" & sfx, strProduct As String = "h7冠" & sfx
+        fx.Query("insert into PrintSetting (Kind,Content,Cap,Font,FontSize,Bold,IsWhole,x,y) values (@p0,'ProPos','','宋体',8,0,1,200,10)", strCard)
+        fx.Query("insert into Product (Name,Kind,Price,IsInvalid) values (@p0,'卡片类',100,0)", strProduct)
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,SendTime) values (@p0,'h7诊所','h7医生','h7患者','2026-03-02','2026-03-09')", "H7C" & sfx)
+        fx.Query("insert into MDetail (MID,ToothKind,TPosition) values (@p0,@p1,11)", mid, strProduct)
+        Try
+            Dim first As Bitmap = CardPage(mid, strCard)
+            fx.Query("update Mechanic set SendTime='2026-04-17' where ID=@p0 insert into MDetail (MID,ToothKind,TPosition) values (@p0,@p1,12)", mid, strProduct)
+            Dim second As Bitmap = CardPage(mid, strCard)
+            Dim h As Integer
+            Using f As New Font("宋体", 8, FontStyle.Bold)
+                h = f.Height
+            End Using
+            Dim x0 As Integer = 3.94 * DefCard.intCardLeft, y0 As Integer = 3.94 * DefCard.intCardTop
+            Dim differs = Function(xFrom As Integer, xTo As Integer, row As Integer) Enumerable.Range(y0 + (5 + h) * row, h).Any(Function(y) Enumerable.Range(xFrom, xTo - xFrom).Any(Function(x) first.GetPixel(x, y) <> second.GetPixel(x, y)))
+            Assert.True(differs(x0, 400, 2))                                'the factory date is drawn
+            Assert.False(differs(x0 + h * 3 + 100, 400, 1))                 'not over 收模日期
+            Assert.False(differs(x0, x0 + h * 3 + 100, 2))                  'nor the count over 产品名称
+        Finally
+            fx.Query("delete from PrintSetting where Kind=@p0 delete from MDetail where MID=@p1 delete from Mechanic where ID=@p1 delete from Product where Name=@p2", strCard, mid, strProduct)
+        End Try
+    End Sub
+
+    ''' <summary>The order's card in the plain layout (the format read beforehand had no rows), drawn on a 400 x 300 bitmap.</summary>
+    Private Shared Function CardPage(ByVal mid As Integer, ByVal strCard As String) As Bitmap
+        Dim page As New Bitmap(400, 300)
+        listCardTempID.Clear()
+        g_strDefCardName = ""
+        getCardFormat(0, strCard)
+        Using g As Graphics = Graphics.FromImage(page), dlg As New Dialogs()
+            g.Clear(Color.White)
+            Dim e As New PrintPageEventArgs(g, New Rectangle(0, 0, 400, 300), New Rectangle(0, 0, 400, 300), New PageSettings())
+            PrintDefCardF(e, New ArrayList({mid}), False, "one", 0, "", strCard)
+            Assert.Empty(dlg.Texts)
+        End Using
+        Return page
+    End Function
+End Class

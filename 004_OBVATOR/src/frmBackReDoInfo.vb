@@ -817,7 +817,7 @@ Public Class frmBackReDoInfo
     Private Sub txtReason_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtReason.KeyUp
         Try
             If Not e.KeyCode = Windows.Forms.Keys.Enter Then Exit Sub
-            addToListBox(txtReason.Text, lstReason)
+            addToListView(txtReason.Text, 0, lvReason)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -50,4 +50,16 @@ Public Class BackReDoInfoTests
         f.Close()
         Assert.Equal({"返工冠" & sfx}, fx.Query("select ToothKind from MDetail where MID=@p0 and Remark='返工'", mid).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub Save_ReasonTypedAndEntered_IsStored()
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,Finished,NeedSend,TryState,IsCancel) values (@p0,'医院','医生','患者',@p1,4,0,0,0)", "BR2" & sfx, Today)
+        fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color) values (@p0,@p1,'11','A2')", mid, "返工冠" & sfx)
+        Dim f As frmBackReDoInfo = Open(mid)
+        f.cmdAddAll.PerformClick()
+        Enter(f.txtReason, "咬合高" & sfx)
+        Save(f)
+        f.Close()
+        Assert.Equal({"咬合高" & sfx}, fx.Query("select Reason from MReason where MID=@p0", mid).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+    End Sub
 End Class

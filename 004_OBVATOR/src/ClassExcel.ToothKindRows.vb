@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 Partial Public Class ClassExcel
     Dim listToothkind As New List(Of String)
     Dim StarToothKindIndex As Integer
-    Dim listMatailName As List(Of String)
+    Dim listMatailName As New List(Of String)
     Dim LastRow As Integer
 
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Microsoft.Office.Interop
 
-''' <summary>订单统计 (frmSPro) 自定义导出: a header field of an Excel template written into a cell that holds its label.</summary>
+''' <summary>订单统计 (frmSPro) 自定义导出 through an Excel template: a header field written into a cell that holds its label; products in columns.</summary>
 <Collection("OBVATOR")>
 Public Class ExcelTemplateHeaderTests
     Private ReadOnly fx As ObvatorFixture
@@ -31,6 +31,15 @@ Public Class ExcelTemplateHeaderTests
         Dim fno As Integer = CInt(fx.Query("select xmid from tb_xm where xmname='订单编号'").Rows(0)(0))
         fx.Query("insert into ExcelFormworkDetail (FID,FieldID,FieldKind,X,Y,ColKind) values (@p0,@p1,1,1,1,0)", fid, hospital)
         fx.Query("insert into ExcelFormworkDetail (FID,FieldID,FieldKind,X,Y,ColKind) values (@p0,@p1,0,3,1,0)", fid, fno)
+        Dim result As Excel.Worksheet = Export(hname, "表头" & sfx)
+        Assert.Equal("客户：" & hname, CStr(result.Cells(1, 1).Value))
+        Assert.Equal("HL1" & sfx, CStr(result.Cells(3, 1).Value))
+        IO.File.Delete(file)
+        IO.File.Delete(Path.Combine(Application.StartupPath, "表头" & sfx & ".xls"))
+    End Sub
+
+    ''' <summary>订单统计 as the user runs it: the hospital's orders searched, the template chosen, 自定义导出; the sheet it shows.</summary>
+    Private Function Export(ByVal hname As String, ByVal template As String) As Excel.Worksheet
         If blnSPro Then g_frmSPro.Close()
         fx.Main.mnuSPro.PerformClick()
         Dim f As frmSPro = g_frmSPro
@@ -38,7 +47,7 @@ Public Class ExcelTemplateHeaderTests
         f.cboTimeKind.SelectedIndex = 0
         f.radDates.Checked = True
         f.btnSearch.PerformClick()
-        f.cmbMBname.SelectedItem = "表头" & sfx
+        f.cmbMBname.SelectedItem = template
         Dim start As Date = Now.AddSeconds(-1)
         Using dlg As New Dialogs("OK")
             f.btnZDYExport.PerformClick()
@@ -48,10 +57,33 @@ Public Class ExcelTemplateHeaderTests
         Application.RaiseIdle(EventArgs.Empty)
         Dim shown As String = Directory.GetFiles(Path.Combine(Path.GetTempPath(), "Excel")).Where(Function(x) IO.File.GetLastWriteTime(x) >= start).
             OrderBy(Function(x) IO.File.GetLastWriteTime(x)).Last()
-        Dim result As Excel.Worksheet = New Excel.Application().Workbooks.Open(shown).Worksheets(1)
-        Assert.Equal("客户：" & hname, CStr(result.Cells(1, 1).Value))
-        Assert.Equal("HL1" & sfx, CStr(result.Cells(3, 1).Value))
+        Return New Excel.Application().Workbooks.Open(shown).Worksheets(1)
+    End Function
+
+    <Fact>
+    Public Sub Export_ProductsInColumns_HeadsAColumnPerProductWithItsCount()
+        Dim hname As String = "分列医院" & sfx
+        fx.Query("insert into Hospital (Name,Area) values (@p0,'华东')", hname)
+        Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel,IsFree,Sub) values (@p0,@p1,'医生','患者',@p2,@p2,0,0,0,0,0,100)",
+                                   "PC1" & sfx, hname, Today)
+        fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color,Price) values (@p0,@p1,'11','A2',100)", mid, "分列冠" & sfx)
+        '产品分列导出，列头在第2行（产品名称那一格空着，由导出按订单的产品填）；明细在第3行：单号、各产品的数量
+        Dim file As String = Path.Combine(Path.GetTempPath(), "col" & sfx & ".xls")
+        Dim book As Excel.Workbook = New Excel.Application().Workbooks.Add()
+        Dim sheet As Excel.Worksheet = book.Worksheets(1)
+        sheet.Cells(2, 1) = "单号"
+        book.SaveAs(file)
+        Dim fid As Integer = fx.Id("insert into ExcelFormwork (FormworkName,FormworkFile,formworkkind,FKind,ToothKind,IsHaveLine) values (@p0,@p1,0,0,1,2)",
+                                   "分列" & sfx, IO.File.ReadAllBytes(file))
+        For Each c As Object() In {New Object() {"订单编号", 1, 0}, New Object() {"产品名称", 2, 1}}
+            Dim xmid As Integer = CInt(fx.Query("select xmid from tb_xm where xmname=@p0", c(0)).Rows(0)(0))
+            fx.Query("insert into ExcelFormworkDetail (FID,FieldID,FieldKind,X,Y,ColKind) values (@p0,@p1,0,3,@p2,@p3)", fid, xmid, c(1), c(2))
+        Next
+        Dim result As Excel.Worksheet = Export(hname, "分列" & sfx)
+        Assert.Equal("分列冠" & sfx, CStr(result.Cells(2, 2).Value))
+        Assert.Equal("PC1" & sfx, CStr(result.Cells(3, 1).Value))
+        Assert.Equal("1", CStr(result.Cells(3, 2).Value))
         IO.File.Delete(file)
-        IO.File.Delete(Path.Combine(Application.StartupPath, "表头" & sfx & ".xls"))
+        IO.File.Delete(Path.Combine(Application.StartupPath, "分列" & sfx & ".xls"))
     End Sub
 End Class

@@ -163,7 +163,7 @@ Partial Public Class ClassExcel
                                 FillT(dtTemp) '按toothkind建D列开始
                                 GetMaterial(idListStr(idlist)) '刷新材料，有存在修改过材料，不存在，添加材料。必须跟在FillT函数后。材料多的话卡
                                 pb = Progress(3, True, Nothing)
-                                setToothKindcol(workSheet, IsHaveLine, Fdetaillist(0) - 1) '按toothkind建D列开始
+                                setToothKindcol(workSheet, IsHaveLine, Fdetaillist(13)) '按toothkind建列，从产品名称列开始
                                 pb = Progress(3, False, pb)
                             End If
                             fillExcelForhave(workSheet, Fdetaillist(0), Fdetaillist(1), Fdetaillist(2), idlist, Fdetaillist(3),

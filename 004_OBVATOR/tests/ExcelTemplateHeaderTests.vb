@@ -67,7 +67,7 @@ Public Class ExcelTemplateHeaderTests
         Dim mid As Integer = fx.Id("insert into Mechanic (FactureNo,HName,DName,PName,AcceptDate,DeliverDate,Finished,NeedSend,TryState,IsCancel,IsFree,Sub) values (@p0,@p1,'医生','患者',@p2,@p2,0,0,0,0,0,100)",
                                    "PC1" & sfx, hname, Today)
         fx.Query("insert into MDetail (MID,ToothKind,TPosition,Color,Price) values (@p0,@p1,'11','A2',100)", mid, "分列冠" & sfx)
-        '产品分列导出，列头在第2行（产品名称那一格空着，由导出按订单的产品填）；明细在第3行：单号、各产品的数量
+        '产品分列导出，列头在第2行（产品名称那一格空着，由导出按订单的产品填）；明细在第3行：第1列单号，第4列起各产品的数量
         Dim file As String = Path.Combine(Path.GetTempPath(), "col" & sfx & ".xls")
         Dim book As Excel.Workbook = New Excel.Application().Workbooks.Add()
         Dim sheet As Excel.Worksheet = book.Worksheets(1)
@@ -75,14 +75,14 @@ Public Class ExcelTemplateHeaderTests
         book.SaveAs(file)
         Dim fid As Integer = fx.Id("insert into ExcelFormwork (FormworkName,FormworkFile,formworkkind,FKind,ToothKind,IsHaveLine) values (@p0,@p1,0,0,1,2)",
                                    "分列" & sfx, IO.File.ReadAllBytes(file))
-        For Each c As Object() In {New Object() {"订单编号", 1, 0}, New Object() {"产品名称", 2, 1}}
+        For Each c As Object() In {New Object() {"订单编号", 1, 0}, New Object() {"产品名称", 4, 1}}
             Dim xmid As Integer = CInt(fx.Query("select xmid from tb_xm where xmname=@p0", c(0)).Rows(0)(0))
             fx.Query("insert into ExcelFormworkDetail (FID,FieldID,FieldKind,X,Y,ColKind) values (@p0,@p1,0,3,@p2,@p3)", fid, xmid, c(1), c(2))
         Next
         Dim result As Excel.Worksheet = Export(hname, "分列" & sfx)
-        Assert.Equal("分列冠" & sfx, CStr(result.Cells(2, 2).Value))
+        Assert.Equal("分列冠" & sfx, CStr(result.Cells(2, 4).Value))
         Assert.Equal("PC1" & sfx, CStr(result.Cells(3, 1).Value))
-        Assert.Equal("1", CStr(result.Cells(3, 2).Value))
+        Assert.Equal("1", CStr(result.Cells(3, 4).Value))
         IO.File.Delete(file)
         IO.File.Delete(Path.Combine(Application.StartupPath, "分列" & sfx & ".xls"))
     End Sub

@@ -32,6 +32,7 @@ Partial Public Class frmFinished
         Dim rs As New ADODB.Recordset
         Dim strID As Integer = 0
         Dim sMultiple As String = ""
+        Dim blnRedo As Boolean = False
         If intMID > 0 Then
             ' A single order that is already recorded is refused outright; only the multi-order
             ' path offers to overwrite.
@@ -51,11 +52,7 @@ Partial Public Class frmFinished
                 If MsgBox("当前订单已经存在于发货结算表，是否再次记录，这样会删除掉上次的信息。", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                     Exit Sub
                 Else
-                    ' These deletes run before the transaction begins, so a rollback below does
-                    ' not bring the removed rows back. The second delete drops any header left
-                    ' with no detail rows.
-                    executeSQL("delete from SendCheckDetail where mid in (" + sMultiple + ")")
-                    executeSQL("delete from SendCheck where id not in (select SCID from SendCheckDetail)")
+                    blnRedo = True
                 End If
             End If
         End If
@@ -71,6 +68,12 @@ Partial Public Class frmFinished
                 rs.Close()
                 cnnGlobal.RollbackTrans()
                 Exit Sub
+            End If
+            ' A confirmed re-record deletes the previous details here, inside the transaction, so a
+            ' rollback brings them back. The second delete drops any header left with no detail rows.
+            If blnRedo Then
+                executeSQL("delete from SendCheckDetail where mid in (" + sMultiple + ")")
+                executeSQL("delete from SendCheck where id not in (select SCID from SendCheckDetail)")
             End If
 
             rs.AddNew()

@@ -532,7 +532,16 @@ Public Class frmSpecial
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
-        Dim dt As New PrintDataTable(dgvDetail.DataSource, Nothing)
+        ' OnePageDetail adds the rows by hand, so the grid has no DataSource: its columns and cells are copied into a
+        ' table to print. The headers name the columns; a header already taken (扫描时间) gives way to the column's name.
+        Dim dtb As New DataTable
+        For Each col As DataGridViewColumn In dgvDetail.Columns
+            dtb.Columns.Add(If(dtb.Columns.Contains(col.HeaderText), col.Name, col.HeaderText))
+        Next
+        For Each row As DataGridViewRow In dgvDetail.Rows
+            If Not row.IsNewRow Then dtb.Rows.Add(row.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value).ToArray())
+        Next
+        Dim dt As New PrintDataTable(dtb, Nothing)
         dt.Print()
     End Sub
 

@@ -77,6 +77,14 @@ Public Class frmChart
         ' Any exception while building a chart, such as a short list or a Nothing array, is
         ' swallowed here. The window then shows only what was built before the failure.
         Try
+            ' The pie charts read ten counts of each list: a shorter list is padded with zero counts,
+            ' as frmOperation's FillPie pads the lists it fills.
+            Do While listCount1.Count < 10
+                listCount1.Add(0)
+            Loop
+            Do While listCount2.Count < 10
+                listCount2.Add(0)
+            Loop
             If intKind = 1 Then
                 Me.CreateChart(ZGChart)
             ElseIf intKind = 2 Then
@@ -231,14 +239,7 @@ Public Class frmChart
         pane1.Legend.FontSpec.Size = 12
 
         ' Slices are added in list order and stop at the first zero count, so counts 5, 0, 3 give
-        ' only one slice. A list shorter than ten is first padded with zero counts, as
-        ' frmOperation's FillPie pads the lists it fills.
-        Do While listCount1.Count < 10
-            listCount1.Add(0)
-        Loop
-        Do While listCount2.Count < 10
-            listCount2.Add(0)
-        Loop
+        ' only one slice. Load has padded each list to ten entries.
         If listCount1(0) = 0 Then
             GoTo BB
         Else
@@ -403,14 +404,7 @@ BB1:
         pane1.Legend.Location = New Location(0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Top)
         pane1.Legend.FontSpec.Size = 12
 
-        ' Same rule as in CreateFourPieChart: slices stop at the first zero count, and a list
-        ' shorter than ten is first padded with zero counts.
-        Do While listCount1.Count < 10
-            listCount1.Add(0)
-        Loop
-        Do While listCount2.Count < 10
-            listCount2.Add(0)
-        Loop
+        ' Same rule as in CreateFourPieChart: slices stop at the first zero count.
         If listCount1(0) = 0 Then
             GoTo BB
         Else

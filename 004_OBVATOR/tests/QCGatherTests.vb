@@ -1,12 +1,5 @@
-Imports System.Reflection
-
 Partial Public Class ReportSearchTests
 #Region "质检查询 frmNewCheckQCGather：单号列表与出厂报告"
-    Private Shared Sub PressEnter(ByVal f As frmNewCheckQCGather, ByVal fno As String)
-        f.NumTextBox.Text = fno
-        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.NumTextBox, {New KeyEventArgs(Keys.Enter)})
-    End Sub
-
     <Fact>
     Public Sub QCGather_EnterOnAnEmptyOrderBox_ClearsTheSelectionQuietlyAndTheNextOrderStillLoads()
         QCCheck(NewOrder("QE1", "质检医院", Today, "清选冠" & sfx, 100, 11), "工序一" & sfx, Now, 1)
@@ -15,7 +8,7 @@ Partial Public Class ReportSearchTests
         f.cboKind.SelectedIndex = 0
         Using dlg As New Dialogs()
             For Each fno As String In {"QE1" & sfx, "", "QE2" & sfx}
-                PressEnter(f, fno)
+                UiHelpers.Enter(f.NumTextBox, fno)
             Next
             Assert.Empty(dlg.Texts)
         End Using
@@ -41,7 +34,7 @@ Partial Public Class ReportSearchTests
             Dim f As frmNewCheckQCGather = OpenQCGather()
             f.cboKind.SelectedIndex = 0
             Using dlg As New Dialogs()
-                PressEnter(f, "QR1" & sfx)
+                UiHelpers.Enter(f.NumTextBox, "QR1" & sfx)
                 f.btnPrint.PerformClick()
                 Assert.Empty(dlg.Texts)
             End Using

@@ -93,6 +93,7 @@ Public Class frmSearch
         dt = GetData(strSQL)
         dgwList.DataSource = Nothing
         dgwList.Columns.Clear()
+        lstOrder.Items.Clear()
 
         dgwList.DataSource = dt
         dgwList.Columns(0).SortMode = DataGridViewColumnSortMode.NotSortable

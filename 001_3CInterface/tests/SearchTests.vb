@@ -100,6 +100,21 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub DateSearch_EmptiesTheOrderList_SoTheNextOrderNumberStartsAFreshList()
+        Using frm As frmSearch = OpenSearch(), dlg As New Dialogs()
+            frm.txtOrderNo.Text = "A003"
+            Dialogs.Raise(frm, "txtOrderNo_KeyUp", frm.txtOrderNo, New KeyEventArgs(Keys.Enter))
+            Search(frm, #3/10/2024#, #3/12/2024#, 0)
+            Assert.Equal(0, frm.lstOrder.Items.Count)
+            frm.txtOrderNo.Text = "A001"
+            Dialogs.Raise(frm, "txtOrderNo_KeyUp", frm.txtOrderNo, New KeyEventArgs(Keys.Enter))
+            Assert.Empty(dlg.Texts)
+            Assert.Equal({"A001"}, Col(frm, 1))
+            Assert.Equal({"A001"}, frm.lstOrder.Items.Cast(Of String)().ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Export_WritesTheTickedRowsToTheSheet_ToothPositionsAndSupportInTheirColumns()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "Excel")
         Dim started As Date = Date.Now.AddSeconds(-1)

@@ -1121,6 +1121,7 @@ namespace SydeDex
                 zsizew = Convert.ToSingle(dr["ZSizeW"].ToString());
                 zsizeh = Convert.ToSingle(dr["ZsizeH"].ToString());
             }
+            clos(dr);
             // addControlXM receives 13 fields per item. Only index 4 (top), index 5 (left), the
             // paper size and the code name vary between items.
             const int cols = 13;

@@ -201,6 +201,7 @@ namespace SydeDex
                 txtUpMargin.Text = Convert.ToSingle(sdr[1]).ToString();
                 txtLeftMargin.Text = Convert.ToSingle(sdr[2]).ToString();
             }
+            sdr.Close();
             //列数
             dt = new DataTable();
             dt = CLsql.dt("select Y,count(X),XMsizeH,XMsizeW from tb_xmys where MBID='" + MBid + "' group by Y,XMsizeH,XMsizeW order by Y");

@@ -61,6 +61,13 @@ public class FrmPrintTests : IDisposable
         Drag(element, 38, 19);
     }
 
+    /// <summary>The database's sessions once the pools have let go of their idle connections: those a reader still holds.</summary>
+    int Sessions()
+    {
+        System.Data.SqlClient.SqlConnection.ClearAllPools();
+        return db.Query("select spid from sysprocesses where dbid = db_id()").Rows.Count;
+    }
+
     Label Element()
     {
         Ui.Get<ComboBox>(form, "cmb_mb").SelectedItem = "发货单";
@@ -171,8 +178,7 @@ public class FrmPrintTests : IDisposable
     {
         string file = Path.Combine(Path.GetTempPath(), "019-template-" + db.Name + ".txt");
         File.WriteAllText(file, "小票>100*150\n////\n发货单|0|1.5||实价|0|0\n////\n1|宋体|9|0|10|20|1|5|30|元素\n");
-        Func<int> sessions = () => db.Query("select spid from sysprocesses where dbid = db_id()").Rows.Count;
-        int before = sessions();
+        int before = Sessions();
         OpenFileDialog dialog = Ui.Get<OpenFileDialog>(form, "openFileDialog1");
         dialog.FileName = file;
 
@@ -182,7 +188,28 @@ public class FrmPrintTests : IDisposable
 
         Assert.Equal(new[] { "导入成功，请重新进入窗体" }, texts);
         Assert.Equal(1, db.Query("select * from tb_xmys where mbid = (select mbid from tb_mb where mbname = 'x_发货单')").Rows.Count);
-        Assert.Equal(before, sessions());
+        Assert.Equal(before, Sessions());
+    }
+
+    [Fact]
+    public void ChoosingACardInTheCodeDialogLeavesNoConnectionOpen()
+    {
+        int zzid = db.Insert("insert into tb_paper (zzname,zsizew,zsizeh) values ('卡>54*90',90,54)");
+        db.Insert("insert into tb_mb (mbname,zzid,mblx) values ('卡片',@p0,1)", zzid);
+        Element();
+        int before = Sessions();
+
+        var texts = Ui.Answer(() => Ui.Get<ToolStripMenuItem>(form, "tsmiCode").PerformClick(), f =>
+        {
+            Ui.Get<ComboBox>(f, "cboCode").Text = "卡片";
+            Ui.Get<TextBox>(f, "txtMustCount").Text = "2";
+            Ui.Get<TextBox>(f, "txtOneRowNum").Text = "2";
+            Ui.Get<Button>(f, "btnSure").PerformClick();
+        });
+
+        Assert.Empty(texts);
+        Assert.Equal(2, Ui.Get<Panel>(form, "panel").Controls.OfType<PictureBox>().Count());
+        Assert.Equal(before, Sessions());
     }
 
     [Fact]

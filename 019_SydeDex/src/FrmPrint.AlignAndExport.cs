@@ -451,7 +451,8 @@ namespace SydeDex
             }
             clos(dr);
 
-            // If no template row matched, this line holds only the trimmed name.
+            // If no template row matched, this line holds only the trimmed name, so
+            // saveFileDialog1_FileOk exports only a saved template.
             writer.WriteLine(mbname);
 
             writer.WriteLine("////");
@@ -492,9 +493,16 @@ namespace SydeDex
         private void saveFileDialog1_FileOk(object sender, System.ComponentModel.CancelEventArgs e)
         {
             String filename = saveFileDialog1.FileName;
-            // Nothing is exported without a template name.
+            // Nothing is exported without a template name, nor for a name with no saved template:
+            // its template line would hold only the name, which the import cannot read.
             if (this.txb_mbName.Text != "")
             {
+                getMbid();
+                if (mbid == 0)
+                {
+                    MessageBox.Show("请先保存模板！");
+                    return;
+                }
                 ExportTemplate(filename);
             }
         }

@@ -192,6 +192,26 @@ public class FrmPrintTests : IDisposable
     }
 
     [Fact]
+    public void OnlyASavedTemplateIsExported()
+    {
+        string file = Path.Combine(Path.GetTempPath(), "019-export-" + db.Name + ".hj");
+        SaveFileDialog dialog = Ui.Get<SaveFileDialog>(form, "saveFileDialog1");
+        dialog.FileName = file;
+        Func<List<string>> export = () => Ui.Answer(() => typeof(FileDialog).GetMethod("OnFileOk", BindingFlags.NonPublic | BindingFlags.Instance)
+                                                               .Invoke(dialog, new object[] { new System.ComponentModel.CancelEventArgs() }), f => f.Close());
+
+        Ui.Get<TextBox>(form, "txb_mbName").Text = "新模板";
+        Assert.Equal(new[] { "请先保存模板！" }, export());
+        Assert.False(File.Exists(file));
+
+        Element();
+        Assert.Empty(export());
+        string[] lines = File.ReadAllLines(file);
+        File.Delete(file);
+        Assert.Equal(new[] { "小票>100*150", "////", "发货单|0|1.5000||实价|0|0", "////", "1|宋体|9|0|10|20|1|5|30|元素" }, lines);
+    }
+
+    [Fact]
     public void ChoosingACardInTheCodeDialogLeavesNoConnectionOpen()
     {
         int zzid = db.Insert("insert into tb_paper (zzname,zsizew,zsizeh) values ('卡>54*90',90,54)");

@@ -215,7 +215,6 @@ namespace SydeDex
         private void btnRight_MouseMove(object sender, System.Windows.Forms.MouseEventArgs e)
         {
             btn = (Button)sender;
-            btnRight.MouseMove += new System.Windows.Forms.MouseEventHandler(pl_sz_MouseMove);
         }
         /// <summary>
         ///  右侧按钮 按下鼠标移动(已按下)

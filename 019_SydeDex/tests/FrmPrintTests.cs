@@ -212,6 +212,26 @@ public class FrmPrintTests : IDisposable
     }
 
     [Fact]
+    public void MovingTheMouseOverTheRightMarginButtonAddsNoDragHandler()
+    {
+        Button right = Ui.Get<Button>(form, "btnRight");
+        object key = typeof(Control).GetField("MouseMoveEvent", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
+        var events = (System.ComponentModel.EventHandlerList)typeof(System.ComponentModel.Component)
+            .GetProperty("Events", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(right);
+        Func<int> handlers = () => events[key].GetInvocationList().Length;
+        int before = handlers();
+
+        for (int x = 1; x < 4; x++)
+        {
+            typeof(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(right, new object[] { new MouseEventArgs(MouseButtons.None, 0, x, 5, 0) });
+        }
+        Drag(right, 3, 0);
+
+        Assert.Equal(before, handlers());
+    }
+
+    [Fact]
     public void ChoosingACardInTheCodeDialogLeavesNoConnectionOpen()
     {
         int zzid = db.Insert("insert into tb_paper (zzname,zsizew,zsizeh) values ('卡>54*90',90,54)");

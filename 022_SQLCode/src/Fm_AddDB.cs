@@ -219,6 +219,10 @@ namespace SQLCode
             Fm_Search fm_search = (Fm_Search)this.Owner;
             try
             {
+                // The selected row is the database attached. With no row left no name is given
+                // and the server refuses the attach.
+                dbname = dgv_D.CurrentRow == null ? null : dgv_D.CurrentRow.Cells[1].Value.ToString();
+                path = dgv_D.CurrentRow == null ? null : dgv_D.CurrentRow.Cells[0].Value.ToString();
                 dbData.AttachDBMExcute(serverID, username, password, dbname, path, ldfPath,method);
                 fm_search.nodeName = dbname;
                 fm_search.success = true;

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -33,6 +34,26 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
     }
 
     static TreeNode Databases(Fm_Search f) { return Ui.Get<TreeView>(f, "trv_dbshow").Nodes[0].Nodes[0]; }
+
+    /// <summary>Adds the data file of db (in the stand-in's C:) on the attach window through its file picker; the messages shown.</summary>
+    static List<string> Pick(Form add, string db)
+    {
+        return Ui.Answer(() => Ui.Call(add, "btn_add_Click", null, EventArgs.Empty), file => Assert.Empty(Ui.Answer(() =>
+        {
+            var tree = Ui.Get<TreeView>(file, "tvw_showfile");
+            TreeNode c = Ui.Node(tree.Nodes, "C:");
+            c.Expand();
+            tree.SelectedNode = Ui.Node(c.Nodes, db + ".mdf");
+            Ui.Call(file, "btn_true_Click", null, EventArgs.Empty);
+        })));
+    }
+
+    /// <summary>Opens the attach window from the tree's menu and runs step on it.</summary>
+    static List<string> Attach(Fm_Search f, Action<Form> step)
+    {
+        var menu = Ui.Get<ContextMenuStrip>(f, "CMS_Add");
+        return Ui.Answer(() => Ui.Call(f, "CMS_Add_ItemClicked", menu, new ToolStripItemClickedEventArgs(menu.Items[0])), step);
+    }
 
     [Fact]
     public void ConnectOpensTheQueryWindowAndRemembersThePassword()
@@ -176,23 +197,40 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
             Assert.Equal(0, sql.Scalar("master", "select count(*) from sysdatabases where name = @p0", db));
             Assert.True(File.Exists(Path.Combine(sql.DataDir, db + ".mdf")));
 
-            menu = Ui.Get<ContextMenuStrip>(f, "CMS_Add");
-            var texts = Ui.Answer(() => Ui.Call(f, "CMS_Add_ItemClicked", menu, new ToolStripItemClickedEventArgs(menu.Items[0])), add =>
+            var texts = Attach(f, add =>
             {
-                Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_add_Click", null, EventArgs.Empty), file => Assert.Empty(Ui.Answer(() =>
-                {
-                    var tree = Ui.Get<TreeView>(file, "tvw_showfile");
-                    TreeNode c = Ui.Node(tree.Nodes, "C:");
-                    c.Expand();
-                    tree.SelectedNode = Ui.Node(c.Nodes, db + ".mdf");
-                    Ui.Call(file, "btn_true_Click", null, EventArgs.Empty);
-                }))));
+                Assert.Empty(Pick(add, db));
                 Assert.Equal(db, Ui.Get<DataGridView>(add, "dgv_D").Rows[0].Cells[1].Value);
                 Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_T_Click", null, EventArgs.Empty)));
             });
             Assert.Empty(texts);
             Assert.NotNull(Ui.Node(dbs.Nodes, db));
             Assert.Equal(2, sql.Scalar(db, "select count(*) from goods"));
+            Ui.Quit(f);
+        }
+    }
+
+    [Fact]
+    public void ConfirmAttachesTheSelectedDatabaseWithItsOwnLogFile()
+    {
+        string a = sql.NewDb(), b = sql.NewDb();
+        foreach (string db in new[] { a, b }) sql.Scalar("master", "EXEC sp_detach_db @p0", db);
+        using (var f = Search())
+        {
+            var texts = Attach(f, add =>
+            {
+                Pick(add, a);
+                Pick(add, b);
+                var dgvD = Ui.Get<DataGridView>(add, "dgv_D");
+                dgvD.CurrentCell = dgvD.Rows[1].Cells[0];
+                dgvD.CurrentCell = dgvD.Rows[0].Cells[0];
+                Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_T_Click", null, EventArgs.Empty)));
+            });
+            Assert.Empty(texts);
+            Assert.NotNull(Ui.Node(Databases(f).Nodes, a));
+            Assert.Null(Ui.Node(Databases(f).Nodes, b));
+            Assert.Equal(2, sql.Scalar(a, "select count(*) from goods"));
+            Assert.Equal(0, sql.Scalar("master", "select count(*) from sysdatabases where name = @p0", b));
             Ui.Quit(f);
         }
     }

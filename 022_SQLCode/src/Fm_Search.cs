@@ -190,6 +190,10 @@ namespace SQLCode
             {
                 Point clickPoint = new Point(e.X, e.Y);
                 TreeNode curPoint = trv_dbshow.GetNodeAt(e.X, e.Y);
+                // The clicked node is selected, since the menus act on the selected node. A click
+                // beside every node gets no menu.
+                if (curPoint == null) return;
+                trv_dbshow.SelectedNode = curPoint;
                 // The database folder gets the attach menu. Database nodes at level 2, other than
                 // the system folder, get the detach menu.
                 if (trv_dbshow.SelectedNode.Level == 1)

@@ -234,4 +234,27 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
             Ui.Quit(f);
         }
     }
+
+    [Fact]
+    public void RightClickOpensTheMenuOfTheClickedDatabase()
+    {
+        string a = sql.NewDb(), b = sql.NewDb();
+        using (var f = Search())
+        {
+            var tree = Ui.Get<TreeView>(f, "trv_dbshow");
+            TreeNode dbs = Databases(f), nodeB = Ui.Node(dbs.Nodes, b);
+            tree.SelectedNode = Ui.Node(dbs.Nodes, a);
+            Ui.Call(f, "trv_dbshow_MouseUp", tree, new MouseEventArgs(MouseButtons.Right, 1, nodeB.Bounds.X + 2, nodeB.Bounds.Y + 2, 0));
+            var menu = Ui.Get<ContextMenuStrip>(f, "CMS_Del");
+            Assert.Same(menu, nodeB.ContextMenuStrip);
+            Ui.Call(f, "CMS_Del_ItemClicked", menu, new ToolStripItemClickedEventArgs(menu.Items[0]));
+            Assert.Equal(0, sql.Scalar("master", "select count(*) from sysdatabases where name = @p0", b));
+            Assert.Equal(1, sql.Scalar("master", "select count(*) from sysdatabases where name = @p0", a));
+
+            tree.SelectedNode = null;
+            Ui.Call(f, "trv_dbshow_MouseUp", tree, new MouseEventArgs(MouseButtons.Right, 1, 2, tree.ClientSize.Height - 2, 0));
+            Assert.Null(tree.SelectedNode);
+            Ui.Quit(f);
+        }
+    }
 }

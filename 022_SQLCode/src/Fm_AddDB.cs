@@ -105,10 +105,10 @@ namespace SQLCode
         {
             try
             {
-                // The log file is looked for in the data file's folder and named from dbname plus
-                // "_log.LDF". For example, "D:\data\Sales.mdf" with dbname "Sales" gives
+                // The log file is looked for in the data file's folder and named from the data
+                // file's name plus "_log.LDF". For example, "D:\data\Sales.mdf" gives
                 // "D:\data\Sales_log.LDF".
-                ldfPath = mdfpath.Remove(mdfpath.LastIndexOf("\\")) + "\\" + dbname + "_log.LDF";
+                ldfPath = mdfpath.Remove(mdfpath.LastIndexOf("\\")) + "\\" + Path.GetFileNameWithoutExtension(mdfpath) + "_log.LDF";
                 //判断日志文件是否存在
                 if (dbData.FileExeist(serverID, username, password, ldfPath,method) == 1)
                 {

@@ -215,6 +215,7 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
     {
         string a = sql.NewDb(), b = sql.NewDb();
         foreach (string db in new[] { a, b }) sql.Scalar("master", "EXEC sp_detach_db @p0", db);
+        File.WriteAllText(Path.Combine(sql.DataDir, a + "_log.LDF"), "");
         using (var f = Search())
         {
             var texts = Attach(f, add =>
@@ -224,6 +225,8 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
                 var dgvD = Ui.Get<DataGridView>(add, "dgv_D");
                 dgvD.CurrentCell = dgvD.Rows[1].Cells[0];
                 dgvD.CurrentCell = dgvD.Rows[0].Cells[0];
+                var files = Ui.Get<DataGridView>(add, "dgv_F").Rows.Cast<DataGridViewRow>().Select(r => (string)r.Cells[0].Value);
+                Assert.Equal(new[] { a + ".mdf", a + "_log.LDF" }, files);
                 Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_T_Click", null, EventArgs.Empty)));
             });
             Assert.Empty(texts);

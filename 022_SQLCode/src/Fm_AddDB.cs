@@ -117,8 +117,8 @@ namespace SQLCode
                 }
                 else
                 {
-                    // Null means no log file was found. btn_T_Click passes this value on to the
-                    // attach call as it stands.
+                    // Null means no log file was found (or btn_M_Click removed it). btn_T_Click
+                    // passes this value on to the attach call as it stands.
                     ldfPath = null;
                 }
             }
@@ -211,6 +211,8 @@ namespace SQLCode
         private void btn_M_Click(object sender, EventArgs e)
         {
             dgv_F.Rows.Remove(dgv_F.Rows[dgv_F.CurrentRow.Index]);
+            // Only the log row can be removed; the attach then goes without a log file.
+            ldfPath = null;
         }
         private void btn_T_Click(object sender, EventArgs e)
         {

@@ -260,4 +260,29 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
             Ui.Quit(f);
         }
     }
+
+    [Fact]
+    public void ARemovedLogFileIsNotAttached()
+    {
+        string db = sql.NewDb();
+        sql.Scalar("master", "EXEC sp_detach_db @p0", db);
+        File.WriteAllText(Path.Combine(sql.DataDir, db + "_log.LDF"), "");
+        using (var f = Search())
+        {
+            var texts = Attach(f, add =>
+            {
+                Pick(add, db);
+                var dgvF = Ui.Get<DataGridView>(add, "dgv_F");
+                dgvF.CurrentCell = dgvF.Rows[1].Cells[0];
+                Assert.True(Ui.Get<Button>(add, "btn_M").Enabled);
+                Ui.Call(add, "btn_M_Click", null, EventArgs.Empty);
+                Assert.Equal(1, dgvF.Rows.Count);
+                Assert.Null(Ui.Get<string>(add, "ldfPath"));
+                Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_T_Click", null, EventArgs.Empty)));
+            });
+            Assert.Empty(texts);
+            Assert.Equal(2, sql.Scalar(db, "select count(*) from goods"));
+            Ui.Quit(f);
+        }
+    }
 }

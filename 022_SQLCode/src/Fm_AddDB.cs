@@ -192,8 +192,8 @@ namespace SQLCode
             try
             {
                 // Only rows with an .ldf extension enable btn_M, so the data file row cannot be
-                // dropped.
-                if (Path.GetExtension(dgv_F.Rows[dgv_F.CurrentRow.Index].Cells[0].Value.ToString()).ToLower().Equals(".ldf"))
+                // dropped. A cleared grid has no current row and disables it.
+                if (dgv_F.CurrentRow != null && Path.GetExtension(dgv_F.Rows[dgv_F.CurrentRow.Index].Cells[0].Value.ToString()).ToLower().Equals(".ldf"))
                 {
                     btn_M.Enabled = true;
                 }

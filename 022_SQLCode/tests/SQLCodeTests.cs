@@ -35,17 +35,17 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
 
     static TreeNode Databases(Fm_Search f) { return Ui.Get<TreeView>(f, "trv_dbshow").Nodes[0].Nodes[0]; }
 
-    /// <summary>Adds the data file of db (in the stand-in's C:) on the attach window through its file picker; the messages shown.</summary>
-    static List<string> Pick(Form add, string db)
+    /// <summary>Adds the data file of db (in the stand-in's C:) on the attach window through its file picker, which shows no message.</summary>
+    static void Pick(Form add, string db)
     {
-        return Ui.Answer(() => Ui.Call(add, "btn_add_Click", null, EventArgs.Empty), file => Assert.Empty(Ui.Answer(() =>
+        Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_add_Click", null, EventArgs.Empty), file => Assert.Empty(Ui.Answer(() =>
         {
             var tree = Ui.Get<TreeView>(file, "tvw_showfile");
             TreeNode c = Ui.Node(tree.Nodes, "C:");
             c.Expand();
             tree.SelectedNode = Ui.Node(c.Nodes, db + ".mdf");
             Ui.Call(file, "btn_true_Click", null, EventArgs.Empty);
-        })));
+        }))));
     }
 
     /// <summary>Opens the attach window from the tree's menu and runs step on it.</summary>
@@ -199,7 +199,7 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
 
             var texts = Attach(f, add =>
             {
-                Assert.Empty(Pick(add, db));
+                Pick(add, db);
                 Assert.Equal(db, Ui.Get<DataGridView>(add, "dgv_D").Rows[0].Cells[1].Value);
                 Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_T_Click", null, EventArgs.Empty)));
             });
@@ -282,6 +282,25 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
             });
             Assert.Empty(texts);
             Assert.Equal(2, sql.Scalar(db, "select count(*) from goods"));
+            Ui.Quit(f);
+        }
+    }
+
+    [Fact]
+    public void DeletingTheLastDatabaseLeavesAnEmptyFileListQuietly()
+    {
+        string db = sql.NewDb();
+        using (var f = Search())
+        {
+            Assert.Empty(Attach(f, add =>
+            {
+                Pick(add, db);
+                var dgvF = Ui.Get<DataGridView>(add, "dgv_F");
+                Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_del_Click", null, EventArgs.Empty)));
+                Assert.Equal(0, dgvF.Rows.Count);
+                // .NET raises SelectionChanged once the rows are cleared; Mono raises it before.
+                Assert.Empty(Ui.Answer(() => Ui.Call(add, "dgv_F_SelectionChanged", dgvF, EventArgs.Empty)));
+            }));
             Ui.Quit(f);
         }
     }

@@ -73,9 +73,10 @@ namespace SQLCode
             try
             {
                 // Owner is set to this form so the picker can reach it. path and flag are read
-                // once the picker closes.
+                // once the picker closes; flag is cleared first, as only a confirmed pick sets it.
                 Fm_File fm_file = new Fm_File(this.serverID, this.username, this.password, this.method);
                 fm_file.Owner = this;
+                flag = false;
                 fm_file.ShowDialog();
                 // A row is added only when flag is true after the picker closes.
                 if (flag)

@@ -304,4 +304,22 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
             Ui.Quit(f);
         }
     }
+
+    [Fact]
+    public void ACancelledOrFailedStepLeavesNoTraceInTheNext()
+    {
+        string a = sql.NewDb();
+        sql.Scalar("master", "EXEC sp_detach_db @p0", a);
+        using (var f = Search())
+        {
+            Assert.Empty(Attach(f, add =>
+            {
+                Pick(add, a);
+                Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_add_Click", null, EventArgs.Empty), file => { }));
+                Assert.Equal(1, Ui.Get<DataGridView>(add, "dgv_D").Rows.Count);
+                Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_T_Click", null, EventArgs.Empty)));
+            }));
+            Ui.Quit(f);
+        }
+    }
 }

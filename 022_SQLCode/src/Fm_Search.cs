@@ -319,8 +319,7 @@ namespace SQLCode
         #endregion
 
         /// <summary>
-        /// This form never assigns these. They are public so other code holding this form can set
-        /// them.
+        /// Cleared before each attach dialog opens; public so the dialog can set them.
         /// </summary>
         public bool success = false;
         public string message = "";
@@ -334,6 +333,7 @@ namespace SQLCode
             {
                 Fm_AddDB fmaddDB = new Fm_AddDB(serverID, username, password, method);
                 fmaddDB.Owner = this;
+                success = false; message = "";
                 // ShowDialog blocks until the dialog closes, so success, message and nodeName are
                 // read after it.
                 fmaddDB.ShowDialog();

@@ -308,8 +308,8 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
     [Fact]
     public void ACancelledOrFailedStepLeavesNoTraceInTheNext()
     {
-        string a = sql.NewDb();
-        sql.Scalar("master", "EXEC sp_detach_db @p0", a);
+        string a = sql.NewDb(), b = sql.NewDb();
+        foreach (string db in new[] { a, b }) sql.Scalar("master", "EXEC sp_detach_db @p0", db);
         using (var f = Search())
         {
             Assert.Empty(Attach(f, add =>
@@ -319,6 +319,17 @@ public class SQLCodeTests : IClassFixture<StandIn>, IDisposable
                 Assert.Equal(1, Ui.Get<DataGridView>(add, "dgv_D").Rows.Count);
                 Assert.Empty(Ui.Answer(() => Ui.Call(add, "btn_T_Click", null, EventArgs.Empty)));
             }));
+            Assert.Empty(Attach(f, add => { }));
+            Assert.Equal(1, Databases(f).Nodes.Cast<TreeNode>().Count(n => n.Text == a));
+
+            foreach (string db in new[] { a, b })
+                Assert.Empty(Attach(f, add =>
+                {
+                    Pick(add, db);
+                    Assert.Equal(db == a ? 1 : 0, Ui.Answer(() => Ui.Call(add, "btn_T_Click", null, EventArgs.Empty)).Count);
+                }));
+            Assert.Equal(1, Databases(f).Nodes.Cast<TreeNode>().Count(n => n.Text == a));
+            Assert.NotNull(Ui.Node(Databases(f).Nodes, b));
             Ui.Quit(f);
         }
     }

@@ -90,29 +90,33 @@ Public Class frmBackup
             System.Windows.Forms.Application.DoEvents()
             Me.Cursor = Cursors.WaitCursor
             System.Windows.Forms.Application.DoEvents()
+            '保存连接的超时时间
+            SavedTimeout = cnnBackup.CommandTimeout
             '改变数据库，备份数据库的时候有用.................................................
             Cmd = "USE master"
             cnnBackup.Execute(Cmd)
-            '检查备份设备是否已经存在............
-            Sysdev = cnnBackup.Execute("SELECT * FROM sysdevices WHERE name = '" & Replace(gDBName, "'", "''") & "'")
-            If Sysdev.RecordCount = 0 Then
-                '增加这个备份设备
-                Cmd = "EXEC sp_addumpdevice 'disk', '" & Replace(gDBName, "'", "''") & "','" & Replace(sFile, "'", "''") & "'"
-                cnnBackup.Execute(Cmd)
-            End If
-            '保存连接的超时时间
-            SavedTimeout = cnnBackup.CommandTimeout
-            ' ADO timeout is in seconds; raised for the backup, then restored from SavedTimeout.
-            cnnBackup.CommandTimeout = 500
+            Try
+                '检查备份设备是否已经存在............
+                Sysdev = cnnBackup.Execute("SELECT * FROM sysdevices WHERE name = '" & Replace(gDBName, "'", "''") & "'")
+                If Sysdev.RecordCount = 0 Then
+                    '增加这个备份设备
+                    Cmd = "EXEC sp_addumpdevice 'disk', '" & Replace(gDBName, "'", "''") & "','" & Replace(sFile, "'", "''") & "'"
+                    cnnBackup.Execute(Cmd)
+                End If
+                ' ADO timeout is in seconds; raised for the backup, then restored from SavedTimeout.
+                cnnBackup.CommandTimeout = 500
 
-            ' Doubling "]" keeps the bracketed identifier intact.
-            Cmd = "BACKUP DATABASE [" & Replace(gDBName, "]", "]]") & "] TO DISK ='" & Replace(sFile, "'", "''") & "'"
-            cnnBackup.Execute(Cmd)
-            'change the currency database in SQL server
-            Cmd = "USE [" & Replace(gDBName, "]", "]]") & "]"
-            cnnBackup.Execute(Cmd)
-            '恢复保存的连接.............................
-            cnnBackup.CommandTimeout = SavedTimeout
+                ' Doubling "]" keeps the bracketed identifier intact.
+                Cmd = "BACKUP DATABASE [" & Replace(gDBName, "]", "]]") & "] TO DISK ='" & Replace(sFile, "'", "''") & "'"
+                cnnBackup.Execute(Cmd)
+            Finally
+                ' Also when a step above fails, so the shared connection is not left on master.
+                'change the currency database in SQL server
+                Cmd = "USE [" & Replace(gDBName, "]", "]]") & "]"
+                cnnBackup.Execute(Cmd)
+                '恢复保存的连接.............................
+                cnnBackup.CommandTimeout = SavedTimeout
+            End Try
             CBNBackupDatabase = True
         End If
         ' Clears only this local reference; cnnGlobal stays open.

@@ -163,6 +163,7 @@ Public Class frmBackup
             ProgressBar1.Value = 100
             MsgBox("数据库备份完成")
         Catch err As Exception
+            WriteErrLogFile("frmBackup", "CBNBackupAccess", err.Message)
         End Try
     End Function
     '备份mssql

@@ -34,4 +34,24 @@ Public Class BackupTests
             cnnGlobal.CommandTimeout = timeout
         End Try
     End Sub
+
+    <Fact>
+    Public Sub AccessBackup_WithoutTheDatabaseFile_IsLogged()
+        Dim log As String = Path.Combine(Application.StartupPath, "ErrLog.txt")
+        Dim count As Func(Of Integer) = Function() If(File.Exists(log), File.ReadAllLines(log).Count(Function(l) l.Contains(vbTab & "frmBackup" & vbTab & "CBNBackupAccess" & vbTab)), 0)
+        Dim before As Integer = count()
+        Dim kind As String = gDBKind
+        gDBKind = "ACCESS"
+        Try
+            Using dlg As New Dialogs(), frm As New frmBackup
+                frm.Show()
+                frm.lblDisplay.Text = Path.Combine(Path.GetTempPath(), "bk" & sfx)
+                frm.cmdBackup.PerformClick()
+                Assert.Empty(dlg.Texts)
+            End Using
+        Finally
+            gDBKind = kind
+        End Try
+        Assert.Equal(before + 1, count())
+    End Sub
 End Class

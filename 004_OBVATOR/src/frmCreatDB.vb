@@ -176,7 +176,7 @@ Public Class frmCreatDB
         Try
             strConStr = "Provider=sqloledb;Data Source=" & strSource & ";" _
                 & "Initial Catalog=" & strDateName & ";" _
-                & "User Id=sa;" _
+                & "User Id=" & gDBUserName & ";" _
                 & "Password=" & gDBPassword & ";"
 
             ' A client-side cursor makes RecordCount return the real row count, which the

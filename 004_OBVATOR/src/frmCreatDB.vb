@@ -272,7 +272,7 @@ Public Class frmCreatDB
     Private Function revise()
         ' Links the default login Heng9 to the named employee. If no match is found, pid
         ' becomes Null. If there are several matches, the subquery raises an error.
-        Dim mySql As String = "use heng9 update Users set pid=(select id from Employ where Name='王明') where UName='Heng9'"
+        Dim mySql As String = "use " & strDateName & " update Users set pid=(select id from Employ where Name='王明') where UName='Heng9'"
         If cnnGlobal.State = adStateOpen Then cnnGlobal.Execute(mySql)
     End Function
 End Class

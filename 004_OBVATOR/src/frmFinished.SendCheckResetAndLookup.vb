@@ -112,8 +112,9 @@ Partial Public Class frmFinished
 
             cnnGlobal.CommitTrans()
         Catch ex As Exception
-            ' Any failure while writing the header or details is rolled back without a message.
+            ' Any failure while writing the header or details is rolled back and shown.
             cnnGlobal.RollbackTrans()
+            MsgBox("发生错误！错误号：" & Err.Number & "；错误源：" & Err.Source & "；错误描述：" & Err.Description & "。")
         End Try
     End Sub
 

@@ -513,13 +513,13 @@ Public Class frmGetOutData
         Return str
     End Function
 
-    Private Function SetSum(ByVal str1 As String, ByVal str2 As String) As Integer
+    Private Function SetSum(ByVal str1 As String, ByVal str2 As String) As Decimal
         SetSum = 0
 
         If IsNumeric(str1) = False Or IsNumeric(str2) = False Then
             Exit Function
         Else
-            SetSum = CDbl(str1) * CDbl(str2)
+            SetSum = CDec(str1) * CDec(str2)
         End If
     End Function
 

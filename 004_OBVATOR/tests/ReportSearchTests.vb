@@ -293,21 +293,18 @@ Public Class ReportSearchTests
 #End Region
 
 #Region "导入数据 frmGetOutData"
-    <Fact>
-    Public Sub GetOutData_ImportsAWorkbookIntoOrders()
-        Dim product As String = "导入冠" & sfx, hname As String = "导入医院" & sfx
-        fx.Query("insert into Product (Name,Price,IsInvalid) values (@p0,150,0)", product)
-        Dim hid As Integer = fx.Id("insert into Hospital (Name,Area,IsVip,IsExist) values (@p0,@p1,0,0)", hname, "导入地区" & sfx)
-        fx.Query("insert into PValue (HID,PName,Price) values (@p0,@p1,150)", hid, product)
-        '表格：第一行表头，第二行起每行一个产品（单号、医院、医生、患者、收件、交货、完成、盒色、星级、备注、颜色、牙位、产品、数量、单价；单价空时取医院价格）
+    ''' <summary>Opens 导入数据 (teeth in European numbering) on a workbook of a header row and the given rows, each a product
+    ''' (单号、医院、医生、患者、收件、交货、完成、盒色、星级、备注、颜色、牙位、产品、数量、单价; 单价 empty: the hospital's price), every cell as text.</summary>
+    Private Function ImportSheet(ByVal ParamArray rows()() As String) As frmGetOutData
         Dim file As String = Path.Combine(Path.GetTempPath(), "import" & sfx & ".xls")
         Dim app As New Excel.Application
         Dim book As Excel.Workbook = app.Workbooks.Add()
         Dim sheet As Excel.Worksheet = book.Worksheets(1)
-        Dim values() As String = {"IM1" & sfx, hname, "张医生", "李患者", Today.ToString("yyyy-MM-dd"), Today.AddDays(3).ToString("yyyy-MM-dd"), "", "红", "", "导入", "A2", "11,12", product, "", ""}
-        For c As Integer = 1 To values.Length
+        For c As Integer = 1 To rows(0).Length
             sheet.Cells(1, c) = "列" & c
-            sheet.Cells(2, c) = "'" & values(c - 1)
+            For r As Integer = 0 To rows.Length - 1
+                sheet.Cells(r + 2, c) = "'" & rows(r)(c - 1)
+            Next
         Next
         book.SaveAs(file)
         fx.Main.mnuGetOutData.PerformClick()
@@ -318,6 +315,16 @@ Public Class ReportSearchTests
             GetType(FileDialog).GetMethod("OnFileOk", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ofdExcel, {New System.ComponentModel.CancelEventArgs()})
             Assert.Empty(dlg.Texts)
         End Using
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub GetOutData_ImportsAWorkbookIntoOrders()
+        Dim product As String = "导入冠" & sfx, hname As String = "导入医院" & sfx
+        fx.Query("insert into Product (Name,Price,IsInvalid) values (@p0,150,0)", product)
+        Dim hid As Integer = fx.Id("insert into Hospital (Name,Area,IsVip,IsExist) values (@p0,@p1,0,0)", hname, "导入地区" & sfx)
+        fx.Query("insert into PValue (HID,PName,Price) values (@p0,@p1,150)", hid, product)
+        Dim f As frmGetOutData = ImportSheet({"IM1" & sfx, hname, "张医生", "李患者", Today.ToString("yyyy-MM-dd"), Today.AddDays(3).ToString("yyyy-MM-dd"), "", "红", "", "导入", "A2", "11,12", product, "", ""})
         Assert.Equal({"IM1" & sfx, hname, "2", "150", "300"}, {f.msgResult.TextMatrix(1, 1), f.msgResult.TextMatrix(1, 2), f.msgResult.TextMatrix(1, 14), f.msgResult.TextMatrix(1, 15), f.msgResult.TextMatrix(1, 16)})
         Using dlg As New Dialogs("OK")
             f.cmdSave.PerformClick()
@@ -328,6 +335,22 @@ Public Class ReportSearchTests
         Assert.Equal({hname, "导入地区" & sfx, "张医生", "李患者", "300"}, {m.Rows(0)("HName") & "", m.Rows(0)("Area") & "", m.Rows(0)("DName") & "", m.Rows(0)("PName") & "", CDec(m.Rows(0)("Sub")).ToString("0.##")})
         Dim d As DataTable = fx.Query("select ToothKind,TPosition,Price from MDetail where MID=@p0 order by TPosition", m.Rows(0)("ID"))
         Assert.Equal({product & " 11 150", product & " 12 150"}, d.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & r(1) & " " & CDec(r(2)).ToString("0.##")).ToArray())
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub GetOutData_OrderSumIsTheTeethTimesAUnitPriceWithCents()
+        Dim product As String = "导入冠" & sfx, hname As String = "导入医院" & sfx
+        fx.Query("insert into Product (Name,Price,IsInvalid) values (@p0,150,0)", product)
+        fx.Query("insert into Hospital (Name,Area,IsVip,IsExist) values (@p0,'',0,0)", hname)
+        Dim day As String = Today.ToString("yyyy-MM-dd")
+        Dim f As frmGetOutData = ImportSheet({"IM2" & sfx, hname, "医生", "患者", day, day, "", "", "", "", "A2", "11,12,13", product, "", "99.5"})
+        Assert.Equal("298.5", f.msgResult.TextMatrix(1, 16))
+        Using dlg As New Dialogs("OK")
+            f.cmdSave.PerformClick()
+            Assert.Equal({"保存成功！"}, dlg.Texts.ToArray())
+        End Using
+        Assert.Equal(298.5D, CDec(fx.Query("select Sub from Mechanic where FactureNo=@p0", "IM2" & sfx).Rows(0)(0)))
         f.Close()
     End Sub
 #End Region

@@ -295,6 +295,7 @@ Public Class frmGetOutData
         Dim i, j, tempRow As Integer
 
         Dim str, str1, strFNo, strMID, mexicoPos(), strMaber As String
+        Dim decSub As Decimal
         str = ""
         Dim rsTmep As New ADODB.Recordset
         strFNo = ""
@@ -315,8 +316,14 @@ Public Class frmGetOutData
 
         For tempRow = 1 To msgResult.Rows - 2
             strFNo = msgResult.TextMatrix(tempRow, 1)
+            '订单的总价：本单连续各行（下面一起写入明细的行）小计之和
+            decSub = 0
+            For i = tempRow To msgResult.Rows - 2
+                If msgResult.TextMatrix(i, 1) <> strFNo Then Exit For
+                decSub = decSub + CDec(msgResult.TextMatrix(i, 16))
+            Next
             str = "insert into Mechanic(FactureNo,HName,Area,DName,PName,InputDate,AcceptDate,DeliverDate,FinishDate,Finished,BoxColor,MQuality,Remark,Sub,Priced,Isvip,IsPersonal,TryState,IsFree)" & _
-            " Values('" & strFNo & "','" & msgResult.TextMatrix(tempRow, 2) & "','" & getArea(msgResult.TextMatrix(tempRow, 2)) & "','" & msgResult.TextMatrix(tempRow, 3) & "','" & msgResult.TextMatrix(tempRow, 4) & "','" & getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1) & "','" & msgResult.TextMatrix(tempRow, 5) & "','" & msgResult.TextMatrix(tempRow, 6) & "','" & msgResult.TextMatrix(tempRow, 7) & "',-1,'" & msgResult.TextMatrix(tempRow, 8) & "','" & msgResult.TextMatrix(tempRow, 9) & "','" & msgResult.TextMatrix(tempRow, 10) & "'," & msgResult.TextMatrix(tempRow, 16) & ",0,'" & getIsVip(msgResult.TextMatrix(tempRow, 2)) & "',1,0,0)"
+            " Values('" & strFNo & "','" & msgResult.TextMatrix(tempRow, 2) & "','" & getArea(msgResult.TextMatrix(tempRow, 2)) & "','" & msgResult.TextMatrix(tempRow, 3) & "','" & msgResult.TextMatrix(tempRow, 4) & "','" & getDateAndTime(modGlobalFunction.[getType].type_Datetime, Now, 1) & "','" & msgResult.TextMatrix(tempRow, 5) & "','" & msgResult.TextMatrix(tempRow, 6) & "','" & msgResult.TextMatrix(tempRow, 7) & "',-1,'" & msgResult.TextMatrix(tempRow, 8) & "','" & msgResult.TextMatrix(tempRow, 9) & "','" & msgResult.TextMatrix(tempRow, 10) & "'," & decSub & ",0,'" & getIsVip(msgResult.TextMatrix(tempRow, 2)) & "',1,0,0)"
             If executeSQL(str) = False Then Exit Function
 
             '新单的 ID 在保存所用的连接（及其事务）上读取

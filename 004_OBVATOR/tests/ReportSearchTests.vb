@@ -339,18 +339,20 @@ Public Class ReportSearchTests
     End Sub
 
     <Fact>
-    Public Sub GetOutData_OrderSumIsTheTeethTimesAUnitPriceWithCents()
+    Public Sub GetOutData_OrderSumAddsUpTheTeethTimesTheUnitPriceOfEachOfItsRows()
         Dim product As String = "导入冠" & sfx, hname As String = "导入医院" & sfx
         fx.Query("insert into Product (Name,Price,IsInvalid) values (@p0,150,0)", product)
         fx.Query("insert into Hospital (Name,Area,IsVip,IsExist) values (@p0,'',0,0)", hname)
         Dim day As String = Today.ToString("yyyy-MM-dd")
-        Dim f As frmGetOutData = ImportSheet({"IM2" & sfx, hname, "医生", "患者", day, day, "", "", "", "", "A2", "11,12,13", product, "", "99.5"})
-        Assert.Equal("298.5", f.msgResult.TextMatrix(1, 16))
+        Dim row As Func(Of String, String, String, String()) = Function(fno, teeth, price) {fno & sfx, hname, "医生", "患者", day, day, "", "", "", "", "A2", teeth, product, "", price}
+        '一张单一行（单价带角分），一张单两行
+        Dim f As frmGetOutData = ImportSheet(row("IM2", "11,12,13", "99.5"), row("IM3", "11,12", "100"), row("IM3", "21", "99.5"))
+        Assert.Equal({"298.5", "200", "99.5"}, {f.msgResult.TextMatrix(1, 16), f.msgResult.TextMatrix(2, 16), f.msgResult.TextMatrix(3, 16)})
         Using dlg As New Dialogs("OK")
             f.cmdSave.PerformClick()
             Assert.Equal({"保存成功！"}, dlg.Texts.ToArray())
         End Using
-        Assert.Equal(298.5D, CDec(fx.Query("select Sub from Mechanic where FactureNo=@p0", "IM2" & sfx).Rows(0)(0)))
+        Assert.Equal({298.5D, 299.5D}, fx.Query("select Sub from Mechanic where FactureNo in (@p0,@p1) order by FactureNo", "IM2" & sfx, "IM3" & sfx).Rows.Cast(Of DataRow)().Select(Function(r) CDec(r(0))).ToArray())
         f.Close()
     End Sub
 #End Region

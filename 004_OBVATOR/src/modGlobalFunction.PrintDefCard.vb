@@ -140,8 +140,9 @@ Partial Module modGlobalFunction
                         If Not g_strDefCardName = GetFirstRecord("select Value1 from SystemSet where Kind='CardPrintKind' and Value2 in (select ToothKind from MDetail where MID=" & listCardTempID(0) & ")", 0, 0) Then
                             g_strDefCardName = GetFirstRecord("select Value1 from SystemSet where Kind='CardPrintKind' and Value2 in (select ToothKind from MDetail where MID=" & listCardTempID(0) & ")", 0, 0)
                             ReadCardDef("", g_strDefCardName)
-                            If Not g_strDefCardName = "" Then blnHaveCardFormat = True
                         End If
+                        strCurCardName = g_strDefCardName
+                        If Not g_strDefCardName = "" Then blnHaveCardFormat = True
 
                     Else
                         If intCardSite = 1 Then

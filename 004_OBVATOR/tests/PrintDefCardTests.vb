@@ -69,8 +69,7 @@ Public Class PrintDefCardTests
                 Using expected As New Bitmap(400, 300), g As Graphics = Graphics.FromImage(expected), font As New Font("宋体", 12)
                     g.Clear(Color.White)
                     g.DrawString(fnos(i), font, Brushes.Black, 20, top + 10)
-                    Dim page As Bitmap = pages(i)
-                    Assert.True(Enumerable.Range(0, 400 * 300).All(Function(p) expected.GetPixel(p Mod 400, p \ 400) = page.GetPixel(p Mod 400, p \ 400)), "page " & i)
+                    AssertSamePage(expected, pages(i))
                 End Using
             Next
         Finally

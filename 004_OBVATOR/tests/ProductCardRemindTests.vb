@@ -229,18 +229,6 @@ Public Class ProductCardRemindTests
         Return page
     End Function
 
-    ''' <summary>The printed page equals the expected one pixel for pixel, and is not blank.</summary>
-    Private Shared Sub AssertSamePage(ByVal expected As Bitmap, ByVal actual As Bitmap)
-        Dim ink As Integer = 0
-        For y As Integer = 0 To 299
-            For x As Integer = 0 To 399
-                Assert.Equal(expected.GetPixel(x, y), actual.GetPixel(x, y))
-                If actual.GetPixel(x, y).GetBrightness() < 0.5 Then ink += 1
-            Next
-        Next
-        Assert.True(ink > 0)
-    End Sub
-
     <Fact>
     Public Sub SendRemind_FromTheToolbar_ListsTheDueOrdersNotShipped_CountsAsQualityAndShipping()
         Dim day As New Date(2019, 4, 26)

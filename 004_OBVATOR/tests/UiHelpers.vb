@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>What the 004 tests share to drive a window as the user does: a control's event raised, a modal window acted on,
-''' text entered, a grid row clicked.</summary>
+''' text entered, a grid row clicked; and a printed page compared with the expected one.</summary>
 Public Module UiHelpers
     ''' <summary>Raises an event of a control the way the user's action does (OnKeyUp, OnDoubleClick, OnCellClick…).</summary>
     Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
@@ -37,5 +37,17 @@ Public Module UiHelpers
         For Each strEvent As String In {"OnCellMouseClick", "OnCellMouseUp"}
             GetType(DataGridView).GetMethod(strEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, New Object() {e})
         Next
+    End Sub
+
+    ''' <summary>The printed page (400 x 300) equals the expected one pixel for pixel, and is not blank.</summary>
+    Public Sub AssertSamePage(ByVal expected As Drawing.Bitmap, ByVal actual As Drawing.Bitmap)
+        Dim ink As Integer = 0
+        For y As Integer = 0 To 299
+            For x As Integer = 0 To 399
+                Assert.Equal(expected.GetPixel(x, y), actual.GetPixel(x, y))
+                If actual.GetPixel(x, y).GetBrightness() < 0.5 Then ink += 1
+            Next
+        Next
+        Assert.True(ink > 0)
     End Sub
 End Module
